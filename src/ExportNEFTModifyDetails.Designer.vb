@@ -1,0 +1,315 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ExportNEFTModifyDetails
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ExportNEFTModifyDetails))
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.Panel3 = New System.Windows.Forms.Panel
+        Me.Panel4 = New System.Windows.Forms.Panel
+        Me.Panel5 = New System.Windows.Forms.Panel
+        Me.Panel8 = New System.Windows.Forms.Panel
+        Me.PlsWaitListBox = New System.Windows.Forms.ListBox
+        Me.Panel7 = New System.Windows.Forms.Panel
+        Me.Panel11 = New System.Windows.Forms.Panel
+        Me.optNCM = New System.Windows.Forms.RadioButton
+        Me.optNMD = New System.Windows.Forms.RadioButton
+        Me.optNM = New System.Windows.Forms.RadioButton
+        Me.btnDownload = New System.Windows.Forms.Button
+        Me.t_date2 = New System.Windows.Forms.TextBox
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.t_date1 = New System.Windows.Forms.TextBox
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Panel6 = New System.Windows.Forms.Panel
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Panel1.SuspendLayout()
+        Me.Panel5.SuspendLayout()
+        Me.Panel8.SuspendLayout()
+        Me.Panel7.SuspendLayout()
+        Me.Panel11.SuspendLayout()
+        Me.Panel6.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.Color.Transparent
+        Me.Panel1.Controls.Add(Me.Button1)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(1370, 21)
+        Me.Panel1.TabIndex = 9
+        '
+        'Button1
+        '
+        Me.Button1.Dock = System.Windows.Forms.DockStyle.Right
+        Me.Button1.Location = New System.Drawing.Point(1346, 0)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(24, 21)
+        Me.Button1.TabIndex = 4
+        Me.Button1.Text = "X"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Panel2
+        '
+        Me.Panel2.BackColor = System.Drawing.Color.Transparent
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel2.Location = New System.Drawing.Point(0, 730)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(1370, 20)
+        Me.Panel2.TabIndex = 10
+        '
+        'Panel3
+        '
+        Me.Panel3.BackColor = System.Drawing.Color.Transparent
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Panel3.Location = New System.Drawing.Point(0, 21)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(22, 709)
+        Me.Panel3.TabIndex = 11
+        '
+        'Panel4
+        '
+        Me.Panel4.BackColor = System.Drawing.Color.Transparent
+        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Right
+        Me.Panel4.Location = New System.Drawing.Point(1346, 21)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(24, 709)
+        Me.Panel4.TabIndex = 12
+        '
+        'Panel5
+        '
+        Me.Panel5.BackColor = System.Drawing.Color.Transparent
+        Me.Panel5.Controls.Add(Me.Panel8)
+        Me.Panel5.Controls.Add(Me.Panel7)
+        Me.Panel5.Controls.Add(Me.Panel6)
+        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel5.Location = New System.Drawing.Point(22, 21)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(1324, 709)
+        Me.Panel5.TabIndex = 13
+        '
+        'Panel8
+        '
+        Me.Panel8.BackColor = System.Drawing.Color.Transparent
+        Me.Panel8.Controls.Add(Me.PlsWaitListBox)
+        Me.Panel8.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel8.Location = New System.Drawing.Point(0, 143)
+        Me.Panel8.Name = "Panel8"
+        Me.Panel8.Size = New System.Drawing.Size(1324, 377)
+        Me.Panel8.TabIndex = 4
+        '
+        'PlsWaitListBox
+        '
+        Me.PlsWaitListBox.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PlsWaitListBox.ForeColor = System.Drawing.Color.Teal
+        Me.PlsWaitListBox.FormattingEnabled = True
+        Me.PlsWaitListBox.ItemHeight = 16
+        Me.PlsWaitListBox.Location = New System.Drawing.Point(404, 69)
+        Me.PlsWaitListBox.Name = "PlsWaitListBox"
+        Me.PlsWaitListBox.Size = New System.Drawing.Size(561, 52)
+        Me.PlsWaitListBox.TabIndex = 90
+        '
+        'Panel7
+        '
+        Me.Panel7.BackColor = System.Drawing.Color.Transparent
+        Me.Panel7.Controls.Add(Me.Panel11)
+        Me.Panel7.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel7.Location = New System.Drawing.Point(0, 29)
+        Me.Panel7.Name = "Panel7"
+        Me.Panel7.Size = New System.Drawing.Size(1324, 114)
+        Me.Panel7.TabIndex = 3
+        '
+        'Panel11
+        '
+        Me.Panel11.Controls.Add(Me.optNCM)
+        Me.Panel11.Controls.Add(Me.optNMD)
+        Me.Panel11.Controls.Add(Me.optNM)
+        Me.Panel11.Controls.Add(Me.btnDownload)
+        Me.Panel11.Controls.Add(Me.t_date2)
+        Me.Panel11.Controls.Add(Me.Label5)
+        Me.Panel11.Controls.Add(Me.t_date1)
+        Me.Panel11.Controls.Add(Me.Label4)
+        Me.Panel11.Location = New System.Drawing.Point(177, 20)
+        Me.Panel11.Name = "Panel11"
+        Me.Panel11.Size = New System.Drawing.Size(1038, 78)
+        Me.Panel11.TabIndex = 84
+        '
+        'optNCM
+        '
+        Me.optNCM.AutoSize = True
+        Me.optNCM.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.optNCM.ForeColor = System.Drawing.Color.Navy
+        Me.optNCM.Location = New System.Drawing.Point(618, 32)
+        Me.optNCM.Name = "optNCM"
+        Me.optNCM.Size = New System.Drawing.Size(227, 20)
+        Me.optNCM.TabIndex = 93
+        Me.optNCM.TabStop = True
+        Me.optNCM.Text = "neftconfirmation_Modification"
+        Me.optNCM.UseVisualStyleBackColor = True
+        '
+        'optNMD
+        '
+        Me.optNMD.AutoSize = True
+        Me.optNMD.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.optNMD.ForeColor = System.Drawing.Color.Navy
+        Me.optNMD.Location = New System.Drawing.Point(437, 32)
+        Me.optNMD.Name = "optNMD"
+        Me.optNMD.Size = New System.Drawing.Size(161, 20)
+        Me.optNMD.TabIndex = 92
+        Me.optNMD.TabStop = True
+        Me.optNMD.Text = "NEFTModifyDetails"
+        Me.optNMD.UseVisualStyleBackColor = True
+        '
+        'optNM
+        '
+        Me.optNM.AutoSize = True
+        Me.optNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.optNM.ForeColor = System.Drawing.Color.Navy
+        Me.optNM.Location = New System.Drawing.Point(304, 29)
+        Me.optNM.Name = "optNM"
+        Me.optNM.Size = New System.Drawing.Size(112, 20)
+        Me.optNM.TabIndex = 91
+        Me.optNM.TabStop = True
+        Me.optNM.Text = "NEFTModify"
+        Me.optNM.UseVisualStyleBackColor = True
+        '
+        'btnDownload
+        '
+        Me.btnDownload.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnDownload.ForeColor = System.Drawing.Color.White
+        Me.btnDownload.Image = CType(resources.GetObject("btnDownload.Image"), System.Drawing.Image)
+        Me.btnDownload.ImageAlign = System.Drawing.ContentAlignment.BottomRight
+        Me.btnDownload.Location = New System.Drawing.Point(870, 25)
+        Me.btnDownload.Name = "btnDownload"
+        Me.btnDownload.Size = New System.Drawing.Size(93, 34)
+        Me.btnDownload.TabIndex = 90
+        Me.btnDownload.Text = "Download"
+        Me.btnDownload.UseVisualStyleBackColor = True
+        '
+        't_date2
+        '
+        Me.t_date2.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.t_date2.Location = New System.Drawing.Point(158, 25)
+        Me.t_date2.Name = "t_date2"
+        Me.t_date2.Size = New System.Drawing.Size(119, 27)
+        Me.t_date2.TabIndex = 79
+        Me.t_date2.Text = "ddMMyyyy"
+        '
+        'Label5
+        '
+        Me.Label5.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.ForeColor = System.Drawing.Color.Green
+        Me.Label5.Location = New System.Drawing.Point(137, 2)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(105, 23)
+        Me.Label5.TabIndex = 78
+        Me.Label5.Text = "Date To"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        't_date1
+        '
+        Me.t_date1.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.t_date1.Location = New System.Drawing.Point(12, 25)
+        Me.t_date1.Name = "t_date1"
+        Me.t_date1.Size = New System.Drawing.Size(119, 27)
+        Me.t_date1.TabIndex = 77
+        Me.t_date1.Text = "ddMMyyyy"
+        '
+        'Label4
+        '
+        Me.Label4.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.ForeColor = System.Drawing.Color.Green
+        Me.Label4.Location = New System.Drawing.Point(8, 1)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(105, 23)
+        Me.Label4.TabIndex = 76
+        Me.Label4.Text = "Date From"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel6
+        '
+        Me.Panel6.Controls.Add(Me.Label1)
+        Me.Panel6.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel6.Location = New System.Drawing.Point(0, 0)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(1324, 29)
+        Me.Panel6.TabIndex = 0
+        '
+        'Label1
+        '
+        Me.Label1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label1.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.Maroon
+        Me.Label1.Location = New System.Drawing.Point(0, 0)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(1324, 29)
+        Me.Label1.TabIndex = 9
+        Me.Label1.Text = "Export NEFT Modification Details"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'ExportNEFTModifyDetails
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(1370, 750)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Panel3)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.Panel1)
+        Me.Name = "ExportNEFTModifyDetails"
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel5.ResumeLayout(False)
+        Me.Panel8.ResumeLayout(False)
+        Me.Panel7.ResumeLayout(False)
+        Me.Panel11.ResumeLayout(False)
+        Me.Panel11.PerformLayout()
+        Me.Panel6.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents t_date2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents t_date1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents btnDownload As System.Windows.Forms.Button
+    Private WithEvents PlsWaitListBox As System.Windows.Forms.ListBox
+    Friend WithEvents optNCM As System.Windows.Forms.RadioButton
+    Friend WithEvents optNMD As System.Windows.Forms.RadioButton
+    Friend WithEvents optNM As System.Windows.Forms.RadioButton
+End Class

@@ -1,0 +1,4 @@
+Partial Class testschedule
+    Inherits System.Windows.Forms.Form
+
+End Class

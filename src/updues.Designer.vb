@@ -1,0 +1,210 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class updues
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(updues))
+        Me.Panel4 = New System.Windows.Forms.Panel
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.Panel3 = New System.Windows.Forms.Panel
+        Me.Panel5 = New System.Windows.Forms.Panel
+        Me.dgschol1 = New System.Windows.Forms.DataGridView
+        Me.lstat1 = New System.Windows.Forms.Label
+        Me.lstat2 = New System.Windows.Forms.Label
+        Me.lstat3 = New System.Windows.Forms.Label
+        Me.lstat4 = New System.Windows.Forms.Label
+        Me.Button2 = New System.Windows.Forms.Button
+        Me.Panel5.SuspendLayout()
+        CType(Me.dgschol1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Panel4
+        '
+        Me.Panel4.BackColor = System.Drawing.Color.Transparent
+        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel4.Location = New System.Drawing.Point(0, 0)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(584, 15)
+        Me.Panel4.TabIndex = 10
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.Color.Transparent
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Panel1.Location = New System.Drawing.Point(0, 15)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(16, 247)
+        Me.Panel1.TabIndex = 11
+        '
+        'Panel2
+        '
+        Me.Panel2.BackColor = System.Drawing.Color.Transparent
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel2.Location = New System.Drawing.Point(16, 250)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(568, 12)
+        Me.Panel2.TabIndex = 12
+        '
+        'Panel3
+        '
+        Me.Panel3.BackColor = System.Drawing.Color.Transparent
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Right
+        Me.Panel3.Location = New System.Drawing.Point(568, 15)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(16, 235)
+        Me.Panel3.TabIndex = 13
+        '
+        'Panel5
+        '
+        Me.Panel5.BackColor = System.Drawing.Color.Transparent
+        Me.Panel5.Controls.Add(Me.Button2)
+        Me.Panel5.Controls.Add(Me.lstat4)
+        Me.Panel5.Controls.Add(Me.lstat3)
+        Me.Panel5.Controls.Add(Me.lstat2)
+        Me.Panel5.Controls.Add(Me.lstat1)
+        Me.Panel5.Controls.Add(Me.dgschol1)
+        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel5.Location = New System.Drawing.Point(16, 15)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(552, 235)
+        Me.Panel5.TabIndex = 14
+        '
+        'dgschol1
+        '
+        Me.dgschol1.AllowUserToAddRows = False
+        Me.dgschol1.AllowUserToDeleteRows = False
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        DataGridViewCellStyle1.Font = New System.Drawing.Font("Calibri", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle1.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.dgschol1.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.dgschol1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.dgschol1.BackgroundColor = System.Drawing.Color.WhiteSmoke
+        Me.dgschol1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Window
+        DataGridViewCellStyle2.Font = New System.Drawing.Font("Calibri", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle2.ForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgschol1.DefaultCellStyle = DataGridViewCellStyle2
+        Me.dgschol1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.dgschol1.Location = New System.Drawing.Point(0, 0)
+        Me.dgschol1.Name = "dgschol1"
+        Me.dgschol1.RowHeadersVisible = False
+        Me.dgschol1.Size = New System.Drawing.Size(552, 186)
+        Me.dgschol1.TabIndex = 74
+        '
+        'lstat1
+        '
+        Me.lstat1.BackColor = System.Drawing.Color.Transparent
+        Me.lstat1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.lstat1.Font = New System.Drawing.Font("Calibri", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lstat1.ForeColor = System.Drawing.Color.Black
+        Me.lstat1.Location = New System.Drawing.Point(0, 186)
+        Me.lstat1.Name = "lstat1"
+        Me.lstat1.Size = New System.Drawing.Size(124, 49)
+        Me.lstat1.TabIndex = 75
+        Me.lstat1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'lstat2
+        '
+        Me.lstat2.BackColor = System.Drawing.Color.Transparent
+        Me.lstat2.Dock = System.Windows.Forms.DockStyle.Left
+        Me.lstat2.Font = New System.Drawing.Font("Calibri", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lstat2.ForeColor = System.Drawing.Color.Black
+        Me.lstat2.Location = New System.Drawing.Point(124, 186)
+        Me.lstat2.Name = "lstat2"
+        Me.lstat2.Size = New System.Drawing.Size(77, 49)
+        Me.lstat2.TabIndex = 76
+        Me.lstat2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'lstat3
+        '
+        Me.lstat3.BackColor = System.Drawing.Color.Transparent
+        Me.lstat3.Dock = System.Windows.Forms.DockStyle.Left
+        Me.lstat3.Font = New System.Drawing.Font("Calibri", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lstat3.ForeColor = System.Drawing.Color.Black
+        Me.lstat3.Location = New System.Drawing.Point(201, 186)
+        Me.lstat3.Name = "lstat3"
+        Me.lstat3.Size = New System.Drawing.Size(89, 49)
+        Me.lstat3.TabIndex = 77
+        Me.lstat3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'lstat4
+        '
+        Me.lstat4.BackColor = System.Drawing.Color.Transparent
+        Me.lstat4.Dock = System.Windows.Forms.DockStyle.Left
+        Me.lstat4.Font = New System.Drawing.Font("Calibri", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lstat4.ForeColor = System.Drawing.Color.Black
+        Me.lstat4.Location = New System.Drawing.Point(290, 186)
+        Me.lstat4.Name = "lstat4"
+        Me.lstat4.Size = New System.Drawing.Size(172, 49)
+        Me.lstat4.TabIndex = 78
+        Me.lstat4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Button2
+        '
+        Me.Button2.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button2.ForeColor = System.Drawing.Color.White
+        Me.Button2.Image = CType(resources.GetObject("Button2.Image"), System.Drawing.Image)
+        Me.Button2.ImageAlign = System.Drawing.ContentAlignment.BottomRight
+        Me.Button2.Location = New System.Drawing.Point(462, 192)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(84, 34)
+        Me.Button2.TabIndex = 82
+        Me.Button2.Text = "Export"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'updues
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(584, 262)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Panel3)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Panel4)
+        Me.Name = "updues"
+        Me.Panel5.ResumeLayout(False)
+        CType(Me.dgschol1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents dgschol1 As System.Windows.Forms.DataGridView
+    Friend WithEvents lstat4 As System.Windows.Forms.Label
+    Friend WithEvents lstat3 As System.Windows.Forms.Label
+    Friend WithEvents lstat2 As System.Windows.Forms.Label
+    Friend WithEvents lstat1 As System.Windows.Forms.Label
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+End Class
