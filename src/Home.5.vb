@@ -44,7 +44,7 @@ Partial Public Class Home
             SMS3F.Show()
 
 
-            Dim SMSNF As New SMSN
+            Dim SMSNF As New SMS2
 
             SMSNF.TopLevel = False
             Eform1.SplitContainer2.Panel2.Controls.Add(SMSNF)
@@ -74,7 +74,7 @@ Partial Public Class Home
             clearpanel21()
             clearpanel22()
 
-            Dim SMS3F As New SMS4
+            Dim SMS3F As New SMS
 
             SMS3F.TopLevel = False
             Eform1.ltitle.Text = "Send BULK SMS - Promotional Route"
@@ -84,7 +84,7 @@ Partial Public Class Home
             SMS3F.Show()
 
 
-            Dim SMSNF As New SMSN
+            Dim SMSNF As New SMS2
 
             SMSNF.TopLevel = False
             Eform1.SplitContainer2.Panel2.Controls.Add(SMSNF)

@@ -460,9 +460,9 @@ Partial Public Class Home
             Eform1.Panel3.Height = 1
             Eform1.Panel8.Dock = DockStyle.Fill
             Eform1.Show()
-            ' A new transfer11 is created on each open, so the list of requests waiting for
+            ' A new transapp1 is created on each open, so the list of requests waiting for
             ' approval is rebuilt each time.
-            Dim transferform11 As New transfer11
+            Dim transferform11 As New transapp1
             transferform11.TopLevel = False
             Eform1.ltitle.Text = "Transfer Request(S) - Waiting for Approval"
             Eform1.SplitContainer1.Panel1.Controls.Add(transferform11)

@@ -60,7 +60,7 @@ Public Class ImportSMSDeliveryStatus
         ' This name must match the one built in cmdDownload_Click, which also uses dd-MM-yyyy. If
         ' the file is absent, nothing is imported and no message is shown.
         DateOfSMS = Date1.Value.ToString("dd-MM-yyyy")
-        DestinationPath = "D:/DownloadedSMSDeliveryReport"
+        DestinationPath = My.Settings.DDrive & "/DownloadedSMSDeliveryReport"
         DestinationFileName = DestinationPath + "/solrenorftpcpuser_" + DateOfSMS +
                               "_report.txt"
 
@@ -154,9 +154,9 @@ Public Class ImportSMSDeliveryStatus
                 Else
 
                     DateOfSMS = Date1.Value.ToString("dd-MM-yyyy")
-                    DestinationPath = "D:/DownloadedSMSDeliveryReport"
+                    DestinationPath = My.Settings.DDrive & "/DownloadedSMSDeliveryReport"
 
-                    SourceFilePath = "ftp://203.0.113.10/AirtelSMSStatusReport/solrenorftpcpuser_" +
+                    SourceFilePath = My.Settings.SmsReportFtpUrl & "/AirtelSMSStatusReport/solrenorftpcpuser_" +
                                      DateOfSMS + "_report.txt"
 
                     If Not Directory.Exists(DestinationPath) Then
@@ -167,7 +167,7 @@ Public Class ImportSMSDeliveryStatus
                     PlsWaitListBox.Items.Add("Please Wait .... ")
                     DestinationFileName = DestinationPath + "/solrenorftpcpuser_" + DateOfSMS +
                                           "_report.txt"
-                    FTPDownloadFile(DestinationFileName, SourceFilePath, "<ftp-user>", "<ftp-password>")
+                    FTPDownloadFile(DestinationFileName, SourceFilePath, My.Settings.FtpUser, My.Settings.FtpPassword)
 
                     ImportIntoTable()
                     PlsWaitListBox.Visible = False

@@ -418,7 +418,7 @@ Partial Public Class NEFTModification
             ' gets an id back from a save, and it is reset to blank at the start of every save
             ' attempt.
             Dim folder_namestr As String = Now.ToString("ddMMyyyy") + "_" + DEFAULTRCCODE.ToString + "_" + modid
-            Dim folder_name As String = "ftp://ftp.example/uploads/" + folder_namestr
+            Dim folder_name As String = My.Settings.NeftFtpUrl & "/uploads/" + folder_namestr
             FtpFolderCreate(folder_name, ftpuser, ftppwd)
 
             ' Each pass drops everything up to the first backslash, leaving just the file name.

@@ -892,4 +892,31 @@ Partial Class NEFTModification
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmdOthers As System.Windows.Forms.Button
+    Friend WithEvents lbl13 As System.Windows.Forms.Label
+    Friend WithEvents lbl12 As System.Windows.Forms.Label
+    Friend WithEvents lbl11 As System.Windows.Forms.Label
+    Friend WithEvents lbl10 As System.Windows.Forms.Label
+    Friend WithEvents lbl9 As System.Windows.Forms.Label
+    Friend WithEvents lbl8 As System.Windows.Forms.Label
+    Friend WithEvents lbl7 As System.Windows.Forms.Label
+    Friend WithEvents lbl6 As System.Windows.Forms.Label
+    Friend WithEvents lbl5 As System.Windows.Forms.Label
+    Friend WithEvents lbl4 As System.Windows.Forms.Label
+    Friend WithEvents lbl3 As System.Windows.Forms.Label
+    Friend WithEvents lbl2 As System.Windows.Forms.Label
+    Friend WithEvents lbl1 As System.Windows.Forms.Label
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents B_proceed As System.Windows.Forms.Button
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
 End Class

@@ -672,7 +672,7 @@ Public Class NEFTModificationAdmin
             Dim ftp As FtpWebRequest = Nothing
             Dim str As StreamReader
             Dim ftpResponse As WebResponse
-            ftp = DirectCast(WebRequest.Create(New Uri("ftp://ftp.portal.example/docs/" & Folder)), FtpWebRequest)
+            ftp = DirectCast(WebRequest.Create(New Uri(My.Settings.NeftDocsFtpUrl & "/docs/" & Folder)), FtpWebRequest)
             ftp.UseBinary = True
             ftp.Credentials = New NetworkCredential(ftpuser, ftppwd)
             ftp.Method = System.Net.WebRequestMethods.Ftp.ListDirectory
@@ -730,7 +730,7 @@ Public Class NEFTModificationAdmin
             Directory.CreateDirectory(DestFldr + "\" + sno).Create()
             ' FileMode.Create overwrites an existing file of the same name.
             target = New FileStream(targetPath, FileMode.Create)
-            ftp = DirectCast(WebRequest.Create(New Uri("ftp://ftp.portal.example/docs/" + fldr)), FtpWebRequest)
+            ftp = DirectCast(WebRequest.Create(New Uri(My.Settings.NeftDocsFtpUrl & "/docs/" + fldr)), FtpWebRequest)
             ftp.Method = System.Net.WebRequestMethods.Ftp.DownloadFile
             ftp.UseBinary = True
             ftp.Credentials = New NetworkCredential(ftpuser, ftppwd)

@@ -1061,7 +1061,7 @@ Public Class NEFTModificationHistory
             ' underscores. Uploads for one request on the same day share one folder, while another
             ' day gives a new folder.
             ffolderName = Now.ToString("ddMMyyyy") & "_" & DEFAULTRCCODE.ToString & "_" & modid
-            Dirname = "ftp://waws-prod-ma1-003.ftp.azurewebsites.windows.net/uploads/" + ffolderName
+            Dirname = My.Settings.NeftFtpsUrl & "/uploads/" + ffolderName
 
             ' The result is not checked. When the folder already exists this returns False and the
             ' upload still goes into it.

@@ -37,7 +37,7 @@ Public Class Paytm
         If Trim(orderid) <> "" Then
             Dim parm(13) As SqlClient.SqlParameter
 
-            Dim requestt As System.Net.WebRequest = System.Net.WebRequest.Create("https://secure.paytm.in/oltp/HANDLER_INTERNAL/TXNSTATUS?JsonData={%22MID%22:%22YOUR_MERCHANT_ID%22,%22ORDERID%22:%22" & Trim(orderid) & "%22}")
+            Dim requestt As System.Net.WebRequest = System.Net.WebRequest.Create(My.Settings.PaytmUrl & "/oltp/HANDLER_INTERNAL/TXNSTATUS?JsonData={%22MID%22:%22YOUR_MERCHANT_ID%22,%22ORDERID%22:%22" & Trim(orderid) & "%22}")
             Dim responses As System.Net.WebResponse = requestt.GetResponse()
             Dim streams As Stream = responses.GetResponseStream()
             Dim readers As New StreamReader(streams)

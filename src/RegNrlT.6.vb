@@ -1,6 +1,5 @@
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports System.String
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports System.Globalization

@@ -368,7 +368,7 @@ Public Class VerifyBank
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         If DataGridView1.RowCount > 0 Then
 
-            Dim FileName As String = "D:\AxisTransaction.xls"
+            Dim FileName As String = My.Settings.DDrive & "\AxisTransaction.xls"
             'create an instance of the excel app.
             Dim myapp As Microsoft.Office.Interop.Excel.Application
             Dim myWorkSheet As Microsoft.Office.Interop.Excel.Worksheet

@@ -16,7 +16,7 @@ Partial Public Class enrapp
         Dim cell As PdfPCell
         Dim phrase As Phrase
         Dim table1 As PdfPTable
-        phrase = New Phrase(" ", FontFactory.GetFont("calibri", 11, Font.BOLD, New iTextSharp.text.Color(196, 23, 27)))
+        phrase = New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, New iTextSharp.text.Color(196, 23, 27)))
         cell = New PdfPCell(phrase)
         table1 = New PdfPTable(2)
         table1.SetTotalWidth(New Single() {40, 60})
@@ -39,7 +39,7 @@ Partial Public Class enrapp
         ' When dtd has no rows, the fee side gets no header either, only any padding cells.
         If dtd.Rows.Count > 0 Then
             For i = 0 To str.Length - 1
-                phrase = New Phrase(str(i), FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.DARK_GRAY))
+                phrase = New Phrase(str(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 cell = New PdfPCell(phrase)
                 cell.Border = 1
                 cell.BorderWidth = 0.25
@@ -55,16 +55,16 @@ Partial Public Class enrapp
                 ' as a grand total, and "%" is only tested after both, so a "Total" line
                 ' containing "%" stays a subtotal.
                 If InStr(dtd.Rows(i).Item(0).ToString, "Grand") > 0 Then
-                    phrase = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+                    phrase = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
                     rw = 1
                 ElseIf InStr(dtd.Rows(i).Item(0).ToString, "Total") > 0 Then
-                    phrase = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.DARK_GRAY))
+                    phrase = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                     rw = 2
                 ElseIf InStr(dtd.Rows(i).Item(0).ToString, "%") > 0 Then
-                    phrase = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.RED))
+                    phrase = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
                     rw = 3
                 Else
-                    phrase = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLUE))
+                    phrase = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLUE))
                     rw = 4
                 End If
                 cell = New PdfPCell(phrase)
@@ -89,13 +89,13 @@ Partial Public Class enrapp
 
                 table2.AddCell(cell)
                 If rw = 1 Then
-                    phrase = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+                    phrase = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
                 ElseIf rw = 2 Then
-                    phrase = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.DARK_GRAY))
+                    phrase = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 ElseIf rw = 3 Then
-                    phrase = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.RED))
+                    phrase = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
                 Else
-                    phrase = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLUE))
+                    phrase = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 End If
                 cell = New PdfPCell(phrase)
                 If rw = 1 Or rw = 2 Then
@@ -123,7 +123,7 @@ Partial Public Class enrapp
         ' Each pass adds one borderless cell. With paycont 7 and duecont 4, three cells are added.
         If duecont < paycont Then
             For k = 1 To paycont - duecont
-                phrase = New Phrase(" ", FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+                phrase = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 cell = New PdfPCell(phrase)
                 cell.Border = 0
                 cell.BorderWidth = 0
@@ -142,7 +142,7 @@ Partial Public Class enrapp
         table.SpacingAfter = 5
         str = {"S.No", "Mode", "Dated", "Inst. No", "Bank", "Amount"}
         For i = 0 To str.Length - 1
-            phrase = New Phrase(str(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+            phrase = New Phrase(str(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             cell = New PdfPCell(phrase)
             cell.Border = 1
             cell.BorderWidth = 0.25
@@ -159,11 +159,11 @@ Partial Public Class enrapp
             ' in header order.
             For j = 0 To str.Length - 1
                 If j = 5 Then
-                    phrase = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+                    phrase = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 ElseIf j = 4 Then
-                    phrase = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+                    phrase = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 Else
-                    phrase = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+                    phrase = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 End If
                 cell = New PdfPCell(phrase)
                 cell.Border = 1
@@ -187,7 +187,7 @@ Partial Public Class enrapp
         ' Relies on i ending at dt.Rows.Count - 1 once the loop finishes. With a single row, the
         ' loop never runs and i stays 0, so that row becomes the total. dt must hold at least one
         ' row. Column 4 holds the total label and spans the first five columns.
-        phrase = New Phrase(dt.Rows(i).Item(4).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+        phrase = New Phrase(dt.Rows(i).Item(4).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         cell = New PdfPCell(phrase)
         cell.Colspan = 5
         cell.Border = 1
@@ -197,7 +197,7 @@ Partial Public Class enrapp
         cell.BorderWidthLeft = 0.25
         cell.HorizontalAlignment = PdfPCell.ALIGN_RIGHT
         table.AddCell(cell)
-        phrase = New Phrase(dt.Rows(i).Item(5).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+        phrase = New Phrase(dt.Rows(i).Item(5).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         cell = New PdfPCell(phrase)
         cell.Border = 1
         cell.BorderWidth = 0.25
@@ -214,7 +214,7 @@ Partial Public Class enrapp
         If duecont > paycont Then
             For n = 0 To duecont - paycont
 
-                phrase = New Phrase(" ", FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+                phrase = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 cell = New PdfPCell(phrase)
                 cell.Colspan = 6
                 cell.Border = 0

@@ -43,7 +43,7 @@ Partial Public Class enrscr1
         pt21.DefaultCell.Border = Rectangle.NO_BORDER
         pt21.DefaultCell.BorderWidth = 0
 
-        ph = New Phrase("SUBSCRIPTION  REPORT", FontFactory.GetFont("calibri", 14, Font.BOLD, New Color(196, 23, 27)))
+        ph = New Phrase("SUBSCRIPTION  REPORT", FontFactory.GetFont("calibri", 14, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
         cell = New PdfPCell(ph)
         cell.PaddingTop = 0
         cell.BorderWidth = 0
@@ -86,7 +86,7 @@ Partial Public Class enrscr1
         pt.DefaultCell.BorderWidth = 1
         pt.SpacingAfter = 5
 
-        ph = New Phrase(" ", FontFactory.GetFont("calibri", 9, Font.NORMAL, Color.BLACK))
+        ph = New Phrase(" ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, Color.BLACK))
         cell = New PdfPCell(ph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = Rectangle.NO_BORDER
@@ -209,7 +209,7 @@ Partial Public Class enrscr1
         ' Each row of pt holds two heading/value pairs across its four columns. i = 0, 2, … 10
         ' covers headings 0 to 11 in six rows.
         For i = 0 To 11 Step 2
-            ph = New Phrase(hd(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+            ph = New Phrase(hd(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             cell = New PdfPCell(ph)
             cell.Border = Rectangle.NO_BORDER
             cell.BorderWidth = 0
@@ -219,7 +219,7 @@ Partial Public Class enrscr1
             cell.BorderWidthBottom = 0
             pt.AddCell(cell)
 
-            ph = New Phrase(d(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+            ph = New Phrase(d(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
             cell = New PdfPCell(ph)
             cell.Border = Rectangle.NO_BORDER
             cell.BorderWidth = 0
@@ -229,7 +229,7 @@ Partial Public Class enrscr1
             cell.BorderWidthBottom = 0
             pt.AddCell(cell)
 
-            ph = New Phrase(hd(i + 1), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+            ph = New Phrase(hd(i + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             cell = New PdfPCell(ph)
             cell.Border = Rectangle.NO_BORDER
             cell.BorderWidth = 0
@@ -239,7 +239,7 @@ Partial Public Class enrscr1
             cell.BorderWidthBottom = 0
             pt.AddCell(cell)
 
-            ph = New Phrase(d(i + 1), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+            ph = New Phrase(d(i + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
             cell = New PdfPCell(ph)
             cell.Border = Rectangle.NO_BORDER
             cell.BorderWidth = 0
@@ -252,7 +252,7 @@ Partial Public Class enrscr1
         ' Study centre and mailing address each get a full row: the heading cell plus a value
         ' spanning the other 3 columns.
         For i = 12 To 13
-            ph = New Phrase(hd(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+            ph = New Phrase(hd(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             cell = New PdfPCell(ph)
             cell.Border = Rectangle.NO_BORDER
             cell.BorderWidth = 0
@@ -262,7 +262,7 @@ Partial Public Class enrscr1
             cell.BorderWidthBottom = 0
             pt.AddCell(cell)
 
-            ph = New Phrase(d(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+            ph = New Phrase(d(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
             cell = New PdfPCell(ph)
             cell.Colspan = 3
             cell.Border = Rectangle.NO_BORDER
@@ -437,9 +437,9 @@ Partial Public Class enrscr1
         ' Course code "BS" gets the books-fee heading; every other code gets the course-fee
         ' heading.
         If ccode = "BS" Then
-            ph = New Phrase("Details of Books Fee (Part 2)                                        Payment Schedule (Part 3)", FontFactory.GetFont("calibri", 9, Font.NORMAL, Color.BLACK))
+            ph = New Phrase("Details of Books Fee (Part 2)                                        Payment Schedule (Part 3)", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, Color.BLACK))
         Else
-            ph = New Phrase("Details of Course Fee, Waivers etc., (Part 2)                        Payment Schedule (Part 3)", FontFactory.GetFont("calibri", 9, Font.NORMAL, Color.BLACK))
+            ph = New Phrase("Details of Course Fee, Waivers etc., (Part 2)                        Payment Schedule (Part 3)", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, Color.BLACK))
         End If
 
         cell = New PdfPCell(ph)
@@ -455,7 +455,7 @@ Partial Public Class enrscr1
 
         pt21.FlushContent()
 
-        ph = New Phrase("Note: This dues are to be cleared on or before duedate subject to scholarship awarded if any. ", FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+        ph = New Phrase("Note: This dues are to be cleared on or before duedate subject to scholarship awarded if any. ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
         cell = New PdfPCell(ph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = Rectangle.NO_BORDER
@@ -477,7 +477,7 @@ Partial Public Class enrscr1
 
         pt21.FlushContent()
 
-        ph = New Phrase("Important ", FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+        ph = New Phrase("Important ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
 
         cell = New PdfPCell(ph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -520,7 +520,7 @@ Partial Public Class enrscr1
             pt2.LockedWidth = True
             pt2.DefaultCell.Border = Rectangle.TOP_BORDER
             pt2.DefaultCell.BorderWidth = 0.25
-            ph = New Phrase(bullets(i), FontFactory.GetFont("calibri", 8, Font.BOLD, Color.BLACK))
+            ph = New Phrase(bullets(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, Color.BLACK))
             cell = New PdfPCell(ph)
             cell.Border = Rectangle.NO_BORDER
             cell.BorderWidth = 0
@@ -529,7 +529,7 @@ Partial Public Class enrscr1
             cell.BorderWidthTop = 0
             cell.BorderWidthBottom = 0
             pt.AddCell(cell)
-            ph = New Phrase(str(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLACK))
+            ph = New Phrase(str(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLACK))
             cell = New PdfPCell(ph)
 
 
@@ -572,7 +572,7 @@ Partial Public Class enrscr1
         End If
         pt21.FlushContent()
 
-        ph = New Phrase(scc, FontFactory.GetFont("calibri", 7, Font.NORMAL, New Color(196, 23, 27)))
+        ph = New Phrase(scc, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
         cell = New PdfPCell(ph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = Rectangle.NO_BORDER
@@ -612,7 +612,7 @@ Partial Public Class enrscr1
 
         pt21.FlushContent()
 
-        ph = New Phrase(sc, FontFactory.GetFont("calibri", 7, Font.NORMAL, New Color(165, 42, 42)))
+        ph = New Phrase(sc, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(165, 42, 42)))
         cell = New PdfPCell(ph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = Rectangle.NO_BORDER

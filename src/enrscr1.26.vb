@@ -49,7 +49,7 @@ Partial Public Class enrscr1
             Exit Sub
         End Try
         Dim table1 As New PdfPTable(1)
-        Dim phrase1 As New Phrase("SUBSCRIPTION REPORT", FontFactory.GetFont("calibri", 11, Font.BOLD, New iTextSharp.text.Color(&HC4, &H17, &H1B)))
+        Dim phrase1 As New Phrase("SUBSCRIPTION REPORT", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, New iTextSharp.text.Color(&HC4, &H17, &H1B)))
         Dim pc1 As New PdfPCell(phrase1)
         Dim wdth() As Single = {85.0F, 120.0F, 85.0F, 160.0F}
         Dim rst26 As New DataTable

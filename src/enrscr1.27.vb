@@ -39,7 +39,7 @@ Partial Public Class enrscr1
 
 
         Dim pdfTable As New PdfPTable(1)
-        Dim phrs4lp = New Phrase("SUBSCRIPTION REPORT", FontFactory.GetFont("calibri", 11, Font.BOLD, New Color(196, 23, 27)))
+        Dim phrs4lp = New Phrase("SUBSCRIPTION REPORT", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
         Dim cell = New PdfPCell(phrs4lp)
 
 

@@ -23,7 +23,7 @@ Partial Public Class enrscr1
         Dim rp As String
         Dim DTP As DataTable
         Dim strarr() As String
-        Dim MphraseC As New Phrase("TRANSFER  REPORT", FontFactory.GetFont("calibri", 11, Font.BOLD, New Color(196, 23, 27)))
+        Dim MphraseC As New Phrase("TRANSFER  REPORT", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
         Dim MCellCaption As New PdfPCell(MphraseC)
         With MCellCaption
             .BorderWidth = 0
@@ -42,7 +42,7 @@ Partial Public Class enrscr1
 
         ' rp holds the web access code here and is reused later for the footer stamp.
         rp = Enowac(current_regno)
-        MphraseC = New Phrase("Student, Program and Study Centre Details (Part 1) [Web Access Code-" + rp + "]", FontFactory.GetFont("calibri", 9, Font.NORMAL, Color.BLACK))
+        MphraseC = New Phrase("Student, Program and Study Centre Details (Part 1) [Web Access Code-" + rp + "]", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, Color.BLACK))
         MCellCaption = New PdfPCell(MphraseC)
         ' Alignment 3 is iText's justified alignment.
         MCellCaption.HorizontalAlignment = 3
@@ -160,7 +160,7 @@ Partial Public Class enrscr1
         ' Each row of the 4-column grid holds two caption/value pairs. i runs 0,2,…,10, giving six
         ' rows that cover indexes 0–11; e.g. i=4 shows Name of the Student and Enrolled by.
         For i As Integer = 0 To 11 Step 2
-            MphraseC = New Phrase(strCaption(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+            MphraseC = New Phrase(strCaption(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             mCellCaptionP = New PdfPCell(MphraseC)
             With mCellCaptionP
                 .Border = 0
@@ -172,7 +172,7 @@ Partial Public Class enrscr1
             End With
 
             mT1.AddCell(mCellCaptionP)
-            mphraseCP = New Phrase(strValue(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+            mphraseCP = New Phrase(strValue(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
 
             mCellCaptionP = New PdfPCell(mphraseCP)
 
@@ -188,7 +188,7 @@ Partial Public Class enrscr1
 
             mT1.AddCell(mCellCaptionP)
 
-            MphraseC = New Phrase(strCaption(i + 1), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+            MphraseC = New Phrase(strCaption(i + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             mCellCaptionP = New PdfPCell(MphraseC)
             With mCellCaptionP
                 .Border = 0
@@ -200,7 +200,7 @@ Partial Public Class enrscr1
             End With
 
             mT1.AddCell(mCellCaptionP)
-            mphraseCP = New Phrase(strValue(i + 1), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+            mphraseCP = New Phrase(strValue(i + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
             mCellCaptionP = New PdfPCell(mphraseCP)
             With mCellCaptionP
                 .Border = 0
@@ -217,7 +217,7 @@ Partial Public Class enrscr1
         ' Indexes 12–18 each take a full row: a caption plus a value spanning the other 3 columns,
         ' in a smaller 6pt font for longer text.
         For i As Integer = 12 To 18
-            MphraseC = New Phrase(strCaption(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+            MphraseC = New Phrase(strCaption(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             mCellCaptionP = New PdfPCell(MphraseC)
             With mCellCaptionP
                 .Border = 0
@@ -229,7 +229,7 @@ Partial Public Class enrscr1
             End With
 
             mT1.AddCell(mCellCaptionP)
-            mphraseCP = New Phrase(strValue(i), FontFactory.GetFont("calibri", 6, Font.NORMAL, Color.BLUE))
+            mphraseCP = New Phrase(strValue(i), FontFactory.GetFont("calibri", 6, iTextSharp.text.Font.NORMAL, Color.BLUE))
             mCellCaptionP = New PdfPCell(mphraseCP)
             mCellCaptionP.Colspan = 3
             With mCellCaptionP
@@ -398,7 +398,7 @@ Partial Public Class enrscr1
         ' WT1 is reused for each band; FlushContent drops rows already written so only the new
         ' band is output.
         WT1.FlushContent()
-        MphraseC = New Phrase("Details of Course Fee, Waivers etc., (Part 2)                        Payment Schedule (Part 3)", FontFactory.GetFont("calibri", 9, Font.NORMAL, Color.BLACK))
+        MphraseC = New Phrase("Details of Course Fee, Waivers etc., (Part 2)                        Payment Schedule (Part 3)", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, Color.BLACK))
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = 0
         MCellCaption.Border = 0
@@ -410,7 +410,7 @@ Partial Public Class enrscr1
         doc1.Add(WT1)
 
         WT1.FlushContent()
-        MphraseC = New Phrase("Note: This dues are to be cleared on or before duedate subject to scholarship awarded if any. ", FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+        MphraseC = New Phrase("Note: This dues are to be cleared on or before duedate subject to scholarship awarded if any. ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = 3
         MCellCaption.Border = 0
@@ -434,7 +434,7 @@ Partial Public Class enrscr1
 
         WT1.FlushContent()
 
-        MphraseC = New Phrase("Important ", FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+        MphraseC = New Phrase("Important ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
 
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = 3
@@ -481,7 +481,7 @@ Partial Public Class enrscr1
             mT6.LockedWidth = True
             mT6.DefaultCell.Border = 1
             mT6.DefaultCell.BorderWidth = 0.25
-            MphraseC = New Phrase(arrsec1(i), FontFactory.GetFont("calibri", 8, Font.BOLD, Color.BLACK))
+            MphraseC = New Phrase(arrsec1(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, Color.BLACK))
             MCellCaption = New PdfPCell(MphraseC)
 
             With MCellCaption
@@ -495,7 +495,7 @@ Partial Public Class enrscr1
 
             WTN.AddCell(MCellCaption)
 
-            MphraseC = New Phrase(arrsec2(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLACK))
+            MphraseC = New Phrase(arrsec2(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLACK))
             MCellCaption = New PdfPCell(MphraseC)
 
             With MCellCaption
@@ -539,7 +539,7 @@ Partial Public Class enrscr1
             rp = "[Effective Date " + effdt.ToString + "]      " + rp
         End If
         WT1.FlushContent()
-        MphraseC = New Phrase(rp, FontFactory.GetFont("calibri", 7, Font.NORMAL, New Color(196, 23, 27)))
+        MphraseC = New Phrase(rp, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = 3
         MCellCaption.Border = 0
@@ -569,7 +569,7 @@ Partial Public Class enrscr1
         End If
 
         WT1.FlushContent()
-        MphraseC = New Phrase(caddr, FontFactory.GetFont("calibri", 7, Font.NORMAL, New Color(165, 42, 42)))
+        MphraseC = New Phrase(caddr, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(165, 42, 42)))
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = 3
         MCellCaption.Border = 0

@@ -12,7 +12,7 @@ Partial Public Class enrscr1
     ''' </summary>
     Private Sub CautionDepositReceipt(ByRef doc1 As Object, ByRef writer As Object)
         Dim cell As PdfPCell
-        Dim phrase As New Phrase(" ", FontFactory.GetFont("calibri", 11, Font.BOLD, New Color(196, 23, 27)))
+        Dim phrase As New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
         cell = New PdfPCell(phrase)
         Dim textTable12 As New PdfPTable(1)
         textTable12.SetTotalWidth(New Single() {100, 0})
@@ -27,7 +27,7 @@ Partial Public Class enrscr1
         ' header and the deposit line.
         If global1.CautionDeposit <> "0" Then
             For i = 0 To tableheader.Length - 1
-                phrase = New Phrase(tableheader(i), FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.DARK_GRAY))
+                phrase = New Phrase(tableheader(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 cell = New PdfPCell(phrase)
                 cell.Border = PdfPCell.TOP_BORDER
                 cell.BorderWidth = 0.25
@@ -38,7 +38,7 @@ Partial Public Class enrscr1
                 textTable12.AddCell(cell)
             Next
 
-            phrase = New Phrase("1. ", FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLUE))
+            phrase = New Phrase("1. ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLUE))
             cell = New PdfPCell(phrase)
             cell.Border = PdfPCell.TOP_BORDER
             cell.BorderWidth = 0.25
@@ -49,7 +49,7 @@ Partial Public Class enrscr1
             cell.HorizontalAlignment = PdfPCell.ALIGN_LEFT
             textTable12.AddCell(cell)
 
-            phrase = New Phrase("Caution money received from the student in the nature of deposit", FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+            phrase = New Phrase("Caution money received from the student in the nature of deposit", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
             cell = New PdfPCell(phrase)
             cell.Border = PdfPCell.TOP_BORDER
             cell.BorderWidth = 0.25
@@ -61,7 +61,7 @@ Partial Public Class enrscr1
             textTable12.AddCell(cell)
 
             ' The amount is printed exactly as stored, with no number formatting.
-            phrase = New Phrase(global1.CautionDeposit, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+            phrase = New Phrase(global1.CautionDeposit, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
             cell = New PdfPCell(phrase)
             cell.Border = PdfPCell.TOP_BORDER
             cell.BorderWidth = 0.25

@@ -745,4 +745,9 @@ Partial Class enrscr1
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents ZALDEDORToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElnotorToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElnotorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZaldedorToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElnotorToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
 End Class

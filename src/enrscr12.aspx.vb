@@ -18,7 +18,7 @@ Partial Public Class enrscr1
         Dim i As Object
 
         Dim ft10() As String
-        Dim fphs = New Phrase(" ", FontFactory.GetFont("calibri", 11, Font.BOLD, New Color(196, 23, 27)))
+        Dim fphs = New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
         cellfn = New PdfPCell(fphs)
         Dim ftbl As PdfPTable
         ftbl = New PdfPTable(2)
@@ -55,7 +55,7 @@ Partial Public Class enrscr1
         If dtd.Rows.Count > 0 Then
 
             For i = 0 To ft10.Length - 1
-                fhs10 = New Phrase(ft10(i), FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.DARK_GRAY))
+                fhs10 = New Phrase(ft10(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 celletcn = New PdfPCell(fhs10)
                 celletcn.Border = Rectangle.TOP_BORDER
                 celletcn.BorderWidth = 0.25
@@ -71,7 +71,7 @@ Partial Public Class enrscr1
                 ' "Grand" must be tested before "Total", since a grand total label also contains
                 ' "Total" and would otherwise take the subtotal style.
                 If InStr(dtd.Rows(i).Item(0).ToString, "Grand") > 0 Then
-                    Dim f As Font = FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK)
+                    Dim f As Font = FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK)
                     Dim grandPhrase As New Phrase()
                     Dim c1 As New Chunk("Grand Total (", f)
                     ' Only this one character uses f3, so it can be drawn from a different font
@@ -88,13 +88,13 @@ Partial Public Class enrscr1
                 Else
 
                     If InStr(dtd.Rows(i).Item(0).ToString, "Total") > 0 Then
-                        phs = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.DARK_GRAY))
+                        phs = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                         cnt = 2
                     ElseIf InStr(dtd.Rows(i).Item(0).ToString, "%") > 0 Then
-                        phs = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.RED))
+                        phs = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
                         cnt = 3
                     Else
-                        phs = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLUE))
+                        phs = New Phrase(dtd.Rows(i).Item(0).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLUE))
                         cnt = 4
 
                     End If
@@ -122,15 +122,15 @@ Partial Public Class enrscr1
                 tbl.AddCell(cellr)
                 If cnt = 1 Then
 
-                    phs = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLACK))
+                    phs = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
                 ElseIf cnt = 2 Then
 
-                    phs = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.DARK_GRAY))
+                    phs = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 ElseIf cnt = 3 Then
-                    phs = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.RED))
+                    phs = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
                 Else
 
-                    phs = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.BLUE))
+                    phs = New Phrase(dtd.Rows(i).Item(1).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLUE))
 
                 End If
                 cellr = New PdfPCell(phs)
@@ -163,7 +163,7 @@ Partial Public Class enrscr1
         ' and paycont 7 give 4 blank cells. When paycont is 39, no padding is added.
         If duecont < paycont And paycont <> 39 Then
             For n As Short = 1 To paycont - duecont
-                phs = New Phrase(" ", FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+                phs = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 cellr = New PdfPCell(phs)
                 cellr.Border = 0
                 cellr.BorderWidth = 0
@@ -177,7 +177,7 @@ Partial Public Class enrscr1
         End If
         ' The optional note spans both columns, with only a bottom rule.
         If xit <> "" Then
-            phs = New Phrase(xit, FontFactory.GetFont("calibri", 8, Font.NORMAL, Color.RED))
+            phs = New Phrase(xit, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
             cellr = New PdfPCell(phs)
             cellr.Colspan = 2
             cellr.Border = Rectangle.TOP_BORDER
@@ -203,7 +203,7 @@ Partial Public Class enrscr1
         If paycont <> 39 Then
             ft10 = New String() {"S.No", "Mode", "Dated", "DD/Chq. No", "Bank", "Amount"}
             For i = 0 To ft10.Length - 1
-                fhs10 = New Phrase(ft10(i), FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+                fhs10 = New Phrase(ft10(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 celletcn = New PdfPCell(fhs10)
                 celletcn.Border = Rectangle.TOP_BORDER
                 celletcn.BorderWidth = 0.25
@@ -222,14 +222,14 @@ Partial Public Class enrscr1
 
 
                     If j = 5 Then
-                        phs = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+                        phs = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
 
                     ElseIf j = 4 Then
-                        phs = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+                        phs = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
 
                     Else
 
-                        phs = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.DARK_GRAY))
+                        phs = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
 
                     End If
 
@@ -254,7 +254,7 @@ Partial Public Class enrscr1
             ' After the loop, i is one past its end value, Rows.Count - 1, which points at the
             ' last row of dt. Its column 4 becomes the label, spanning five columns, and its
             ' column 5 becomes the total amount.
-            phs = New Phrase(dt.Rows(i).Item(4).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+            phs = New Phrase(dt.Rows(i).Item(4).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
 
             cellr = New PdfPCell(phs)
             cellr.Colspan = 5
@@ -266,7 +266,7 @@ Partial Public Class enrscr1
             cellr.HorizontalAlignment = Element.ALIGN_RIGHT
             htbl.AddCell(cellr)
 
-            phs = New Phrase(dt.Rows(i).Item(5).ToString, FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+            phs = New Phrase(dt.Rows(i).Item(5).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
             cellr = New PdfPCell(phs)
             cellr.Border = Rectangle.TOP_BORDER
             cellr.BorderWidth = 0.25
@@ -280,7 +280,7 @@ Partial Public Class enrscr1
                 ' The range starts at 0, so this adds duecont - paycont + 1 full-width blank rows.
                 ' For example, duecont 8 and paycont 5 give 4 rows.
                 For n As Short = 0 To duecont - paycont
-                    phs = New Phrase(" ", FontFactory.GetFont("calibri", 7, Font.NORMAL, Color.BLUE))
+                    phs = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                     cellr = New PdfPCell(phs)
                     cellr.Colspan = 6
                     cellr.Border = 0

@@ -1,6 +1,5 @@
 Imports System.Data.SqlClient
 Imports System.Data
-Imports System.String
 Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class feecalc5
     Inherits System.Windows.Forms.Form

@@ -18,8 +18,8 @@ Partial Module global1
     Public DEFAULTRCCODE, CENTRES As String
     Public date1, date2 As String
     Public lsc, lfp As Label
-    Private ReadOnly p As Integer(,)
-    Private ReadOnly inv As Integer()
+    Private ReadOnly p As Integer(,) = {{0, 1, 2, 3, 4, 5, 6, 7, 8, 9}, {1, 5, 7, 6, 2, 8, 3, 0, 9, 4}, {5, 8, 0, 3, 7, 9, 6, 1, 4, 2}, {8, 9, 1, 6, 0, 4, 3, 5, 2, 7}, {9, 4, 5, 3, 1, 2, 7, 8, 6, 0}, {4, 2, 8, 6, 5, 7, 3, 9, 0, 1}, {2, 7, 9, 3, 8, 0, 6, 4, 1, 5}, {7, 0, 4, 6, 9, 1, 3, 2, 5, 8}}
+    Private ReadOnly inv As Integer() = {0, 4, 3, 2, 1, 5, 6, 7, 8, 9}
     Public CNP
 
     ''' <summary>

@@ -431,9 +431,9 @@ Partial Module global1
     End Sub
     Public Sub Download(ByVal filePath As String, ByVal fileName As String)
 
-        FTPSettings.IP = "203.0.113.10"
-        FTPSettings.UserID = "ftpuser"
-        FTPSettings.Password = "<ftp-password>"
+        FTPSettings.IP = My.Settings.FtpIP
+        FTPSettings.UserID = My.Settings.FtpUser
+        FTPSettings.Password = My.Settings.FtpPassword
 
 
         Dim reqFTP As System.Net.FtpWebRequest = Nothing

@@ -140,7 +140,7 @@ Public Class sovereign
         Try
 
             Dim Url As String
-            Url = "http://alerts.prioritysms.com/api/web2sms.php?workingkey=YOUR_WORKING_KEY&sender=NOTIFY&to=" + mob + "&message=" + mesg
+            Url = My.Settings.PrioritySmsUrl & "/api/web2sms.php?workingkey=YOUR_WORKING_KEY&sender=NOTIFY&to=" + mob + "&message=" + mesg
             Dim objResponse As System.IO.StreamReader
 
             Dim objRequest As System.Net.HttpWebRequest

@@ -43,6 +43,41 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1,1433")>  _
+        Public ReadOnly Property SqlServer() As String
+            Get
+                Return CType(Me("SqlServer"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("sovereign")>  _
+        Public ReadOnly Property SqlDatabase() As String
+            Get
+                Return CType(Me("SqlDatabase"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("sa")>  _
+        Public ReadOnly Property SqlUser() As String
+            Get
+                Return CType(Me("SqlUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("sa")>  _
+        Public ReadOnly Property SqlPassword() As String
+            Get
+                Return CType(Me("SqlPassword"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

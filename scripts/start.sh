@@ -1,0 +1,11 @@
+#!/bin/bash
+# Starts the program as its launcher does: scripts/start.sh USER PASSWORD
+# (with the stand-ins it needs; under Xvfb when there is no display).
+set -e
+cd "$(dirname "$0")/.."
+bash scripts/setup.sh
+bash scripts/services.sh
+export MONO_IOMAP=all
+EXE=src/bin/Release/net48/MiveZa.exe
+if [ -z "$DISPLAY" ]; then exec xvfb-run -a -s "-screen 0 1600x1000x24" mono "$EXE" "$@"; fi
+exec mono "$EXE" "$@"

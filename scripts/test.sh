@@ -1,0 +1,20 @@
+#!/bin/bash
+# Installs and builds (setup.sh), starts the stand-ins (services.sh), runs the tests under Mono and Xvfb.
+set -e
+cd "$(dirname "$0")/.."
+bash scripts/setup.sh
+bash scripts/services.sh
+export MONO_IOMAP=all
+RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+OUT=tests/MiveZa.Tests/bin/Release/net48
+rm -f /tmp/miveza-tests.xml
+set +e
+xvfb-run -a -s "-screen 0 1600x1000x24" mono "$RUNNER" "$OUT/MiveZa.Tests.dll" -noshadow -parallel none -xml /tmp/miveza-tests.xml "$@"
+set -e
+python3 - <<'PY'
+import sys, xml.etree.ElementTree as ET
+a = ET.parse('/tmp/miveza-tests.xml').getroot().find('assembly')
+passed, failed = int(a.get('passed')), int(a.get('failed')) + int(a.get('errors', '0'))
+print(f"{passed} passed, {failed} failed, {a.get('skipped')} skipped")
+sys.exit(1 if failed or passed == 0 else 0)
+PY

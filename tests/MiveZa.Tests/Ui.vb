@@ -1,0 +1,58 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test helper: answers the program's modal message boxes and keeps their texts, and sets the
+''' globals that login sets before a test opens a screen behind it.
+''' </summary>
+Public Module Ui
+
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>The button a message box is answered with (its text, e.g. "OK", "Yes", "No").</summary>
+    Public Answer As String = "OK"
+    Private WithEvents Watch As Timer
+
+    Public Sub StartWatch()
+        Messages.Clear()
+        If Watch Is Nothing Then
+            Watch = New Timer With {.Interval = 100}
+            Watch.Start()
+        End If
+    End Sub
+
+    Private Sub Watch_Tick(sender As Object, e As EventArgs) Handles Watch.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name <> "MessageBoxForm" Then Continue For
+            Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f))
+            Messages.Add(If(text, f.Text))
+            Dim button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answer)
+            If button Is Nothing Then button = f.Controls.OfType(Of Button).First()
+            button.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>Sets the connection strings and what login sets for a signed-in user.</summary>
+    Public Sub SignIn(Optional actype As String = "L3")
+        MiveZa.global1.SetConnections()
+        MiveZa.global1.DEFAULTUSER = "10001"
+        MiveZa.global1.DEFAULTRCCODE = "HY"
+        MiveZa.global1.CENTRES = "*"
+        MiveZa.global1.ACTYPE = actype
+        MiveZa.global1.SPLR = ""
+        MiveZa.global1.STRNO = "36ABCDE1234F1Z5"
+        MiveZa.global1.DEFAULTCOMPANY = "FL"
+        MiveZa.global1.STRATE = 18D
+        StartWatch()
+    End Sub
+
+    ''' <summary>Lets queued window messages and timers run.</summary>
+    Public Sub Pump(Optional ms As Integer = 200)
+        Dim until = DateTime.Now.AddMilliseconds(ms)
+        While DateTime.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+End Module
