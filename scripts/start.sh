@@ -6,6 +6,7 @@ cd "$(dirname "$0")/.."
 bash scripts/setup.sh
 bash scripts/services.sh
 export MONO_IOMAP=all
-EXE=src/bin/Release/net48/MiveZa.exe
+cd src/bin/Release/net48
+EXE=MiveZa.exe
 if [ -z "$DISPLAY" ]; then exec xvfb-run -a -s "-screen 0 1600x1000x24" mono "$EXE" "$@"; fi
 exec mono "$EXE" "$@"

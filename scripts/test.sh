@@ -5,11 +5,13 @@ cd "$(dirname "$0")/.."
 bash scripts/setup.sh
 bash scripts/services.sh
 export MONO_IOMAP=all
-RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+# the tests' desktop: a document the program opens is recorded, not shown
+export PATH="$PWD/tests/desktop:$PATH"
+RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 OUT=tests/MiveZa.Tests/bin/Release/net48
 rm -f /tmp/miveza-tests.xml
 set +e
-xvfb-run -a -s "-screen 0 1600x1000x24" mono "$RUNNER" "$OUT/MiveZa.Tests.dll" -noshadow -parallel none -xml /tmp/miveza-tests.xml "$@"
+xvfb-run -a -s "-screen 0 1600x1000x24" mono "$RUNNER" "$OUT/MiveZa.Tests.exe" -noshadow -parallel none -xml /tmp/miveza-tests.xml "$@"
 set -e
 python3 - <<'PY'
 import sys, xml.etree.ElementTree as ET

@@ -119,7 +119,7 @@ Public Class GenerateBarcode
         barcode128.Code = barcodeText
         barcode128.BarHeight = 10
         ' The bars are drawn as a GDI bitmap and re-encoded as GIF before iText loads them.
-        Dim CreateDrawingImage = New System.Drawing.Bitmap(barcode128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White))
+        Dim CreateDrawingImage = New System.Drawing.Bitmap(barcode128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White).ToBitmap())
         Dim myMemStream As New MemoryStream
         CreateDrawingImage.Save(myMemStream, System.Drawing.Imaging.ImageFormat.Gif)
         Dim tmp As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(myMemStream.ToArray)

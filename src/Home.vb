@@ -30,7 +30,7 @@ Partial Public Class Home
         Panel2.Height = 0.016 * b
         Panel3.Width = 0.008 * h
         Panel4.Width = 0.008 * h
-        BackColor = Color.FromArgb(255, 204, 1)
+        BackColor = System.Drawing.Color.FromArgb(255, 204, 1)
     End Sub
 
     Private Sub Home_Load(sender As Object, e As EventArgs) Handles MyBase.Load

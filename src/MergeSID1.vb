@@ -20,7 +20,7 @@ Public Class MergeSID1
         Panel3.Width = width * 0.02
         Panel4.Width = width * 0.02
     End Sub
-    Private Sub DG1_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DG1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG1.CellClick
         If (e.RowIndex >= 0 AndAlso e.ColumnIndex = 0) Then
 
             Dim chkall As Boolean = False

@@ -207,7 +207,7 @@ Partial Public Class RegNrlT
         DoNext()
     End Sub
 
-    Private Sub txtFN_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txtFN_GotFocus(sender As Object, e As EventArgs) Handles txtFN.GotFocus
         ' Each placeholder is cleared only when the trimmed text equals the hint exactly,
         ' including case. Real input is kept.
         If Trim(txtFN.Text) = "First Name" Then

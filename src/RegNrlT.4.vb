@@ -288,10 +288,7 @@ Partial Public Class RegNrlT
         dt = enrcheckR("SR_P1", cmdPara)
         Return dt
     End Function
-    ''' <summary>
-    ''' This has no Handles clause, so it runs only if attached elsewhere with AddHandler.
-    ''' </summary>
-    Private Sub txtFN_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtFN_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFN.KeyPress
         Dim strValidChars As String
         ' Only letters, dot and space are allowed. Chr(8) is backspace and is let through so the
         ' field can still be edited.
@@ -307,7 +304,7 @@ Partial Public Class RegNrlT
     ''' An emptied field gets its placeholder back. A blank name therefore reaches later code as
     ''' "First Name", not as an empty string.
     ''' </summary>
-    Private Sub txtFN_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtFN_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFN.LostFocus
         If Trim(txtFN.Text) = "" Then
             txtFN.Text = "First Name"
         End If
@@ -404,10 +401,9 @@ Partial Public Class RegNrlT
         End If
     End Sub
     ''' <summary>
-    ''' This has no Handles clause, so it runs only if attached elsewhere with AddHandler. The
-    ''' mobile number is capped at 10 digits.
+    ''' The mobile number is capped at 10 digits.
     ''' </summary>
-    Private Sub txtSMN_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSMN_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSMN.KeyDown
         txtSMN.MaxLength = 10
         If IsNumeric(Chr(e.KeyCode)) = False And e.KeyCode <> Keys.Back And e.KeyCode <> Keys.Delete And (e.KeyCode < Keys.NumPad0 Or e.KeyCode > Keys.NumPad9) Then
             e.SuppressKeyPress = True
@@ -493,10 +489,9 @@ Partial Public Class RegNrlT
         End If
     End Sub
     ''' <summary>
-    ''' This has no Handles clause, so it runs only if attached elsewhere with AddHandler. The
-    ''' mobile number is capped at 10 digits.
+    ''' The mobile number is capped at 10 digits.
     ''' </summary>
-    Private Sub txtMMob_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtMMob_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMMob.KeyDown
         txtMMob.MaxLength = 10
         If IsNumeric(Chr(e.KeyCode)) = False And e.KeyCode <> Keys.Back And e.KeyCode <> Keys.Delete And (e.KeyCode < Keys.NumPad0 Or e.KeyCode > Keys.NumPad9) Then
             e.SuppressKeyPress = True

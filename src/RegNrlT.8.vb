@@ -76,7 +76,7 @@ Partial Public Class RegNrlT
         End If
     End Sub
 
-    Private Sub txtFMob_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtFMob_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFMob.KeyDown
         txtFMob.MaxLength = 10
         If Not IsNumeric(Chr(e.KeyCode)) And e.KeyCode <> Keys.Back And e.KeyCode <> Keys.Delete And (e.KeyCode < Keys.NumPad0 Or e.KeyCode > Keys.NumPad9) Then
             e.SuppressKeyPress = True

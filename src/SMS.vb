@@ -228,7 +228,7 @@ Public Class SMS
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Cancel and blank input both give an empty string and do nothing.
         Dim strt As String = InputBox("Please enter the Group ID to Delete", "Delete GroupID")
         If Trim(strt) <> "" Then

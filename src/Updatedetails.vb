@@ -28,7 +28,7 @@ Public Class Updatedetails
     ''' <summary>
     ''' Clears the placeholder so the user types into an empty box.
     ''' </summary>
-    Private Sub FTSch_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FTSch_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FTSch.GotFocus
         If Trim(FTSch.Text) = "City to search" Then
             FTSch.Text = ""
         End If
@@ -36,7 +36,7 @@ Public Class Updatedetails
     ''' <summary>
     ''' Puts the placeholder back when the box is left blank or holds only spaces.
     ''' </summary>
-    Private Sub FTSch_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FTSch_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FTSch.LostFocus
         If Trim(FTSch.Text) = "" Then
             FTSch.Text = "City to search"
         Else
@@ -47,7 +47,7 @@ Public Class Updatedetails
     ''' The school-name suggestions are rebuilt only when the box still holds its placeholder.
     ''' Returning to a box that already has text keeps the previous list.
     ''' </summary>
-    Private Sub FTSchN_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FTSchN_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FTSchN.GotFocus
         If Trim(FTSchN.Text) = "School name to search" Then
             FTSchN.Text = ""
             Dim searchschoolcity As String = ""
@@ -81,7 +81,7 @@ Public Class Updatedetails
 
         End If
     End Sub
-    Private Sub FTSchN_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FTSchN_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FTSchN.LostFocus
         If Trim(FTSchN.Text) = "" Then
             FTSchN.Text = "School name to search"
         Else
@@ -92,7 +92,7 @@ Public Class Updatedetails
     ''' Loads the PIN suggestions for the chosen city. Without a city the list from Load or the
     ''' previous focus is kept.
     ''' </summary>
-    Private Sub spin_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub spin_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles spin.GotFocus
         filled = True
         If Trim(spin.Text) = "Pin to search" Then
             spin.Text = ""
@@ -117,7 +117,7 @@ Public Class Updatedetails
 
         End If
     End Sub
-    Private Sub spin_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub spin_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles spin.LostFocus
         If Trim(spin.Text) = "" Then
             spin.Text = "Pin to search"
         Else

@@ -166,7 +166,7 @@ Partial Public Class enrapp
         conn.Close()
     End Sub
 
-    Private Sub createEcontract(ByVal enn)
+    Friend Sub createEcontract(ByVal enn)
         Dim c1 As PdfPCell
         Dim col As Single()
         Dim document As iTextSharp.text.Document

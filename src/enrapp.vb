@@ -352,7 +352,7 @@ Partial Public Class enrapp
 
     End Sub
 
-    Private Sub dgfilter_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub dgfilter_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgfilter.CellClick
 
         ' sender is used late-bound, which relies on Option Strict Off.
         With sender

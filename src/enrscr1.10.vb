@@ -166,7 +166,7 @@ Partial Public Class enrscr1
                 ' CodeBase is a URI, so GetDirectoryName yields a "file:\" prefix, which is
                 ' stripped here. includes\sqre.png must sit beside the executing assembly, or
                 ' GetInstance throws.
-                Dim sPath As String = Replace(IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase), "file:\", "") & "\includes\sqre.png"
+                Dim sPath As String = Replace(Replace(IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase), "file:\", ""), "file:", "") & "\includes\sqre.png"
                 ChkBoxImage = iTextSharp.text.Image.GetInstance(sPath)
                 ' True scales the image to fit the cell width.
                 Dim P As New PdfPCell(ChkBoxImage, True)
@@ -544,7 +544,7 @@ Partial Public Class enrscr1
                 t.DefaultCell.Border = PdfPCell.TOP_BORDER
                 t.DefaultCell.BorderWidth = 0.25
                 Dim ChkBoxImage As iTextSharp.text.Image
-                Dim sPath As String = Replace(IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase), "file:\", "") & "\includes\sqre.png"
+                Dim sPath As String = Replace(Replace(IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase), "file:\", ""), "file:", "") & "\includes\sqre.png"
                 ChkBoxImage = iTextSharp.text.Image.GetInstance(sPath)
                 Dim P As New PdfPCell(ChkBoxImage, True)
                 P.Border = PdfPCell.NO_BORDER

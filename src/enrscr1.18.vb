@@ -526,7 +526,7 @@ Partial Public Class enrscr1
         ' Only clearpanel22 runs here, so whatever is already open in the other panels stays in
         ' place.
         clearpanel22()
-        Dim ds3 As New strack
+        Dim ds3 As New strcollection
         ds3.TopLevel = False
         Eform1.SplitContainer2.Panel2.Controls.Add(ds3)
         ds3.FormBorderStyle = Windows.Forms.FormBorderStyle.None

@@ -224,7 +224,7 @@ Partial Public Class enrscr1
         ' REPORTNUMBER is set before the viewer form is created and shown, so it is already in
         ' place when that form's code runs.
         REPORTNUMBER = 1
-        Dim f As New viewreplMegacosm
+        Dim f As New viewrepl
         f.TopLevel = False
         Eform1.SplitContainer2.SplitterDistance = 1
         Eform1.SplitContainer2.Panel2.Controls.Add(f)
@@ -348,7 +348,7 @@ Partial Public Class enrscr1
         createACK(current_eno)
     End Sub
 
-    Private Sub EDFORAToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EDFORAToolStripMenuItem.Click
-        createACK_Edfora(current_eno)
+    Private Sub EDFORAToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EDFORAToolStripMenuItem.Click, ZALDEDORToolStripMenuItem.Click
+        createACK_Zaldedor(current_eno)
     End Sub
 End Class

@@ -14,7 +14,7 @@ Partial Public Class enrscr1
         ' line strips to leave a plain folder path.
         Dim Direc = GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
 
-        Direc = Replace(Direc, "file:\", "")
+        Direc = Replace(Replace(Direc, "file:\", ""), "file:", "")
         ' Registration is skipped once the font name is known to FontFactory, so reopening this
         ' form does not register the folder again.
         If FontFactory.IsRegistered("Rupee_Foradian.ttf") = False Then

@@ -219,7 +219,7 @@ Partial Public Class enrscr1
 
                         fillduepay1(doc, writer, dues, opbaldue, pccount, dtpays)
                     ElseIf opbaldue <= 40 And pccount <= 40 Then
-                        fillduepayZaldedor(doc, writer, dues, opbaldue, pccount, dtpays, sch_balance)
+                        fillduepayEdfora(doc, writer, dues, opbaldue, pccount, dtpays, sch_balance)
                     End If
                 End If
 

@@ -9,7 +9,7 @@ Imports System.Drawing.Imaging
 Partial Public Class enrscr1
     Inherits System.Windows.Forms.Form
 
-    Private Sub MegacosmToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MegacosmToolStripMenuItem1.Click
+    Private Sub MegacosmToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MegacosmToolStripMenuItem1.Click, ElnotorToolStripMenuItem1.Click
         createACK_Megacosm(current_eno)
     End Sub
 

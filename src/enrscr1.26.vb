@@ -13,7 +13,7 @@ Imports System.Math
 Partial Public Class enrscr1
     Inherits System.Windows.Forms.Form
 
-    Private Sub ZaldedorToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZaldedorToolStripMenuItem1.Click
+    Private Sub ZaldedorToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZaldedorToolStripMenuItem1.Click, EdforaToolStripMenuItem1.Click
         createACK_Zaldedor_Lockdown(current_eno)
     End Sub
 
@@ -67,7 +67,7 @@ Partial Public Class enrscr1
         rst25 = enrcheck("sp_getbalance1", sp)
         If rst25.Rows.Count > 0 Then
             ' Atsno stays empty when the balance query returns no rows; it is only passed to
-            ' fillduepayZaldedor.
+            ' fillduepayEdfora.
             atsno = rst25.Rows(0).Item(0).ToString
         End If
 
@@ -206,7 +206,7 @@ Partial Public Class enrscr1
                     ElseIf due_row <= 40 And pays_row_ind > 40 Then
                         fillduepay1(PDFDoc, PDFW, rst1, due_row, pays_row_ind, rst3)
                     ElseIf due_row <= 40 And pays_row_ind <= 40 Then
-                        fillduepayZaldedor(PDFDoc, PDFW, rst1, due_row, pays_row_ind, rst3, atsno)
+                        fillduepayEdfora(PDFDoc, PDFW, rst1, due_row, pays_row_ind, rst3, atsno)
                     End If
                 End If
 
@@ -226,8 +226,8 @@ Partial Public Class enrscr1
         Ps.Start()
     End Sub
 
-    Private Sub ElnotorToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ElnotorToolStripMenuItem2.Click
-        createACK_Elnotor_Lockdown(current_eno)
+    Private Sub ElnotorToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ElnotorToolStripMenuItem2.Click, MegacosmToolStripMenuItem2.Click
+        createACK_Megacosm_Lockdown(current_eno)
     End Sub
 
 End Class

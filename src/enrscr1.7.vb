@@ -23,7 +23,7 @@ Partial Public Class enrscr1
 
         ' Code 128 is drawn as a System.Drawing bitmap and passed to iTextSharp as GIF bytes, so
         ' the PDF gets a raster image, not vector bars.
-        Dim bm As New Bitmap(barcode.CreateDrawingImage(Color.Black, Color.White))
+        Dim bm As New Bitmap(barcode.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White).ToBitmap())
         Dim ImageStream As New MemoryStream
         bm.Save(ImageStream, System.Drawing.Imaging.ImageFormat.Gif)
 
@@ -81,7 +81,7 @@ Partial Public Class enrscr1
         barcode.GenerateChecksum = True
         barcode.BarHeight = 10
 
-        Dim bm As New Bitmap(barcode.CreateDrawingImage(Color.Black, Color.White))
+        Dim bm As New Bitmap(barcode.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White).ToBitmap())
         Dim ImageStream As New MemoryStream
         bm.Save(ImageStream, System.Drawing.Imaging.ImageFormat.Gif)
         Dim ei As iTextSharp.text.Image

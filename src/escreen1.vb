@@ -244,15 +244,15 @@ Public Class escreen1
             ' stays in its cleared state.
             result = enrcheck("NE_findpendingstatus", param)
             If result.Rows.Count > 0 Then
-                ' Enrolled but no receipt yet: fcalc1 opens for payment editing. The shared dg,
-                ' lsc and lfp are repointed at fcalc1's controls, so later writes through them
+                ' Enrolled but no receipt yet: feecalc3 opens for payment editing. The shared dg,
+                ' lsc and lfp are repointed at feecalc3's controls, so later writes through them
                 ' land on that screen.
                 If InStr(result.Rows(0).Item(0).ToString, "Already enrolled with enrollment number") > 0 And InStr(result.Rows(0).Item(0).ToString, "and receipt not generated") > 0 Then
                     current_feeplan = ""
                     current_screen = "EditPay"
 
 
-                    Dim f2 As New fcalc1
+                    Dim f2 As New feecalc3
                     f2.TopLevel = False
                     Eform1.SplitContainer2.Panel1.Controls.Add(f2)
                     f2.FormBorderStyle = FormBorderStyle.None

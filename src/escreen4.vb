@@ -93,7 +93,7 @@ Public Class escreen4
             ' This records current_feeplan against the registration shown in tregno before the fee
             ' calculation screen opens.
             SaveFeePlanCode()
-            Dim frm As New fcalc1()
+            Dim frm As New feecalc3()
             ' Set the Child Form as TopLevel False so it can be inserted in a panel.
             frm.TopLevel = False
 

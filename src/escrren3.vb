@@ -119,7 +119,7 @@ Public Class escrren3
 
     End Sub
 
-    Private Sub tcomplete_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tcomplete_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcomplete.TextChanged
         Dim tc As DateTime
 
         If Trim(tcomplete.Text).ToString.Length = 8 Then

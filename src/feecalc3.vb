@@ -1026,7 +1026,7 @@ Public Class feecalc3
             stable9.DefaultCell.BorderWidth = 0.25
 
 
-            Dim pathCheck As String = Replace(IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase), "file:\", "") & "\includes\" & "sqre.png"
+            Dim pathCheck As String = Replace(Replace(IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase), "file:\", ""), "file:", "") & "\includes\" & "sqre.png"
             Dim htmlaks As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(pathCheck)
             Dim cll As New iTextSharp.text.pdf.PdfPCell(htmlaks, True)
             cll.Border = 0

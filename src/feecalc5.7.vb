@@ -175,7 +175,7 @@ Partial Public Class feecalc5
             cka.DefaultCell.BorderWidth = 0.25F
             ' The tick box image is read from includes\sqre.png beside the running assembly.
             ' CodeBase is a file: URI, so its prefix is stripped to get a plain directory path.
-            imgFilePathCheck = Replace(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase), "file:\", "") & "\includes\sqre.png"
+            imgFilePathCheck = Replace(Replace(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase), "file:\", ""), "file:", "") & "\includes\sqre.png"
             ckp = iTextSharp.text.Image.GetInstance(imgFilePathCheck)
             cell78 = New PdfPCell(ckp, True)
             cell78.Border = 0
@@ -526,7 +526,7 @@ Partial Public Class feecalc5
             cka.LockedWidth = True
             cka.DefaultCell.Border = 1
             cka.DefaultCell.BorderWidth = 0.25F
-            imgFilePathCheck = Replace(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase), "file:\", "") & "\includes\sqre.png"
+            imgFilePathCheck = Replace(Replace(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase), "file:\", ""), "file:", "") & "\includes\sqre.png"
             ckp = iTextSharp.text.Image.GetInstance(imgFilePathCheck)
             cell78 = New PdfPCell(ckp, True)
             cell78.Border = 0

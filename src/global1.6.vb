@@ -243,7 +243,7 @@ Partial Module global1
         Info.FileName = strvalue
         Info.Arguments = strArguments
         Info.WindowStyle = ProcessWindowStyle.Hidden
-        Info.WorkingDirectory = WorkingDirectory & "\"
+        Info.WorkingDirectory = WorkingDirectory
         Dim Extract As New System.Diagnostics.Process
         Extract.StartInfo = Info
         ' The extraction runs without waiting, so files may not exist yet when this returns.

@@ -129,7 +129,7 @@ Public Class transfer4
         Next
         ' The shared dg is pointed at this grid before the next screen is created.
         dg = dgnewfp
-        Dim newForm As New transfer5
+        Dim newForm As New feecalc2
         ' A Form must have TopLevel set to False before it can be added to another control's
         ' Controls collection.
         newForm.TopLevel = False
@@ -369,7 +369,7 @@ Public Class transfer4
         Button1.Enabled = False
         Button2.Enabled = False
         dg = dgnewfp
-        Dim newForm As New transfer6
+        Dim newForm As New transfer7
         newForm.TopLevel = False
         Eform1.SplitContainer2.Panel1.Controls.Add(newForm)
         newForm.FormBorderStyle = Windows.Forms.FormBorderStyle.None

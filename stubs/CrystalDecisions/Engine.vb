@@ -99,7 +99,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                     Next
                     For Each r As DataRow In dt.Rows
                         For Each v In r.ItemArray
-                            t.AddCell(New Phrase(If(TypeOf v Is Byte(), "", v.ToString()), body))
+                            t.AddCell(New Phrase(Text(v), body))
                         Next
                     Next
                     doc.Add(t)
@@ -107,6 +107,12 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 doc.Close()
             End Using
         End Sub
+
+        Private Shared Function Text(ByVal v As Object) As String
+            If TypeOf v Is Byte() Then Return ""
+            If TypeOf v Is Date Then Return CDate(v).ToString(If(CDate(v).TimeOfDay = TimeSpan.Zero, "dd-MM-yyyy", "dd-MM-yyyy HH:mm"))
+            Return v.ToString()
+        End Function
     End Class
 
     ''' <summary>Base of the typed reports (one class per .rpt layout).</summary>

@@ -77,8 +77,12 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(ByVal value As Boolean)
                 If value AndAlso Not _visible Then
+                    ' Excel shows itself whether or not a desktop program takes the file.
                     For Each wb As Workbook In _workbooks.List
-                        If wb.FullName <> "" Then Process.Start(wb.FullName)
+                        Try
+                            If wb.FullName <> "" Then Process.Start(wb.FullName)
+                        Catch ex As ComponentModel.Win32Exception
+                        End Try
                     Next
                 End If
                 _visible = value
@@ -467,6 +471,8 @@ Namespace Microsoft.Office.Interop.Excel
             Dim s As String = TryCast(v, String)
             If s IsNot Nothing AndAlso s.StartsWith("'") Then v = s.Substring(1)
             _sheet.Ws.Cells(r, c).Value = v
+            ' Excel gives a date it is handed a date format.
+            If TypeOf v Is DateTime Then _sheet.Ws.Cells(r, c).Style.Numberformat.Format = "dd-mm-yyyy"
         End Sub
 
         ''' <summary>Columns.AutoFit: widths fitted to the cells written so far.</summary>

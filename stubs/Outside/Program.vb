@@ -1,4 +1,4 @@
-' Stand-in for the outside HTTP servers the program calls (see ../README.md): the two SMS
+' Stand-in for the outside HTTP servers the program calls (README.md names it): the two SMS
 ' gateways (sovereign.sendsms1, SMS screen) and Paytm's transaction-status call (Paytm screen).
 ' One listener on 127.0.0.1 (port: first argument, default 8125); the program's settings
 ' PrioritySmsUrl, SmsGatewayUrl and PaytmUrl point at /prioritysms, /sms-gateway and /paytm.

@@ -20,14 +20,7 @@ Public Module LoginRun
 
     ''' <summary>Runs this program as a child process and returns what it printed.</summary>
     Public Function Run(user As String, password As String) As String
-        Dim info As New ProcessStartInfo("mono", """" & GetType(LoginRun).Assembly.Location & """ " & user & " " & password)
-        info.UseShellExecute = False
-        info.RedirectStandardOutput = True
-        Using p = Process.Start(info)
-            Dim output = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return output
-        End Using
+        Return Ui.Run("mono", """" & GetType(LoginRun).Assembly.Location & """ " & user & " " & password)
     End Function
 
 End Module

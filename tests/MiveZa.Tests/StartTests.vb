@@ -8,10 +8,9 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub RegistrationCheckCodeIsMadeFromTheRegistrationNumber()
-        Dim code = MiveZa.global1.Regnowac("HY25FL1230000000123")
-        Assert.Equal(code, MiveZa.global1.Regnowac("HY25FL1230000000123"))
-        Assert.NotEqual(code, MiveZa.global1.Regnowac("HY25FL1230000000124"))
+    Public Sub RegistrationWebAccessCodeIsMadeFromTheRegistrationNumber()
+        Assert.Equal("32926866", MiveZa.global1.Regnowac("2025100110000000123"))
+        Assert.Equal("2929262366", MiveZa.global1.Regnowac("2025100110000000124"))
     End Sub
 
 End Class

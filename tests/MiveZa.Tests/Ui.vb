@@ -55,4 +55,19 @@ Public Module Ui
         End While
     End Sub
 
+    ''' <summary>Runs a program of this machine and returns what it printed (the program's own
+    ''' System.Diagnostics.Process stand-in hides the framework's from the tests by name).</summary>
+    Public Function Run(tool As String, args As String) As String
+        Dim info As New ProcessStartInfo(tool, args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim p = GetType(ProcessStartInfo).Assembly.GetType("System.Diagnostics.Process").GetMethod("Start", {GetType(ProcessStartInfo)}).Invoke(Nothing, {info})
+        Dim text As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text
+    End Function
+
+    ''' <summary>The text of a PDF (pdftotext).</summary>
+    Public Function PdfText(path As String) As String
+        Return Run("pdftotext", "-layout """ & path & """ -")
+    End Function
+
 End Module

@@ -1,0 +1,19 @@
+-- Database `solrenor_azure` (MariaDB): the online accounts whose student photos the program reads by text SQL,
+-- [solrenor_azure].[dbo].userpersonaldetails / usermaster (enrapp.3.vb), and unprefixed on the sovereign
+-- connection (enrscr1.21.vb, enrscr1.23.vb): there the sovereign views below stand for SQL Server synonyms.
+CREATE DATABASE IF NOT EXISTS solrenor_azure;
+USE solrenor_azure;
+
+CREATE TABLE IF NOT EXISTS usermaster (
+    username VARCHAR(100) NOT NULL PRIMARY KEY,
+    sid VARCHAR(25) NULL
+);
+
+CREATE TABLE IF NOT EXISTS userpersonaldetails (
+    username VARCHAR(100) NOT NULL PRIMARY KEY,
+    photo LONGBLOB NULL
+);
+
+CREATE DATABASE IF NOT EXISTS sovereign;
+CREATE OR REPLACE VIEW sovereign.usermaster AS SELECT * FROM solrenor_azure.usermaster;
+CREATE OR REPLACE VIEW sovereign.userpersonaldetails AS SELECT * FROM solrenor_azure.userpersonaldetails;

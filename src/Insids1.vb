@@ -1,0 +1,40 @@
+Imports System.Data.SqlClient
+''' <summary>
+''' Upper half of "Details of - Dues and Payments": the dues of the current enrolment. Opened with
+''' BankMIS_Vs_Payment set ("Bank MIS Vs Payments"), it lists the bank MIS entries against the
+''' payments of the enrolment instead.
+''' </summary>
+Public Class Insids1
+
+    Private Sub Insids1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim h As Integer = Eform1.SplitContainer2.Panel1.Height
+        Dim w As Integer = Eform1.SplitContainer2.Panel1.Width
+        Panel1.Size = New Size(5, h)
+        Panel1.BackColor = Color.Gainsboro
+        Panel2.Size = New Size(w, 5)
+        Panel2.BackColor = Color.Gainsboro
+        Panel3.Size = New Size(5, h)
+        Panel3.BackColor = Color.Gainsboro
+        Panel4.Size = New Size(w, 5)
+        Panel4.BackColor = Color.Gainsboro
+        Dim p(0) As SqlParameter
+        p(0) = New SqlParameter("@eno", SqlDbType.NVarChar, 25)
+        p(0).Value = current_eno
+        Dim dt As DataTable
+        If BankMIS_Vs_Payment = True Then
+            Label1.Text = "Bank MIS Vs Payments"
+            dt = enrcheck("sp_bankmisvspayments", p)
+        Else
+            Label1.Text = "Dues"
+            dt = enrcheck("sp_getduesreport", p)
+        End If
+        If dt.Rows.Count > 0 AndAlso InStr(dt.Rows(0)(0).ToString, "Error") > 0 Then
+            MsgBox(dt.Rows(0)(0).ToString)
+            Exit Sub
+        End If
+        dgschol1.DataSource = dt
+        dgschol1.ReadOnly = True
+        lstat1.Text = "Total rows " & dt.Rows.Count
+    End Sub
+
+End Class

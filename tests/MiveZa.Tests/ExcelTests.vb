@@ -1,0 +1,133 @@
+Imports System.IO
+Imports OfficeOpenXml
+
+''' <summary>
+''' The sheet export and import, the amount in words and the hall ticket, each through a screen
+''' that uses them, against the SQL Server stand-in.
+''' </summary>
+Public Class ExcelTests
+
+    Private Shared Function Find(Of T As Control)(f As Form, name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Function Query(sql As String, ParamArray values() As Object) As DataTable
+        Dim dt As New DataTable
+        Using cn As New SqlClient.SqlConnection(MiveZa.global1.CN1)
+            Using cmd As New SqlClient.SqlCommand(sql, cn)
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Using da As New SqlClient.SqlDataAdapter(cmd)
+                    da.Fill(dt)
+                End Using
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    <Fact>
+    Public Sub MasterExportWritesTheStudyCentresOfTheProcedureToASheet()
+        SignIn()
+        Dim path = IO.Path.GetTempPath() & "MasterData_STUDYCENTRES.xlsx"
+        If File.Exists(path) Then File.Delete(path)
+        Dim f As New MiveZa.ExportMaster
+        f.Show()
+        Find(Of RadioButton)(f, "optStudyCentre").Checked = True
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(File.Exists(path), String.Join(" | ", Messages))
+        Using p As New ExcelPackage(New FileInfo(path))
+            Dim ws = p.Workbook.Worksheets(1)
+            Assert.Equal("centre", ws.Cells(1, 1).Text)
+            Assert.Equal("C001", ws.Cells(2, 1).Text)
+            Assert.Equal("Bengaluru Centre", ws.Cells(2, 2).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdminBatchImportLoadsTheSheetIntoAdminBatches()
+        SignIn()
+        Dim batch = "T" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim path = IO.Path.GetTempPath() & "adminbatch.xlsx"
+        If File.Exists(path) Then File.Delete(path)
+        Using p As New ExcelPackage()
+            Dim ws = p.Workbook.Worksheets.Add("Sheet1")
+            Dim row() As Object = {"CentreCode", "ProgramCode", "Years", "BatchName", "StartDate", "EndDate", "Capacity"}
+            For c = 0 To row.Length - 1 : ws.Cells(1, c + 1).Value = row(c) : Next
+            row = {"C001", "P101", "2026", batch, "01-04-2026", "31-03-2028", "60"}
+            For c = 0 To row.Length - 1 : ws.Cells(2, c + 1).Value = row(c) : Next
+            p.SaveAs(New FileInfo(path))
+        End Using
+        Dim f As New MiveZa.ImportAdminBatch
+        f.Show()
+        Find(Of TextBox)(f, "txtFileName").Text = path
+        Find(Of Button)(f, "cmdImport").PerformClick()
+        Pump()
+        f.Close()
+        Assert.Contains("Successfully Imported", Messages)
+        Dim dt = Query("SELECT CentreCode, ProgramCode, Capacity FROM AdminBatches WHERE BatchName = @p0", batch)
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("P101", dt.Rows(0)("ProgramCode").ToString())
+        Assert.Equal("60", dt.Rows(0)("Capacity").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub CashDepositChallanPrintsTheAmountInWords()
+        SignIn()
+        Dim dir = Path.Combine(Path.GetTempPath(), "challan-template")
+        Directory.CreateDirectory(dir)
+        Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4.Rotate())
+        Using fs As New FileStream(Path.Combine(dir, "FL-CashChallan.pdf"), FileMode.Create)
+            iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
+            doc.Open()
+            doc.Add(New iTextSharp.text.Paragraph("CASH DEPOSIT CHALLAN"))
+            doc.Close()
+        End Using
+        Dim start = DateTime.Now.AddSeconds(-1)
+        Dim old = Environment.CurrentDirectory
+        Environment.CurrentDirectory = dir
+        Try
+            Dim f As New MiveZa.CashDepositChallan
+            f.Show()
+            Find(Of ComboBox)(f, "cmbAccountCat").SelectedIndex = 0
+            Find(Of TextBox)(f, "txtAcNo").Text = "100198765432"
+            Find(Of TextBox)(f, "txtAmt").Text = "125040"
+            Find(Of Button)(f, "cmdProceed").PerformClick()
+            Pump()
+            f.Close()
+        Finally
+            Environment.CurrentDirectory = old
+        End Try
+        Dim made = New DirectoryInfo(Path.GetTempPath()).GetFiles("FL-CashChallan_*.pdf").Where(Function(x) x.LastWriteTime >= start).ToList()
+        Assert.True(made.Count = 1, String.Join(" | ", Messages))
+        Dim text = PdfText(made(0).FullName)
+        Assert.Contains("Rupees One Hundred Twenty Five Thousand, Forty Only", text)
+        Assert.Contains("INR 125040", text)
+    End Sub
+
+    <Fact>
+    Public Sub HallTicketReprintHoldsTheRegistrationsTestDetails()
+        SignIn()
+        Dim regno = "C00126FL" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO registration (regno, candidatename, fathername, dateofbirth, currentclass, regcentre, testcentre, testdate, testname) " &
+              "VALUES (@p0, 'Asha Verma', 'Ravi Verma', '2012-05-04', '08', 'C001', 'T01', '2026-12-27', 'Foundation Test')", regno)
+        Dim path = IO.Path.GetTempPath() & regno & ".pdf"
+        Dim f As New MiveZa.RegNrlT
+        f.Show()
+        Find(Of RadioButton)(f, "optReprint").Checked = True
+        Find(Of TextBox)(f, "txtStatus").Text = regno
+        Find(Of Button)(f, "btnGo").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(File.Exists(path), String.Join(" | ", Messages))
+        Dim text = PdfText(path)
+        Assert.Contains("HALL TICKET", text)
+        Assert.Contains(regno, text)
+        Assert.Contains("Asha Verma", text)
+        Assert.Contains("27-12-2026", text)
+        Assert.Contains("T01 - Bengaluru Test Centre", text)
+    End Sub
+
+End Class

@@ -1,0 +1,109 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+''' <summary>
+''' enrscr1's menus open the screens issue 7 (part B) adds: Bank MIS Vs Payments (Insids1) and
+''' Collect Additional (Additional), hosted in the Eform1 shell as Home's enrolment edit hosts them.
+''' </summary>
+Public Class FormsBTests
+
+    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
+        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>Shows the shell (its default instance, which the screens use) with enrscr1 in it.</summary>
+    Private Shared Function OpenEnrolment(eno As String) As MiveZa.enrscr1
+        Ui.SignIn()
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = eno
+        MiveZa.global1.current_centre = "HY"
+        MiveZa.global1.current_screen = "EditEno"
+        Dim proj = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject")
+        Dim forms = proj.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Dim shell = CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
+        shell.Show()
+        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
+        CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.Add(enr)
+        enr.Show()
+        Ui.Pump()
+        Return enr
+    End Function
+
+    Private Shared Function Panel(enr As Form, split As String, second As Boolean) As SplitterPanel
+        Dim sc = CType(enr.Parent.FindForm().Controls.Find(split, True)(0), SplitContainer)
+        Return If(second, sc.Panel2, sc.Panel1)
+    End Function
+
+    Private Shared Sub Click(enr As Form, item As String)
+        Dim strip = CType(enr.Controls.Find("MenuStrip1", True)(0), MenuStrip)
+        FindItem(strip.Items, item).PerformClick()
+        Ui.Pump()
+    End Sub
+
+    Private Shared Function FindItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
+        For Each i In items.OfType(Of ToolStripMenuItem)()
+            If i.Name = name Then Return i
+            Dim inner = FindItem(i.DropDownItems, name)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(f As Control, name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    <Fact>
+    Public Sub BankMisVsPaymentsListsTheNeftPaymentsOfTheEnrolmentAgainstTheBankReceipts()
+        Dim eno = "FB" & DateTime.Now.ToString("HHmmssfff")
+        Ui.SignIn()
+        Exec("INSERT INTO neftdetails (regno, amount, received) VALUES (@p0, 2500, 1)", eno)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount) SELECT @p0, @p0, 'NEFT', CAST(MAX(slno) AS CHAR), CURDATE(), 2500 FROM neftdetails WHERE regno = @p0", eno)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount) VALUES (@p0, @p0, 'NEFT', '999999999', CURDATE(), 700)", eno)
+        Dim enr = OpenEnrolment(eno)
+        Try
+            Click(enr, "BankMISVsPaymentsToolStripMenuItem")
+            Dim host = Panel(enr, "SplitContainer2", False)
+            Assert.Equal("Insids1", host.Controls(0).GetType().Name)
+            Dim grid = CType(host.Controls.Find("dgschol1", True)(0), DataGridView)
+            Dim status = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("status").Value)).OrderBy(Function(s) s).ToList()
+            Assert.Equal({"Matched", "Not in bank MIS"}, status)
+        Finally
+            enr.Parent.FindForm().Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CollectAdditionalStoresACashCollectionOfTheEnrolmentWithAReceipt()
+        Dim eno = "FB" & DateTime.Now.ToString("HHmmssfff")
+        Dim enr = OpenEnrolment(eno)
+        Try
+            Click(enr, "CollectAdditionalToolStripMenuItem")
+            Dim add = Panel(enr, "SplitContainer1", True).Controls(0)
+            Assert.Equal("Additional", add.GetType().Name)
+            Ctl(Of ComboBox)(add, "cmbco").SelectedIndex = 0
+            Ctl(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
+            Ctl(Of TextBox)(add, "tamount").Text = "1500"
+            Ctl(Of ComboBox)(add, "cmbmode").SelectedItem = "CASH"
+            Ctl(Of Button)(add, "bend").PerformClick()
+            Ui.Pump()
+            Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Collected. Receipt No. RT"))
+            Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+                cn.Open()
+                Dim cmd As New SqlCommand("SELECT COUNT(*) FROM payments WHERE eno = @eno AND mode = 'CASH' AND amount = 1500", cn)
+                cmd.Parameters.AddWithValue("@eno", eno)
+                Assert.Equal(1, CInt(cmd.ExecuteScalar()))
+            End Using
+        Finally
+            enr.Parent.FindForm().Close()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,124 @@
+Imports System.IO
+Imports OfficeOpenXml
+
+''' <summary>
+''' Group 4 screens (exports, test schedule, MIS, transfers) against the procedures of db/sovereign_g4.sql.
+''' </summary>
+Public Class G4Tests
+
+    Private Shared Function Find(Of T As Control)(f As Control, name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Function Query(sql As String, ParamArray values() As Object) As DataTable
+        Dim dt As New DataTable
+        Using cn As New SqlClient.SqlConnection(MiveZa.global1.CN1)
+            Using cmd As New SqlClient.SqlCommand(sql, cn)
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Using da As New SqlClient.SqlDataAdapter(cmd)
+                    da.Fill(dt)
+                End Using
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    Private Shared Function SignInC001() As String
+        SignIn()
+        MiveZa.global1.DEFAULTRCCODE = "C001"
+        Dim regno = "G4" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim testdate = DateTime.Today.AddDays(3).ToString("yyyy-MM-dd")
+        Query("INSERT INTO registration (regno, candidatename, currentclass, regcentre, testcentre, testdate, regdate, programcode, testname) " &
+              "VALUES (@p0, 'Meera Das', '09', 'C001', 'T01', @p1, NOW(), 'P101', 'Admission Test')", regno, testdate)
+        Return regno
+    End Function
+
+    <Fact>
+    Public Sub RegistrationExportWritesTheRegistrationsOfTheTestDates()
+        Dim regno = SignInC001()
+        Dim path = IO.Path.GetTempPath() & "RegData.xlsx"
+        If File.Exists(path) Then File.Delete(path)
+        Dim f As New MiveZa.exportreg
+        f.Show()
+        Find(Of RadioButton)(f, "Rbtdate").Checked = True
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.AddDays(5).ToString("ddMMyyyy")
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(File.Exists(path), String.Join(" | ", Messages))
+        Using p As New ExcelPackage(New FileInfo(path))
+            Dim ws = p.Workbook.Worksheets(1)
+            Assert.Equal("regno", ws.Cells(1, 1).Text)
+            Dim regnos = Enumerable.Range(2, ws.Dimension.End.Row - 1).Select(Function(r) ws.Cells(r, 1).Text)
+            Assert.Contains(regno, regnos)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SeatingPlanListsTheScheduledCentreAndTheRegisteredCountsByClass()
+        SignInC001()
+        Dim testdate = DateTime.Today.AddDays(3).ToString("yyyy-MM-dd")
+        Query("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('P101', 'T01', @p0, 'Admission Test')", testdate)
+        Dim registered = CInt(Query("SELECT COUNT(*) FROM registration WHERE testdate = @p0 AND testcentre = 'T01' AND currentclass = '09'", testdate).Rows(0)(0))
+        Dim f As New MiveZa.testschedule
+        f.Show()
+        Pump()
+        Dim dates = Find(Of ComboBox)(f, "cmbtdate")
+        Assert.Contains(testdate, dates.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        dates.SelectedItem = testdate
+        Pump()
+        Dim centres = Find(Of ComboBox)(f, "cmbtest")
+        Assert.Contains("T01 - Bengaluru Test Centre", centres.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        centres.Text = "T01 - Bengaluru Test Centre"
+        Dim status = Find(Of DataGridView)(f, "dgstatus")
+        Find(Of Button)(f, "btnp").PerformClick()
+        Dim class9 = status.Item(5, 0).Value.ToString()
+        f.Close()
+        Assert.Equal(registered.ToString(), class9)
+    End Sub
+
+    <Fact>
+    Public Sub CheckScheduleListsTheSchedulesOfTheTestDate()
+        SignInC001()
+        Dim testdate = DateTime.Today.AddDays(3)
+        Query("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('P101', 'T01', @p0, 'Admission Test')", testdate.ToString("yyyy-MM-dd"))
+        Dim f As New MiveZa.ChkRegSchedule
+        f.Show()
+        Find(Of TextBox)(f, "t_testdate").Text = testdate.ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgresult")
+        Dim col = Function(n As String) grid.Columns(n).Index
+        Dim found = grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(col("TestCentre")).Value) = "T01" AndAlso CStr(r.Cells(col("Program")).Value) = "P101").ToList()
+        Dim registrations = CInt(found.Single().Cells(col("Registrations")).Value)
+        f.Close()
+        Assert.True(registrations >= 1)
+    End Sub
+
+    <Fact>
+    Public Sub NameCorrectionShowsTheNameAndSavesTheRequest()
+        SignInC001()
+        Dim regno = "2612G4" & DateTime.Now.ToString("ddHHmmssfffff")
+        Query("INSERT INTO registration (regno, candidatename, sname1, sname2, sname3, regcentre) VALUES (@p0, 'Ravi K Rao', 'Ravi', 'K', 'Rao', 'C001')", regno)
+        Dim f As New MiveZa.NameChange
+        f.Show()
+        Find(Of TextBox)(f, "t_regno").Text = regno
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        Assert.Equal("Ravi", Find(Of Label)(f, "Lfirstname").Text)
+        Assert.Equal("Rao", Find(Of Label)(f, "Llastname").Text)
+        Find(Of TextBox)(f, "Tlastname").Text = "Raman"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Dim saved = Query("SELECT oname3, nname3, centre FROM namechange WHERE regno = @p0", regno)
+        Assert.Equal(1, saved.Rows.Count)
+        Assert.Equal("Rao", saved.Rows(0)(0).ToString())
+        Assert.Equal("Raman", saved.Rows(0)(1).ToString())
+        Assert.Contains(Messages, Function(m) m.Contains("saved with ID"))
+    End Sub
+
+End Class

@@ -1,0 +1,102 @@
+Imports System.IO
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+''' <summary>
+''' The outside servers through the program's own code, against the stand-ins that
+''' scripts/outside.sh starts (HTTP stand-in and vsftpd, logs and files under /tmp/outside).
+''' </summary>
+Public Class OutsideTests
+
+    Private Const Dir As String = "/tmp/outside"
+
+    ''' <summary>Answers the VB input box titled <paramref name="title"/> with <paramref name="text"/>.</summary>
+    Private Shared Function AnswerInputBox(title As String, text As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = title).ToList()
+                                   box.Controls.OfType(Of TextBox).First().Text = text
+                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub RegistrationSmsReachesTheGatewayWithNumberAndText()
+        Dim log = Path.Combine(Dir, "sms.log")
+        Dim before = If(File.Exists(log), File.ReadAllLines(log).Length, 0)
+        Dim text = "Hi Asha regn for NEET is successful (RegNo 2025100110000000123, WebaccessCode 32926866)."
+        Assert.Equal("", MiveZa.sovereign.sendsms1("9876543210", text))
+        Dim sent = File.ReadAllLines(log).Skip(before).ToList()
+        Assert.Contains(sent, Function(l) l.Contains(vbTab & "NOTIFY" & vbTab & "9876543210" & vbTab & text))
+    End Sub
+
+    <Fact>
+    Public Sub PaytmPullStoresTheStatusThePaytmServerGives()
+        Ui.SignIn()
+        Dim orderid = "ORD" & DateTime.Now.Ticks.ToString()
+        File.AppendAllText(Path.Combine(Dir, "paytm-orders.tsv"), orderid & vbTab & "1500.00" & vbTab & "UPI" & vbLf)
+        Dim f As New MiveZa.Paytm()
+        f.Show() : Ui.Pump()
+        Dim answer = AnswerInputBox("Pull Order ID", orderid)
+        f.PullToolStripMenuItem.PerformClick()
+        Ui.Pump(500)
+        answer.Stop() : f.Close()
+        Assert.Contains("Pulled", Ui.Messages)
+        Using cn As New SqlConnection(MiveZa.global1.CNP), cmd As New SqlCommand("SELECT STATUS, TXNAMOUNT FROM paytmconfirmation WHERE ORDERID = @o", cn)
+            cmd.Parameters.AddWithValue("@o", orderid)
+            cn.Open()
+            Using r = cmd.ExecuteReader()
+                Assert.True(r.Read())
+                Assert.Equal("TXN_SUCCESS", r.GetString(0))
+                Assert.Equal("1500.00", r.GetString(1))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NeftDocumentUploadedByTheRequestScreenDownloadsInTheAdminScreen()
+        Ui.SignIn()
+        Dim modid = (DateTime.Now.Ticks Mod 100000000).ToString()
+        Dim name = "cheque" & modid & ".pdf"
+        Dim doc = Path.Combine(Path.GetTempPath(), name)
+        Dim bytes = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 251)).ToArray()
+        File.WriteAllBytes(doc, bytes)
+
+        ' Upload: a saved request (its ID), an action chosen, a document browsed, Upload clicked.
+        Dim f As New MiveZa.NEFTModification()
+        f.Show() : Ui.Pump()
+        f.GetType().GetField("modid", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, modid)
+        f.PnlUploadDocument.Visible = True
+        f.cmbAction.Items.Add("Refund") : f.cmbAction.SelectedIndex = 0
+        f.txtOthers.Text = doc.Replace("/", "\") ' as the Windows file dialog gives it; MONO_IOMAP reads it
+        f.cmdUpload.PerformClick()
+        Ui.Pump()
+        f.Close()
+        Assert.Contains("You have successfully uploaded the file : " & name, Ui.Messages)
+
+        ' Download: the admin picks the request's document (as Verify lists them) and a folder.
+        Dim a As New MiveZa.NEFTModificationAdmin()
+        a.Show() : Ui.Pump()
+        Dim docs = MiveZa.global1.enrcheck("sp_get_NEFTModificationUploadedDocuments", {New SqlParameter("@modid", modid)})
+        a.Panel8.Visible = True : a.Panel9.Visible = True : a.Panel10.Visible = True
+        a.cmbDocument.Items.Add(docs.Rows(0)(0).ToString()) : a.cmbDocument.SelectedIndex = 0
+        Dim sno = a.cmbDocument.Text.Split("/"c).Last()
+        Dim dest = Path.Combine(Path.GetTempPath(), "neftdl" & modid)
+        Directory.CreateDirectory(dest)
+        a.FldrBrowserDialog1.SelectedPath = dest
+        Dim ok As New Timer With {.Interval = 100}
+        AddHandler ok.Tick, Sub()
+                                For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Browse For Folder").ToList()
+                                    d.AcceptButton.PerformClick()
+                                Next
+                            End Sub
+        ok.Start()
+        a.btnDownload.PerformClick()
+        ok.Stop() : a.Close()
+        Assert.Equal(bytes, File.ReadAllBytes(Path.Combine(dest, sno, name)))
+    End Sub
+
+End Class

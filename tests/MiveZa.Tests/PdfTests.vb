@@ -1,0 +1,116 @@
+Imports System.IO
+Imports System.Drawing
+
+''' <summary>
+''' The program's iTextSharp PDFs on the served port (iTextSharp.LGPLv2.Core): the barcode label sheet
+''' (Generate Barcode) and the enrolment report (enrscr1 "Enr. Report > SOLRENOR"), read back with
+''' poppler's pdftotext and pdfimages.
+''' </summary>
+Public Class PdfTests
+
+    ''' <summary>Width of each image in the PDF (pdfimages -list, after its two header lines).</summary>
+    Private Shared Function ImageWidths(pdf As String) As List(Of Integer)
+        Dim lines = Ui.Run("pdfimages", "-list """ & pdf & """").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Return lines.Skip(2).Select(Function(l) CInt(l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(3))).ToList()
+    End Function
+
+    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
+        Using cn As New SqlClient.SqlConnection(CStr(MiveZa.global1.CN1))
+            Using cmd As New SqlClient.SqlCommand(sql, cn)
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Picture(color As Color, format As Imaging.ImageFormat) As Byte()
+        Using bmp As New Bitmap(60, 40), g = Graphics.FromImage(bmp), ms As New MemoryStream()
+            g.Clear(color)
+            bmp.Save(ms, format)
+            Return ms.ToArray()
+        End Using
+    End Function
+
+    Private Shared Sub Click(button As Control)
+        Try
+            CType(button, Button).PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GenerateBarcodeWritesASheetOfCode128Labels()
+        Ui.StartWatch()
+        Dim pdf = Path.GetTempPath() & "5001_5017.pdf"
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Dim screen As New MiveZa.GenerateBarcode()
+        screen.Show()
+        screen.Controls.Find("txtSBC", True)(0).Text = "5001"
+        screen.Controls.Find("txtTNBC", True)(0).Text = "16"
+        Click(screen.Controls.Find("cmdBarcode", True)(0))
+        screen.Close()
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+        ' 5001 to 5017, one Code 128 image each; a bar code of four digits is some 60 modules wide.
+        Dim widths = ImageWidths(pdf)
+        Assert.Equal(17, widths.Count)
+        Assert.All(widths, Sub(w) Assert.InRange(w, 40, 120))
+    End Sub
+
+    <Fact>
+    Public Sub EnrolmentReportHoldsTheStudentDuesPaymentsLogoBarcodeAndPhoto()
+        Ui.SignIn()
+        Dim eno = "HYFL250000901", regno = "HY25FL1231512250901", sid = "S250000901"
+        For Each t In {"dues", "payments", "enrollment"}
+            Exec("DELETE FROM " & t & " WHERE eno = @p0", eno)
+        Next
+        Exec("DELETE FROM registration WHERE regno = @p0", regno)
+        Exec("DELETE FROM usermaster WHERE username = @p0", "u" & sid)
+        Exec("DELETE FROM userpersonaldetails WHERE username = @p0", "u" & sid)
+        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, candidatemobile, candidatemailid, address, city) " &
+             "VALUES (@p0, @p1, 'MEERA NAIR', 'SURESH NAIR', '2010-04-05', 'F', '9876543210', 'meera@example.com', '12 Lake Road', 'Hyderabad')", regno, sid)
+        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
+             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, regno, sid)
+        Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF1', 'Tuition Fee', 40000, 18, '2025-06-02')", eno)
+        Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF2', 'Tuition Fee', 30000, 18, '2025-10-02')", eno)
+        Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, receiptno) VALUES (@p0, 'DD', '771204', '2025-06-02', 'HDFC BANK', 47200, 'R-9001')", eno)
+        Exec("UPDATE companies SET logo = @p0 WHERE companycode = 'FL'", Picture(Color.SteelBlue, Imaging.ImageFormat.Png))
+        Exec("INSERT INTO usermaster (username, sid) VALUES (@p0, @p1)", "u" & sid, sid)
+        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES (@p0, @p1)", "u" & sid, Picture(Color.Peru, Imaging.ImageFormat.Jpeg))
+        Dim temp = Path.GetTempPath()
+        For Each f In Directory.GetFiles(temp, eno & "_Ack_*.pdf").Concat({temp & "FL.png", temp & regno & ".jpg"})
+            File.Delete(f)
+        Next
+
+        MiveZa.global1.current_eno = eno
+        Dim screen As New MiveZa.enrscr1()
+        screen.Show()
+        Ui.Pump()
+        Dim report = CType(GetType(MiveZa.enrscr1).GetProperty("SOLRENORToolStripMenuItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(screen), ToolStripMenuItem)
+        Try
+            report.PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
+        End Try
+        screen.Close()
+
+        Dim pdf = Directory.GetFiles(temp, eno & "_Ack_*.pdf").Single()
+        Dim text = PdfText(pdf)
+        Assert.True(text.Contains("REPORT"), String.Join(" | ", Messages))
+        Assert.Matches("ENROLMENT +REPORT", text)
+        Assert.Contains(regno, text)
+        Assert.Contains("MEERA NAIR", text)
+        Assert.Contains("P101-Foundation Class 9", text)
+        Assert.Matches("Tuition Fee \(due 02-06-2025\) +40,000\.00", text)
+        Assert.Matches("GST @ 18\.00% +12,600\.00", text)
+        Assert.Matches("Grand Total \(.?\) +82,600\.00", text)
+        Assert.Matches("DD +02-06-2025 +771204 +HDFC BANK +47,200\.00", text)
+        Assert.Contains("Ref : R-9001", text)
+        ' the company logo, the Code 128 barcode of the enrolment and the student's photo
+        Assert.Equal(3, ImageWidths(pdf).Count)
+    End Sub
+
+End Class

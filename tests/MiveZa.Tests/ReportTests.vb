@@ -1,0 +1,77 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' The typed reports through their callers' own code, against the SQL Server stand-in: an export to
+''' PDF (Home "Print Test Result") and a report in the viewer (Registration "Collection").
+''' </summary>
+Public Class ReportTests
+
+    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
+        Using cn As New SqlClient.SqlConnection(MiveZa.global1.CN1)
+            Using cmd As New SqlClient.SqlCommand(sql, cn)
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Member(o As Object, name As String) As Object
+        Return o.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o)
+    End Function
+
+    <Fact>
+    Public Sub PrintTestResultWritesThePdfOfTheRegistrationsResults()
+        SignIn()
+        Dim regno = "HY25FL1231512250091"
+        Exec("DELETE FROM TestResultsNew WHERE regno = @p0", regno)
+        Exec("INSERT INTO TestResultsNew (regno, sname, testname, subject, marks, maxmarks) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", regno, "ASHA RAO", "NSAT", "Physics", 42, 60)
+        Exec("INSERT INTO TestResultsNew (regno, sname, testname, subject, marks, maxmarks) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", regno, "ASHA RAO", "NSAT", "Chemistry", 51, 60)
+        Dim pdf = Path.GetTempPath() & "TestResult.pdf"
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("Registration Number"))).ToList()
+                                        box.Controls.OfType(Of TextBox).First().Text = regno
+                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        Dim home As New MiveZa.Home
+        Try
+            CType(Member(home, "TestResultToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Mono 6.8 throws "Access denied" when it hands a document to xdg-open (the opening of
+            ' the written PDF, after the export).
+        End Try
+        answer.Stop()
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+        Dim text = PdfText(pdf)
+        Assert.Contains(regno, text)
+        Assert.Matches("Physics +42", text)
+        Assert.Matches("Chemistry +51", text)
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationCollectionShowsTheCentresRegistrationsInTheViewer()
+        SignIn()
+        Exec("DELETE FROM registration WHERE regno = @p0", "HY26FL1231012260007")
+        Exec("INSERT INTO registration (regno, candidatename, regcentre, regdate, testname, paymode, amount) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)",
+             "HY26FL1231012260007", "RAVI KUMAR", MiveZa.global1.DEFAULTRCCODE, New Date(2026, 12, 10), "NSAT", "Cash", 750)
+        Dim f As New MiveZa.RegCollection
+        f.Show()
+        Pump()
+        CType(Member(f, "t_Startdate"), TextBox).Text = "01122026"
+        CType(Member(f, "t_Enddate"), TextBox).Text = "15122026"
+        CType(Member(f, "B_proceed"), Button).PerformClick()
+        Pump()
+        Dim grid = CType(Member(f, "CrystalReportViewer1"), Control).Controls.OfType(Of DataGridView).First()
+        Dim rows = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+        f.Close()
+        Assert.Contains(rows, Function(r) r.Contains("HY26FL1231012260007") And r.Contains("RAVI KUMAR") And r.Contains("750"))
+    End Sub
+
+End Class
