@@ -3,12 +3,11 @@
 -- (TAB1) and Collect Additional (Additional; also the transfer's UpgADfee). Each is written from
 -- its caller: the parameters it passes and the columns it reads.
 -- enrollment, payments: sovereign_g4.sql (g4_next there numbers instruments and receipts);
--- neftdetails: sovereign_formsA.sql.
+-- neftdetails: sovereign_formsA.sql; feecalct: sovereign_reports.sql.
 
--- Fee calculation sheets waiting for approval, and what the approvers did with them.
-CREATE TABLE IF NOT EXISTS feecalcrequest (slno BIGINT AUTO_INCREMENT PRIMARY KEY);
-ALTER TABLE feecalcrequest ADD COLUMN IF NOT EXISTS regno VARCHAR(25) NULL,
-    ADD COLUMN IF NOT EXISTS status VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS reason VARCHAR(1000) NULL,
+-- The fee calculation sheet of a registration (one row a line) with its approval status.
+CREATE TABLE IF NOT EXISTS feecalct (regno VARCHAR(25));
+ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS status VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS reason VARCHAR(1000) NULL,
     ADD COLUMN IF NOT EXISTS actionby VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS actionon DATETIME NULL;
 CREATE TABLE IF NOT EXISTS payments (insid VARCHAR(250) NULL);
 ALTER TABLE payments ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(20) NULL,
@@ -45,7 +44,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_denyrequest $$
 CREATE PROCEDURE sp_denyrequest(IN regno VARCHAR(25), IN reason VARCHAR(1000), IN `user` VARCHAR(10))
 BEGIN
-    UPDATE feecalcrequest f SET f.status = 'Denied', f.reason = reason, f.actionby = `user`, f.actionon = NOW()
+    UPDATE feecalct f SET f.status = 'Denied', f.reason = reason, f.actionby = `user`, f.actionon = NOW()
     WHERE f.regno = regno AND IFNULL(f.status, '') NOT IN ('Denied', 'Approved');
     IF ROW_COUNT() = 0 THEN
         SELECT CONCAT('Error: no pending request for ', IFNULL(regno, '')) AS result;

@@ -82,6 +82,7 @@ Partial Class Additional
         '
         'Panel5
         '
+        Me.Panel5.AutoScroll = True
         Me.Panel5.BackColor = System.Drawing.Color.Transparent
         Me.Panel5.Controls.Add(Me.bend)
         Me.Panel5.Controls.Add(Me.tbank)

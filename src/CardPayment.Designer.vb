@@ -71,6 +71,7 @@ Partial Class CardPayment
         '
         'Panel5
         '
+        Me.Panel5.AutoScroll = True
         Me.Panel5.BackColor = System.Drawing.Color.Transparent
         Me.Panel5.Controls.Add(Me.Button1)
         Me.Panel5.Controls.Add(Me.Button2)

@@ -70,6 +70,7 @@ Partial Class NEFTr
         '
         'Panel5
         '
+        Me.Panel5.AutoScroll = True
         Me.Panel5.BackColor = System.Drawing.Color.Transparent
         Me.Panel5.Controls.Add(Me.dgschol)
         Me.Panel5.Controls.Add(Me.Button1)

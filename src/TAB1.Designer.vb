@@ -69,6 +69,7 @@ Partial Class TAB1
         '
         'Panel5
         '
+        Me.Panel5.AutoScroll = True
         Me.Panel5.BackColor = System.Drawing.Color.Transparent
         Me.Panel5.Controls.Add(Me.dgschol)
         Me.Panel5.Controls.Add(Me.Button1)

@@ -246,7 +246,7 @@ Partial Public Class enrapp
                     Dim image As System.Drawing.Image = System.Drawing.Image.FromStream(ms, True)
                     Dim imgpath1 As String = System.IO.Path.GetTempPath()
                     imgpath1 = Replace(imgpath1, "file:\", "")
-                    imgfile = imgpath1 & "\" & current_regno & ".jpg"
+                    imgfile = imgpath1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     ' Saving here lets later prints for this regno take the cached-file branch.
                     image.Save(imgfile)
                     Dim intergraph1 As iTextSharp.text.Image = DirectCast(iTextSharp.text.Image.GetInstance(imgfile), iTextSharp.text.Image)
@@ -288,7 +288,7 @@ Partial Public Class enrapp
                         Dim image As System.Drawing.Image = System.Drawing.Image.FromStream(ms, True)
                         Dim imgpath1 As String = System.IO.Path.GetTempPath()
                         imgpath1 = Replace(imgpath1, "file:\", "")
-                        imgfile = imgpath1 & "\" & current_regno & ".jpg"
+                        imgfile = imgpath1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                         image.Save(imgfile)
                         Dim intergraph1 As iTextSharp.text.Image = DirectCast(iTextSharp.text.Image.GetInstance(imgfile), iTextSharp.text.Image)
 

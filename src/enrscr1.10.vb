@@ -237,7 +237,7 @@ Partial Public Class enrscr1
                     ' The photo is written to the temp folder as <regno>.jpg because iTextSharp
                     ' loads it back by path. A later run for the same regno overwrites the same
                     ' file.
-                    Dim img = imgPath & "\" & current_regno & ".jpg"
+                    Dim img = imgPath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     photoImage.Save(img)
                     Dim photo = iTextSharp.text.Image.GetInstance(img)
                     Dim photoCell = New PdfPCell(photo, True)
@@ -276,7 +276,7 @@ Partial Public Class enrscr1
                         Dim imgPath As String = System.IO.Path.GetTempPath()
                         imgPath = Replace(imgPath, "file:\", "")
 
-                        Dim img = imgPath & "\" & current_regno & ".jpg"
+                        Dim img = imgPath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                         photoImage.Save(img)
 
                         Dim photo = iTextSharp.text.Image.GetInstance(img)

@@ -229,7 +229,7 @@ Partial Public Class enrscr1
         Dim fl As Object = temppath & current_regno & ".jpg"
 
         ' Photos are cached in the temp folder as regno.jpg. An existing file is used as it is,
-        ' with no database query. GetTempPath ends with a separator, so the later temp & "\" &
+        ' with no database query. GetTempPath ends with a separator, so the later temp & separator &
         ' regno paths name the same file.
         If Not System.IO.File.Exists(fl) Then
             Dim cn As New SqlConnection("Server=dbserver.example;Database=appdb;User ID=<db-user>;Password=<db-password>;Trusted_connection=false;")
@@ -257,7 +257,7 @@ Partial Public Class enrscr1
 
                     Dim temppath1 As String = System.IO.Path.GetTempPath
                     temppath1 = Replace(temppath1, "file:\", "")
-                    Dim leftphoto As Object = temppath1 & "\" & current_regno & ".jpg"
+                    Dim leftphoto As Object = temppath1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     headimage.Save(leftphoto)
                     cell1 = New PdfPCell(iTextSharp.text.Image.GetInstance(leftphoto), True)
                     cell1.Padding = 2
@@ -302,7 +302,7 @@ Partial Public Class enrscr1
                         ' The placeholder is saved under this student's own number, so later runs
                         ' find that file at the exists check and never query for the real photo
                         ' again while it remains.
-                        Dim fl1 As Object = temppath1 & "\" & current_regno & ".jpg"
+                        Dim fl1 As Object = temppath1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
 
                         fi.Save(fl1)
                         cell1 = New PdfPCell(iTextSharp.text.Image.GetInstance(fl1), True)

@@ -318,7 +318,7 @@ Partial Public Class enrscr1
 
                     Dim savepath As Object
 
-                    savepath = photopath1 & "\" & current_regno & ".jpg"
+                    savepath = photopath1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     image1.Save(savepath)
 
                     Dim ImgX = iTextSharp.text.Image.GetInstance(savepath)
@@ -368,7 +368,7 @@ Partial Public Class enrscr1
                         photopath11 = Replace(photopath11, "file:\", "")
 
                         Dim savepath1 As Object
-                        savepath1 = photopath11 & "\" & current_regno & ".jpg"
+                        savepath1 = photopath11 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                         image11.Save(savepath1)
                         Dim ImgX1 = iTextSharp.text.Image.GetInstance(savepath1)
 

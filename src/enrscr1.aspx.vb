@@ -369,7 +369,7 @@ Partial Public Class enrscr1
                     tempImgLoc1 = Replace(tempImgLoc1, "file:\", "")
                     Dim img As Object
                     Dim mimg As Object
-                    img = tempImgLoc1 & "\" & current_regno & ".jpg"
+                    img = tempImgLoc1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     image.Save(img)
                     mimg = iTextSharp.text.Image.GetInstance(img)
                     Dim Celltble1 As PdfPCell = New PdfPCell(mimg, True)
@@ -411,7 +411,7 @@ Partial Public Class enrscr1
                         tempImgLoc1 = Replace(tempImgLoc1, "file:\", "")
                         Dim img As Object
                         Dim mimg As Object
-                        img = tempImgLoc1 & "\" & current_regno & ".jpg"
+                        img = tempImgLoc1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                         image.Save(img)
                         mimg = iTextSharp.text.Image.GetInstance(img)
                         Dim Celltble1 As PdfPCell = New PdfPCell(mimg, True)

@@ -1084,7 +1084,7 @@ Public Class feecalc3
                 img = System.Drawing.Image.FromStream(ms, True)
                 Dim mypath As String = IO.Path.GetTempPath()
                 mypath = Replace(mypath, "file:\", "")
-                Dim pm As Object = mypath & "\" & current_regno & ".jpg"
+                Dim pm As Object = mypath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                 img.Save(pm)
                 Dim DIlandDIFJon = iTextSharp.text.Image.GetInstance(pm)
                 Dim cell0 As New iTextSharp.text.pdf.PdfPCell(DIlandDIFJon, True)
@@ -1123,7 +1123,7 @@ Public Class feecalc3
                     Dim img8 As System.Drawing.Image = System.Drawing.Image.FromStream(ms8, True)
                     Dim mypath8 As String = IO.Path.GetTempPath()
                     mypath8 = Replace(mypath8, "file:\", "")
-                    Dim pm8 As Object = mypath8 & "\" & current_regno & ".jpg"
+                    Dim pm8 As Object = mypath8 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     img8.Save(pm8)
                     Dim DIlandDIFJon = iTextSharp.text.Image.GetInstance(pm8)
 

@@ -270,7 +270,7 @@ Partial Public Class feecalc5
                     rdr = System.Drawing.Image.FromStream(ms, True)
                     Filepath = System.IO.Path.GetTempPath
                     Filepath = Replace(Filepath, "file:\", "")
-                    jpgFilePath = Filepath & "\" & current_regno & ".jpg"
+                    jpgFilePath = Filepath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     rdr.Save(jpgFilePath)
                     Dim oClass1 As Object
                     oClass1 = iTextSharp.text.Image.GetInstance(jpgFilePath)

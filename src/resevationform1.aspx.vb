@@ -323,7 +323,7 @@ Partial Public Class enrscr1
                     photoPath = System.IO.Path.GetTempPath()
                     photoPath = Replace(photoPath, "file:\", "")
                     Dim enrphoto As Object
-                    enrphoto = photoPath & "\" & current_regno & ".jpg"
+                    enrphoto = photoPath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
 
                     ' Save without a format keeps the image's own encoding, whatever the .jpg
                     ' name. The saved file is the cache checked on later prints.
@@ -372,7 +372,7 @@ Partial Public Class enrscr1
                         photoPath = System.IO.Path.GetTempPath()
                         photoPath = Replace(photoPath, "file:\", "")
                         Dim enrphoto As Object
-                        enrphoto = photoPath & "\" & current_regno & ".jpg"
+                        enrphoto = photoPath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
 
                         img1.Save(enrphoto)
                         Dim img2 = iTextSharp.text.Image.GetInstance(enrphoto)

@@ -68,6 +68,7 @@ Partial Class viewrepDemandNoteMegacosm
         '
         'Panel5
         '
+        Me.Panel5.AutoScroll = True
         Me.Panel5.BackColor = System.Drawing.Color.Transparent
         Me.Panel5.Controls.Add(Me.CrystalReportViewer1)
         Me.Panel5.Controls.Add(Me.Label1)

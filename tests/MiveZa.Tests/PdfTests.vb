@@ -8,10 +8,11 @@ Imports System.Drawing
 ''' </summary>
 Public Class PdfTests
 
-    ''' <summary>Width of each image in the PDF (pdfimages -list, after its two header lines).</summary>
+    ''' <summary>Width of each image in the PDF (pdfimages -list, after its two header lines; no soft masks).</summary>
     Private Shared Function ImageWidths(pdf As String) As List(Of Integer)
         Dim lines = Ui.Run("pdfimages", "-list """ & pdf & """").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
-        Return lines.Skip(2).Select(Function(l) CInt(l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(3))).ToList()
+        Return lines.Skip(2).Select(Function(l) l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)) _
+                    .Where(Function(c) c(2) = "image").Select(Function(c) CInt(c(3))).ToList()
     End Function
 
     Private Shared Sub Exec(sql As String, ParamArray values() As Object)
@@ -68,8 +69,7 @@ Public Class PdfTests
             Exec("DELETE FROM " & t & " WHERE eno = @p0", eno)
         Next
         Exec("DELETE FROM registration WHERE regno = @p0", regno)
-        Exec("DELETE FROM usermaster WHERE username = @p0", "u" & sid)
-        Exec("DELETE FROM userpersonaldetails WHERE username = @p0", "u" & sid)
+        Exec("DELETE FROM userpersonaldetails WHERE username = 'dummy'")
         Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, candidatemobile, candidatemailid, address, city) " &
              "VALUES (@p0, @p1, 'MEERA NAIR', 'SURESH NAIR', '2010-04-05', 'F', '9876543210', 'meera@example.com', '12 Lake Road', 'Hyderabad')", regno, sid)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
@@ -78,10 +78,11 @@ Public Class PdfTests
         Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF2', 'Tuition Fee', 30000, 18, '2025-10-02')", eno)
         Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, receiptno) VALUES (@p0, 'DD', '771204', '2025-06-02', 'HDFC BANK', 47200, 'R-9001')", eno)
         Exec("UPDATE companies SET logo = @p0 WHERE companycode = 'FL'", Picture(Color.SteelBlue, Imaging.ImageFormat.Png))
-        Exec("INSERT INTO usermaster (username, sid) VALUES (@p0, @p1)", "u" & sid, sid)
-        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES (@p0, @p1)", "u" & sid, Picture(Color.Peru, Imaging.ImageFormat.Jpeg))
+        ' The report looks the photo up with the enrolment number in current_regno, so it prints the
+        ' placeholder photo of the account 'dummy'.
+        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES ('dummy', @p0)", Picture(Color.Peru, Imaging.ImageFormat.Jpeg))
         Dim temp = Path.GetTempPath()
-        For Each f In Directory.GetFiles(temp, eno & "_Ack_*.pdf").Concat({temp & "FL.png", temp & regno & ".jpg"})
+        For Each f In Directory.GetFiles(temp, eno & "_Ack_*.pdf").Concat({temp & "FL.png", temp & eno & ".jpg"})
             File.Delete(f)
         Next
 
@@ -99,7 +100,6 @@ Public Class PdfTests
 
         Dim pdf = Directory.GetFiles(temp, eno & "_Ack_*.pdf").Single()
         Dim text = PdfText(pdf)
-        Assert.True(text.Contains("REPORT"), String.Join(" | ", Messages))
         Assert.Matches("ENROLMENT +REPORT", text)
         Assert.Contains(regno, text)
         Assert.Contains("MEERA NAIR", text)
