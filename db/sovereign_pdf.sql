@@ -41,10 +41,10 @@ BEGIN
         SELECT x.sno AS `S.No`, x.mode AS Mode, x.dated AS Dated, x.insno AS `DD/Chq. No`, x.bank AS Bank,
                x.amount AS Amount, x.ref AS Ref, x.cn
         FROM (SELECT CAST(ROW_NUMBER() OVER (PARTITION BY q.cn ORDER BY q.dated, q.insno) AS CHAR) AS sno, q.mode,
-                     DATE_FORMAT(q.dated, '%d-%m-%Y') AS dated, q.insno, q.bank, FORMAT(q.amount, 2) AS amount,
+                     DATE_FORMAT(q.dated, '%d-%m-%Y') AS dated, q.insno, q.bank, FORMAT(q.amount, 0) AS amount,
                      IFNULL(q.receiptno, '') AS ref, q.cn, 0 AS k, q.dated AS d FROM q
               UNION ALL
-              SELECT '', '', '', '', 'Total', FORMAT(SUM(q.amount), 2), '', q.cn, 1, NULL FROM q GROUP BY q.cn) x
+              SELECT '', '', '', '', 'Total', FORMAT(SUM(q.amount), 0), '', q.cn, 1, NULL FROM q GROUP BY q.cn) x
         ORDER BY x.cn, x.k, x.d, x.sno;
     END IF;
 END $$
@@ -59,11 +59,11 @@ BEGIN
                LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
                WHERE du.eno = eno)
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
-           FORMAT(d.amount, 2) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
+           FORMAT(d.amount, 0) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
     FROM d
-    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2), d.cn, '2' FROM d GROUP BY d.cn
-    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2), d.cn, '3' FROM d GROUP BY d.cn
-    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2), d.cn, '4' FROM d GROUP BY d.cn;
+    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 0), d.cn, '2' FROM d GROUP BY d.cn
+    UNION ALL SELECT CONCAT('GST @ ', TRIM(TRAILING '.' FROM TRIM(TRAILING '0' FROM MAX(IFNULL(d.strate, 0)))), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 0), d.cn, '3' FROM d GROUP BY d.cn
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 0), d.cn, '4' FROM d GROUP BY d.cn;
 END $$
 
 -- The enrolment's details by position: 0 eno, 1 regno, 2 student id, 3 fee plan, 4 enrolment date,
