@@ -1,13 +1,17 @@
 -- Tables and procedures of the screens issue 7 (part B) adds or joins: enrolment approval's
--- DenyRequest, enrscr1's Dues and Payments / Bank MIS Vs Payments (Insids1), the TAB options
--- (TAB1) and Collect Additional (Additional; also the transfer's UpgADfee). Each is written from
--- its caller: the parameters it passes and the columns it reads.
+-- DenyRequest, enrscr1's Bank MIS Vs Payments (Insids1), Tax Collection Ack. (strcollection), the
+-- TAB options (TAB1) and Collect Additional (Additional; also the transfer's UpgADfee). Each is
+-- written from its caller: the parameters it passes and the columns it reads.
 -- enrollment, payments: sovereign_g4.sql (g4_next there numbers instruments and receipts);
--- neftdetails: sovereign_formsA.sql; feecalct: sovereign_reports.sql.
+-- neftdetails: sovereign_formsA.sql; feecalct, feecalcrequest: sovereign_g1.sql.
 
--- The fee calculation sheet of a registration (one row a line) with its approval status.
+-- Fee calculation sheets of registrations (feecalct, one row a line) and their approval requests.
 CREATE TABLE IF NOT EXISTS feecalct (regno VARCHAR(25));
-ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS status VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS reason VARCHAR(1000) NULL,
+ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS eno VARCHAR(25), ADD COLUMN IF NOT EXISTS status VARCHAR(50) NULL,
+    ADD COLUMN IF NOT EXISTS reason VARCHAR(1000) NULL;
+CREATE TABLE IF NOT EXISTS feecalcrequest (slno BIGINT AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE feecalcrequest ADD COLUMN IF NOT EXISTS regno VARCHAR(25) NULL,
+    ADD COLUMN IF NOT EXISTS status VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS reason VARCHAR(1000) NULL,
     ADD COLUMN IF NOT EXISTS actionby VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS actionon DATETIME NULL;
 CREATE TABLE IF NOT EXISTS payments (insid VARCHAR(250) NULL);
 ALTER TABLE payments ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(20) NULL,
@@ -20,7 +24,9 @@ ALTER TABLE payments ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN I
     ADD COLUMN IF NOT EXISTS status VARCHAR(30) NULL;
 CREATE TABLE IF NOT EXISTS neftdetails (slno BIGINT AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE neftdetails ADD COLUMN IF NOT EXISTS amount BIGINT NULL, ADD COLUMN IF NOT EXISTS regno VARCHAR(50) NULL,
-    ADD COLUMN IF NOT EXISTS received BIT NOT NULL DEFAULT 0;
+    ADD COLUMN IF NOT EXISTS received BIT NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS txnno VARCHAR(100) NULL,
+    ADD COLUMN IF NOT EXISTS usedfor VARCHAR(200) NULL, ADD COLUMN IF NOT EXISTS usedforremark VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS usedforamount BIGINT NULL;
 CREATE TABLE IF NOT EXISTS tabsales (salesid INT NOT NULL AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE tabsales ADD COLUMN IF NOT EXISTS centre VARCHAR(10) NULL, ADD COLUMN IF NOT EXISTS tabmodel VARCHAR(100) NULL,
     ADD COLUMN IF NOT EXISTS amount DECIMAL(12,2) NULL;
@@ -39,16 +45,18 @@ BEGIN
     SELECT a.company, a.category, a.feehead FROM additionalfees a ORDER BY a.company;
 END $$
 
--- enrapp (sp_finalisecheck said NO3): the pending sheet of the registration is denied with the
--- remark. Col 0 "Error..." when none is pending.
+-- enrapp, when sp_finalisecheck says NO3 (the sheet's fee plan has expired): the request waiting for
+-- approval of the registration is denied with the remark, as App_exception's Deny does by request id.
+-- Col 0 "Denied", or "Error..." when none is waiting.
 DROP PROCEDURE IF EXISTS sp_denyrequest $$
 CREATE PROCEDURE sp_denyrequest(IN regno VARCHAR(25), IN reason VARCHAR(1000), IN `user` VARCHAR(10))
 BEGIN
-    UPDATE feecalct f SET f.status = 'Denied', f.reason = reason, f.actionby = `user`, f.actionon = NOW()
-    WHERE f.regno = regno AND IFNULL(f.status, '') NOT IN ('Denied', 'Approved');
+    UPDATE feecalcrequest f SET f.status = 'Denied', f.reason = reason, f.actionby = `user`, f.actionon = NOW()
+    WHERE f.regno = regno AND f.status LIKE 'Waiting for%';
     IF ROW_COUNT() = 0 THEN
-        SELECT CONCAT('Error: no pending request for ', IFNULL(regno, '')) AS result;
+        SELECT CONCAT('Error: no request of ', IFNULL(regno, ''), ' waiting for approval') AS result;
     ELSE
+        UPDATE feecalct c SET c.status = 'Denied', c.reason = reason WHERE c.regno = regno AND c.eno IS NULL;
         SELECT 'Denied' AS result;
     END IF;
 END $$
@@ -58,7 +66,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_bankmisvspayments $$
 CREATE PROCEDURE sp_bankmisvspayments(IN eno VARCHAR(25))
 BEGIN
-    SELECT p.insid, p.mode, p.insno, p.dated, p.amount AS paid, n.slno AS bankslno, n.amount AS bankamount,
+    SELECT p.insid, p.mode, p.insno, p.dated, p.amount AS paid, n.txnno AS banktxn, n.amount AS bankamount,
            CASE WHEN n.slno IS NULL THEN 'Not in bank MIS' WHEN n.amount <> p.amount THEN 'Amount differs'
                 ELSE 'Matched' END AS status
     FROM payments p LEFT JOIN neftdetails n ON CAST(n.slno AS CHAR) = p.insno
@@ -90,7 +98,8 @@ BEGIN
         SELECT CONCAT('Error: NEFT ', IFNULL(insno, ''), ' of ', amount, ' not found or already used') AS result;
     ELSE
         IF mode = 'NEFT' THEN
-            UPDATE neftdetails n SET n.received = 1 WHERE CAST(n.slno AS CHAR) = insno;
+            UPDATE neftdetails n SET n.received = 1, n.usedfor = 'Additional', n.usedforremark = eno, n.usedforamount = amount
+            WHERE CAST(n.slno AS CHAR) = insno;
         END IF;
         SET r = CONCAT('RT', LPAD(g4_next('receipt'), 8, '0'));
         INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, category, favour, enteredby, enteredon,

@@ -96,6 +96,10 @@ ALTER TABLE paymentsn ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN 
     ADD COLUMN IF NOT EXISTS enteredon DATETIME NULL, ADD COLUMN IF NOT EXISTS payid INT NULL,
     ADD COLUMN IF NOT EXISTS splitid INT NULL, ADD COLUMN IF NOT EXISTS favour VARCHAR(200) NULL,
     ADD COLUMN IF NOT EXISTS status VARCHAR(30) NULL;
+CREATE TABLE IF NOT EXISTS banks (bankname VARCHAR(200) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS cancelduesreq (id BIGINT AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE cancelduesreq ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS reqon DATETIME NULL,
+    ADD COLUMN IF NOT EXISTS status VARCHAR(20) NULL;
 CREATE TABLE IF NOT EXISTS g4_counters (name VARCHAR(30) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
 
 -- The student's web account: usermaster (username of a student id; solrenor_azure.sql) and its profile as the
@@ -442,18 +446,804 @@ BEGIN
       AND (IFNULL(batch, '') = '' OR a.BatchName = batch OR RIGHT(a.Years, 2) = batch);
 END $$
 
-DROP PROCEDURE IF EXISTS sp_checkexitplan $$
-CREATE PROCEDURE sp_checkexitplan(IN fpcode VARCHAR(500))
-BEGIN
-    SELECT f.exitplan FROM feeplans f WHERE f.feeplancode = fpcode AND IFNULL(f.exitplan, '') <> '';
-END $$
-
+-- sp_checkexitplan: sovereign_g3.sql.
 DROP PROCEDURE IF EXISTS sp_CheckFeePlanCodeRegNoMap $$
 CREATE PROCEDURE sp_CheckFeePlanCodeRegNoMap(IN RegNo VARCHAR(500), IN FeeplanCode VARCHAR(500))
 BEGIN
     INSERT INTO feeplanregmap (regno, feeplancode, mappedon) VALUES (RegNo, FeeplanCode, NOW())
     ON DUPLICATE KEY UPDATE feeplancode = VALUES(feeplancode), mappedon = NOW();
     SELECT 'OK' AS result;
+END $$
+
+DELIMITER ;
+
+DELIMITER $$
+
+-- ---------------------------------------------------------------- escrren3: pending form entry and its acknowledgement
+DROP PROCEDURE IF EXISTS sp_getreason $$
+CREATE PROCEDURE sp_getreason()
+BEGIN
+    SELECT r.reason FROM pendingreasons r ORDER BY r.sortorder, r.reason;
+END $$
+
+-- global1.checkpreviouspendingentry: 1 when an open pending form exists, 0 when none.
+DROP PROCEDURE IF EXISTS sp_checkpnr $$
+CREATE PROCEDURE sp_checkpnr(IN regno VARCHAR(25))
+BEGIN
+    SELECT IF(EXISTS (SELECT 1 FROM pendingenr p WHERE p.regno = regno AND p.status IN ('Active', 'Corrected')), 1, 0) AS pending;
+END $$
+
+-- A new pending form (refused while one is open); col 0 its id or "Error...".
+DROP PROCEDURE IF EXISTS sp_insertpendingenr $$
+CREATE PROCEDURE sp_insertpendingenr(IN regno VARCHAR(25), IN centre VARCHAR(10), IN program VARCHAR(10),
+    IN feeplan VARCHAR(200), IN inscollected INT, IN raiser VARCHAR(50), IN remark VARCHAR(1000), IN amount BIGINT,
+    IN reason VARCHAR(500), IN say VARCHAR(10))
+BEGIN
+    IF NOT EXISTS (SELECT 1 FROM registration r WHERE r.regno = regno) THEN
+        SELECT CONCAT('Error: registration ', IFNULL(regno, ''), ' not found') AS result;
+    ELSEIF EXISTS (SELECT 1 FROM pendingenr p WHERE p.regno = regno AND p.status IN ('Active', 'Corrected')) THEN
+        SELECT 'Error: pending request already raised' AS result;
+    ELSE
+        INSERT INTO pendingenr (regno, centre, program, feeplan, inscollected, raiser, remark, amount, reason, say, createdon)
+        VALUES (regno, centre, program, NULLIF(feeplan, ''), inscollected, raiser, remark, amount, reason, say, NOW());
+        SELECT LAST_INSERT_ID() AS result;
+    END IF;
+END $$
+
+-- The instruments collected with the form and the form date.
+DROP PROCEDURE IF EXISTS sp_insertpendingenrs1 $$
+CREATE PROCEDURE sp_insertpendingenrs1(IN regno VARCHAR(25), IN ndds INT, IN ddvalue BIGINT, IN npdcs INT,
+    IN pdcvalue BIGINT, IN formcollectedon VARCHAR(20))
+BEGIN
+    DECLARE pid BIGINT;
+    SELECT MAX(p.id) INTO pid FROM pendingenr p WHERE p.regno = regno AND p.status = 'Active';
+    IF pid IS NULL THEN
+        SELECT 'Error: no pending request to update' AS result;
+    ELSE
+        UPDATE pendingenr p SET p.ndds = ndds, p.ddvalue = ddvalue, p.npdcs = npdcs, p.pdcvalue = pdcvalue,
+            p.formcollectedon = IFNULL(STR_TO_DATE(formcollectedon, '%Y-%m-%d'), CURDATE())
+        WHERE p.id = pid;
+        SELECT pid AS result;
+    END IF;
+END $$
+
+-- The raiser, the error and exception codes; col 0 the status id (the pending form's id).
+DROP PROCEDURE IF EXISTS sp_pendingstatusinsert $$
+CREATE PROCEDURE sp_pendingstatusinsert(IN regno VARCHAR(25), IN raisedby VARCHAR(50), IN errorcode VARCHAR(1000),
+    IN exceptioncode VARCHAR(1000), IN raiserremark VARCHAR(500))
+BEGIN
+    DECLARE pid BIGINT;
+    SELECT MAX(p.id) INTO pid FROM pendingenr p WHERE p.regno = regno AND p.status = 'Active';
+    IF pid IS NULL THEN
+        SELECT 'Error: no pending request found' AS result;
+    ELSE
+        UPDATE pendingenr p SET p.raisedby = raisedby, p.errorcode = errorcode, p.exceptioncode = exceptioncode,
+            p.raiserremark = raiserremark WHERE p.id = pid;
+        SELECT pid AS result;
+    END IF;
+END $$
+
+-- The error to correct before the fee sheet: registration (admin), test result / scholarship (etm), fee plan (efm),
+-- eschedule (esm).
+DROP PROCEDURE IF EXISTS sp_pendingadmininsert $$
+CREATE PROCEDURE sp_pendingadmininsert(IN statusid BIGINT)
+BEGIN
+    UPDATE pendingenr p SET p.adminflag = 1 WHERE p.id = statusid;
+    SELECT IF(ROW_COUNT() > 0 OR EXISTS (SELECT 1 FROM pendingenr p WHERE p.id = statusid), 'OK', 'Error: status not found') AS result;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_pendingetminsert $$
+CREATE PROCEDURE sp_pendingetminsert(IN statusid BIGINT)
+BEGIN
+    UPDATE pendingenr p SET p.etmflag = 1 WHERE p.id = statusid;
+    SELECT IF(EXISTS (SELECT 1 FROM pendingenr p WHERE p.id = statusid), 'OK', 'Error: status not found') AS result;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_pendingefminsert $$
+CREATE PROCEDURE sp_pendingefminsert(IN statusid BIGINT)
+BEGIN
+    UPDATE pendingenr p SET p.efmflag = 1 WHERE p.id = statusid;
+    SELECT IF(EXISTS (SELECT 1 FROM pendingenr p WHERE p.id = statusid), 'OK', 'Error: status not found') AS result;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_pendingesminsert $$
+CREATE PROCEDURE sp_pendingesminsert(IN statusid BIGINT)
+BEGIN
+    UPDATE pendingenr p SET p.esmflag = 1 WHERE p.id = statusid;
+    SELECT IF(EXISTS (SELECT 1 FROM pendingenr p WHERE p.id = statusid), 'OK', 'Error: status not found') AS result;
+END $$
+
+-- global1.checkpreviouspendingentry1: the open pending form: 0 id, 1 form date (dd-MMM-yyyy ...), 2 regno,
+-- 3 centre, 4 program, 5 academic year, 6 admin, 7 etm, 8 efm, 9 esm error flags ("1" = to correct), 10 fee plan.
+DROP PROCEDURE IF EXISTS sp_currentpendingstatus $$
+CREATE PROCEDURE sp_currentpendingstatus(IN regno VARCHAR(25))
+BEGIN
+    SELECT p.id, DATE_FORMAT(IFNULL(p.formcollectedon, p.createdon), '%d-%b-%Y') AS formdate, p.regno, p.centre, p.program,
+           p.say, CAST(p.adminflag AS CHAR) AS admin, CAST(p.etmflag AS CHAR) AS etm, CAST(p.efmflag AS CHAR) AS efm,
+           CAST(p.esmflag AS CHAR) AS esm, IFNULL(p.feeplan, '') AS feeplan
+    FROM pendingenr p WHERE p.regno = regno AND p.status IN ('Active', 'Corrected') ORDER BY p.id DESC LIMIT 1;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getprogram $$
+CREATE PROCEDURE sp_getprogram(IN pc VARCHAR(20))
+BEGIN
+    SELECT CONCAT(p.programcode, ' - ', IFNULL(p.programname, '')) AS program FROM programs p WHERE p.programcode = LEFT(pc, 4)
+    UNION ALL SELECT pc FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM programs p WHERE p.programcode = LEFT(pc, 4)) AND IFNULL(pc, '') <> '';
+END $$
+
+-- The centre: 0 name, 1 its company, 2 GST number, 3 address.
+DROP PROCEDURE IF EXISTS sp_getstudy $$
+CREATE PROCEDURE sp_getstudy(IN sc VARCHAR(20))
+BEGIN
+    SELECT c.centrename, c.companycode, c.strno, IFNULL(c.address, '') AS address FROM centres c WHERE c.centre = LEFT(sc, 2) OR c.centre = sc
+    ORDER BY c.centre = sc DESC LIMIT 1;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getemp $$
+CREATE PROCEDURE sp_getemp(IN uname VARCHAR(50))
+BEGIN
+    SELECT u.username FROM users u WHERE u.userid = SUBSTRING_INDEX(uname, '-', 1);
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getcname $$
+CREATE PROCEDURE sp_getcname(IN code VARCHAR(5))
+BEGIN
+    SELECT c.companyname FROM companies c WHERE c.companycode = code;
+END $$
+
+-- The instruments collected with the pending form: one row a kind (kind, count, value), then their total.
+DROP PROCEDURE IF EXISTS sp_pendingcollection2 $$
+CREATE PROCEDURE sp_pendingcollection2(IN regno VARCHAR(25))
+BEGIN
+    DECLARE pid BIGINT;
+    SELECT MAX(p.id) INTO pid FROM pendingenr p WHERE p.regno = regno;
+    SELECT 'DD' AS kind, IFNULL(p.ndds, 0) AS count, IFNULL(p.ddvalue, 0) AS value FROM pendingenr p WHERE p.id = pid
+    UNION ALL
+    SELECT 'PDC', IFNULL(p.npdcs, 0), IFNULL(p.pdcvalue, 0) FROM pendingenr p WHERE p.id = pid AND IFNULL(p.npdcs, 0) > 0;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_pendingcollection3 $$
+CREATE PROCEDURE sp_pendingcollection3(IN regno VARCHAR(25))
+BEGIN
+    SELECT IFNULL(p.ndds, 0) + IFNULL(p.npdcs, 0) AS count, IFNULL(p.ddvalue, 0) + IFNULL(p.pdcvalue, 0) AS value
+    FROM pendingenr p WHERE p.regno = regno ORDER BY p.id DESC LIMIT 1;
+END $$
+
+DELIMITER ;
+
+DELIMITER $$
+
+-- ---------------------------------------------------------------- approvals (enrapp, enrapp1, App_exception, App_exception1)
+-- 1 when the approval rights list (current_AA, e.g. "L1,L2") holds the right r.
+DROP FUNCTION IF EXISTS g1_hasright $$
+CREATE FUNCTION g1_hasright(rights VARCHAR(200), r VARCHAR(10)) RETURNS TINYINT DETERMINISTIC
+BEGIN
+    RETURN FIND_IN_SET(r, REPLACE(IFNULL(rights, ''), ' ', '')) > 0;
+END $$
+
+-- 1 when centre c is one of the user's centres ("*" = all).
+DROP FUNCTION IF EXISTS g1_usercentre $$
+CREATE FUNCTION g1_usercentre(userid VARCHAR(50), c VARCHAR(10)) RETURNS TINYINT READS SQL DATA
+BEGIN
+    DECLARE l VARCHAR(500);
+    SELECT u.centres INTO l FROM users u WHERE u.userid = SUBSTRING_INDEX(userid, '-', 1);
+    RETURN l = '*' OR FIND_IN_SET(c, REPLACE(IFNULL(l, ''), ' ', '')) > 0;
+END $$
+
+-- A date given as text: dd-MM-yyyy, yyyy-MM-dd, or a number of days from today (fee plan instalment dates).
+DROP FUNCTION IF EXISTS g1_insdate $$
+CREATE FUNCTION g1_insdate(d VARCHAR(50)) RETURNS DATE DETERMINISTIC
+BEGIN
+    IF d REGEXP '^[0-9]{2}-[0-9]{2}-[0-9]{4}$' THEN RETURN STR_TO_DATE(d, '%d-%m-%Y'); END IF;
+    IF d REGEXP '^[0-9]{4}-[0-9]{2}-[0-9]{2}$' THEN RETURN STR_TO_DATE(d, '%Y-%m-%d'); END IF;
+    IF d REGEXP '^-?[0-9]+$' THEN RETURN DATE_ADD(CURDATE(), INTERVAL CAST(d AS SIGNED) DAY); END IF;
+    RETURN CURDATE();
+END $$
+
+-- The approver's pending list: fee sheets waiting for the approver's level and pending forms with errors to
+-- correct, of the approver's centres. Columns by position 0-9 (status last), named as enrapp's filter reads them.
+DROP PROCEDURE IF EXISTS sp_getpendingenrs $$
+CREATE PROCEDURE sp_getpendingenrs(IN userid VARCHAR(25), IN `right` VARCHAR(25))
+BEGIN
+    SELECT r.candidatename AS Name_of_the_student, f.regno AS Registration_number, f.centre AS Study_centre,
+           f.program AS Program_code, f.feeplan AS Feeplan_code, f.raisedby AS Raised_by,
+           DATE_FORMAT(f.raisedon, '%d-%m-%Y') AS Raised_on, DATE_FORMAT(f.formdate, '%d-%m-%Y') AS Form_collected_on,
+           f.say AS Academic_year, f.status AS Status
+    FROM feecalcrequest f LEFT JOIN registration r ON r.regno = f.regno
+    WHERE g1_usercentre(userid, f.centre)
+      AND ((f.status IN ('Waiting for L1 Approval', 'Waiting for L1 Finalise') AND g1_hasright(`right`, 'L1'))
+        OR (f.status = 'Waiting for L2 Approval' AND g1_hasright(`right`, 'L2')))
+    UNION ALL
+    SELECT r.candidatename, p.regno, p.centre, p.program, IFNULL(p.feeplan, ''), p.raisedby,
+           DATE_FORMAT(p.createdon, '%d-%m-%Y'), DATE_FORMAT(p.formcollectedon, '%d-%m-%Y'), p.say,
+           CASE WHEN p.esmflag = 1 THEN 'Eschedule Error' WHEN p.etmflag = 1 THEN 'Result/Schol Error'
+                WHEN p.efmflag = 1 THEN 'Feeplan Error' ELSE 'Registration Error' END
+    FROM pendingenr p LEFT JOIN registration r ON r.regno = p.regno
+    WHERE p.status = 'Active' AND p.adminflag + p.etmflag + p.efmflag + p.esmflag > 0 AND g1_usercentre(userid, p.centre)
+      AND (g1_hasright(`right`, 'L1') OR g1_hasright(`right`, 'L2'));
+END $$
+
+-- The approval request summary: how many of each status wait for the approver.
+DROP PROCEDURE IF EXISTS sp_getpendingenrs1 $$
+CREATE PROCEDURE sp_getpendingenrs1(IN userid VARCHAR(25), IN `right` VARCHAR(25))
+BEGIN
+    SELECT f.status AS Status, COUNT(*) AS Requests FROM feecalcrequest f
+    WHERE g1_usercentre(userid, f.centre)
+      AND ((f.status IN ('Waiting for L1 Approval', 'Waiting for L1 Finalise') AND g1_hasright(`right`, 'L1'))
+        OR (f.status = 'Waiting for L2 Approval' AND g1_hasright(`right`, 'L2')))
+    GROUP BY f.status ORDER BY f.status;
+END $$
+
+-- "Correct Error": the pending form's error is cleared (no row = done; a row tells why not).
+DROP PROCEDURE IF EXISTS g1_clearflag $$
+CREATE PROCEDURE g1_clearflag(IN regno VARCHAR(25), IN flag VARCHAR(10))
+BEGIN
+    DECLARE pid BIGINT;
+    SELECT MAX(p.id) INTO pid FROM pendingenr p WHERE p.regno = regno AND p.status = 'Active';
+    IF pid IS NULL THEN
+        SELECT CONCAT('Error: no pending request of ', IFNULL(regno, '')) AS result;
+    ELSE
+        UPDATE pendingenr p SET p.esmflag = IF(flag = 'esm', 0, p.esmflag), p.etmflag = IF(flag = 'etm', 0, p.etmflag),
+            p.efmflag = IF(flag = 'efm', 0, p.efmflag) WHERE p.id = pid;
+        UPDATE pendingenr p SET p.status = 'Corrected'
+        WHERE p.id = pid AND p.adminflag + p.etmflag + p.efmflag + p.esmflag = 0;
+    END IF;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_clearesm $$
+CREATE PROCEDURE sp_clearesm(IN regno VARCHAR(25))
+BEGIN
+    CALL g1_clearflag(regno, 'esm');
+END $$
+
+DROP PROCEDURE IF EXISTS sp_clearetm $$
+CREATE PROCEDURE sp_clearetm(IN regno VARCHAR(25))
+BEGIN
+    CALL g1_clearflag(regno, 'etm');
+END $$
+
+DROP PROCEDURE IF EXISTS sp_clearefm $$
+CREATE PROCEDURE sp_clearefm(IN regno VARCHAR(25))
+BEGIN
+    CALL g1_clearflag(regno, 'efm');
+END $$
+
+-- Can the sheet go on: NO1 while the student's web profile is incomplete, NO2 while the TAB opted is unpaid, else OK.
+DROP FUNCTION IF EXISTS g1_readiness $$
+CREATE FUNCTION g1_readiness(regno VARCHAR(25)) RETURNS VARCHAR(5) READS SQL DATA
+BEGIN
+    IF EXISTS (SELECT 1 FROM registration r JOIN usermaster u ON u.sid = r.sid LEFT JOIN webprofiles w ON w.username = u.username
+               WHERE r.regno = regno AND IFNULL(w.profilecompleted, 0) = 0) THEN
+        RETURN 'NO1';
+    END IF;
+    IF EXISTS (SELECT 1 FROM tabsales t WHERE t.regno = regno AND IFNULL(t.collected, 0) = 0) THEN
+        RETURN 'NO2';
+    END IF;
+    RETURN 'OK';
+END $$
+
+-- L1 approval: NO when the approver raised the sheet, NO3 when its fee plan is no longer valid, else the readiness.
+DROP PROCEDURE IF EXISTS sp_finalisecheck $$
+CREATE PROCEDURE sp_finalisecheck(IN regno VARCHAR(25), IN `user` VARCHAR(10))
+BEGIN
+    DECLARE rb VARCHAR(100);
+    DECLARE fp VARCHAR(250);
+    DECLARE found INT DEFAULT 0;
+    SELECT 1, f.raisedby, f.feeplan INTO found, rb, fp FROM feecalcrequest f
+    WHERE f.regno = regno AND f.status LIKE 'Waiting for L_ Approval' ORDER BY f.slno DESC LIMIT 1;
+    IF found = 0 THEN
+        SELECT 'No request waiting for approval' AS result;
+    ELSEIF SUBSTRING_INDEX(IFNULL(rb, ''), '-', 1) = SUBSTRING_INDEX(IFNULL(`user`, ''), '-', 1) THEN
+        SELECT 'NO' AS result;
+    ELSEIF EXISTS (SELECT 1 FROM feeplans p WHERE p.feeplancode = fp AND IFNULL(p.validto, '2099-12-31') < CURDATE()) THEN
+        SELECT 'NO3' AS result;
+    ELSE
+        SELECT g1_readiness(regno) AS result;
+    END IF;
+END $$
+
+-- L1 finalise: OK when the sheet is approved and the student is ready (NO1 / NO2 otherwise).
+DROP PROCEDURE IF EXISTS sp_finalisecheck1 $$
+CREATE PROCEDURE sp_finalisecheck1(IN regno VARCHAR(25))
+BEGIN
+    IF NOT EXISTS (SELECT 1 FROM feecalcrequest f WHERE f.regno = regno AND f.status = 'Waiting for L1 Finalise') THEN
+        SELECT 'Not approved' AS result;
+    ELSE
+        SELECT g1_readiness(regno) AS result;
+    END IF;
+END $$
+
+-- The enrolment number (centre, academic year, serial: 13 characters) for the approved sheet; the enrolment is
+-- made and the sheet's dues (kept under the registration number, else the fee plan's instalments) move to it.
+-- "0" when there is no approved sheet.
+DROP PROCEDURE IF EXISTS sp_generateeno $$
+CREATE PROCEDURE sp_generateeno(IN regno VARCHAR(25))
+BEGIN
+    DECLARE t BIGINT;
+    DECLARE e VARCHAR(25);
+    SELECT MAX(f.slno) INTO t FROM feecalcrequest f WHERE f.regno = regno AND f.status = 'Waiting for L1 Finalise';
+    IF t IS NULL THEN
+        SELECT '0' AS eno;
+    ELSE
+        SELECT f.eno INTO e FROM feecalcrequest f WHERE f.slno = t;
+        IF e IS NULL THEN
+            SELECT CONCAT(LEFT(IFNULL(f.centre, 'XX'), 2), RIGHT(IFNULL(f.say, YEAR(CURDATE())), 2),
+                          LPAD(g4_next('eno'), 9, '0')) INTO e FROM feecalcrequest f WHERE f.slno = t;
+            INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, billdate, status, enrby, say)
+            SELECT e, f.regno, r.sid, f.centre, f.program, f.batch, f.feeplan, NOW(), NOW(), 'Active', f.raisedby, f.say
+            FROM feecalcrequest f LEFT JOIN registration r ON r.regno = f.regno WHERE f.slno = t;
+            UPDATE dues d SET d.eno = e WHERE d.eno = regno;
+            IF NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = e) THEN
+                INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, status, createdon)
+                SELECT e, x.feehead, x.fee, x.stax, g1_insdate(x.insdate), x.mode, x.category, x.favour, x.refundable, 'Due', NOW()
+                FROM feeplandetails x JOIN feecalcrequest f ON f.feeplan = x.feeplancode WHERE f.slno = t;
+            END IF;
+            UPDATE feecalct c SET c.eno = e WHERE c.regno = regno AND c.eno IS NULL;
+            UPDATE feecalcrequest f SET f.eno = e WHERE f.slno = t;
+        END IF;
+        SELECT e AS eno;
+    END IF;
+END $$
+
+-- Receipt numbers for the sheet's instruments (kept under the registration number): a row only on failure.
+DROP PROCEDURE IF EXISTS sp_generatereceiptid $$
+CREATE PROCEDURE sp_generatereceiptid(IN regno VARCHAR(25))
+BEGIN
+    DECLARE r VARCHAR(50);
+    IF EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '') THEN
+        SET r = CONCAT('RT', LPAD(g4_next('receipt'), 8, '0'));
+        UPDATE paymentsn p SET p.receiptno = r WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '';
+    END IF;
+    SELECT p.eno, 'Error: no receipt id' AS descr FROM paymentsn p WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '';
+END $$
+
+-- The sheet's instruments become the enrolment's payments.
+DROP PROCEDURE IF EXISTS sp_copypayments $$
+CREATE PROCEDURE sp_copypayments(IN regno VARCHAR(25), IN eno VARCHAR(25))
+BEGIN
+    DECLARE n INT;
+    IF NOT EXISTS (SELECT 1 FROM enrollment e WHERE e.eno = eno AND e.regno = regno) THEN
+        SELECT CONCAT('Error: enrollment ', IFNULL(eno, ''), ' of ', IFNULL(regno, ''), ' not found') AS result;
+    ELSE
+        SELECT COUNT(*) INTO n FROM paymentsn p WHERE p.eno = regno;
+        INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre,
+            paydate, enteredon, payid, splitid, favour, receiptno, status)
+        SELECT p.insid, eno, p.mode, p.insno, p.dated, p.bank, p.amount, p.insdue, p.instax, p.category, p.grem, p.enteredby,
+               p.centre, p.paydate, p.enteredon, p.payid, p.splitid, p.favour, p.receiptno, p.status
+        FROM paymentsn p WHERE p.eno = regno;
+        DELETE FROM paymentsn WHERE paymentsn.eno = regno;
+        SELECT CONCAT(n, ' instruments copied') AS result;
+    END IF;
+END $$
+
+-- The sheet is finalised and the pending form closed.
+DROP PROCEDURE IF EXISTS sp_updateeflags $$
+CREATE PROCEDURE sp_updateeflags(IN regno VARCHAR(25))
+BEGIN
+    UPDATE feecalcrequest f SET f.status = 'Finalised', f.actionon = NOW()
+    WHERE f.regno = regno AND f.status = 'Waiting for L1 Finalise' AND f.eno IS NOT NULL;
+    UPDATE pendingenr p SET p.status = 'Closed', p.closedon = NOW() WHERE p.regno = regno AND p.status <> 'Closed';
+    SELECT 'OK' AS result;
+END $$
+
+-- An online fee calculation sheet: 0 academic year, 1 centre, 2 programme, 3 fee plan ("Error:" when not found).
+DROP PROCEDURE IF EXISTS sp_getonlinefeecalc1 $$
+CREATE PROCEDURE sp_getonlinefeecalc1(IN regno VARCHAR(25), IN sheetno VARCHAR(25))
+BEGIN
+    IF EXISTS (SELECT 1 FROM feecalcrequest f WHERE f.regno = regno AND CAST(f.sheetno AS CHAR) = sheetno) THEN
+        SELECT f.say, f.centre, f.program, f.feeplan, f.slno, f.status FROM feecalcrequest f
+        WHERE f.regno = regno AND CAST(f.sheetno AS CHAR) = sheetno ORDER BY f.slno DESC LIMIT 1;
+    ELSE
+        SELECT CONCAT('Error: no online sheet ', IFNULL(sheetno, ''), ' of ', IFNULL(regno, '')) AS result;
+    END IF;
+END $$
+
+-- App_exception: what the approver reads about the sheet, one line a row.
+DROP PROCEDURE IF EXISTS sp_getfeecalcreason $$
+CREATE PROCEDURE sp_getfeecalcreason(IN regno VARCHAR(25))
+BEGIN
+    DECLARE t BIGINT;
+    SELECT MAX(f.slno) INTO t FROM feecalcrequest f WHERE f.regno = regno;
+    SELECT x.line FROM (
+        SELECT 1 AS k, CONCAT('Fee calculation sheet ', f.slno, ' raised by ', IFNULL(f.raisedby, ''), ' on ',
+                              DATE_FORMAT(f.raisedon, '%d-%m-%Y %H:%i'), ' - ', IFNULL(f.status, '')) AS line
+        FROM feecalcrequest f WHERE f.slno = t
+        UNION ALL SELECT 2, CONCAT('Centre ', IFNULL(f.centre, ''), ', programme ', IFNULL(f.program, ''), ', fee plan ',
+                                   IFNULL(f.feeplan, ''), ', batch ', IFNULL(f.batch, ''), ', AY ', IFNULL(f.say, ''))
+        FROM feecalcrequest f WHERE f.slno = t
+        UNION ALL SELECT 3, CONCAT('Errors: ', f.errorcode) FROM feecalcrequest f WHERE f.slno = t AND IFNULL(f.errorcode, '') <> ''
+        UNION ALL SELECT 4, CONCAT('Exceptions: ', f.exceptioncode) FROM feecalcrequest f WHERE f.slno = t AND IFNULL(f.exceptioncode, '') <> ''
+        UNION ALL SELECT 5, f.remarks FROM feecalcrequest f WHERE f.slno = t AND IFNULL(f.remarks, '') <> ''
+        UNION ALL SELECT 6, CONCAT('Reason: ', f.reason) FROM feecalcrequest f WHERE f.slno = t AND IFNULL(f.reason, '') <> '') x
+    ORDER BY x.k;
+END $$
+
+-- App_exception Deny: the request is denied with the reason; col 0 "Denied", or "Error" when not found.
+DROP PROCEDURE IF EXISTS sp_updatefeecalct2 $$
+CREATE PROCEDURE sp_updatefeecalct2(IN slno BIGINT, IN reason VARCHAR(1000))
+BEGIN
+    UPDATE feecalcrequest f SET f.status = 'Denied', f.reason = reason, f.actionon = NOW()
+    WHERE f.slno = slno AND f.status LIKE 'Waiting for%';
+    IF ROW_COUNT() = 0 THEN
+        SELECT 'Error' AS result;
+    ELSE
+        UPDATE feecalct c JOIN feecalcrequest f ON f.regno = c.regno AND f.slno = slno SET c.status = 'Denied', c.reason = reason
+        WHERE c.eno IS NULL;
+        SELECT 'Denied' AS result;
+    END IF;
+END $$
+
+-- App_exception Approve: L1 approval goes to L2 when the sheet has exceptions, else to L1 finalise; L2 approval to
+-- L1 finalise. Col 0 the new status, or "Error".
+DROP PROCEDURE IF EXISTS sp_updatefeecalct3 $$
+CREATE PROCEDURE sp_updatefeecalct3(IN slno BIGINT, IN reason VARCHAR(1000))
+BEGIN
+    UPDATE feecalcrequest f
+    SET f.status = IF(f.status = 'Waiting for L1 Approval' AND IFNULL(f.exceptioncode, '') <> '', 'Waiting for L2 Approval',
+                      'Waiting for L1 Finalise'),
+        f.remarks = CONCAT_WS(' | ', NULLIF(f.remarks, ''), CONCAT('Approved: ', reason)), f.actionon = NOW()
+    WHERE f.slno = slno AND f.status IN ('Waiting for L1 Approval', 'Waiting for L2 Approval');
+    IF ROW_COUNT() = 0 THEN
+        SELECT 'Error' AS result;
+    ELSE
+        SELECT f.status AS result FROM feecalcrequest f WHERE f.slno = slno;
+    END IF;
+END $$
+
+-- App_exception1 "Dues Vs Collection": the enrolment's dues (col 5) and collections (col 6), by date.
+DROP PROCEDURE IF EXISTS sp_getaccountdetails $$
+CREATE PROCEDURE sp_getaccountdetails(IN eno VARCHAR(25))
+BEGIN
+    SELECT x.`Date`, x.Particulars, x.`Mode`, x.`Ins. No`, x.Favour, x.Dues, x.Collection FROM (
+        SELECT d.duedate AS d0, DATE_FORMAT(d.duedate, '%d-%m-%Y') AS `Date`,
+               CONCAT(IFNULL(d.feehead, ''), ' ', IFNULL(d.feecategory, '')) AS Particulars, d.mode AS `Mode`,
+               '' AS `Ins. No`, d.favour AS Favour,
+               CAST(ROUND(d.amount * (1 + IFNULL(d.strate, 0) / 100)) AS CHAR) AS Dues, NULL AS Collection
+        FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled'
+        UNION ALL
+        SELECT p.dated, DATE_FORMAT(p.dated, '%d-%m-%Y'), CONCAT('Receipt ', IFNULL(p.receiptno, '')), p.mode, p.insno,
+               p.favour, NULL, CAST(ROUND(p.amount) AS CHAR)
+        FROM payments p WHERE p.eno = eno AND IFNULL(p.status, '') <> 'Bounced') x
+    ORDER BY x.d0, x.Collection IS NOT NULL;
+END $$
+
+DELIMITER ;
+
+DELIMITER $$
+
+-- ---------------------------------------------------------------- enrscr1 (enrolment home)
+-- The latest transfer request of the enrolment not yet finalised: its status in capitals, or NOT FOUND.
+DROP PROCEDURE IF EXISTS sp_viewtransferstatus $$
+CREATE PROCEDURE sp_viewtransferstatus(IN eno VARCHAR(25))
+BEGIN
+    SELECT IFNULL((SELECT UPPER(t.status) FROM transferrequest t WHERE t.eno = eno AND IFNULL(t.finalised, 0) = 0
+                   AND IFNULL(t.status, '') <> 'Denied' ORDER BY t.slno DESC LIMIT 1), 'NOT FOUND') AS status;
+END $$
+
+-- What the approved transfer changes ("1"): 0 centre, 1 (none kept apart), 2 programme, 3 batch only, 4 fee plan.
+DROP PROCEDURE IF EXISTS sp_gettransflag $$
+CREATE PROCEDURE sp_gettransflag(IN eno VARCHAR(25))
+BEGIN
+    SELECT IF(IFNULL(t.dcentre, '') <> '' AND t.dcentre <> IFNULL(t.scentre, ''), '1', '0') AS centre, '0' AS other,
+           IF(IFNULL(t.dprog, '') <> '' AND t.dprog <> IFNULL(t.sprog, ''), '1', '0') AS program,
+           IF(IFNULL(t.dbatch, '') <> '' AND t.dbatch <> IFNULL(t.sbatch, ''), '1', '0') AS batch,
+           IF(IFNULL(t.dfeeplan, '') <> '' AND t.dfeeplan <> IFNULL(t.sfeeplan, ''), '1', '0') AS feeplan
+    FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' AND IFNULL(t.finalised, 0) = 0
+    ORDER BY t.slno DESC LIMIT 1;
+END $$
+
+-- Finalise an approved transfer: the enrolment takes the new centre / programme / batch.
+DROP PROCEDURE IF EXISTS g1_finalisetransfer $$
+CREATE PROCEDURE g1_finalisetransfer(IN eno VARCHAR(25), IN what VARCHAR(10))
+BEGIN
+    DECLARE t BIGINT;
+    SELECT MAX(x.slno) INTO t FROM transferrequest x WHERE x.eno = eno AND x.status = 'Approved' AND IFNULL(x.finalised, 0) = 0;
+    IF t IS NULL THEN
+        SELECT 'Error: no approved transfer request found' AS result;
+    ELSE
+        UPDATE enrollment e JOIN transferrequest x ON x.slno = t
+        SET e.cstudy = IF(what = 'centre', IFNULL(NULLIF(x.dcentre, ''), e.cstudy), e.cstudy),
+            e.cprogram = IF(what = 'prog', IFNULL(NULLIF(x.dprog, ''), e.cprogram), e.cprogram),
+            e.batchcode = IFNULL(NULLIF(x.dbatch, ''), e.batchcode)
+        WHERE e.eno = eno;
+        UPDATE transferrequest x SET x.finalised = 1 WHERE x.slno = t;
+        SELECT 'Finalised' AS result;
+    END IF;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_finalisecentre $$
+CREATE PROCEDURE sp_finalisecentre(IN eno VARCHAR(25))
+BEGIN
+    CALL g1_finalisetransfer(eno, 'centre');
+END $$
+
+DROP PROCEDURE IF EXISTS sp_finaliseprog $$
+CREATE PROCEDURE sp_finaliseprog(IN eno VARCHAR(25))
+BEGIN
+    CALL g1_finalisetransfer(eno, 'prog');
+END $$
+
+DROP PROCEDURE IF EXISTS sp_finalisebatch $$
+CREATE PROCEDURE sp_finalisebatch(IN eno VARCHAR(25))
+BEGIN
+    CALL g1_finalisetransfer(eno, 'batch');
+END $$
+
+-- Blacklist: Q asks ("Not Blacklisted" / "Already Blacklisted"), B blacklists, R removes.
+DROP PROCEDURE IF EXISTS sp_blacklist $$
+CREATE PROCEDURE sp_blacklist(IN eno VARCHAR(25), IN stat VARCHAR(25), IN `user` VARCHAR(50))
+BEGIN
+    IF NOT EXISTS (SELECT 1 FROM enrollment e WHERE e.eno = eno) THEN
+        SELECT CONCAT('Error: enrollment ', IFNULL(eno, ''), ' not found') AS result;
+    ELSEIF stat = 'B' THEN
+        INSERT IGNORE INTO blacklist (eno, blacklistedby, blacklistedon) VALUES (eno, `user`, NOW());
+        SELECT CONCAT(eno, ' Blacklisted') AS result;
+    ELSEIF stat = 'R' THEN
+        DELETE FROM blacklist WHERE blacklist.eno = eno;
+        SELECT CONCAT(eno, ' Removed from Blacklist') AS result;
+    ELSE
+        SELECT IF(EXISTS (SELECT 1 FROM blacklist b WHERE b.eno = eno), 'Already Blacklisted', 'Not Blacklisted') AS result;
+    END IF;
+END $$
+
+-- The tax difference still to be paid: the enrolment's instruments taxed below today's rate.
+DROP PROCEDURE IF EXISTS spn_strdetail2 $$
+CREATE PROCEDURE spn_strdetail2(IN eno VARCHAR(25))
+BEGIN
+    DECLARE r DECIMAL(10,2);
+    SELECT CAST(s.value AS DECIMAL(10,2)) INTO r FROM settings s WHERE s.name = 'strate';
+    SELECT IFNULL(SUM(ROUND(p.amount * (r - p.instax) / (100 + p.instax), 0)), 0) AS taxdue
+    FROM payments p
+    WHERE p.eno = eno AND p.instax IS NOT NULL AND p.instax < r AND IFNULL(p.status, '') <> 'Bounced';
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getregno4eno $$
+CREATE PROCEDURE sp_getregno4eno(IN eno VARCHAR(25))
+BEGIN
+    SELECT e.regno FROM enrollment e WHERE e.eno = eno;
+END $$
+
+-- Caution deposit receipt: 0 name, 1 address, 2 centre, 3 the centre's GSTIN, 4 the text ("Error..." first when none).
+DROP PROCEDURE IF EXISTS sp_getDepositReceiverDetails $$
+CREATE PROCEDURE sp_getDepositReceiverDetails(IN eno VARCHAR(25))
+BEGIN
+    IF NOT EXISTS (SELECT 1 FROM enrollment e WHERE e.eno = eno) THEN
+        SELECT CONCAT('Error: enrollment ', IFNULL(eno, ''), ' not found') AS name;
+    ELSE
+        SELECT r.candidatename AS name,
+               TRIM(CONCAT_WS(', ', NULLIF(r.address, ''), NULLIF(r.address2, ''), NULLIF(r.city, ''), NULLIF(r.pin, ''))) AS address,
+               c.centrename AS centre, c.strno AS gstin,
+               CONCAT('Caution fees / security deposit of enrollment ', e.eno) AS text
+        FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno LEFT JOIN centres c ON c.centre = e.cstudy
+        WHERE e.eno = eno;
+    END IF;
+END $$
+
+-- Elnotor "New Collection": "No" when nothing of company BS has been paid yet (collection opens), else "Yes".
+DROP PROCEDURE IF EXISTS sp_Mega_CheckAvailabiltyInPayments $$
+CREATE PROCEDURE sp_Mega_CheckAvailabiltyInPayments(IN eno VARCHAR(25))
+BEGIN
+    SELECT IF(EXISTS (SELECT 1 FROM payments p WHERE p.eno = eno AND p.favour = 'BS'), 'Yes', 'No') AS available;
+END $$
+
+-- The dues still unpaid (exit note of the enrolment report): particulars, amount; total, tax, grand total.
+DROP PROCEDURE IF EXISTS sp_getduesreport2 $$
+CREATE PROCEDURE sp_getduesreport2(IN eno VARCHAR(25))
+BEGIN
+    WITH d AS (SELECT * FROM dues x WHERE x.eno = eno AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled'))
+    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
+           FORMAT(d.amount, 2) AS amount FROM d
+    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2) FROM d HAVING COUNT(*) > 0
+    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2) FROM d HAVING COUNT(*) > 0
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2) FROM d HAVING COUNT(*) > 0;
+END $$
+
+-- Enrolment report (lockdown): the dues as sp_getduesreport1, without those cancelled.
+DROP PROCEDURE IF EXISTS sp_getduesreport1_Lockdown $$
+CREATE PROCEDURE sp_getduesreport1_Lockdown(IN eno VARCHAR(25))
+BEGIN
+    WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
+               LEFT JOIN companies cp ON cp.companycode = du.favour
+               LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
+               WHERE du.eno = eno AND IFNULL(du.status, '') <> 'Cancelled')
+    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
+           FORMAT(d.amount, 2) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
+    FROM d
+    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2), d.cn, '2' FROM d GROUP BY d.cn
+    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2), d.cn, '3' FROM d GROUP BY d.cn
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2), d.cn, '4' FROM d GROUP BY d.cn;
+END $$
+
+-- Zaldedor (company MP) pages: the enrolment's payments and dues in favour of MP, as the SOLRENOR report's.
+DROP PROCEDURE IF EXISTS sp_getpayreport_Zaldedor $$
+CREATE PROCEDURE sp_getpayreport_Zaldedor(IN eno VARCHAR(25))
+BEGIN
+    IF NOT EXISTS (SELECT 1 FROM payments p WHERE p.eno = eno AND p.favour = 'MP') THEN
+        SELECT '100' AS `S.No`, '' AS Mode, '' AS Dated, '' AS `DD/Chq. No`, '' AS Bank, '' AS Amount, '' AS Ref, 'MP' AS cn;
+    ELSE
+        SELECT x.sno AS `S.No`, x.mode AS Mode, x.dated AS Dated, x.insno AS `DD/Chq. No`, x.bank AS Bank, x.amount AS Amount,
+               x.ref AS Ref, 'MP' AS cn
+        FROM (SELECT CAST(ROW_NUMBER() OVER (ORDER BY p.dated, p.insno) AS CHAR) AS sno, p.mode, DATE_FORMAT(p.dated, '%d-%m-%Y') AS dated,
+                     p.insno, p.bank, FORMAT(p.amount, 2) AS amount, IFNULL(p.receiptno, '') AS ref, 0 AS k, p.dated AS d
+              FROM payments p WHERE p.eno = eno AND p.favour = 'MP'
+              UNION ALL SELECT '', '', '', '', 'Total', FORMAT(SUM(p.amount), 2), '', 1, NULL FROM payments p WHERE p.eno = eno AND p.favour = 'MP') x
+        ORDER BY x.k, x.d, x.sno;
+    END IF;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getduesreport1_Zaldedor_Lockdown $$
+CREATE PROCEDURE sp_getduesreport1_Zaldedor_Lockdown(IN eno VARCHAR(25))
+BEGIN
+    WITH d AS (SELECT * FROM dues x WHERE x.eno = eno AND x.favour = 'MP' AND IFNULL(x.status, '') <> 'Cancelled')
+    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
+           FORMAT(d.amount, 2) AS amount, 'MP' AS cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
+    FROM d
+    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2), 'MP', '2' FROM d HAVING COUNT(*) > 0
+    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2), 'MP', '3' FROM d HAVING COUNT(*) > 0
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2), 'MP', '4' FROM d HAVING COUNT(*) > 0;
+END $$
+
+-- Transfer report: the date of the enrolment's latest finalised (else approved) transfer, yyyy-MM-dd.
+DROP PROCEDURE IF EXISTS sp_gettransdate $$
+CREATE PROCEDURE sp_gettransdate(IN eno VARCHAR(25))
+BEGIN
+    SELECT DATE_FORMAT(IFNULL(t.aon, t.ron), '%Y-%m-%d') AS transdate FROM transferrequest t
+    WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
+END $$
+
+-- Payments before / from the transfer date (S.No, Mode, Dated, DD/Chq. No, Bank, Amount, Ref, cn).
+DROP PROCEDURE IF EXISTS g1_payreport $$
+CREATE PROCEDURE g1_payreport(IN eno VARCHAR(25), IN d1 DATE, IN d2 DATE)
+BEGIN
+    WITH q AS (SELECT p.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM payments p
+               LEFT JOIN companies cp ON cp.companycode = p.favour
+               LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
+               WHERE p.eno = eno AND IFNULL(p.paydate, p.dated) >= d1 AND IFNULL(p.paydate, p.dated) < d2)
+    SELECT x.sno AS `S.No`, x.mode AS Mode, x.dated AS Dated, x.insno AS `DD/Chq. No`, x.bank AS Bank, x.amount AS Amount,
+           x.ref AS Ref, x.cn
+    FROM (SELECT CAST(ROW_NUMBER() OVER (PARTITION BY q.cn ORDER BY q.dated, q.insno) AS CHAR) AS sno, q.mode,
+                 DATE_FORMAT(q.dated, '%d-%m-%Y') AS dated, q.insno, q.bank, FORMAT(q.amount, 2) AS amount,
+                 IFNULL(q.receiptno, '') AS ref, q.cn, 0 AS k, q.dated AS d FROM q
+          UNION ALL SELECT '', '', '', '', 'Total', FORMAT(SUM(q.amount), 2), '', q.cn, 1, NULL FROM q GROUP BY q.cn) x
+    ORDER BY x.cn, x.k, x.d, x.sno;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getpayreportold $$
+CREATE PROCEDURE sp_getpayreportold(IN eno VARCHAR(25), IN `date` VARCHAR(10))
+BEGIN
+    CALL g1_payreport(eno, '1900-01-01', IFNULL(STR_TO_DATE(NULLIF(`date`, ''), '%Y-%m-%d'), '2999-12-31'));
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getpayreport3 $$
+CREATE PROCEDURE sp_getpayreport3(IN eno VARCHAR(25), IN `date` VARCHAR(10))
+BEGIN
+    CALL g1_payreport(eno, IFNULL(STR_TO_DATE(NULLIF(`date`, ''), '%Y-%m-%d'), '1900-01-01'), '2999-12-31');
+END $$
+
+-- Dues paid or made before the transfer (particulars, amount).
+DROP PROCEDURE IF EXISTS sp_getduesold $$
+CREATE PROCEDURE sp_getduesold(IN eno VARCHAR(25))
+BEGIN
+    DECLARE td DATETIME;
+    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.slno DESC LIMIT 1;
+    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
+           FORMAT(d.amount, 2) AS amount
+    FROM dues d WHERE d.eno = eno AND (d.status = 'Paid' OR td IS NULL OR IFNULL(d.createdon, '1900-01-01') < td)
+    ORDER BY d.duedate;
+END $$
+
+-- Dues after the transfer, per company, as sp_getduesreport1.
+DROP PROCEDURE IF EXISTS sp_getduesreport3 $$
+CREATE PROCEDURE sp_getduesreport3(IN eno VARCHAR(25))
+BEGIN
+    DECLARE td DATETIME;
+    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.slno DESC LIMIT 1;
+    WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
+               LEFT JOIN companies cp ON cp.companycode = du.favour
+               LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
+               WHERE du.eno = eno AND IFNULL(du.status, '') NOT IN ('Paid', 'Cancelled') AND (td IS NULL OR IFNULL(du.createdon, td) >= td))
+    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
+           FORMAT(d.amount, 2) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
+    FROM d
+    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2), d.cn, '2' FROM d GROUP BY d.cn
+    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2), d.cn, '3' FROM d GROUP BY d.cn
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2), d.cn, '4' FROM d GROUP BY d.cn;
+END $$
+
+-- The transfer report's enrolment details, by position as sp_getenoreport (0-22).
+DROP PROCEDURE IF EXISTS sp_getenoreport3 $$
+CREATE PROCEDURE sp_getenoreport3(IN eno VARCHAR(25))
+BEGIN
+    SELECT e.eno, e.regno, IFNULL(e.sid, r.sid) AS sid, e.feeplancode, e.enrdate, e.enrby, e.cstudy, e.cprogram,
+           e.batchcode, '' AS induction, '' AS commencement, e.status, e.billdate, r.candidatename, r.fathername,
+           r.mothername, CONCAT_WS(' / ', IFNULL(r.address, ''), IFNULL(r.address2, ''), IFNULL(r.city, ''), IFNULL(r.state, ''), IFNULL(r.pin, '')) AS address,
+           r.dateofbirth, IF(r.sex IN ('1', 'M', 'Male', 'True', 'true'), 'Male', IF(IFNULL(r.sex, '') = '', '', 'Female')) AS sex,
+           r.candidatemobile, r.candidatemailid, IFNULL(e.exitoption, '') AS exitoption, '' AS srank
+    FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
+    WHERE e.eno = eno;
+END $$
+
+DELIMITER ;
+
+DELIMITER $$
+
+-- enrscr1 Status of / Details of Cancel Dues: the latest cancellation request of the enrolment (sovereign_g3.sql's
+-- cancelduesreq), as "Pending" or "Approved" text.
+DROP PROCEDURE IF EXISTS sp_canceldues9 $$
+CREATE PROCEDURE sp_canceldues9(IN eno VARCHAR(25))
+BEGIN
+    DECLARE st VARCHAR(20);
+    DECLARE d DATETIME;
+    DECLARE found INT DEFAULT 0;
+    SELECT 1, c.status, c.reqon INTO found, st, d FROM cancelduesreq c WHERE c.eno = eno ORDER BY c.id DESC LIMIT 1;
+    IF found = 0 THEN
+        SELECT 'No cancel dues request found.' AS status;
+    ELSEIF st IN ('Approved', 'Done', 'Executed', 'Cancelled') THEN
+        SELECT CONCAT('Cancel dues request raised on ', DATE_FORMAT(d, '%d-%m-%Y'), ' is Approved.') AS status;
+    ELSEIF st = 'Denied' THEN
+        SELECT CONCAT('Cancel dues request raised on ', DATE_FORMAT(d, '%d-%m-%Y'), ' is Denied.') AS status;
+    ELSE
+        SELECT CONCAT('Cancel dues request raised on ', DATE_FORMAT(d, '%d-%m-%Y'), ' is Pending for approval.') AS status;
+    END IF;
+END $$
+
+-- ---------------------------------------------------------------- FGS_escreen1
+DROP PROCEDURE IF EXISTS sp_FGS_GetSchools $$
+CREATE PROCEDURE sp_FGS_GetSchools()
+BEGIN
+    SELECT DISTINCT f.schoolcode FROM fgsfeeplans f ORDER BY f.schoolcode;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_FGS_GetCandidate $$
+CREATE PROCEDURE sp_FGS_GetCandidate(IN RegNo VARCHAR(25))
+BEGIN
+    SELECT r.candidatename FROM registration r WHERE r.regno = RegNo;
+END $$
+
+-- Option "Class": the classes of the school; "FeePlanCode": the fee plans of the class.
+DROP PROCEDURE IF EXISTS sp_FGS_GetClassAndFeePlanCode $$
+CREATE PROCEDURE sp_FGS_GetClassAndFeePlanCode(IN `Option` VARCHAR(100), IN SchoolCode VARCHAR(100), IN Class VARCHAR(100))
+BEGIN
+    IF `Option` = 'Class' THEN
+        SELECT DISTINCT f.class FROM fgsfeeplans f WHERE f.schoolcode = SchoolCode ORDER BY f.class;
+    ELSEIF `Option` = 'FeePlanCode' THEN
+        SELECT f.feeplancode FROM fgsfeeplans f WHERE f.class = Class AND (SchoolCode IS NULL OR f.schoolcode = SchoolCode)
+        ORDER BY f.feeplancode;
+    ELSE
+        SELECT CONCAT('Error: unknown option ', IFNULL(`Option`, '')) AS result;
+    END IF;
+END $$
+
+-- ---------------------------------------------------------------- eApplication
+-- The e-application: 0 web user, 1 programme, 2 test centre, 3 test date, 4 schedule id, 5 flag ("RR").
+DROP PROCEDURE IF EXISTS sp_geteapps $$
+CREATE PROCEDURE sp_geteapps(IN eappsno VARCHAR(20))
+BEGIN
+    SELECT a.username, a.programcode, a.testcentre, DATE_FORMAT(a.testdate, '%Y-%m-%d') AS testdate, a.scheduleid,
+           IFNULL(a.flag, '') AS flag
+    FROM eapplications a WHERE a.eappsno = eappsno;
+END $$
+
+-- The test fee of the schedule (the fee for the flag, else the schedule's plain fee).
+DROP PROCEDURE IF EXISTS sp_Egettestfee $$
+CREATE PROCEDURE sp_Egettestfee(IN scheduleid BIGINT, IN sflag VARCHAR(10))
+BEGIN
+    SELECT t.fee FROM testfees t WHERE t.scheduleid = scheduleid AND t.sflag IN (IFNULL(sflag, ''), '')
+    ORDER BY t.sflag = IFNULL(sflag, '') DESC LIMIT 1;
+END $$
+
+-- The web user's profile: 0 first name, 1 last name, 2 birth date, 3 sex, 4 father, 5 e-mail.
+DROP PROCEDURE IF EXISTS sp_Egetuserdetails $$
+CREATE PROCEDURE sp_Egetuserdetails(IN username VARCHAR(100))
+BEGIN
+    SELECT w.firstname, w.lastname, DATE_FORMAT(w.dateofbirth, '%Y-%m-%d') AS dateofbirth, w.sex, w.fathername, w.email
+    FROM webprofiles w WHERE w.username = username;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getbanks $$
+CREATE PROCEDURE sp_getbanks()
+BEGIN
+    SELECT b.bankname FROM banks b ORDER BY b.bankname;
 END $$
 
 DELIMITER ;

@@ -3,7 +3,9 @@ Partial Module global1
     ' Values shared between screens: set by login and the screens, read by the others.
     Public dg As DataGridView
     Public current_screen, current_exitplancode, current_say, current_AA, transoption, enr_STATUS As String
-    Public SPLR, ACTYPE, STRNO, DEFAULTCOMPANY, RELDATE, OS_Version, htreldate As String
+    Public SPLR, ACTYPE, STRNO, DEFAULTCOMPANY, RELDATE, OS_Version As String
+    ' The hall-ticket library's release this program is built for (hallclass.reldate).
+    Public htreldate As String = "15122026"
     Public Off_Version As Object
     Public STRATE As Decimal
     Public REPORTNUMBER, neft_payment_found, current_req_id, NEFTModifyVal As Integer

@@ -38,11 +38,36 @@ Public Class ExcelTests
         Pump()
         f.Close()
         Assert.True(File.Exists(path), String.Join(" | ", Messages))
+        Dim name = Query("SELECT centrename FROM centres WHERE centre = @p0", DEFAULTRCCODE).Rows(0)(0).ToString()
         Using p As New ExcelPackage(New FileInfo(path))
             Dim ws = p.Workbook.Worksheets(1)
             Assert.Equal("centre", ws.Cells(1, 1).Text)
-            Assert.Equal("C001", ws.Cells(2, 1).Text)
-            Assert.Equal("Bengaluru Centre", ws.Cells(2, 2).Text)
+            Assert.Contains(Enumerable.Range(2, ws.Dimension.End.Row - 1),
+                            Function(r) ws.Cells(r, 1).Text = DEFAULTRCCODE AndAlso ws.Cells(r, 2).Text = name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InstrumentAcknowledgementWritesTheDaysPaymentsCellByCell()
+        SignIn()
+        Dim insid = "XL" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO payments (insid, eno, mode, insno, amount, paydate, centre) VALUES (@p0, 'E1', 'DD', '445566', 7350, '2026-11-03', @p1)", insid, DEFAULTRCCODE)
+        Dim path = IO.Path.GetTempPath() & "InstrumentAcknowledgement.xlsx"
+        If File.Exists(path) Then File.Delete(path)
+        Dim f As New MiveZa.ExpInstAck
+        f.Show()
+        Find(Of TextBox)(f, "t_date1").Text = "03112026"
+        Find(Of TextBox)(f, "t_date2").Text = "03112026"
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(File.Exists(path), String.Join(" | ", Messages))
+        Using p As New ExcelPackage(New FileInfo(path))
+            Dim ws = p.Workbook.Worksheets("Sheet1")
+            Assert.Equal("insid", ws.Cells(1, 1).Text)
+            Dim r = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(i) ws.Cells(i, 1).Text = insid)
+            Assert.Equal("445566", ws.Cells(r, 8).Text)
+            Assert.Equal(7350D, Convert.ToDecimal(ws.Cells(r, 11).Value))
         End Using
     End Sub
 
@@ -56,7 +81,7 @@ Public Class ExcelTests
             Dim ws = p.Workbook.Worksheets.Add("Sheet1")
             Dim row() As Object = {"CentreCode", "ProgramCode", "Years", "BatchName", "StartDate", "EndDate", "Capacity"}
             For c = 0 To row.Length - 1 : ws.Cells(1, c + 1).Value = row(c) : Next
-            row = {"C001", "P101", "2026", batch, "01-04-2026", "31-03-2028", "60"}
+            row = {DEFAULTRCCODE, "P101", "2026", batch, "01-04-2026", "31-03-2028", "60"}
             For c = 0 To row.Length - 1 : ws.Cells(2, c + 1).Value = row(c) : Next
             p.SaveAs(New FileInfo(path))
         End Using
@@ -85,6 +110,7 @@ Public Class ExcelTests
             doc.Add(New iTextSharp.text.Paragraph("CASH DEPOSIT CHALLAN"))
             doc.Close()
         End Using
+        Query("INSERT IGNORE INTO fbankmaster (acnumber, company) VALUES ('100198765432', 'SOLRENOR Ltd')")
         Dim start = DateTime.Now.AddSeconds(-1)
         Dim old = Environment.CurrentDirectory
         Environment.CurrentDirectory = dir
@@ -110,9 +136,10 @@ Public Class ExcelTests
     <Fact>
     Public Sub HallTicketReprintHoldsTheRegistrationsTestDetails()
         SignIn()
-        Dim regno = "C00126FL" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim regno = "HT0126FL" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT IGNORE INTO testcentres (tccode, tcname, address, city) VALUES ('XL1', 'Ticket Test Centre', '1 Hall Road', 'Hyderabad')")
         Query("INSERT INTO registration (regno, candidatename, fathername, dateofbirth, currentclass, regcentre, testcentre, testdate, testname) " &
-              "VALUES (@p0, 'Asha Verma', 'Ravi Verma', '2012-05-04', '08', 'C001', 'T01', '2026-12-27', 'Foundation Test')", regno)
+              "VALUES (@p0, 'Asha Verma', 'Ravi Verma', '2012-05-04', '08', @p1, 'XL1', '2026-12-27', 'Foundation Test')", regno, DEFAULTRCCODE)
         Dim path = IO.Path.GetTempPath() & regno & ".pdf"
         Dim f As New MiveZa.RegNrlT
         f.Show()
@@ -127,7 +154,7 @@ Public Class ExcelTests
         Assert.Contains(regno, text)
         Assert.Contains("Asha Verma", text)
         Assert.Contains("27-12-2026", text)
-        Assert.Contains("T01 - Bengaluru Test Centre", text)
+        Assert.Contains("XL1 - Ticket Test Centre", text)
     End Sub
 
 End Class
