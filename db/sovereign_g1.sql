@@ -100,6 +100,12 @@ CREATE TABLE IF NOT EXISTS banks (bankname VARCHAR(200) NOT NULL PRIMARY KEY);
 CREATE TABLE IF NOT EXISTS cancelduesreq (id BIGINT AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE cancelduesreq ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS reqon DATETIME NULL,
     ADD COLUMN IF NOT EXISTS status VARCHAR(20) NULL;
+CREATE TABLE IF NOT EXISTS duesm (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY, eno VARCHAR(25) NULL);
+ALTER TABLE duesm ADD COLUMN IF NOT EXISTS amt BIGINT NULL, ADD COLUMN IF NOT EXISTS st DECIMAL(10,6) NULL,
+    ADD COLUMN IF NOT EXISTS dt VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(10) NULL,
+    ADD COLUMN IF NOT EXISTS feecat VARCHAR(200) NULL, ADD COLUMN IF NOT EXISTS fav VARCHAR(300) NULL,
+    ADD COLUMN IF NOT EXISTS clubid INT NULL, ADD COLUMN IF NOT EXISTS splitid INT NULL;
+ALTER TABLE dues ADD COLUMN IF NOT EXISTS clubid INT NULL, ADD COLUMN IF NOT EXISTS splitid INT NULL;
 CREATE TABLE IF NOT EXISTS g4_counters (name VARCHAR(30) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
 
 -- The student's web account: usermaster (username of a student id; solrenor_azure.sql) and its profile as the
@@ -126,6 +132,7 @@ ALTER TABLE transferrequest ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL,
 -- The fee calculation sheet (one row a line) and the request that carries it through approval.
 CREATE TABLE IF NOT EXISTS feecalct (regno VARCHAR(25));
 ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS eno VARCHAR(25), ADD COLUMN IF NOT EXISTS feehead VARCHAR(100),
+    ADD COLUMN IF NOT EXISTS sname VARCHAR(100), ADD COLUMN IF NOT EXISTS course VARCHAR(100), ADD COLUMN IF NOT EXISTS installment INT,
     ADD COLUMN IF NOT EXISTS amount DECIMAL(12,2), ADD COLUMN IF NOT EXISTS tax DECIMAL(12,2),
     ADD COLUMN IF NOT EXISTS total DECIMAL(12,2), ADD COLUMN IF NOT EXISTS duedate DATE,
     ADD COLUMN IF NOT EXISTS status VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS reason VARCHAR(1000) NULL;
@@ -169,8 +176,12 @@ CREATE TABLE IF NOT EXISTS blacklist (eno VARCHAR(25) NOT NULL PRIMARY KEY, blac
 CREATE TABLE IF NOT EXISTS eapplications (eappsno VARCHAR(20) NOT NULL PRIMARY KEY, username VARCHAR(100) NULL,
     programcode VARCHAR(20) NULL, testcentre VARCHAR(10) NULL, testdate DATE NULL, scheduleid BIGINT NULL,
     flag VARCHAR(10) NULL, regno VARCHAR(25) NULL);
-CREATE TABLE IF NOT EXISTS testfees (scheduleid BIGINT NOT NULL, sflag VARCHAR(10) NOT NULL DEFAULT '',
-    fee INT NOT NULL, PRIMARY KEY (scheduleid, sflag));
+-- Test schedules (sovereign_g4.sql / _g2.sql): the schedule id and test fee an e-application refers to.
+CREATE TABLE IF NOT EXISTS schedules (programcode VARCHAR(25) NOT NULL, testcentrecode VARCHAR(100) NOT NULL,
+    testdate DATE NOT NULL, PRIMARY KEY (programcode, testcentrecode, testdate));
+ALTER TABLE schedules ADD COLUMN IF NOT EXISTS testname VARCHAR(190) NULL, ADD COLUMN IF NOT EXISTS testfee INT NULL;
+ALTER TABLE schedules ADD COLUMN IF NOT EXISTS scheduleid BIGINT NOT NULL AUTO_INCREMENT UNIQUE;
+ALTER TABLE registration ADD COLUMN IF NOT EXISTS formno VARCHAR(20) NULL;
 -- FGS schools, their classes and fee plans.
 CREATE TABLE IF NOT EXISTS fgsfeeplans (schoolcode VARCHAR(20) NOT NULL, class VARCHAR(20) NOT NULL,
     feeplancode VARCHAR(250) NOT NULL, PRIMARY KEY (schoolcode, class, feeplancode));
@@ -183,9 +194,10 @@ INSERT IGNORE INTO pendingreasons (reason, sortorder) VALUES ('Registration deta
     ('Enrolment Schedule closed', 5);
 INSERT IGNORE INTO feeplans (feeplancode, centre, program, feeplanname, validfrom, validto)
     VALUES ('HYP101FP1', 'HY', 'P101', 'Foundation Class 9 - two instalments', '2020-01-01', '2099-12-31');
-INSERT IGNORE INTO feeplandetails (id, feeplancode, favour, category, insdate, mode, feehead, fee, stax, refundable)
-    VALUES (9101, 'HYP101FP1', 'FL', 'Course Fee', '0', 'DD', 'CF', 40000, 18, 'No'),
-           (9102, 'HYP101FP1', 'FL', 'Course Fee', '90', 'PDC', 'CF', 35000, 18, 'No');
+INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax, refundable)
+    SELECT 'HYP101FP1', 'FL', 'Course Fee', x.d, x.m, 'CF', x.fee, 18, 'No'
+    FROM (SELECT '0' AS d, 'DD' AS m, 40000 AS fee UNION SELECT '90', 'PDC', 35000) x
+    WHERE NOT EXISTS (SELECT 1 FROM feeplandetails f WHERE f.feeplancode = 'HYP101FP1' AND f.insdate = x.d);
 INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName, StartDate, EndDate, Capacity)
     SELECT 'HY', 'P101', y.y, CONCAT('HY-P101-', y.y, '-A'), NULL, NULL, '60'
     FROM (SELECT RIGHT(YEAR(CURDATE()) - 1, 2) AS y UNION SELECT RIGHT(YEAR(CURDATE()), 2) UNION SELECT RIGHT(YEAR(CURDATE()) + 1, 2)) y
@@ -388,26 +400,7 @@ BEGIN
     FROM neftdetails n WHERE n.regno = accinfo ORDER BY n.slno;
 END $$
 
--- Direct enrolment of a registered / enrolled student: the details by column name.
-DROP PROCEDURE IF EXISTS sp_getregdetails $$
-CREATE PROCEDURE sp_getregdetails(IN regno VARCHAR(25))
-BEGIN
-    SELECT r.candidatename, r.sid AS studid, r.fathername, r.sex, DATE_FORMAT(r.dateofbirth, '%d%m%Y') AS dateofbirth,
-           r.currentclass AS class, r.candidatemobile, r.fathermobile, r.mothermobile, r.candidatemailid,
-           r.fathermailid AS fathermail, r.mothermailid AS mothermail, r.address AS mailingaddress1,
-           r.address2 AS mailingaddress2, r.city AS mailingcity, r.pin AS mailingpin
-    FROM registration r WHERE r.regno = regno;
-END $$
-
-DROP PROCEDURE IF EXISTS sp_getenodetails $$
-CREATE PROCEDURE sp_getenodetails(IN eno VARCHAR(25))
-BEGIN
-    SELECT r.regno, r.candidatename, IFNULL(e.sid, r.sid) AS studid, r.fathername, r.sex,
-           DATE_FORMAT(r.dateofbirth, '%d%m%Y') AS dateofbirth, r.currentclass AS class, r.candidatemobile, r.fathermobile,
-           r.mothermobile, r.candidatemailid, r.fathermailid AS fathermail, r.mothermailid AS mothermail,
-           r.address AS mailingaddress1, r.address2 AS mailingaddress2, r.city AS mailingcity, r.pin AS mailingpin
-    FROM enrollment e JOIN registration r ON r.regno = e.regno WHERE e.eno = eno;
-END $$
+-- sp_getregdetails / sp_getenodetails (escreen1 direct enrolment, RegNrl): sovereign_g2.sql.
 
 DROP PROCEDURE IF EXISTS sp_geteno $$
 CREATE PROCEDURE sp_geteno(IN regno VARCHAR(25))
@@ -446,7 +439,13 @@ BEGIN
       AND (IFNULL(batch, '') = '' OR a.BatchName = batch OR RIGHT(a.Years, 2) = batch);
 END $$
 
--- sp_checkexitplan: sovereign_g3.sql.
+-- The exit-plan rule of the fee plan (YES / APPROVAL / OPTIONAL, or '').
+DROP PROCEDURE IF EXISTS sp_checkexitplan $$
+CREATE PROCEDURE sp_checkexitplan(IN fpcode VARCHAR(500))
+BEGIN
+    SELECT IFNULL(f.exitplan, '') AS exitplan FROM feeplans f WHERE f.feeplancode = fpcode;
+END $$
+
 DROP PROCEDURE IF EXISTS sp_CheckFeePlanCodeRegNoMap $$
 CREATE PROCEDURE sp_CheckFeePlanCodeRegNoMap(IN RegNo VARCHAR(500), IN FeeplanCode VARCHAR(500))
 BEGIN
@@ -754,7 +753,8 @@ BEGIN
 END $$
 
 -- The enrolment number (centre, academic year, serial: 13 characters) for the approved sheet; the enrolment is
--- made and the sheet's dues (kept under the registration number, else the fee plan's instalments) move to it.
+-- made and the sheet's dues (kept under the registration number in dues or duesm, else the fee plan's instalments)
+-- move to it.
 -- "0" when there is no approved sheet.
 DROP PROCEDURE IF EXISTS sp_generateeno $$
 CREATE PROCEDURE sp_generateeno(IN regno VARCHAR(25))
@@ -773,6 +773,11 @@ BEGIN
             SELECT e, f.regno, r.sid, f.centre, f.program, f.batch, f.feeplan, NOW(), NOW(), 'Active', f.raisedby, f.say
             FROM feecalcrequest f LEFT JOIN registration r ON r.regno = f.regno WHERE f.slno = t;
             UPDATE dues d SET d.eno = e WHERE d.eno = regno;
+            IF NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = e) THEN
+                INSERT INTO dues (eno, amount, strate, duedate, mode, feecategory, favour, clubid, splitid, status, createdon)
+                SELECT e, m.amt, m.st, g1_insdate(m.dt), m.mode, m.feecat, m.fav, m.clubid, m.splitid, 'Due', NOW()
+                FROM duesm m WHERE m.eno = regno;
+            END IF;
             IF NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = e) THEN
                 INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, status, createdon)
                 SELECT e, x.feehead, x.fee, x.stax, g1_insdate(x.insdate), x.mode, x.category, x.favour, x.refundable, 'Due', NOW()
@@ -826,17 +831,7 @@ BEGIN
     SELECT 'OK' AS result;
 END $$
 
--- An online fee calculation sheet: 0 academic year, 1 centre, 2 programme, 3 fee plan ("Error:" when not found).
-DROP PROCEDURE IF EXISTS sp_getonlinefeecalc1 $$
-CREATE PROCEDURE sp_getonlinefeecalc1(IN regno VARCHAR(25), IN sheetno VARCHAR(25))
-BEGIN
-    IF EXISTS (SELECT 1 FROM feecalcrequest f WHERE f.regno = regno AND CAST(f.sheetno AS CHAR) = sheetno) THEN
-        SELECT f.say, f.centre, f.program, f.feeplan, f.slno, f.status FROM feecalcrequest f
-        WHERE f.regno = regno AND CAST(f.sheetno AS CHAR) = sheetno ORDER BY f.slno DESC LIMIT 1;
-    ELSE
-        SELECT CONCAT('Error: no online sheet ', IFNULL(sheetno, ''), ' of ', IFNULL(regno, '')) AS result;
-    END IF;
-END $$
+-- sp_getonlinefeecalc1 (enrapp1 Online Sheet, approvalscreen): sovereign_g3.sql.
 
 -- App_exception: what the approver reads about the sheet, one line a row.
 DROP PROCEDURE IF EXISTS sp_getfeecalcreason $$
@@ -873,14 +868,15 @@ BEGIN
     END IF;
 END $$
 
--- App_exception Approve: L1 approval goes to L2 when the sheet has exceptions, else to L1 finalise; L2 approval to
--- L1 finalise. Col 0 the new status, or "Error".
+-- App_exception Approve: L1 approval goes to L2 when the sheet has exceptions (a closed schedule or fee plan, an offer
+-- past its date, a programme not offered, no or an incomplete web profile, a direct enrolment), else to L1 finalise;
+-- L2 approval to L1 finalise. Col 0 the new status, or "Error".
 DROP PROCEDURE IF EXISTS sp_updatefeecalct3 $$
 CREATE PROCEDURE sp_updatefeecalct3(IN slno BIGINT, IN reason VARCHAR(1000))
 BEGIN
     UPDATE feecalcrequest f
-    SET f.status = IF(f.status = 'Waiting for L1 Approval' AND IFNULL(f.exceptioncode, '') <> '', 'Waiting for L2 Approval',
-                      'Waiting for L1 Finalise'),
+    SET f.status = IF(f.status = 'Waiting for L1 Approval' AND IFNULL(f.exceptioncode, '') REGEXP 'ESX|FPX|V1X|V2X|NOP|OANF|OPNC|ED,',
+                      'Waiting for L2 Approval', 'Waiting for L1 Finalise'),
         f.remarks = CONCAT_WS(' | ', NULLIF(f.remarks, ''), CONCAT('Approved: ', reason)), f.actionon = NOW()
     WHERE f.slno = slno AND f.status IN ('Waiting for L1 Approval', 'Waiting for L2 Approval');
     IF ROW_COUNT() = 0 THEN
@@ -1224,12 +1220,11 @@ BEGIN
     FROM eapplications a WHERE a.eappsno = eappsno;
 END $$
 
--- The test fee of the schedule (the fee for the flag, else the schedule's plain fee).
+-- The test fee of the schedule.
 DROP PROCEDURE IF EXISTS sp_Egettestfee $$
 CREATE PROCEDURE sp_Egettestfee(IN scheduleid BIGINT, IN sflag VARCHAR(10))
 BEGIN
-    SELECT t.fee FROM testfees t WHERE t.scheduleid = scheduleid AND t.sflag IN (IFNULL(sflag, ''), '')
-    ORDER BY t.sflag = IFNULL(sflag, '') DESC LIMIT 1;
+    SELECT s.testfee FROM schedules s WHERE s.scheduleid = scheduleid AND s.testfee IS NOT NULL;
 END $$
 
 -- The web user's profile: 0 first name, 1 last name, 2 birth date, 3 sex, 4 father, 5 e-mail.
@@ -1240,10 +1235,93 @@ BEGIN
     FROM webprofiles w WHERE w.username = username;
 END $$
 
-DROP PROCEDURE IF EXISTS sp_getbanks $$
-CREATE PROCEDURE sp_getbanks()
+-- sp_getbanks (eApplication bank list): sovereign_g2.sql.
+
+-- The registration made from an e-application: its test and fee, as a counter registration (sp_insertpart1 of
+-- sovereign_g2.sql); col 0 its status ("Error..." on failure).
+DROP PROCEDURE IF EXISTS sp_Einsertpart1 $$
+CREATE PROCEDURE sp_Einsertpart1(IN regno VARCHAR(20), IN scheduleid BIGINT, IN studycentre VARCHAR(10), IN class VARCHAR(2),
+    IN ay VARCHAR(4), IN regcentre VARCHAR(2), IN regby VARCHAR(20), IN formno VARCHAR(20), IN testfee INT, IN amount INT,
+    IN `mode` VARCHAR(10), IN billno VARCHAR(20))
 BEGIN
-    SELECT b.bankname FROM banks b ORDER BY b.bankname;
+    IF NOT EXISTS (SELECT 1 FROM eapplications a WHERE a.eappsno = formno) THEN
+        SELECT CONCAT('Error: e-application ', IFNULL(formno, ''), ' not found') AS status;
+    ELSE
+        UPDATE eapplications a SET a.flag = 'RR', a.regno = regno WHERE a.eappsno = formno;
+        CALL sp_insertpart1(regno, scheduleid, studycentre, class, ay, regcentre, regby, formno, testfee, amount, `mode`, billno);
+    END IF;
+END $$
+
+-- The e-application's student (web profile and account) is copied into its registration; the application is done.
+DROP PROCEDURE IF EXISTS sp_efillregistration2 $$
+CREATE PROCEDURE sp_efillregistration2(IN eapps VARCHAR(20))
+BEGIN
+    DECLARE rno VARCHAR(25);
+    SELECT a.regno INTO rno FROM eapplications a WHERE a.eappsno = eapps;
+    IF rno IS NULL OR NOT EXISTS (SELECT 1 FROM registration r WHERE r.regno = rno) THEN
+        SELECT CONCAT('Error: no registration made from e-application ', IFNULL(eapps, '')) AS status;
+    ELSE
+        UPDATE registration r JOIN eapplications a ON a.eappsno = eapps LEFT JOIN webprofiles w ON w.username = a.username
+        LEFT JOIN usermaster u ON u.username = a.username
+        SET r.candidatename = TRIM(CONCAT_WS(' ', w.firstname, w.lastname)), r.sname1 = w.firstname, r.sname3 = w.lastname,
+            r.fathername = w.fathername, r.dateofbirth = w.dateofbirth, r.sex = w.sex, r.candidatemailid = w.email,
+            r.sid = IFNULL(r.sid, u.sid), r.programcode = IFNULL(r.programcode, a.programcode),
+            r.testcentre = IFNULL(r.testcentre, a.testcentre), r.testdate = IFNULL(r.testdate, a.testdate)
+        WHERE r.regno = rno;
+        UPDATE eapplications a SET a.flag = 'Done' WHERE a.eappsno = eapps;
+        SELECT 'Success' AS status;
+    END IF;
+END $$
+
+DELIMITER ;
+
+DELIMITER $$
+
+-- feecalc5 "Fee calculation sheet": the sheet's lines (feecalct) are made from the instalments chosen for the
+-- registration (duesm, else the mapped fee plan's), and the sheet goes for approval (feecalcrequest 'Waiting for
+-- L1 Approval', raised by whoever entered its instruments; a denied or waiting sheet is replaced, i.e. redone).
+DROP PROCEDURE IF EXISTS sp_VerifyAndUpdatefeecalct $$
+CREATE PROCEDURE sp_VerifyAndUpdatefeecalct(IN RegNo VARCHAR(25))
+BEGIN
+    DECLARE fp VARCHAR(250);
+    DECLARE t BIGINT;
+    SELECT m.feeplancode INTO fp FROM feeplanregmap m WHERE m.regno = RegNo;
+    IF fp IS NULL THEN
+        SELECT CONCAT('Error: no fee plan chosen for ', IFNULL(RegNo, '')) AS result;
+    ELSE
+        DELETE FROM feecalct WHERE feecalct.regno = RegNo AND feecalct.eno IS NULL;
+        IF EXISTS (SELECT 1 FROM duesm m WHERE m.eno = RegNo) THEN
+            INSERT INTO feecalct (regno, sname, course, installment, feehead, amount, tax, total, duedate, status)
+            SELECT RegNo, r.candidatename, f.program, ROW_NUMBER() OVER (ORDER BY g1_insdate(m.dt), m.id), m.feecat, m.amt,
+                   ROUND(m.amt * IFNULL(m.st, 0) / 100, 2), ROUND(m.amt * (1 + IFNULL(m.st, 0) / 100), 2), g1_insdate(m.dt),
+                   'Waiting for L1 Approval'
+            FROM duesm m JOIN feeplans f ON f.feeplancode = fp LEFT JOIN registration r ON r.regno = RegNo WHERE m.eno = RegNo;
+        ELSE
+            INSERT INTO feecalct (regno, sname, course, installment, feehead, amount, tax, total, duedate, status)
+            SELECT RegNo, r.candidatename, f.program, ROW_NUMBER() OVER (ORDER BY g1_insdate(x.insdate), x.id),
+                   CONCAT_WS(' - ', x.feehead, x.category), x.fee, ROUND(x.fee * IFNULL(x.stax, 0) / 100, 2),
+                   ROUND(x.fee * (1 + IFNULL(x.stax, 0) / 100), 2), g1_insdate(x.insdate), 'Waiting for L1 Approval'
+            FROM feeplandetails x JOIN feeplans f ON f.feeplancode = x.feeplancode LEFT JOIN registration r ON r.regno = RegNo
+            WHERE x.feeplancode = fp;
+        END IF;
+        SELECT MAX(f.slno) INTO t FROM feecalcrequest f
+        WHERE f.regno = RegNo AND f.status IN ('Waiting for L1 Approval', 'Denied');
+        IF t IS NULL THEN
+            INSERT INTO feecalcrequest (regno, status) VALUES (RegNo, 'Waiting for L1 Approval');
+            SET t = LAST_INSERT_ID();
+        END IF;
+        UPDATE feecalcrequest q JOIN feeplans f ON f.feeplancode = fp
+        SET q.status = 'Waiting for L1 Approval', q.centre = f.centre, q.program = f.program, q.feeplan = fp,
+            q.say = COALESCE((SELECT p.say FROM pendingenr p WHERE p.regno = RegNo ORDER BY p.id DESC LIMIT 1),
+                             CAST(IF(MONTH(CURDATE()) > 8, YEAR(CURDATE()) + 1, YEAR(CURDATE())) AS CHAR)),
+            q.raisedby = COALESCE((SELECT n.enteredby FROM paymentsn n WHERE n.eno = RegNo ORDER BY n.enteredon DESC LIMIT 1), q.raisedby),
+            q.raisedon = NOW(), q.reason = NULL,
+            q.formdate = COALESCE((SELECT p.formcollectedon FROM pendingenr p WHERE p.regno = RegNo ORDER BY p.id DESC LIMIT 1), CURDATE()),
+            q.exceptioncode = (SELECT p.exceptioncode FROM pendingenr p WHERE p.regno = RegNo ORDER BY p.id DESC LIMIT 1),
+            q.errorcode = (SELECT p.errorcode FROM pendingenr p WHERE p.regno = RegNo ORDER BY p.id DESC LIMIT 1)
+        WHERE q.slno = t;
+        SELECT CONCAT('Fee calculation sheet ', t, ' waiting for L1 approval') AS result;
+    END IF;
 END $$
 
 DELIMITER ;

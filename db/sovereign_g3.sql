@@ -201,7 +201,97 @@ ALTER TABLE neftrequests ADD COLUMN IF NOT EXISTS Appl_user_id VARCHAR(50) NULL,
     ADD COLUMN IF NOT EXISTS Infosenton DATETIME NULL, ADD COLUMN IF NOT EXISTS Recorddt DATETIME NULL,
     ADD COLUMN IF NOT EXISTS accountno VARCHAR(100) NULL, ADD COLUMN IF NOT EXISTS utr VARCHAR(100) NULL;
 
+-- Axis bank collection MIS lines (VerifyBank): one row a credited instrument, in the bank's column order; col 54 the
+-- instrument number matched with the program's instruments, 55 the instrument id found, 71 the match status
+-- ("Matched", "Manual", "Approval …"), 72 the bank's transaction id.
+CREATE TABLE IF NOT EXISTS axisbtxn (axisb_txn_id VARCHAR(100) NOT NULL PRIMARY KEY);
+ALTER TABLE axisbtxn ADD COLUMN IF NOT EXISTS pickup_point VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS pickup_location VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS pickup_date DATE NULL,
+    ADD COLUMN IF NOT EXISTS deposit_slip_no VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS deposit_date DATE NULL,
+    ADD COLUMN IF NOT EXISTS deposit_amount DECIMAL(14,2) NULL,
+    ADD COLUMN IF NOT EXISTS instrument_no VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS instrument_date DATE NULL,
+    ADD COLUMN IF NOT EXISTS instrument_amount DECIMAL(14,2) NULL,
+    ADD COLUMN IF NOT EXISTS drawee_bank VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS drawee_branch VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS drawer_name VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS credit_date DATE NULL,
+    ADD COLUMN IF NOT EXISTS credit_amount DECIMAL(14,2) NULL,
+    ADD COLUMN IF NOT EXISTS return_date DATE NULL,
+    ADD COLUMN IF NOT EXISTS return_reason VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS clearing_type VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS clearing_location VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS product_code VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS client_code VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS client_name VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS account_no VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS ifsc VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS micr VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment01 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment02 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment03 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment04 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment05 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment06 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment07 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment08 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment09 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment10 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment11 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment12 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment13 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment14 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment15 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment16 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment17 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment18 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment19 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment20 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment21 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment22 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment23 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment24 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment25 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment26 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment27 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment28 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment29 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS enrichment30 VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS ains VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS instrument_id VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS reversal_flag VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS reversal_date DATE NULL,
+    ADD COLUMN IF NOT EXISTS utr_no VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS sender_name VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS sender_account VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS sender_ifsc VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS remitter_info VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS narration VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS value_date DATE NULL,
+    ADD COLUMN IF NOT EXISTS posting_date DATE NULL,
+    ADD COLUMN IF NOT EXISTS branch_code VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS batch_no VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS sequence_no VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS manual_remarks VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS approved_by VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS match_status VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS data_flag VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS approved_on DATETIME NULL;
+
 DELIMITER $$
+
+-- A date the screens send as text: yyyy-MM-dd, dd-MM-yyyy, MM/dd/yyyy (a Date sent as text), ddMMyyyy; else NULL.
+DROP FUNCTION IF EXISTS g3_date $$
+CREATE FUNCTION g3_date(s VARCHAR(50)) RETURNS DATE DETERMINISTIC
+BEGIN
+    DECLARE d VARCHAR(50) DEFAULT SUBSTRING_INDEX(TRIM(IFNULL(s, '')), ' ', 1);
+    RETURN CASE WHEN d REGEXP '^[0-9]{4}-[0-9]{1,2}-[0-9]{1,2}$' THEN STR_TO_DATE(d, '%Y-%m-%d')
+                WHEN d REGEXP '^[0-9]{1,2}-[0-9]{1,2}-[0-9]{4}$' THEN STR_TO_DATE(d, '%d-%m-%Y')
+                WHEN d REGEXP '^[0-9]{1,2}/[0-9]{1,2}/[0-9]{4}$' THEN STR_TO_DATE(d, '%m/%d/%Y')
+                WHEN d REGEXP '^[0-9]{8}$' THEN STR_TO_DATE(d, '%d%m%Y') END;
+END $$
 
 -- ---------------------------------------------------------------- NEFT
 -- The credits a student may use: by application/enrolment number, UTR or account number; "Book", "Edfora"
@@ -477,8 +567,8 @@ BEGIN
     FROM neftmodify m JOIN neftmodifydetails d ON d.modid = m.modid AND d.raction = 'Recommend for Reverse Transfer'
          JOIN neftdetails n ON n.slno = m.neftslno LEFT JOIN centres c ON c.centre = m.centre
     WHERE m.status = status
-      AND DATE(m.raisedon) BETWEEN COALESCE(STR_TO_DATE(date1, '%Y-%m-%d'), STR_TO_DATE(date1, '%d%m%Y'), '1900-01-01')
-                               AND COALESCE(STR_TO_DATE(date2, '%Y-%m-%d'), STR_TO_DATE(date2, '%d%m%Y'), '2999-12-31')
+      AND DATE(m.raisedon) BETWEEN IFNULL(g3_date(date1), '1900-01-01')
+                               AND IFNULL(g3_date(date2), '2999-12-31')
     ORDER BY m.modid;
 END $$
 
@@ -505,8 +595,7 @@ DROP PROCEDURE IF EXISTS sp_InsertUPIConfirmation $$
 CREATE PROCEDURE sp_InsertUPIConfirmation(IN AccountNo VARCHAR(50), IN Amount VARCHAR(50), IN Dates VARCHAR(50),
     IN SenderUPI VARCHAR(50), IN RefNo VARCHAR(50))
 BEGIN
-    DECLARE d DATE DEFAULT COALESCE(STR_TO_DATE(Dates, '%Y-%m-%d'), STR_TO_DATE(Dates, '%d%m%Y'), STR_TO_DATE(Dates, '%d-%m-%Y'),
-                                    STR_TO_DATE(Dates, '%m/%d/%Y'));
+    DECLARE d DATE DEFAULT g3_date(Dates);
     IF d IS NULL OR Amount NOT REGEXP '^[0-9]+(\\.[0-9]+)?$' THEN
         SELECT 'Error: invalid date or amount' AS result;
     ELSEIF EXISTS (SELECT 1 FROM upiconfirmation u WHERE u.refno = RefNo) THEN
@@ -576,7 +665,7 @@ BEGIN
         INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
             clubid, splitid, status, createdon)
         VALUES (regno, scholtype, feehead, amount, strate,
-            COALESCE(STR_TO_DATE(insdate, '%d-%m-%Y'), STR_TO_DATE(insdate, '%Y-%m-%d'), STR_TO_DATE(insdate, '%d/%m/%Y'), CURDATE()),
+            IFNULL(g3_date(insdate), CURDATE()),
             mode, feecategory, scholper, favour, refundable, clubid, IFNULL(splitid, 0), 'Due', NOW());
         SELECT 'Saved' AS result;
     END IF;
@@ -603,8 +692,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getsplitmode $$
 CREATE PROCEDURE sp_getsplitmode(IN eno VARCHAR(25))
 BEGIN
-    SELECT DISTINCT s.mode FROM splits s WHERE s.eno = eno AND IFNULL(s.mode, '') <> ''
-    UNION SELECT 'PDC' UNION SELECT 'CDC';
+    SELECT DISTINCT s.mode FROM splits s WHERE s.eno = eno AND IFNULL(s.mode, '') <> '';
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getsplitdate $$
@@ -680,7 +768,7 @@ CREATE PROCEDURE sp_GenerateInsID_Mega(IN ccode VARCHAR(25), IN Insdated VARCHAR
 BEGIN
     INSERT INTO g3_counters (name, value) VALUES ('insid', 1) ON DUPLICATE KEY UPDATE value = value + 1;
     SELECT CONCAT(IFNULL(ccode, ''), '/MEGA/',
-                  DATE_FORMAT(COALESCE(STR_TO_DATE(Insdated, '%Y-%m-%d'), STR_TO_DATE(Insdated, '%d-%m-%Y'), CURDATE()), '%Y%m%d'),
+                  DATE_FORMAT(IFNULL(g3_date(Insdated), CURDATE()), '%Y%m%d'),
                   '/', LPAD((SELECT c.value FROM g3_counters c WHERE c.name = 'insid'), 6, '0')) AS insid;
 END $$
 
@@ -699,15 +787,15 @@ CREATE PROCEDURE sp_insertpayments_Mega(IN eno VARCHAR(25), IN mode VARCHAR(10),
     IN fav VARCHAR(200), IN insid VARCHAR(200), IN ReceiptID VARCHAR(200), IN DueAmt VARCHAR(200), IN DueDate VARCHAR(200),
     IN ScholAmt INT, IN ScholPer VARCHAR(50))
 BEGIN
-    DECLARE dd DATE DEFAULT COALESCE(STR_TO_DATE(DueDate, '%Y-%m-%d'), STR_TO_DATE(DueDate, '%d-%m-%Y'));
+    DECLARE dd DATE DEFAULT g3_date(DueDate);
     IF IFNULL(insamount, 0) <= 0 THEN
         SELECT 'Error: amount missing' AS result;
     ELSE
         INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre,
             paydate, enteredon, payid, splitid, favour, receiptno, status)
-        VALUES (insid, eno, mode, insno, COALESCE(STR_TO_DATE(dated, '%Y-%m-%d'), STR_TO_DATE(dated, '%d-%m-%Y'), CURDATE()),
+        VALUES (insid, eno, mode, insno, IFNULL(g3_date(dated), CURDATE()),
             drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode,
-            COALESCE(STR_TO_DATE(enteron, '%Y-%m-%d'), CURDATE()), NOW(), CAST(NULLIF(payid, '') AS INT),
+            IFNULL(g3_date(enteron), CURDATE()), NOW(), CAST(NULLIF(payid, '') AS INT),
             CAST(NULLIF(splitid, '') AS INT), fav, ReceiptID, IF(mode = 'PDC', 'Pending', NULL));
         UPDATE dues d SET d.status = 'Paid' WHERE d.eno = eno AND d.duedate = dd AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
         SELECT CONCAT('Successfully collected. Receipt ', IFNULL(ReceiptID, '')) AS result;
@@ -738,7 +826,7 @@ BEGIN
            p.amount, p.category, g3_accountname(p.favour, p.category) AS Accountname, p.centre
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = IFNULL(e.regno, p.eno)
     WHERE FIND_IN_SET(p.centre, centres) > 0 AND p.mode IN ('CDC', 'DD', 'PDC', 'CHQ', 'Cheque')
-      AND p.dated BETWEEN STR_TO_DATE(date1, '%Y-%m-%d') AND STR_TO_DATE(date2, '%Y-%m-%d')
+      AND p.dated BETWEEN g3_date(date1) AND g3_date(date2)
       AND IFNULL(p.insid, '') <> '' AND IFNULL(p.status, '') NOT IN ('Deposited', 'Cancelled', 'Replaced')
       AND NOT EXISTS (SELECT 1 FROM depositslipins i WHERE i.insid = p.insid)
     ORDER BY p.dated, p.insid;
@@ -751,7 +839,7 @@ BEGIN
     SELECT DISTINCT g3_accountname(p.favour, p.category) AS Accountname
     FROM payments p
     WHERE FIND_IN_SET(p.centre, centres) > 0 AND p.mode IN ('CDC', 'DD', 'PDC', 'CHQ', 'Cheque')
-      AND p.dated BETWEEN STR_TO_DATE(date1, '%Y-%m-%d') AND STR_TO_DATE(date2, '%Y-%m-%d')
+      AND p.dated BETWEEN g3_date(date1) AND g3_date(date2)
       AND IFNULL(p.insid, '') <> '' AND IFNULL(p.status, '') NOT IN ('Deposited', 'Cancelled', 'Replaced')
       AND NOT EXISTS (SELECT 1 FROM depositslipins i WHERE i.insid = p.insid)
     ORDER BY 1;
@@ -763,8 +851,8 @@ CREATE PROCEDURE sp_getfslips(IN centre VARCHAR(10), IN date1 VARCHAR(10), IN da
 BEGIN
     SELECT d.slipno FROM depositslip d
     WHERE d.centre = centre
-      AND d.depositdate BETWEEN COALESCE(STR_TO_DATE(date1, '%Y-%m-%d'), STR_TO_DATE(date1, '%d%m%Y'), '1900-01-01')
-                            AND COALESCE(STR_TO_DATE(date2, '%Y-%m-%d'), STR_TO_DATE(date2, '%d%m%Y'), '2999-12-31')
+      AND d.depositdate BETWEEN IFNULL(g3_date(date1), '1900-01-01')
+                            AND IFNULL(g3_date(date2), '2999-12-31')
     ORDER BY d.depositdate, d.slipno;
 END $$
 
@@ -775,7 +863,7 @@ BEGIN
     IF EXISTS (SELECT 1 FROM depositslip d WHERE d.slipno = slipno AND d.centre = centre) THEN
         SELECT CONCAT('Error: slip number ', slipno, ' already used') AS result;
     ELSE
-        INSERT INTO depositslip (slipno, centre, depositdate) VALUES (slipno, centre, STR_TO_DATE(date, '%Y-%m-%d'));
+        INSERT INTO depositslip (slipno, centre, depositdate) VALUES (slipno, centre, g3_date(date));
         SELECT LAST_INSERT_ID() AS sno;
     END IF;
 END $$
@@ -798,7 +886,7 @@ BEGIN
                g3_accountname(p.favour, p.category)
         FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = IFNULL(e.regno, p.eno)
         WHERE p.insid = insid LIMIT 1;
-        UPDATE payments p SET p.status = 'Deposited', p.statusdate = STR_TO_DATE(date, '%Y-%m-%d') WHERE p.insid = insid;
+        UPDATE payments p SET p.status = 'Deposited', p.statusdate = g3_date(date) WHERE p.insid = insid;
         SELECT 'Saved' AS result;
     END IF;
 END $$
@@ -811,7 +899,7 @@ BEGIN
         SELECT CONCAT('Error: slip number ', slipno, ' already used') AS sno;
     ELSE
         INSERT INTO depositslip (slipno, centre, depositdate, createdby)
-        VALUES (slipno, centre, COALESCE(STR_TO_DATE(date, '%Y-%m-%d'), STR_TO_DATE(date, '%d%m%Y')), user);
+        VALUES (slipno, centre, g3_date(date), user);
         SELECT LAST_INSERT_ID() AS sno;
     END IF;
 END $$
@@ -826,7 +914,7 @@ BEGIN
     ELSE
         INSERT INTO depositslipins (sno, insid, eno, name, mode, insno, insdate, bank, amount, cat, accname)
         VALUES (sno, insid, eno, name, mode, insno,
-                COALESCE(STR_TO_DATE(date, '%Y-%m-%d'), STR_TO_DATE(date, '%d-%m-%Y'), STR_TO_DATE(date, '%d%m%Y')),
+                g3_date(date),
                 bank, amount, cat, accname);
         SELECT 'Saved' AS result;
     END IF;
@@ -892,7 +980,7 @@ END $$
 DROP PROCEDURE IF EXISTS spf_getpreviousbal $$
 CREATE PROCEDURE spf_getpreviousbal(IN acnumber VARCHAR(50), IN valuedate VARCHAR(10), IN flag VARCHAR(10))
 BEGIN
-    DECLARE v DATE DEFAULT STR_TO_DATE(valuedate, '%Y-%m-%d');
+    DECLARE v DATE DEFAULT g3_date(valuedate);
     IF flag = 'Delete' THEN
         DELETE FROM fdailybankst WHERE fdailybankst.acnumber = acnumber AND fdailybankst.valuedate = v;
     END IF;
@@ -911,7 +999,7 @@ CREATE PROCEDURE spf_insertdailybankst(IN acnumber VARCHAR(50), IN valuedate VAR
     IN feecredits DECIMAL(18,2), IN othercredits DECIMAL(18,2), IN bankcharges DECIMAL(18,2), IN transfers DECIMAL(18,2),
     IN flag VARCHAR(10))
 BEGIN
-    DECLARE v DATE DEFAULT STR_TO_DATE(valuedate, '%Y-%m-%d');
+    DECLARE v DATE DEFAULT g3_date(valuedate);
     IF NOT EXISTS (SELECT 1 FROM fbankmaster b WHERE b.acnumber = acnumber) THEN
         SELECT 'FOREIGN KEY: account not in the bank master' AS result;
     ELSEIF IFNULL(flag, '') <> 'Insert' AND EXISTS (SELECT 1 FROM fdailybankst s WHERE s.acnumber = acnumber AND s.valuedate = v) THEN
@@ -930,8 +1018,8 @@ CREATE PROCEDURE spf_insertAdjustment(IN acnumber VARCHAR(50), IN statementdate 
     IN feecredits DECIMAL(18,2), IN othercredits DECIMAL(18,2), IN bankcharges DECIMAL(18,2), IN transfers DECIMAL(18,2),
     IN flag VARCHAR(10))
 BEGIN
-    DECLARE s DATE DEFAULT STR_TO_DATE(statementdate, '%Y-%m-%d');
-    DECLARE v DATE DEFAULT STR_TO_DATE(valuedate, '%Y-%m-%d');
+    DECLARE s DATE DEFAULT g3_date(statementdate);
+    DECLARE v DATE DEFAULT g3_date(valuedate);
     IF NOT EXISTS (SELECT 1 FROM fbankmaster b WHERE b.acnumber = acnumber) THEN
         SELECT 'FOREIGN KEY: account not in the bank master' AS result;
     ELSEIF IFNULL(flag, '') <> 'Insert' AND EXISTS (SELECT 1 FROM fbankadjust a WHERE a.acnumber = acnumber AND a.statementdate = s AND a.valuedate = v) THEN
@@ -1093,13 +1181,21 @@ CREATE FUNCTION g3_taxdiff(amount DECIMAL(12,2), rate DECIMAL(10,2)) RETURNS BIG
     RETURN GREATEST(0, ROUND(amount * ((SELECT CAST(s.value AS DECIMAL(10,2)) FROM settings s WHERE s.name = 'strate') - rate)
                              / (100 + rate), 0)) $$
 
+DROP FUNCTION IF EXISTS g3_refundable $$
+CREATE FUNCTION g3_refundable(e VARCHAR(25), category VARCHAR(200)) RETURNS INT READS SQL DATA
+    RETURN IFNULL((SELECT MAX(d.refundable IN ('Yes', 'Y', 'Refundable')) FROM dues d WHERE d.eno = e AND d.feecategory = category), 0) $$
+
+-- Tax difference still owed to a company (FL / ED / USA) on the refundable (R), non-refundable (N) or all (A)
+-- instruments, less what was collected as "Tax Difference" for the company.
 DROP FUNCTION IF EXISTS g3_taxbalance $$
-CREATE FUNCTION g3_taxbalance(e VARCHAR(25), company VARCHAR(10)) RETURNS BIGINT READS SQL DATA
-    RETURN IFNULL((SELECT SUM(g3_taxdiff(p.amount, p.instax)) FROM payments p
+CREATE FUNCTION g3_taxbalance(e VARCHAR(25), company VARCHAR(10), kind VARCHAR(1)) RETURNS BIGINT READS SQL DATA
+    RETURN GREATEST(0,
+           IFNULL((SELECT SUM(g3_taxdiff(p.amount, p.instax)) FROM payments p
                    WHERE p.eno = e AND p.instax IS NOT NULL AND p.instax < 100 AND IFNULL(p.category, '') <> 'Tax Difference'
-                     AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') AND g3_company(p.favour) = company), 0)
+                     AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') AND g3_company(p.favour) = company
+                     AND (kind = 'A' OR g3_refundable(e, p.category) = (kind = 'R'))), 0)
          - IFNULL((SELECT SUM(p.amount) FROM payments p WHERE p.eno = e AND p.category = 'Tax Difference'
-                     AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled') AND g3_company(p.favour) = company), 0) $$
+                     AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled') AND g3_company(p.favour) = company), 0)) $$
 
 -- Instrumentid, insdate, balance, company, then the totals: Balance FL/ED/USA and Already Paid FL/ED/USA.
 DROP PROCEDURE IF EXISTS sp_ToCollectTaxDiffInstrumentwise $$
@@ -1107,7 +1203,7 @@ CREATE PROCEDURE sp_ToCollectTaxDiffInstrumentwise(IN eno VARCHAR(1000))
 BEGIN
     SELECT p.insid AS Instrumentid, DATE_FORMAT(p.dated, '%Y-%m-%d') AS insdate, g3_taxdiff(p.amount, p.instax) AS balance,
            g3_company(p.favour) AS company,
-           g3_taxbalance(eno, 'FL') AS BalanceFL, g3_taxbalance(eno, 'ED') AS BalanceED, g3_taxbalance(eno, 'USA') AS BalanceUSA,
+           g3_taxbalance(eno, 'FL', 'A') AS BalanceFL, g3_taxbalance(eno, 'ED', 'A') AS BalanceED, g3_taxbalance(eno, 'USA', 'A') AS BalanceUSA,
            (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND g3_company(x.favour) = 'FL') AS PaidFL,
            (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND g3_company(x.favour) = 'ED') AS PaidED,
            (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND g3_company(x.favour) = 'USA') AS PaidUSA
@@ -1131,9 +1227,9 @@ BEGIN
             enteredon, favour, receiptno, status)
         VALUES (CONCAT(IFNULL(ccode, ''), '/STD/', LPAD((SELECT c.value FROM g3_counters c WHERE c.name = 'insid'), 6, '0')),
             eno, mode, insno,
-            COALESCE(STR_TO_DATE(dated, '%Y-%m-%d'), STR_TO_DATE(dated, '%d-%m-%Y'), STR_TO_DATE(dated, '%d%m%Y'), CURDATE()),
+            IFNULL(g3_date(dated), CURDATE()),
             drawnfrom, insamount, insdue, instax, 'Tax Difference', eby, ccode, CURDATE(), NOW(),
-            CASE UPPER(IFNULL(company, '')) WHEN 'SOLRENOR' THEN 'FL' WHEN 'ZALDEDOR' THEN 'ED' WHEN '' THEN 'FL' ELSE company END,
+            g3_companykey(company),
             CONCAT('STD', LPAD((SELECT c.value FROM g3_counters c WHERE c.name = 'insid'), 8, '0')), IF(mode = 'PDC', 'Pending', NULL));
         SELECT 'Saved' AS result;
     END IF;
@@ -1148,38 +1244,43 @@ BEGIN
          ORDER BY p.dated DESC LIMIT 1));
 END $$
 
--- strcoll: the companies the student owes tax difference to, and the balance of one.
+-- strcoll: the companies the student owes tax difference to, and the balance due to one (SOLRENOR, USA, ZALDEDOR) on
+-- the refundable (nr), non-refundable (nn) or all (n) instruments.
+DROP FUNCTION IF EXISTS g3_companykey $$
+CREATE FUNCTION g3_companykey(company VARCHAR(50)) RETURNS VARCHAR(10) DETERMINISTIC
+    RETURN CASE UPPER(IFNULL(company, '')) WHEN 'SOLRENOR' THEN 'FL' WHEN 'ZALDEDOR' THEN 'ED' WHEN 'USA' THEN 'USA'
+                WHEN '' THEN 'FL' ELSE g3_company(company) END $$
+
 DROP PROCEDURE IF EXISTS spn_strcomp $$
 CREATE PROCEDURE spn_strcomp(IN eno VARCHAR(25))
 BEGIN
-    SELECT x.company FROM (SELECT 'SOLRENOR' AS company, 'FL' AS c UNION ALL SELECT 'ZALDEDOR', 'ED' UNION ALL SELECT 'USA', 'USA') x
-    WHERE g3_taxbalance(eno, x.c) > 0;
+    SELECT x.company FROM (SELECT 'SOLRENOR' AS company UNION ALL SELECT 'ZALDEDOR' UNION ALL SELECT 'USA') x
+    WHERE g3_taxbalance(eno, g3_companykey(x.company), 'A') > 0;
 END $$
 
 DROP PROCEDURE IF EXISTS spn_strdetail2nr $$
 CREATE PROCEDURE spn_strdetail2nr(IN eno VARCHAR(25), IN company VARCHAR(25))
 BEGIN
-    SELECT g3_taxbalance(eno, 'FL') AS balance;
+    SELECT g3_taxbalance(eno, g3_companykey(company), 'R') AS balance;
 END $$
 
 DROP PROCEDURE IF EXISTS spn_strdetail2nn $$
 CREATE PROCEDURE spn_strdetail2nn(IN eno VARCHAR(25), IN company VARCHAR(25))
 BEGIN
-    SELECT g3_taxbalance(eno, 'USA') AS balance;
+    SELECT g3_taxbalance(eno, g3_companykey(company), 'N') AS balance;
 END $$
 
 DROP PROCEDURE IF EXISTS spn_strdetail2n $$
 CREATE PROCEDURE spn_strdetail2n(IN eno VARCHAR(25), IN company VARCHAR(25))
 BEGIN
-    SELECT g3_taxbalance(eno, 'ED') AS balance;
+    SELECT g3_taxbalance(eno, g3_companykey(company), 'A') AS balance;
 END $$
 
--- The date of the student's last instrument (a tax-difference instrument may not be dated before it).
+-- The enrolment's final due date (a tax-difference instrument may not be dated after it and today).
 DROP PROCEDURE IF EXISTS spn_getlastdt $$
 CREATE PROCEDURE spn_getlastdt(IN eno VARCHAR(25))
 BEGIN
-    SELECT DATE_FORMAT(IFNULL(MAX(p.dated), CURDATE()), '%Y-%m-%d') AS lastdt FROM payments p
-    WHERE p.eno = eno AND IFNULL(p.category, '') <> 'Tax Difference';
+    SELECT DATE_FORMAT(IFNULL(MAX(d.duedate), CURDATE()), '%Y-%m-%d') AS lastdt FROM dues d WHERE d.eno = eno;
 END $$
 
 -- strcollection2: the favour of the tax-difference instrument (the student's company).
@@ -1201,16 +1302,16 @@ BEGIN
     SELECT 'OK' AS result;
 END $$
 
--- Instruments that may be replaced (not yet deposited / cleared): Category, Favour, Insdate, Mode, stax (rate),
+-- Instruments that may be replaced (not yet deposited / cleared): Category, Favour, Insdate, Mode, stax (the tax),
 -- Fee, Refundable, clubid (the instrument's payid), splitid, Fee+Tax, then enrollmentno, candidatename, fathername.
 DROP PROCEDURE IF EXISTS g3_replaceins $$
 CREATE PROCEDURE g3_replaceins(IN eno VARCHAR(1000), IN elnotor INT)
 BEGIN
-    SELECT p.category AS Category, p.favour AS Favour, DATE_FORMAT(p.dated, '%d-%m-%Y') AS Insdate, p.mode AS Mode,
-           IF(IFNULL(p.insdue, 0) > 0, ROUND((p.amount - p.insdue) * 100 / p.insdue, 2), 0) AS stax,
-           IFNULL(p.insdue, p.amount) AS Fee,
+    SELECT p.category AS Category, p.favour AS Favour, DATE_FORMAT(p.dated, '%Y-%m-%d') AS Insdate, p.mode AS Mode,
+           CAST(ROUND(p.amount - IFNULL(p.insdue, p.amount)) AS SIGNED) AS stax,
+           CAST(ROUND(IFNULL(p.insdue, p.amount)) AS SIGNED) AS Fee,
            IFNULL((SELECT MIN(d.refundable) FROM dues d WHERE d.eno = p.eno AND d.feecategory = p.category), 'No') AS Refundable,
-           IFNULL(p.payid, 0) AS clubid, IFNULL(p.splitid, 0) AS splitid, p.amount AS FeeTax,
+           IFNULL(p.payid, 0) AS clubid, IFNULL(p.splitid, 0) AS splitid, CAST(ROUND(p.amount) AS SIGNED) AS FeeTax,
            p.eno AS enrollmentno, r.candidatename, r.fathername
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = IFNULL(e.regno, p.eno)
     WHERE p.eno = eno AND p.mode IN ('PDC', 'CDC', 'DD') AND IFNULL(p.status, '') IN ('', 'Pending', 'Bounced')
@@ -1253,8 +1354,8 @@ BEGIN
         INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre,
             paydate, enteredon, payid, splitid, favour, status)
         VALUES (insid, eno, mode, insno,
-            COALESCE(STR_TO_DATE(dated, '%Y-%m-%d'), STR_TO_DATE(dated, '%d-%m-%Y'), STR_TO_DATE(dated, '%d%m%Y')),
-            drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode, COALESCE(STR_TO_DATE(enteron, '%Y-%m-%d'), CURDATE()),
+            g3_date(dated),
+            drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode, IFNULL(g3_date(enteron), CURDATE()),
             NOW(), CAST(NULLIF(payid, '') AS INT), CAST(NULLIF(splitid, '') AS INT), fav, IF(IFNULL(insid, '') <> '', 'Prepaid', NULL));
         SELECT 'Saved' AS result;
     END IF;
@@ -1313,8 +1414,8 @@ BEGIN
     ELSE
         INSERT INTO wallet (createdby, who, mode, insno, insdate, drawn, amount, validtill, usedfor, centre, category, splfee, refno,
             balance, createdon)
-        VALUES (user, who, mode, insno, COALESCE(STR_TO_DATE(insdate, '%Y-%m-%d'), STR_TO_DATE(insdate, '%d%m%Y')), drawn, amt,
-            COALESCE(STR_TO_DATE(vtill, '%Y-%m-%d'), STR_TO_DATE(vtill, '%d%m%Y')), usedfor, centre, acc, splfee, refno, amt, NOW());
+        VALUES (user, who, mode, insno, g3_date(insdate), drawn, amt,
+            g3_date(vtill), usedfor, centre, acc, splfee, refno, amt, NOW());
         SELECT CONCAT('W', LPAD(LAST_INSERT_ID(), 6, '0')) AS id;
     END IF;
 END $$
@@ -1459,7 +1560,7 @@ BEGIN
     SELECT p.paydate AS CollectedOn, p.centre AS Centre, p.mode AS Mode, COUNT(*) AS Instruments, SUM(p.amount) AS Collected,
            SUM(IF(i.insid IS NULL, 0, p.amount)) AS Deposited, SUM(IF(i.insid IS NULL, p.amount, 0)) AS NotDeposited
     FROM payments p LEFT JOIN depositslipins i ON i.insid = p.insid
-    WHERE p.paydate BETWEEN STR_TO_DATE(startdate, '%Y-%m-%d') AND STR_TO_DATE(enddate, '%Y-%m-%d')
+    WHERE p.paydate BETWEEN g3_date(startdate) AND g3_date(enddate)
       AND IFNULL(p.status, '') NOT IN ('Cancelled', 'Replaced')
     GROUP BY p.paydate, p.centre, p.mode ORDER BY p.paydate, p.centre, p.mode;
 END $$
@@ -1471,7 +1572,7 @@ BEGIN
     SELECT q.Appl_user_id, q.Req_id, q.Req_dtls, q.Stts_flg, q.Corp_code, q.Err_cd, q.Err_desc, q.Req_dt_time, q.Amount,
            q.Infosenton, q.Recorddt
     FROM neftrequests q
-    WHERE DATE(q.Req_dt_time) BETWEEN STR_TO_DATE(startdate, '%Y-%m-%d') AND STR_TO_DATE(enddate, '%Y-%m-%d')
+    WHERE DATE(q.Req_dt_time) BETWEEN g3_date(startdate) AND g3_date(enddate)
       AND NOT EXISTS (SELECT 1 FROM neftdetails n WHERE n.txnno = q.utr)
     ORDER BY q.Req_dt_time;
 END $$
@@ -1488,5 +1589,60 @@ BEGIN
         UPDATE neftrequests q SET q.Stts_flg = 'Imported', q.Recorddt = NOW() WHERE q.Req_id = Req_id;
         SELECT LAST_INSERT_ID() AS slno, Req_id AS Req_id;
     END IF;
+END $$
+
+-- ---------------------------------------------------------------- bank statement check (VerifyBank)
+-- Pickup points "nn$centre": all centres (sp_verify1) or the user's (sp_verify2, "*" = all).
+DROP PROCEDURE IF EXISTS sp_verify1 $$
+CREATE PROCEDURE sp_verify1()
+BEGIN
+    SELECT CONCAT(LPAD(ROW_NUMBER() OVER (ORDER BY c.centre), 2, '0'), '$', c.centre) AS pickup FROM centres c ORDER BY c.centre;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_verify2 $$
+CREATE PROCEDURE sp_verify2(IN study VARCHAR(20))
+BEGIN
+    SELECT CONCAT(LPAD(ROW_NUMBER() OVER (ORDER BY c.centre), 2, '0'), '$', c.centre) AS pickup FROM centres c
+    WHERE study = '*' OR FIND_IN_SET(c.centre, REPLACE(study, ' ', '')) > 0 ORDER BY c.centre;
+END $$
+
+-- The data flags of the pickups' lines credited between the dates ("NULL" for lines without one).
+DROP PROCEDURE IF EXISTS sp_readdataflag $$
+CREATE PROCEDURE sp_readdataflag(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN pic VARCHAR(4000))
+BEGIN
+    SELECT DISTINCT IFNULL(a.data_flag, 'NULL') AS data_flag FROM axisbtxn a
+    WHERE a.credit_date BETWEEN g3_date(date1) AND g3_date(date2) AND FIND_IN_SET(a.pickup_point, pic) > 0
+    ORDER BY 1;
+END $$
+
+DROP PROCEDURE IF EXISTS readaxisbtxn $$
+CREATE PROCEDURE readaxisbtxn(IN crdate1 VARCHAR(10), IN crdate2 VARCHAR(10), IN dataflag VARCHAR(100), IN filter VARCHAR(200),
+    IN pickups VARCHAR(4000))
+BEGIN
+    SELECT a.pickup_point, a.pickup_location, a.pickup_date, a.deposit_slip_no, a.deposit_date, a.deposit_amount, a.instrument_no, a.instrument_date, a.instrument_amount, a.drawee_bank, a.drawee_branch, a.drawer_name, a.credit_date, a.credit_amount, a.return_date, a.return_reason, a.clearing_type, a.clearing_location, a.product_code, a.client_code, a.client_name, a.account_no, a.ifsc, a.micr, a.enrichment01, a.enrichment02, a.enrichment03, a.enrichment04, a.enrichment05, a.enrichment06, a.enrichment07, a.enrichment08, a.enrichment09, a.enrichment10, a.enrichment11, a.enrichment12, a.enrichment13, a.enrichment14, a.enrichment15, a.enrichment16, a.enrichment17, a.enrichment18, a.enrichment19, a.enrichment20, a.enrichment21, a.enrichment22, a.enrichment23, a.enrichment24, a.enrichment25, a.enrichment26, a.enrichment27, a.enrichment28, a.enrichment29, a.enrichment30, a.ains, a.instrument_id, a.reversal_flag, a.reversal_date, a.utr_no, a.sender_name, a.sender_account, a.sender_ifsc, a.remitter_info, a.narration, a.value_date, a.posting_date, a.branch_code, a.batch_no, a.sequence_no, a.manual_remarks, a.approved_by, a.match_status, a.axisb_txn_id, a.data_flag, a.approved_on
+    FROM axisbtxn a
+    WHERE a.credit_date BETWEEN g3_date(crdate1) AND g3_date(crdate2)
+      AND (IFNULL(pickups, '') = '' OR FIND_IN_SET(a.pickup_point, pickups) > 0)
+      AND (IFNULL(dataflag, '') = '' OR (dataflag = 'NULL' AND a.data_flag IS NULL) OR FIND_IN_SET(a.data_flag, dataflag) > 0)
+      AND (IFNULL(filter, '') = '' OR filter IN (a.instrument_no, a.ains, a.instrument_id, a.drawer_name, a.deposit_slip_no, a.utr_no))
+    ORDER BY a.credit_date, a.pickup_point;
+END $$
+
+-- The instrument id of an instrument number (the newest instrument of that number).
+DROP PROCEDURE IF EXISTS sp_getdbsseq $$
+CREATE PROCEDURE sp_getdbsseq(IN ains1 VARCHAR(20))
+BEGIN
+    SELECT p.insid FROM payments p WHERE p.insno = ains1 OR p.insno = LPAD(ains1, 6, '0') ORDER BY p.enteredon DESC LIMIT 1;
+END $$
+
+-- A line matched by hand ("Manual": the revised instrument id typed) or approved (with the remark).
+DROP PROCEDURE IF EXISTS AxisBMatch_Approvals $$
+CREATE PROCEDURE AxisBMatch_Approvals(IN Approvalcode VARCHAR(50), IN AxisbTxnId VARCHAR(100), IN ManualRemarks VARCHAR(100),
+    IN login VARCHAR(100), IN RevisedInstrumentid VARCHAR(100))
+BEGIN
+    UPDATE axisbtxn a SET a.instrument_id = IFNULL(NULLIF(RevisedInstrumentid, ''), a.instrument_id),
+        a.manual_remarks = ManualRemarks, a.approved_by = login, a.approved_on = NOW(),
+        a.match_status = IF(Approvalcode = 'Manual', 'Manual Matched', 'Approved')
+    WHERE a.axisb_txn_id = AxisbTxnId;
 END $$
 DELIMITER ;

@@ -2192,11 +2192,14 @@ BEGIN
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getadminbatches $$
+-- The batches of the centre and program for the enrolment's years (all the program's batches when none is for them).
 CREATE PROCEDURE sp_getadminbatches(IN centre VARCHAR(25), IN program VARCHAR(20), IN years VARCHAR(10))
 BEGIN
     SELECT a.BatchName FROM AdminBatches a
     WHERE a.CentreCode = centre AND (a.ProgramCode = program OR program LIKE CONCAT(a.ProgramCode, ' %'))
-      AND (years IS NULL OR years = '' OR a.Years = years)
+      AND (years IS NULL OR years = '' OR a.Years = years
+           OR NOT EXISTS (SELECT 1 FROM AdminBatches b WHERE b.CentreCode = centre AND b.Years = years
+                          AND (b.ProgramCode = program OR program LIKE CONCAT(b.ProgramCode, ' %'))))
     ORDER BY a.BatchName;
 END $$
 

@@ -106,4 +106,42 @@ Public Class FormsBTests
         End Try
     End Sub
 
+
+    <Fact>
+    Public Sub CollectAdditionalByNeftTakesTheTransactionChosenOnTheNeftScreen()
+        Dim eno = "FB" & DateTime.Now.ToString("HHmmssfff")
+        Ui.SignIn()
+        Exec("INSERT INTO neftdetails (regno, amount, txnno, category, recorddt, received) VALUES (@p0, 2000, @p1, 'Course Fee', NOW(), 0)", eno, "UTR" & eno)
+        Dim enr = OpenEnrolment(eno)
+        Try
+            Click(enr, "CollectAdditionalToolStripMenuItem")
+            Dim add = Panel(enr, "SplitContainer1", True).Controls(0)
+            Ctl(Of ComboBox)(add, "cmbco").SelectedIndex = 0
+            Ctl(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
+            Ctl(Of TextBox)(add, "tamount").Text = "2000"
+            Ctl(Of ComboBox)(add, "cmbmode").SelectedItem = "NEFT"
+            Ui.Pump()
+            Dim neft = Panel(enr, "SplitContainer2", False).Controls(0)
+            Assert.Equal("NEFT", neft.GetType().Name)
+            Dim grid = Ctl(Of DataGridView)(neft, "dgschol")
+            Assert.Equal("UTR" & eno, CStr(grid.Item(1, 0).Value))
+            grid.Item(2, 0).Value = True
+            Ctl(Of Button)(neft, "Button2").PerformClick()
+            Ui.Pump()
+            Assert.Equal(0, Panel(enr, "SplitContainer2", False).Controls.Count)
+            Assert.NotEqual("", Ctl(Of TextBox)(add, "tinsno").Text)
+            Ctl(Of Button)(add, "bend").PerformClick()
+            Ui.Pump()
+            Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Collected. Receipt No. RT"))
+            Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+                cn.Open()
+                Dim cmd As New SqlCommand("SELECT n.usedforremark FROM neftdetails n JOIN payments p ON p.insno = CAST(n.slno AS CHAR) WHERE p.eno = @eno AND p.mode = 'NEFT'", cn)
+                cmd.Parameters.AddWithValue("@eno", eno)
+                Assert.Equal(eno, CStr(cmd.ExecuteScalar()))
+            End Using
+        Finally
+            enr.Parent.FindForm().Close()
+        End Try
+    End Sub
+
 End Class

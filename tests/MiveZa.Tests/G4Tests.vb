@@ -121,4 +121,29 @@ Public Class G4Tests
         Assert.Contains(Messages, Function(m) m.Contains("saved with ID"))
     End Sub
 
+    <Fact>
+    Public Sub CentreTransferRequestIsSavedAsRaised()
+        SignInC001()
+        Dim eno = "G4" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO enrollment (eno, cstudy, cprogram, batchcode, feeplancode) VALUES (@p0, 'C001', 'P101', 'B1', 'FP1')", eno)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_centre = "C001"
+        MiveZa.global1.current_program = "P101"
+        MiveZa.global1.current_batch = "B1"
+        MiveZa.global1.current_feeplan = "FP1"
+        MiveZa.global1.transoption = "Centre"
+        Dim f As New MiveZa.transfer3
+        f.Show()
+        Pump()
+        Find(Of ComboBox)(f, "cmbmode").SelectedIndex = 0
+        Find(Of TextBox)(f, "treason").Text = "moving city"
+        Find(Of Button)(f, "Button3").PerformClick()
+        Pump()
+        f.Close()
+        Dim saved = Query("SELECT slno, status, treason FROM transferrequest WHERE eno = @p0", eno)
+        Assert.Equal(1, saved.Rows.Count)
+        Assert.Equal("Raised", saved.Rows(0)("status").ToString())
+        Assert.Contains("Request Saved with Tranfer request id " & saved.Rows(0)("slno").ToString(), Messages)
+    End Sub
+
 End Class

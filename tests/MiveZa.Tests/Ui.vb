@@ -11,6 +11,8 @@ Public Module Ui
     Public ReadOnly Messages As New List(Of String)
     ''' <summary>The button a message box is answered with (its text, e.g. "OK", "Yes", "No").</summary>
     Public Answer As String = "OK"
+    ''' <summary>When set, answers each VB input box: given its title and prompt, the text to type before OK.</summary>
+    Public Typed As Func(Of String, String)
     Private WithEvents Watch As Timer
 
     Public Sub StartWatch()
@@ -23,6 +25,11 @@ Public Module Ui
 
     Private Sub Watch_Tick(sender As Object, e As EventArgs) Handles Watch.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Typed IsNot Nothing AndAlso f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox).Any() Then
+                Dim prompt = f.Text & " " & String.Join(" ", f.Controls.OfType(Of Label).Select(Function(l) l.Text))
+                f.Controls.OfType(Of TextBox).First().Text = Typed(prompt)
+                f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+            End If
             If f.GetType().Name <> "MessageBoxForm" Then Continue For
             Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f))
             Messages.Add(If(text, f.Text))

@@ -1,0 +1,469 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' Group 1 screens (enrolment home, the new-enrolment input screens, approvals, FGS, eApplication) against the
+''' procedures of db/sovereign_g1.sql, hosted in the Eform1 shell as Home hosts them.
+''' </summary>
+Public Class G1Tests
+
+    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
+        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(sql As String, ParamArray values() As Object) As String
+        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Return Convert.ToString(cmd.ExecuteScalar())
+        End Using
+    End Function
+
+    ''' <summary>The shell's default instance (the one the screens size themselves against).</summary>
+    Private Shared Function Shell() As Form
+        Dim proj = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject")
+        Dim forms = proj.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
+    End Function
+
+    Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
+        Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
+        Return If(second, sc.Panel2, sc.Panel1)
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(f As Control, name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Answers the VB input box titled <paramref name="title"/> with <paramref name="text"/>.</summary>
+    Private Shared Function AnswerInputBox(title As String, text As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = title).ToList()
+                                   box.Controls.OfType(Of TextBox).First().Text = text
+                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
+    Private Shared Function NewRegistration() As String
+        Ui.SignIn()
+        Dim regno = "26HY04" & DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "7")
+        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
+             "candidatemailid, address, city, pin, state, regcentre, result, regdate) VALUES (@p0, @p1, 'Kiran Rao', 'Mohan Rao', " &
+             "'2011-05-04', 'M', '09', '9876500011', 'kiran@example.com', '1 Lake Road', 'Hyderabad', '500001', 'Telangana', 'HY', 'SEL', NOW())",
+             regno, "S" & regno.Substring(6))
+        Return regno
+    End Function
+
+    ''' <summary>An enrolment of the registration; its 13-character number.</summary>
+    Private Shared Function NewEnrolment(regno As String) As String
+        Dim eno = "HY26" & DateTime.Now.ToString("HHmmssfff")
+        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
+             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
+        Return eno
+    End Function
+
+    Private Shared Function OpenShell(screen As String) As Form
+        Ui.SignIn()
+        MiveZa.global1.current_screen = screen
+        Dim f = Shell()
+        f.Show()
+        Ui.Pump()
+        Return f
+    End Function
+
+    Private Shared Function OpenEnrolment(eno As String, regno As String) As MiveZa.enrscr1
+        Dim f = OpenShell("EditEno")
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = regno
+        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
+        Pane("SplitContainer1", False).Controls.Add(enr)
+        enr.Show()
+        Ui.Pump()
+        Return enr
+    End Function
+
+    Private Shared Sub Click(f As Form, item As String)
+        Dim strip = CType(f.Controls.Find("MenuStrip1", True)(0), MenuStrip)
+        FindItem(strip.Items, item).PerformClick()
+        Ui.Pump()
+    End Sub
+
+    Private Shared Function FindItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
+        For Each i In items.OfType(Of ToolStripMenuItem)()
+            If i.Name = name Then Return i
+            Dim inner = FindItem(i.DropDownItems, name)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The academic year escreen1 selects (next year from September).</summary>
+    Private Shared Function Ay() As String
+        Return CStr(If(DateTime.Today.Month > 8, DateTime.Today.Year + 1, DateTime.Today.Year))
+    End Function
+
+    ''' <summary>A fee calculation sheet of the registration waiting for the given level.</summary>
+    Private Shared Function NewFeeSheet(regno As String, status As String, exceptions As String) As Integer
+        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate, exceptioncode) " &
+             "VALUES (@p0, @p1, 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', @p3, '10002', NOW(), CURDATE(), @p2)", regno, status, exceptions, Ay())
+        Return CInt(Scalar("SELECT MAX(slno) FROM feecalcrequest WHERE regno = @p0", regno))
+    End Function
+
+    <Fact>
+    Public Sub EnrolmentHomeShowsTheStudentOfTheEnrolment()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Dim enr = OpenEnrolment(eno, regno)
+        Try
+            Assert.Equal("Kiran Rao", Ctl(Of Label)(enr, "Lname").Text)
+            Assert.Equal("P101", Ctl(Of Label)(enr, "Lprogram").Text)
+            Assert.Equal("HYP101FP1", Ctl(Of Label)(enr, "Lfeeplan").Text)
+            Assert.Equal("HY-P101-26-A", MiveZa.global1.current_batch)
+        Finally
+            Shell().Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BlacklistMenuBlacklistsTheEnrolmentOnYes()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Dim enr = OpenEnrolment(eno, regno)
+        Dim answer = AnswerInputBox("Black list Status", "YES")
+        Try
+            Click(enr, "BlacklistToolStripMenuItem")
+            Assert.Contains("Successfully Blacklisted", Ui.Messages)
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM blacklist WHERE eno = @p0", eno))
+        Finally
+            answer.Stop()
+            Shell().Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TransferStatusTellsTheOpenRequest()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, status, ron) VALUES (@p0, 'HY', 'HY', 'Forwarded', NOW())", eno)
+        Dim enr = OpenEnrolment(eno, regno)
+        Try
+            Click(enr, "TransferToolStripMenuItem2")
+            Assert.Contains("FORWARDED", Ui.Messages)
+        Finally
+            Shell().Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FinaliseTransferMovesTheEnrolmentToTheApprovedBatch()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sbatch, dbatch, status, ron, aon) " &
+             "VALUES (@p0, 'HY', 'HY', 'P101', 'P101', 'HY-P101-26-A', 'HY-P101-26-B', 'Approved', NOW(), NOW())", eno)
+        Dim enr = OpenEnrolment(eno, regno)
+        Dim answer = AnswerInputBox("Transfer Fee", "0")
+        Try
+            Click(enr, "TransferToolStripMenuItem1")
+            Assert.Contains("Finalised", Ui.Messages)
+            Assert.Equal("HY-P101-26-B", Scalar("SELECT batchcode FROM enrollment WHERE eno = @p0", eno))
+            Assert.Equal("1", Scalar("SELECT finalised FROM transferrequest WHERE eno = @p0", eno))
+        Finally
+            answer.Stop()
+            Shell().Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FeeCalculationSheetPrintsTheSheetLinesOfTheRegistration()
+        Dim regno = NewRegistration()
+        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HYP101FP1')", regno)
+        Exec("CALL sp_VerifyAndUpdatefeecalct(@p0)", regno)
+        Dim eno = NewEnrolment(regno)
+        Dim pdf = Path.Combine(Path.GetTempPath(), regno & ".pdf")
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Dim enr = OpenEnrolment(eno, "")
+        Try
+            Click(enr, "FeeCalculationSheerToolStripMenuItem")
+            Assert.Equal(regno, MiveZa.global1.current_regno)
+            Dim text = Ui.PdfText(pdf)
+            Assert.Contains("Kiran Rao", text)
+            Assert.Contains("47200.00", text)
+            Assert.Contains("41300.00", text)
+        Finally
+            Shell().Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FormAckPrintsTheStudentAndTheInstrumentsOfThePendingForm()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Exec("INSERT INTO pendingenr (regno, centre, program, say, ndds, ddvalue, npdcs, pdcvalue, formcollectedon, createdon) " &
+             "VALUES (@p0, 'HY', 'P101', '2026', 2, 40000, 1, 35000, CURDATE(), NOW())", regno)
+        Dim pdf = Path.Combine(Path.GetTempPath(), regno & ".pdf")
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Dim enr = OpenEnrolment(eno, regno)
+        Try
+            MiveZa.global1.current_program = "P101"
+            MiveZa.global1.current_centre = "HY"
+            Click(enr, "FormAckToolStripMenuItem1")
+            Assert.True(File.Exists(pdf), String.Join(" | ", Ui.Messages))
+            Dim text = Ui.PdfText(pdf)
+            Assert.Contains("KIRAN RAO", text)
+            Assert.Contains("75000", text)
+        Finally
+            Shell().Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewEnrolmentGoesFromTheRegistrationToFeePlanAndBatch()
+        Dim regno = NewRegistration()
+        Dim f = OpenShell("Enrollment")
+        Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
+        Try
+            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+            Assert.Equal("HY", Ctl(Of ComboBox)(scr, "cmbstudy").Text)
+            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Ui.Pump()
+            Dim details = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.escreen2)().Last()
+            Assert.Equal("Kiran Rao", Ctl(Of Label)(details, "lsname").Text)
+            Assert.Equal("Selected", Ctl(Of Label)(details, "lselection").Text)
+            Dim prog = Ctl(Of ComboBox)(scr, "cmbprog")
+            Assert.Contains("P101", prog.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            prog.Text = "P101"
+            Ui.Pump()
+            Assert.Equal("Open", Ctl(Of Label)(details, "lschedule").Text)
+            Assert.Equal("Available", Ctl(Of Label)(details, "lfeeplan").Text)
+            Ctl(Of Button)(scr, "Button1").PerformClick()
+            Ui.Pump()
+            Dim fee = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escreen4)().Single()
+            Assert.Equal(regno, Ctl(Of TextBox)(fee, "tregno").Text)
+            Dim fp = Ctl(Of ComboBox)(fee, "cmbfp")
+            fee.GetType().GetMethod("cmbfp_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fee, {fp, EventArgs.Empty})
+            Assert.Contains("HYP101FP1", fp.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            fp.Text = "HYP101FP1"
+            Dim batch = Ctl(Of ComboBox)(fee, "cmbbatch")
+            fee.GetType().GetMethod("cmbbatch_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fee, {batch, EventArgs.Empty})
+            Assert.Contains("HY-P101-" & Ctl(Of ComboBox)(fee, "cmbay").Text.Substring(2, 2) & "-A", batch.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            batch.SelectedIndex = 0
+            Try
+                Ctl(Of Button)(fee, "Button1").PerformClick()
+            Catch ex As Exception
+                ' The fee calculator it opens next (feecalc3) is another part's.
+            End Try
+            Assert.Equal("HYP101FP1", Scalar("SELECT feeplancode FROM feeplanregmap WHERE regno = @p0", regno))
+            Assert.Equal(batch.Text, MiveZa.global1.current_batch)
+        Finally
+            answer.Stop()
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BillingStateIsAskedForAndSavedWhenTheRegistrationHasNone()
+        Dim regno = NewRegistration()
+        Exec("UPDATE registration SET state = NULL WHERE regno = @p0", regno)
+        Dim f = OpenShell("Enrollment")
+        Dim dialog As New Timer With {.Interval = 100}
+        AddHandler dialog.Tick, Sub()
+                                    For Each d In Application.OpenForms.OfType(Of MiveZa.escreen1A2)().ToList()
+                                        Ctl(Of ComboBox)(d, "cmbstate").SelectedItem = "Telangana::TS"
+                                        Ctl(Of Button)(d, "cmdProceed").PerformClick()
+                                    Next
+                                End Sub
+        dialog.Start()
+        Try
+            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Ui.Pump()
+            Assert.Equal("Telangana::TS", Scalar("SELECT state FROM registration WHERE regno = @p0", regno))
+            Dim details = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.escreen2)().Last()
+            Assert.Equal("Telangana::TS", Ctl(Of Label)(details, "lblMS").Text)
+        Finally
+            dialog.Stop()
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationWithAnAcknowledgedPendingFormOffersItsFeeSheet()
+        Dim regno = NewRegistration()
+        Exec("INSERT INTO pendingenr (regno, centre, program, feeplan, say, ndds, ddvalue, formcollectedon, createdon) " &
+             "VALUES (@p0, 'HY', 'P101', 'HYP101FP1', @p1, 2, 40000, '2026-12-14', NOW())", regno, Ay())
+        Dim f = OpenShell("Enrollment")
+        Try
+            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Ui.Pump()
+            Dim b3 = Ctl(Of Button)(scr, "Button3")
+            Assert.Equal("Form acknowledgement issued on 14-Dec-2026. Prepare feecalculation sheet.", b3.Text)
+            Assert.True(b3.Enabled)
+            Assert.Equal("HYP101FP1", MiveZa.global1.current_feeplan)
+            Exec("UPDATE pendingenr SET efmflag = 1 WHERE regno = @p0", regno)
+            Ctl(Of TextBox)(scr, "tregno").Text = ""
+            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Ui.Pump()
+            Assert.Contains("Waiting for Error correction", b3.Text)
+            Assert.False(b3.Enabled)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ApproverSeesTheSheetAndApprovingItSendsItToL2ForItsExceptions()
+        Dim regno = NewRegistration()
+        Dim slno = NewFeeSheet(regno, "Waiting for L1 Approval", "FPX3,")
+        Dim f = OpenShell("Approval")
+        MiveZa.global1.current_AA = "L1,L2"
+        MiveZa.global1.current_regno = regno
+        MiveZa.global1.current_req_id = slno
+        Dim answer = AnswerInputBox("Approve Request", "Plan checked")
+        Try
+            Dim summary As New MiveZa.enrapp1 With {.TopLevel = False}
+            Pane("SplitContainer1", True).Controls.Add(summary)
+            summary.Show()
+            Dim grid = Ctl(Of DataGridView)(summary, "dgschol1")
+            Assert.Contains("Waiting for L1 Approval", grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+            Dim exc As New MiveZa.App_exception With {.TopLevel = False}
+            Pane("SplitContainer2", False).Controls.Add(exc)
+            exc.Show()
+            Ui.Pump()
+            Dim lines = Ctl(Of ListBox)(exc, "ListBox1").Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+            Assert.Contains(lines, Function(l) l.Contains("Exceptions: FPX3,"))
+            Ctl(Of Button)(exc, "Button1").PerformClick()
+            Ui.Pump()
+            Assert.Equal("Waiting for L2 Approval", Scalar("SELECT status FROM feecalcrequest WHERE slno = @p0", slno))
+        Finally
+            answer.Stop()
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeniedSheetIsShownAsDeniedWhenTheRegistrationIsEnteredAgain()
+        Dim regno = NewRegistration()
+        Dim slno = NewFeeSheet(regno, "Waiting for L1 Approval", "")
+        Dim f = OpenShell("Enrollment")
+        Try
+            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Ui.Pump()
+            Assert.StartsWith("Fee calc sheet prepared on " & DateTime.Today.ToString("dd-MMM-yyyy"), Ctl(Of Button)(scr, "Button4").Text)
+            Assert.True(Ctl(Of Button)(scr, "Button7").Enabled)
+            Assert.Equal("HYP101FP1", MiveZa.global1.current_feeplan)
+            MiveZa.global1.current_req_id = slno
+            Dim answer = AnswerInputBox("Denial Request", "Wrong fee plan")
+            Dim exc As New MiveZa.App_exception With {.TopLevel = False}
+            Pane("SplitContainer2", False).Controls.Add(exc)
+            exc.Show()
+            Ctl(Of Button)(exc, "Button2").PerformClick()
+            Ui.Pump()
+            answer.Stop()
+            Assert.Equal("Denied", Scalar("SELECT status FROM feecalcrequest WHERE slno = @p0", slno))
+            f.Close()
+            f = OpenShell("Enrollment")
+            scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Ui.Pump()
+            Assert.Equal("Previous Request Denied", Ctl(Of Button)(scr, "Button2").Text)
+            Assert.True(Ctl(Of Button)(scr, "Button1").Enabled)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DuesVsCollectionListsTheDuesWithTaxAndThePayments()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, status) VALUES (@p0, 'CF', 10000, 18, CURDATE(), 'Due'), (@p0, 'CF', 5000, 0, CURDATE(), 'Due')", eno)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, receiptno) VALUES (@p0, @p0, 'DD', '123456', CURDATE(), 7000, 'RT1')", eno)
+        Dim f = OpenShell("EditEno")
+        MiveZa.global1.current_eno = eno
+        Try
+            Dim acc As New MiveZa.App_exception1 With {.TopLevel = False}
+            Pane("SplitContainer2", True).Controls.Add(acc)
+            acc.Show()
+            Dim grid = Ctl(Of DataGridView)(acc, "dgschol")
+            Dim dues = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Val(r.Cells(5).Value.ToString())).Sum()
+            Dim paid = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Val(r.Cells(6).Value.ToString())).Sum()
+            acc.Close()
+            Assert.Equal(16800.0, dues)
+            Assert.Equal(7000.0, paid)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FgsScreenListsTheSchoolsTheirClassesAndFeePlans()
+        Ui.SignIn()
+        Dim f As New MiveZa.FGS_escreen1
+        f.Show()
+        Try
+            Dim school = Ctl(Of ComboBox)(f, "cmbFGSSchoolCode")
+            Assert.Contains("FGS01", school.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            school.SelectedItem = "FGS01"
+            Dim cls = Ctl(Of ComboBox)(f, "cmbFGSClass")
+            Assert.Equal({"09", "10"}, cls.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+            cls.SelectedItem = "09"
+            Assert.Contains("FGS01-09-FP1", Ctl(Of ComboBox)(f, "cmbFGSFeePlanCode").Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EApplicationRegistersTheOnlineApplicationForItsTest()
+        Ui.SignIn()
+        Dim app = "EA" & DateTime.Now.ToString("HHmmssfff")
+        Exec("INSERT INTO webprofiles (username, firstname, lastname, dateofbirth, sex, fathername, email) " &
+             "VALUES (@p0, 'Asha', 'Menon', '2010-02-03', 'Female', 'Ravi Menon', 'asha@example.com')", app & "u")
+        Exec("INSERT INTO schedules (programcode, testcentrecode, testdate, testname, testfee) VALUES ('P101', 'T01', '2027-01-10', 'Admission Test', 500) " &
+             "ON DUPLICATE KEY UPDATE testfee = 500")
+        Dim sch = Scalar("SELECT scheduleid FROM schedules WHERE programcode = 'P101' AND testcentrecode = 'T01' AND testdate = '2027-01-10'")
+        Exec("INSERT INTO eapplications (eappsno, username, programcode, testcentre, testdate, scheduleid, flag) " &
+             "VALUES (@p0, @p1, 'P101', 'T01', '2027-01-10', @p2, 'N')", app, app & "u", sch)
+        Dim answer = AnswerInputBox("e Registration ID", app)
+        Dim f As New MiveZa.eApplication
+        Try
+            f.Show()
+            Ui.Pump()
+            Assert.Equal("P101", Ctl(Of TextBox)(f, "sprogram").Text)
+            Assert.Equal("10012027", Ctl(Of TextBox)(f, "stestdate").Text)
+            Assert.Equal("500", Ctl(Of TextBox)(f, "testfee").Text)
+            Assert.Equal("Asha", Ctl(Of TextBox)(f, "sname1").Text)
+            Assert.True(Ctl(Of RadioButton)(f, "rbfemale").Checked)
+            Ctl(Of RadioButton)(f, "rbcash").Checked = True
+            Ctl(Of Button)(f, "Button3").PerformClick()
+            Ui.Pump()
+            Dim regno = Scalar("SELECT regno FROM registration WHERE formno = @p0", app)
+            Assert.True(regno <> "", String.Join(" | ", Ui.Messages))
+            Assert.Contains(regno, Ctl(Of TextBox)(f, "TextBox3").Text)
+            Assert.Equal("Asha Menon", Scalar("SELECT candidatename FROM registration WHERE regno = @p0", regno))
+            Assert.Equal("Done", Scalar("SELECT flag FROM eapplications WHERE eappsno = @p0", app))
+        Finally
+            answer.Stop()
+            f.Close()
+        End Try
+    End Sub
+
+End Class

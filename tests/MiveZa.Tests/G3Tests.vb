@@ -1,0 +1,470 @@
+Imports System.Reflection
+
+''' <summary>
+''' Group 3 screens (NEFT, collections, deposits, cancellations, bank master, UPI) against the procedures of
+''' db/sovereign_g3.sql, each opened as its caller opens it.
+''' </summary>
+Public Class G3Tests
+
+    Private Shared Function Find(Of T As Control)(f As Control, name As String) As T
+        Dim found = f.Controls.Find(name, True)
+        Assert.True(found.Length > 0, name & " not in " & f.Name & ": " & String.Join(",", f.Controls.Cast(Of Control).Select(Function(c) c.Name)))
+        Return CType(found(0), T)
+    End Function
+
+    Private Shared Function Query(sql As String, ParamArray values() As Object) As DataTable
+        Dim dt As New DataTable
+        Using cn As New SqlClient.SqlConnection(MiveZa.global1.CN1)
+            Using cmd As New SqlClient.SqlCommand(sql, cn)
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Using da As New SqlClient.SqlDataAdapter(cmd)
+                    da.Fill(dt)
+                End Using
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    ''' <summary>The program's default Eform1, the host its screens open in (shown, as it is when they run).</summary>
+    Private Shared Function Eform1() As Form
+        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim host = CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
+        For Each stale In host.Controls.Find("SplitContainer1", True).Cast(Of SplitContainer).SelectMany(Function(c) c.Panel2.Controls.OfType(Of Form)).ToList()
+            stale.Dispose()
+        Next
+        host.Show()
+        Return host
+    End Function
+
+    Private Shared Function Unique(prefix As String) As String
+        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
+    End Function
+
+    ''' <summary>An enrolment with two unpaid dues (clubs 1 and 2) of a registration.</summary>
+    Private Shared Function Enrol() As String
+        Dim eno = Unique("G3E")
+        Query("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
+        Query("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
+        Query("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+              "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
+              "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = eno
+        Return eno
+    End Function
+
+    <Fact>
+    Public Sub CollectDuesListsTheUnpaidDuesAndSavesTheInstrumentsToCollect()
+        SignIn()
+        Dim eno = Enrol()
+        Dim f As New MiveZa.Collectdues
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol")
+        Assert.Equal(2, grid.RowCount)
+        Assert.Equal("11800", grid.Item(10, 0).Value.ToString())
+        Try
+            Find(Of Button)(f, "Button2").PerformClick()
+        Catch ex As NullReferenceException When ex.StackTrace.Contains("Collectdues.Button2_Click")
+            ' The hand-off to feecalc5 (another part's screen) fails after the dues are saved.
+        End Try
+        Pump()
+        f.Close()
+        Dim saved = Query("SELECT amt, mode, clubid FROM duesm WHERE eno = @p0 ORDER BY clubid", eno)
+        Assert.Equal(2, saved.Rows.Count)
+        Assert.Equal("11800", saved.Rows(0)("amt").ToString())
+        Assert.Equal("PDC", saved.Rows(1)("mode").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub NeftPicksTheStudentsCreditForTheDueBeingPaid()
+        SignIn()
+        Dim regno = Unique("G3N")
+        Dim utr = Unique("UTR")
+        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 11800, @p0, @p1, @p2, NOW())",
+              regno, "1001" & regno, utr)
+        Dim slno = Query("SELECT slno FROM neftdetails WHERE txnno = @p0", utr).Rows(0)(0).ToString()
+        MiveZa.global1.current_regno = regno
+        MiveZa.global1.current_screen = "CollectDues"
+        MiveZa.feecalc5.neft_type = "fee"
+        MiveZa.feecalc5.neft_amt = 11800
+        MiveZa.feecalc5.rowval = 0
+        Dim target As New DataGridView
+        For i = 0 To 10
+            target.Columns.Add("c" & i, "c" & i)
+        Next
+        target.Rows.Add()
+        MiveZa.global1.dg = target
+        Dim f As New MiveZa.NEFT
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol")
+        Assert.Equal(utr, grid.Item(1, 0).Value.ToString())
+        grid.Item(2, 0).Value = True
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Assert.Equal(slno, target.Item(8, 0).Value.ToString())
+        Assert.Equal("NEFT", target.Item(6, 0).Value.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub DepositSlipPutsTheTickedInstrumentOnTheSlipAndShowsIt()
+        SignIn()
+        Dim insid = Unique("HY/G3/")
+        Dim slip = "S" & DateTime.Now.ToString("HHmmssfff")
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
+              "VALUES (@p0, 'G3DEP', 'DD', '445566', CURDATE(), 'State Bank', 4321, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
+        Dim today = DateTime.Today.ToString("ddMMyyyy")
+        Dim f As New MiveZa.DepositSlip
+        f.Show()
+        Pump()
+        Dim centres = Find(Of CheckedListBox)(f, "clstudy")
+        Dim hy = centres.Items.IndexOf("HY - Hyderabad Centre")
+        Assert.True(hy >= 0)
+        centres.SetItemChecked(hy, True)
+        Dim create = Find(Of RadioButton)(f, "Rbcreate")
+        create.Checked = False
+        create.Checked = True
+        Find(Of TextBox)(f, "t_date1").Text = today
+        Find(Of TextBox)(f, "t_date2").Text = today
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgins")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = insid)
+        row.Cells(0).Value = True
+        Find(Of TextBox)(f, "t_depodate").Text = today
+        Find(Of TextBox)(f, "t_slipno").Text = slip
+        Answer = "Yes"
+        Find(Of Button)(f, "Bdeposit").PerformClick()
+        Pump()
+        Answer = "OK"
+        Dim viewer = Find(Of Panel)(f, "Panel9").Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer).Single()
+        Dim shown = viewer.Controls.OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).
+            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+        f.Close()
+        Assert.Contains(shown, Function(r) r.Contains(insid) And r.Contains("4321"))
+        Assert.Equal("Deposited", Query("SELECT status FROM payments WHERE insid = @p0", insid).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub CancelDuesRequestIsCarriedOutByTheAdmin()
+        SignIn()
+        Dim eno = Enrol()
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, status) VALUES (@p0, @p1, 'PDC', '778899', CURDATE(), 5900, 'HY', 'Pending')",
+              eno & "/P1", eno)
+        MiveZa.global1.cancelD = "M"
+        Dim dues As New MiveZa.canceldues
+        Dim pays As New MiveZa.canceldues1
+        dues.Show()
+        pays.Show()
+        Pump()
+        MiveZa.global1.dg1 = Find(Of DataGridView)(dues, "dgschol1")
+        MiveZa.global1.dg = Find(Of DataGridView)(pays, "dgschol1")
+        MiveZa.global1.dg1.Item(0, 1).Value = True
+        MiveZa.global1.dg.Item(0, 0).Value = True
+        Find(Of ComboBox)(pays, "cmbreason").SelectedIndex = 1
+        Answer = "Yes"
+        Find(Of Button)(pays, "Button2").PerformClick()
+        Answer = "OK"
+        Pump()
+        dues.Close()
+        pays.Close()
+        Assert.Contains("Request Saved", Messages)
+        Dim result = Query("CALL delduepay_t(@p0, '10001', 'APPROVED-ok')", eno).Rows(0)(0).ToString()
+        Assert.Equal("1 dues and 1 payments cancelled for " & eno, result)
+        Assert.Equal("Cancelled", Query("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub UpiConfirmationRecordsTheCreditOnTheAccount()
+        SignIn()
+        Dim refno = Unique("UPI")
+        Dim account = "0272" & refno
+        Query("INSERT INTO neftdetails (category, centre, regno, accountno) VALUES ('UPI', 'HY', @p0, @p1)", refno, account)
+        Dim f As New MiveZa.UPIConfirmation
+        f.Show()
+        Pump()
+        Dim accounts = Find(Of ComboBox)(f, "txtNeftAcNo")
+        Assert.Contains(account, accounts.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        accounts.Text = account
+        Find(Of TextBox)(f, "txtAmt").Text = "2500"
+        Dim d = Find(Of TextBox)(f, "txtDate")
+        d.Text = DateTime.Today.ToString("ddMMyyyy")
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {EventArgs.Empty})
+        Find(Of TextBox)(f, "txtSenderUPI").Text = "kiran@upi"
+        Find(Of TextBox)(f, "txtTxnRefNo").Text = refno
+        Find(Of Button)(f, "cmdProceed").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(Messages.Contains("UPI confirmation saved for " & refno), String.Join(" | ", Messages))
+        Dim credit = Query("SELECT amount, regno FROM neftdetails WHERE txnno = @p0", refno)
+        Assert.Equal("2500", credit.Rows(0)(0).ToString())
+        Assert.Equal(refno, credit.Rows(0)(1).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub NewCollectionSavesThePaymentsOfTheDues()
+        SignIn()
+        Dim eno = Enrol()
+        MiveZa.global1.current_centre = "HY"
+        Dim f As New MiveZa.CollectionNew
+        f.Show()
+        Pump()
+        Assert.Equal(2, Find(Of DataGridView)(f, "dgschol").RowCount)
+        Dim collect = Find(Of Button)(f, "Button2")
+        Dim host = Eform1()
+        collect.PerformClick()
+        Pump()
+        Dim x = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.CollectionNewReplacement).Single()
+        Dim grid = Find(Of DataGridView)(x, "dgschol1")
+        For r = 0 To 1
+            grid.Item(5, r).Value = grid.Item(1, r).Value.ToString()
+            grid.Item(6, r).Value = If(r = 0, "DD", "PDC")
+            grid.Item(7, r).Value = grid.Item(3, r).Value.ToString()
+            grid.Item(8, r).Value = "12345" & r
+            grid.Item(9, r).Value = "Axis Bank"
+        Next
+        Find(Of Button)(x, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        host.Hide()
+        Dim paid = Query("SELECT amount, mode, receiptno FROM payments WHERE eno = @p0 ORDER BY dated", eno)
+        Assert.True(paid.Rows.Count = 2, String.Join(" | ", Messages))
+        Assert.Equal("11800.00", paid.Rows(0)("amount").ToString())
+        Assert.Equal("PDC", paid.Rows(1)("mode").ToString())
+        Assert.Equal("0", Query("SELECT COUNT(*) FROM dues WHERE eno = @p0 AND status <> 'Paid'", eno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub ManualDepositSlipSavesTheInstrumentsUnderTheSlip()
+        SignIn()
+        Dim slip = "M" & DateTime.Now.ToString("HHmmssfff")
+        Dim f As New MiveZa.ManualDeposit
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        If grid.RowCount = 0 Then Find(Of Button)(f, "bend").PerformClick()
+        Dim values() As String = {"", "G3MAN1", "Latha M", "SOLRENOR", "Course Fee", "Axis Bank", "DD", DateTime.Today.ToString("yyyy-MM-dd"), "6200", "334455"}
+        For c = 1 To 9
+            grid.Item(c, 0).Value = values(c)
+        Next
+        Find(Of TextBox)(f, "t_depodate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "tslip").Text = slip
+        Answer = "Yes"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Answer = "OK"
+        Pump()
+        f.Close()
+        Dim saved = Query("SELECT i.insid, i.accname, i.amount FROM depositslip d JOIN depositslipins i ON i.sno = d.sno WHERE d.slipno = @p0 AND d.centre = 'HY'", slip)
+        Assert.True(saved.Rows.Count = 1, String.Join(" | ", Messages))
+        Assert.Equal("FEE FL DBS", saved.Rows(0)("accname").ToString())
+        Assert.StartsWith("HY/MCF/" & DateTime.Today.ToString("yyyyMMdd") & "/", saved.Rows(0)("insid").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub BankMasterAddsTheAccount()
+        SignIn()
+        Dim acno = Unique("9180")
+        Dim f As New MiveZa.FbankMaster
+        f.Show()
+        Find(Of Button)(f, "Button1").PerformClick()
+        Find(Of TextBox)(f, "t_acno").Text = acno
+        Find(Of TextBox)(f, "t_comp").Text = "SOLRENOR Ltd"
+        Find(Of TextBox)(f, "t_mode").Text = "NEFT"
+        Find(Of TextBox)(f, "t_type").Text = "Fee"
+        Find(Of TextBox)(f, "t_bank").Text = "Axis Bank"
+        Find(Of TextBox)(f, "t_branch").Text = "Banjara Hills"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Assert.Contains("Account " & acno & " added", Messages)
+        Assert.Equal("Axis Bank", Query("SELECT bankname FROM fbankmaster WHERE acnumber = @p0", acno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub NeftModificationRaisesATransferThatTheAdminApproves()
+        SignIn()
+        Dim regno = Unique("G3M")
+        Dim other = Unique("G3O")
+        Dim utr = Unique("UTR")
+        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 7000, @p0, @p1, @p2, NOW())",
+              regno, "1001" & regno, utr)
+        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno) VALUES ('Course Fee', 'HY', 7000, @p0, @p1)", other, "1001" & other)
+        Dim f As New MiveZa.NEFTModification
+        f.Show()
+        Pump()
+        Find(Of TextBox)(f, "t_neft").Text = "1001" & regno
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim credits = Find(Of DataGridView)(f, "DataGridView1")
+        Assert.Equal(utr, credits.Item(1, 0).Value.ToString())
+        credits.Item(0, 0).Value = True
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("involve refund"))).ToList()
+                                        box.Controls.OfType(Of TextBox).First().Text = "NO"
+                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        Find(Of Button)(f, "Button3").PerformClick()
+        answer.Stop()
+        Dim split = Find(Of DataGridView)(f, "dgschol")
+        split.Item(1, 0).Value = "7000"
+        split.Item(2, 0).Value = "Trans. to another student (No change in Category)"
+        split.Item(3, 0).Value = "Paid into the wrong account"
+        split.Item(5, 0).Value = "1001" & other
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Dim saved = Messages.FirstOrDefault(Function(m) m.StartsWith("Request Saved. Please note down the ID "))
+        Assert.True(saved IsNot Nothing, String.Join(" | ", Messages))
+        Dim modid = saved.Substring(saved.LastIndexOf(" ") + 1)
+
+        Dim admin As New MiveZa.NEFTAdmin
+        admin.Show()
+        Pump()
+        Dim pending = Find(Of DataGridView)(admin, "dgadmin")
+        Dim row = pending.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = modid).Index
+        GetType(MiveZa.NEFTAdmin).GetMethod("dgadmin_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(admin, {pending, New DataGridViewCellEventArgs(8, row)})
+        admin.Close()
+        Assert.Equal("Approved", Query("SELECT status FROM neftmodify WHERE modid = @p0", modid).Rows(0)(0).ToString())
+        Assert.Equal(other, Query("SELECT usedforremark FROM neftdetails WHERE txnno = @p0", utr).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub CreateWalletSavesTheAdvanceUnderItsReference()
+        SignIn()
+        Dim refno = Unique("W")
+        Dim f As New MiveZa.AddWallet
+        f.Show()
+        Pump()
+        Find(Of TextBox)(f, "trefno").Text = refno
+        Find(Of ComboBox)(f, "cmbmode").SelectedItem = "DD"
+        Find(Of TextBox)(f, "tinsno").Text = "556677"
+        Find(Of TextBox)(f, "tinsdate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Dim banks = Find(Of ComboBox)(f, "cmbbank")
+        banks.SelectedItem = "Axis Bank"
+        Find(Of TextBox)(f, "tvalid").Text = DateTime.Today.AddDays(90).ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "tamount").Text = "15000"
+        Find(Of ComboBox)(f, "cmbusedfor").SelectedItem = "Enrollment"
+        Find(Of ComboBox)(f, "cmbcat").SelectedItem = "Course Fee"
+        Find(Of TextBox)(f, "twho").Text = "G3WALLET"
+        Find(Of TextBox)(f, "tcentre").Text = "HY"
+        Find(Of Button)(f, "OK_Button").PerformClick()
+        Pump()
+        f.Close()
+        Dim created = Messages.FirstOrDefault(Function(m) m.StartsWith("The wallet is created! Please note down the ID "))
+        Assert.True(created IsNot Nothing, String.Join(" | ", Messages))
+        Dim w = Query("SELECT amount, balance, who, mode FROM wallet WHERE refno = @p0", refno)
+        Assert.Equal("15000", w.Rows(0)("balance").ToString())
+        Assert.Equal("G3WALLET", w.Rows(0)("who").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub AdminApprovesANameChange()
+        SignIn()
+        Dim regno = Unique("G3R")
+        Query("INSERT INTO registration (regno, candidatename, sname1, sname3) VALUES (@p0, 'Anil Kumar', 'Anil', 'Kumar')", regno)
+        Query("INSERT INTO namechange (centre, ruser, regno, oname1, oname3, nname1, nname2, nname3, ron, status) " &
+              "VALUES ('HY', '10001', @p0, 'Anil', 'Kumar', 'Anil', 'K', 'Kumaran', NOW(), 'PENDING')", regno)
+        Dim f As New MiveZa.Admin
+        Find(Of Label)(f, "Label1").Text = "Name Change"
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgadmin")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = regno).Index
+        GetType(MiveZa.Admin).GetMethod("dgadmin_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(f, {grid, New DataGridViewCellEventArgs(10, row)})
+        f.Close()
+        Assert.Contains("Approved", Messages)
+        Assert.Equal("Anil K Kumaran", Query("SELECT candidatename FROM registration WHERE regno = @p0", regno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub TaxDifferenceIsCollectedForTheCompany()
+        SignIn()
+        Dim eno = Enrol()
+        MiveZa.global1.current_centre = "HY"
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
+              "VALUES (@p0, @p1, 'DD', '123123', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T1", eno)
+        Dim f As New MiveZa.strcoll
+        f.Show()
+        Pump()
+        Dim company = Find(Of ComboBox)(f, "ccompany")
+        Assert.Equal({"SOLRENOR"}, company.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+        Find(Of RadioButton)(f, "rbrefno").Checked = True
+        company.SelectedIndex = 0
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(company, {EventArgs.Empty})
+        Assert.Equal("600", Find(Of TextBox)(f, "tbal").Text)
+        Find(Of ComboBox)(f, "cmode").SelectedItem = "DD"
+        Find(Of ComboBox)(f, "cbank").SelectedItem = "Axis Bank"
+        Find(Of TextBox)(f, "tinsno").Text = "889900"
+        Find(Of TextBox)(f, "tdate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "tamt").Text = "600"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(Messages.Any(Function(m) m.Contains("Tax collection Ack")), String.Join(" | ", Messages))
+        Dim paid = Query("SELECT amount, favour FROM payments WHERE eno = @p0 AND category = 'Tax Difference'", eno)
+        Assert.Equal("600.00", paid.Rows(0)("amount").ToString())
+        Assert.Equal("0", Query("CALL spn_strdetail2n(@p0, 'SOLRENOR')", eno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub ReplacementReplacesAPdcWithANewInstrument()
+        SignIn()
+        Dim eno = Enrol()
+        MiveZa.global1.current_centre = "HY"
+        Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
+              "VALUES (@p0, @p1, 'PDC', '202020', @p2, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 2, 0, 'Pending')", eno & "/P2", eno, due)
+        Dim host = Eform1()
+        Dim panel = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2
+        Dim f As New MiveZa.replacement
+        f.Show()
+        Pump()
+        Dim pdcs = Find(Of DataGridView)(f, "dgschol")
+        Assert.Equal(1, pdcs.RowCount)
+        pdcs.Item(0, 0).Value = True
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("How many splits"))).ToList()
+                                        box.Controls.OfType(Of TextBox).First().Text = "1"
+                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        Find(Of Button)(f, "Button5").PerformClick()
+        answer.Stop()
+        Assert.True(panel.Controls.OfType(Of MiveZa.replacement1).Any(), String.Join(" | ", Messages))
+        Dim splitter = panel.Controls.OfType(Of MiveZa.replacement1).Single()
+        Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
+        parts.Item(0, 0).Value = "DD"
+        parts.Item(1, 0).Value = due
+        parts.Item(2, 0).Value = "5900"
+        Find(Of Button)(splitter, "Button6").PerformClick()
+        Pump()
+        Dim entry = panel.Controls.OfType(Of MiveZa.replacement2).Single()
+        Dim grid = Find(Of DataGridView)(entry, "dgschol1")
+        Assert.True(grid.RowCount = 1, String.Join(" | ", Messages))
+        grid.Item(5, 0).Value = grid.Item(1, 0).Value.ToString()
+        grid.Item(6, 0).Value = "DD"
+        grid.Item(7, 0).Value = DateTime.Today.ToString("yyyy-MM-dd")
+        grid.Item(8, 0).Value = "303030"
+        grid.Item(9, 0).Value = "Axis Bank"
+        Find(Of Button)(entry, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        host.Hide()
+        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Replaced!")), String.Join(" | ", Messages))
+        Assert.Equal("Replaced", Query("SELECT status FROM payments WHERE insid = @p0", eno & "/P2").Rows(0)(0).ToString())
+        Dim now = Query("SELECT mode, amount FROM payments WHERE eno = @p0 AND insno = '303030'", eno)
+        Assert.Equal("DD", now.Rows(0)("mode").ToString())
+        Assert.Equal("5900.00", now.Rows(0)("amount").ToString())
+    End Sub
+
+End Class

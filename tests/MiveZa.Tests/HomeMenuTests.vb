@@ -1,0 +1,90 @@
+Imports System.ComponentModel
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+''' <summary>
+''' A walk over Home's menus: every item with a Click handler and no sub-items opens its screen
+''' without an exception or an "Exc:" message, with the globals login sets for a user who sees all menus.
+''' </summary>
+Public Class HomeMenuTests
+
+    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
+        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function Items(list As ToolStripItemCollection) As IEnumerable(Of ToolStripMenuItem)
+        Return list.OfType(Of ToolStripMenuItem)().SelectMany(Function(i) {i}.Concat(Items(i.DropDownItems)))
+    End Function
+
+    Private Shared Function HasClick(item As ToolStripItem) As Boolean
+        Dim key = GetType(ToolStripItem).GetFields(BindingFlags.Static Or BindingFlags.NonPublic).First(Function(f) f.Name = "ClickEvent" OrElse f.Name = "EventClick")
+        Dim events = CType(GetType(Component).GetProperty("Events", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(item), EventHandlerList)
+        Return events(key.GetValue(Nothing)) IsNot Nothing
+    End Function
+
+    <Fact>
+    Public Sub EveryMenuItemOpensItsScreen()
+        Ui.SignIn()
+        MiveZa.global1.DEFAULTUSER = "14044"
+        MiveZa.global1.SPLR = "UPI,ENM,SMSD,MIS"
+        Dim stamp = DateTime.Now
+        Dim regno = "26HY041" & stamp.ToString("HHddMMyymmss")
+        Dim eno = "HY26" & stamp.ToString("HHmmssfff")
+        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
+             "candidatemailid, address, city, pin, state, regcentre, result, regdate) VALUES (@p0, @p1, 'Kiran Rao', 'Mohan Rao', " &
+             "'2011-05-04', 'M', '09', '9876500011', 'kiran@example.com', '1 Lake Road', 'Hyderabad', '500001', 'Telangana', 'HY', 'SEL', NOW())",
+             regno, "S" & regno.Substring(6))
+        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
+             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
+        Ui.Typed = Function(prompt)
+                       If prompt.ToLower().Contains("enrollment") Then Return eno
+                       If prompt.Contains("Date") Then Return stamp.ToString("dd-MMM-yyyy")
+                       If prompt.Contains("Slip") OrElse prompt.Contains("A/c") Then Return "1"
+                       Return regno
+                   End Function
+        Dim failures As New List(Of String)
+        AddHandler Application.ThreadException, Sub(s, e) failures.Add("(event) " & e.Exception.GetType().Name & ": " & e.Exception.Message)
+        Dim proj = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject")
+        Dim forms = proj.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim home = CType(forms.GetType().GetProperty("Home").GetValue(forms), MiveZa.Home)
+        home.Show()
+        Ui.Pump()
+        Dim strip = home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First()
+        Dim all = Items(strip.Items).ToList()
+        all.ForEach(Sub(i) i.Enabled = True)
+        Dim before = Application.OpenForms.Cast(Of Form).ToList()
+        Try
+            For Each item In all.Where(Function(i) i.DropDownItems.Count = 0 AndAlso HasClick(i) AndAlso i.Name <> "ExitToolStripMenuItem")
+                Ui.Messages.Clear()
+                Dim count = failures.Count
+                Try
+                    item.PerformClick()
+                    Ui.Pump(1500)
+                Catch ex As Exception
+                    failures.Add(ex.GetType().Name & ": " & ex.Message & " " & ex.StackTrace.Split(Chr(10)).FirstOrDefault(Function(l) l.Contains("MiveZa.")))
+                End Try
+                failures.AddRange(Ui.Messages.Where(Function(m) m.Contains("Exc") OrElse m.Contains("xception") OrElse m.Contains("PROCEDURE") OrElse m.Contains("doesn't exist")))
+                IO.File.AppendAllText("/tmp/menus-items.txt", item.Name & " (" & item.Text & ") panel7=" & String.Join(",", home.Controls.Find("Panel7", True)(0).Controls.Cast(Of Control).Select(Function(c) c.GetType().Name)) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form).Except(before).Select(Function(c) c.GetType().Name & If(c.TopLevel, "", "*"))) & " msgs=" & String.Join(" | ", Ui.Messages.Select(Function(m) m.Split(Chr(10))(0))) & " fail=" & (failures.Count - count) & vbLf)
+                For i = count To failures.Count - 1
+                    failures(i) = item.Name & " (" & item.Text & "): " & failures(i)
+                Next
+                For Each f In Application.OpenForms.Cast(Of Form).Except(before).Where(Function(x) x.TopLevel).ToList()
+                    f.Close()
+                Next
+                Ui.Pump(100)
+            Next
+        Finally
+            Ui.Typed = Nothing
+            home.Hide()
+        End Try
+        Assert.True(failures.Count = 0, String.Join(Environment.NewLine, failures))
+    End Sub
+
+End Class
