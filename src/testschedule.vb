@@ -48,9 +48,8 @@ Partial Public Class testschedule
             dgstatus.Item(int1 + 1, 0).Value = 0
             dgstatus.Item(int1 + 1, 1).Value = 0
         Next
-        Using boldfont As New Drawing.Font(dgstatus.DefaultCellStyle.Font.FontFamily, 8, FontStyle.Bold)
-            dgstatus.Columns.Item(0).DefaultCellStyle.Font = boldfont
-        End Using
+        Dim boldfont As New Drawing.Font(dgstatus.DefaultCellStyle.Font.FontFamily, 8, FontStyle.Bold)
+        dgstatus.Columns.Item(0).DefaultCellStyle.Font = boldfont
 
         Dim dtt As New DataTable
         Dim para(4) As SqlParameter
