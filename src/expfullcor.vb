@@ -23,7 +23,7 @@ Public Class expfullcor
             MsgBox("To Date Conversion Error.")
             Exit Sub
         End Try
-        dt = ExportDuesdata(dfrom, dto, "sp_exportfullcor")
+        dt = ReadRows(dfrom, dto)
         If dt Is Nothing OrElse dt.Rows.Count = 0 Then
             MsgBox("No data is available for your request parameters", MsgBoxStyle.Information)
             Exit Sub
@@ -34,7 +34,7 @@ Public Class expfullcor
         End If
         dss.Tables.Add(dt)
         Dim dbl As New ExcelExportJ.ExcelExport()
-        Dim strExcelFile As String = Path.GetTempPath & "CorAdmFullDetails.xlsx"
+        Dim strExcelFile As String = Path.GetTempPath & FileName
         Me.Cursor = Cursors.WaitCursor
         Try
             If File.Exists(strExcelFile) Then
@@ -47,6 +47,12 @@ Public Class expfullcor
         End Try
         Me.Cursor = Cursors.Default
     End Sub
+
+    Protected Overridable Function ReadRows(dfrom As String, dto As String) As DataTable
+        Return ExportDuesdata(dfrom, dto, "sp_exportfullcor")
+    End Function
+
+    Protected Overridable ReadOnly Property FileName As String = "CorAdmFullDetails.xlsx"
 
     Private Sub t_date1_GotFocus(sender As Object, e As EventArgs) Handles t_date1.GotFocus
         If Trim(t_date1.Text) = "ddMMyyyy" Then

@@ -89,4 +89,177 @@ Public Class G2Tests
         Assert.Contains("Asha", PdfText(pdf))
     End Sub
 
+    ''' <summary>A registration of test date td at test centre tc (future by default).</summary>
+    Private Shared Function Reg(name As String, mobile As String, Optional tc As String = "901", Optional paymode As String = "Cash",
+                                Optional td As Date = Nothing) As String
+        Dim regno = "0426" & DateTime.Now.ToString("MMddHHmmssfffffff").Substring(0, 15)
+        If td = Nothing Then td = DateTime.Today.AddDays(5)
+        Query("INSERT INTO registration (regno, sid, candidatename, fathername, candidatemobile, regcentre, regdate, testcentre, testdate, programcode, testname, paymode, amount, regby, status) " &
+              "VALUES (@p0, @p1, @p2, 'Ravi', @p3, 'HY', NOW(), @p4, @p5, '9001', 'NSAT', @p6, 650, '10001', 'Registered')", regno, "S" & regno.Substring(8), name, mobile, tc, td, paymode)
+        Threading.Thread.Sleep(2)
+        Return regno
+    End Function
+
+    <Fact>
+    Public Sub RegistrationSearchByMobileShowsTheRegistration()
+        SignIn()
+        Dim mobile = "8" & DateTime.Now.ToString("HHmmssfff")
+        Dim regno = Reg("Kiran Rao", mobile)
+        Dim f As New MiveZa.regsearch
+        f.Show()
+        Find(Of TextBox)(f, "t_search").Text = mobile
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim name = Find(Of Control)(f, "lsname").Text, shown = Find(Of Control)(f, "lregno").Text, total = Find(Of Control)(f, "Ltotal").Text
+        f.Close()
+        Assert.Equal("Kiran Rao", name)
+        Assert.Equal(regno, shown)
+        Assert.Equal("Found records 1", total)
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationCountSplitsTheTestDatesRegistrationsByMode()
+        SignIn()
+        Dim tc = "Z" & DateTime.Now.ToString("HHmmssf")
+        Query("INSERT INTO testcentres (tccode, tcname, controlcentre) VALUES (@p0, 'Count Centre', 'HY')", tc)
+        Reg("Anu", "8000000001", tc, "Cash")
+        Reg("Binu", "8000000002", tc, "Paytm")
+        Dim f As New MiveZa.RegCount
+        f.Show()
+        Find(Of TextBox)(f, "t_testdate").Text = DateTime.Today.AddDays(5).ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button2").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgresult")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value.ToString() = tc)
+        Dim cash = row.Cells(4).Value.ToString(), paytm = row.Cells(6).Value.ToString(), total = row.Cells(9).Value.ToString()
+        f.Close()
+        Assert.Equal("1", cash)
+        Assert.Equal("1", paytm)
+        Assert.Equal("2", total)
+    End Sub
+
+    <Fact>
+    Public Sub PendingOnlineRegistrationsListTheUnpaidRegIds()
+        SignIn()
+        Dim td = DateTime.Today.AddDays(6)
+        Dim regid = "P" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO regrequests (regid, sid, class, programcode, regcentre, testcentre, testdate, testfee, createdon) VALUES (@p0, 'S1', '10', '9001', 'HY', '901', @p1, 650, NOW())", regid, td)
+        Dim f As New MiveZa.regfollow
+        f.Show()
+        Find(Of TextBox)(f, "t_testdate").Text = td.ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button2").PerformClick()
+        Dim ids = Find(Of DataGridView)(f, "dgresult").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString()).ToList()
+        f.Close()
+        Assert.Contains(regid, ids)
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationReversalLooksUpAndCancelsTheRegistration()
+        SignIn()
+        Dim regno = Reg("Meena Iyer", "8000000003")
+        Dim f As New MiveZa.cancelreg
+        f.Show()
+        Find(Of TextBox)(f, "tregno").Text = regno
+        Find(Of Button)(f, "Button1").PerformClick()
+        Assert.Equal("Meena Iyer", Find(Of TextBox)(f, "tname").Text)
+        Assert.Equal("Valid", Find(Of TextBox)(f, "tstatus").Text)
+        Find(Of TextBox)(f, "treason").Text = "Duplicate registration"
+        Find(Of Button)(f, "Button2").PerformClick()
+        f.Close()
+        Assert.Contains(Messages, Function(m) m.Contains(regno & " cancelled"))
+        Assert.Equal("Cancelled", Query("SELECT status FROM registration WHERE regno = @p0", regno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub MRegistrationCashIsRecordedAgainstItsRegistration()
+        SignIn()
+        Dim regno = Reg("Sita Ram", "8000000004", paymode:="Online")
+        Dim passcode = "M" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO mreg (passcode, regno, amount) VALUES (@p0, @p1, 600)", passcode, regno)
+        Dim f As New MiveZa.mreg
+        f.Show()
+        Find(Of TextBox)(f, "tpc").Text = passcode
+        Find(Of TextBox)(f, "tfee").Text = "600"
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim shown = Find(Of Control)(f, "tregno").Text
+        f.Close()
+        Assert.Equal(regno, shown)
+        Dim row = Query("SELECT m.amountc, m.regcentre, r.paymode, r.amount FROM mreg m JOIN registration r ON r.regno = m.regno WHERE m.passcode = @p0", passcode).Rows(0)
+        Assert.Equal("600", row(0).ToString())
+        Assert.Equal("HY", row(1).ToString())
+        Assert.Equal("Cash", row(2).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub FeePlanSearchListsThePlansInstalments()
+        SignIn()
+        Dim code = "FPG2" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO feeplans (feeplancode, centre, program, feeplanname) VALUES (@p0, 'HY', '9001', 'Two year plan')", code)
+        Query("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax) VALUES (@p0, 'FEE FL', 'Course Fee', 'On Admission', 'DD', 'TF', 50000, 18), (@p0, 'FEE FL', 'Course Fee', '01-06-2027', 'PDC', 'TF', 40000, 18)", code)
+        Dim f As New MiveZa.v_feeplan
+        f.Show()
+        Find(Of TextBox)(f, "t_feeplan").Text = code
+        Find(Of Button)(f, "b_search").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim totals = grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("Total").Value.ToString()).ToList()
+        f.Close()
+        Assert.Equal({"59000", "47200"}, totals)
+    End Sub
+
+    <Fact>
+    Public Sub ScholarshipPickFillsItsHeadsAndValues()
+        SignIn()
+        Dim name = "Merit G2 " & DateTime.Now.ToString("HHmmssfff")
+        Query("INSERT INTO Scholarship (ScholarshipName, ScholType, FeeHeads, SValue, ValueType, Programs, Centres) VALUES (@p0, 'Scholarship', 'TF', '25', 'PER', '*', '*')", name)
+        Dim f As New MiveZa.feecalc2
+        f.Show()
+        Dim types = Find(Of ComboBox)(f, "ComboBox2"), names = Find(Of ComboBox)(f, "ComboBox1")
+        types.SelectedItem = "Scholarship"
+        Assert.Contains(name, names.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        names.SelectedItem = name
+        Dim heads = Find(Of TextBox)(f, "TextBox2").Text, values = Find(Of TextBox)(f, "TextBox1").Text
+        Dim percent = Find(Of RadioButton)(f, "RadioButton1").Checked
+        f.Close()
+        Assert.Equal("TF", heads)
+        Assert.Equal("25", values)
+        Assert.True(percent)
+    End Sub
+
+    <Fact>
+    Public Sub TransferFeeIsCollectedAsADueAndItsPayment()
+        SignIn()
+        Dim eno = "E" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO enrollment (eno, cstudy, status) VALUES (@p0, 'HY', 'Active')", eno)
+        MiveZa.global1.current_eno = eno
+        Dim f As New MiveZa.Transferfee
+        f.Show()
+        Find(Of TextBox)(f, "tamt").Text = "1180"
+        Find(Of ComboBox)(f, "cmbmode").Text = "DD"
+        Find(Of TextBox)(f, "tdate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "tins").Text = "445566"
+        Find(Of ComboBox)(f, "cmbbank").Text = "Axis Bank"
+        Find(Of Button)(f, "Button2").PerformClick()
+        f.Close()
+        Dim due = Query("SELECT amount, feehead FROM dues WHERE eno = @p0", eno).Rows(0)
+        Assert.Equal("1000", due(0).ToString())
+        Dim pay = Query("SELECT amount, insno, bank FROM payments WHERE eno = @p0", eno).Rows(0)
+        Assert.Equal(1180D, CDec(pay(0)))
+        Assert.Equal("445566", pay(1).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub StudentsOfAMobileAreListedForRegNrlT()
+        SignIn()
+        Dim mobile = "7" & DateTime.Now.ToString("HHmmssfff")
+        Dim sid = "G2" & DateTime.Now.ToString("ddHHmmssff")
+        Query("INSERT INTO students (sid, firstname, ffirstname, prefmobile, dateofbirth) VALUES (@p0, 'Nila', 'Raj', @p1, '2011-02-03')", sid, mobile)
+        MiveZa.global1.MobileNo = mobile
+        Dim f As New MiveZa.RegNrlT_Mobile
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol")
+        Dim cells = grid.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell).Select(Function(c) If(c.Value, "").ToString())).ToList()
+        f.Close()
+        Assert.Contains(sid, cells)
+        Assert.Contains("Nila", cells)
+    End Sub
+
 End Class
