@@ -1248,7 +1248,8 @@ BEGIN
       AND (IFNULL(testdate, '') = '' OR ((f.validfrom IS NULL OR f.validfrom <= CAST(testdate AS DATE))
                                         AND (f.validtill IS NULL OR f.validtill >= CAST(testdate AS DATE))))
       AND (IFNULL(validity, '') = '' OR f.validtill IS NULL OR f.validtill >= CAST(validity AS DATE))
-    ORDER BY f.feeplancode, d.id;
+    ORDER BY f.feeplancode, IFNULL(d.insdate, '') <> 'On Admission',
+             COALESCE(STR_TO_DATE(d.insdate, '%d-%m-%Y'), STR_TO_DATE(d.insdate, '%Y-%m-%d')), d.id;
 END $$
 
 -- ---------------------------------------------------------------- AD fee of a transfer, transfer fee (UpgADfee, Transferfee)

@@ -262,4 +262,87 @@ Public Class G2Tests
         Assert.Contains("Nila", cells)
     End Sub
 
+    <Fact>
+    Public Sub NormalRegistrationPrintSavesTheRegistrationAndItsHallTicket()
+        SignIn()
+        Dim td = Schedule(4)
+        Dim f As New MiveZa.RegNrl
+        f.Show()
+        Pump()
+        Find(Of RadioButton)(f, "rbfresh").Checked = True
+        Find(Of TextBox)(f, "sprogram").Text = "9001"
+        Find(Of TextBox)(f, "stestcentre").Text = "901"
+        Find(Of TextBox)(f, "stestdate").Text = td.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "sstudycentre").Text = "HY"
+        Find(Of TextBox)(f, "tclass").Text = "10"
+        Find(Of TextBox)(f, "sname1").Text = "Pooja"
+        Find(Of TextBox)(f, "fname1").Text = "Mohan"
+        Find(Of TextBox)(f, "tdob").Text = "05052011"
+        Find(Of RadioButton)(f, "rbfmale").Checked = True
+        Dim mobile = "9" & DateTime.Now.ToString("HHmmssfff")
+        Find(Of TextBox)(f, "cmobile").Text = mobile
+        Find(Of RadioButton)(f, "rbpmob1").Checked = True
+        Find(Of ComboBox)(f, "cmbstate").Text = "Telangana"
+        Find(Of ComboBox)(f, "cmbCountry").Text = "India"
+        Find(Of Control)(f, "schid").Text = "1"
+        Dim aadhaar = "3" & DateTime.Now.ToString("ddHHmmssff")
+        Find(Of TextBox)(f, "tAdhaar").Text = aadhaar & MiveZa.global1.generateVerhoeff(aadhaar)
+        Find(Of RadioButton)(f, "rbcash").Checked = True
+        Assert.True(Find(Of Control)(f, "testfee").Text = "650", String.Join(" | ", Messages))
+        Find(Of Button)(f, "printbutton").PerformClick()
+        Dim regno = Find(Of Control)(f, "tregnot").Text
+        f.Close()
+        Assert.True(regno.Length = 19, String.Join(" | ", Messages))
+        Dim row = Query("SELECT candidatename, candidatemobile, paymode, amount, testdate, billno, sid FROM registration WHERE regno = @p0", regno).Rows(0)
+        Assert.Equal("Pooja", row(0).ToString())
+        Assert.Equal(mobile, row(1).ToString())
+        Assert.Equal("CASH", row(2).ToString())
+        Assert.Equal(650D, CDec(row(3)))
+        Assert.Equal(td, CDate(row(4)))
+        Assert.NotEqual("", row(5).ToString())
+        Assert.True(File.Exists(Path.GetTempPath() & regno & ".pdf"), String.Join(" | ", Messages))
+    End Sub
+
+    <Fact>
+    Public Sub RegNrlTLooksUpAStudentByRegistrationNumberAndReprintsTheHallTicket()
+        SignIn()
+        Dim regno = Reg("Lakshmi", "8000000005")
+        Dim home As New MiveZa.Home
+        home.Show()
+        CType(Member(home, "NewToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+        Dim f = CType(Member(home, "Panel7"), Panel).Controls(0)
+        Find(Of RadioButton)(f, "optRNo").Checked = True
+        Find(Of TextBox)(f, "txtStatus").Text = regno
+        Find(Of Button)(f, "btnGo").PerformClick()
+        Dim name = Find(Of TextBox)(f, "txtFN").Text, mobile = Find(Of TextBox)(f, "txtSMN").Text, sid = Find(Of Control)(f, "txtSID").Text
+        Dim pdf = Path.GetTempPath() & regno & ".pdf"
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Find(Of RadioButton)(f, "optReprint").Checked = True
+        Find(Of TextBox)(f, "txtStatus").Text = regno
+        Find(Of Button)(f, "btnGo").PerformClick()
+        home.Close()
+        Assert.Equal("Lakshmi", name)
+        Assert.Equal("8000000005", mobile)
+        Assert.Equal("S" & regno.Substring(8), sid)
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+    End Sub
+
+    <Fact>
+    Public Sub InstrumentReturnListsTheReturnedInstrumentsForFollowUp()
+        SignIn()
+        Dim eno = "R" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, category, status, statusdate, returnreason) " &
+              "VALUES (@p0, @p1, 'PDC', '778899', CURDATE(), 'HDFC Bank', 25000, 'HY', 'Course Fee', 'Returned', NOW(), 'Funds insufficient')", "I" & eno, eno)
+        Dim f As New MiveZa.retfollow
+        f.Show()
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        f.Close()
+        Dim row = MiveZa.global1.interdt.Rows.Cast(Of DataRow).First(Function(r) r(0).ToString() = eno)
+        Assert.Equal("I" & eno, row(5).ToString())
+        Assert.Equal("778899", row(7).ToString())
+        Assert.Equal("Funds insufficient", row(13).ToString())
+    End Sub
+
 End Class
