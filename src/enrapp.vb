@@ -16,7 +16,7 @@ Partial Public Class enrapp
 
     Dim dts As DataTable
     Dim r As Integer
-    Dim source1 As BindingSource
+    Dim source1 As New BindingSource
     Private Sub enrapp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Panel5.BackColor = Color.FromArgb(255, 255, 255)

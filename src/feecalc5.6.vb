@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Partial Public Class feecalc5
     Inherits System.Windows.Forms.Form
 
-    Dim report1 As Fcalcr
+    Dim report1 As New Fcalcr
     ''' <summary>
     ''' Marks a bank transfer as used for this register number, amount and serial number. It returns
     ''' "" when no row comes back and "Error" when the call throws. When the first cell contains
