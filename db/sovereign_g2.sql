@@ -900,14 +900,14 @@ BEGIN
            SUM(x.m = 'CASH') AS Cash, SUM(x.m IN ('CASH', 'DD', 'WALLET', 'CARD', 'COUPON')) AS Offline,
            SUM(x.m = 'PAYTM') AS Paytm, SUM(x.m = 'NEFT') AS NEFT, SUM(x.m IN ('PAYTM', 'NEFT')) AS Online,
            SUM(x.m <> 'PENDING') AS Registered, SUM(x.m = 'PENDING') AS Pending
-    FROM (SELECT r.testcentre AS tc, r.programcode AS pc, r.testname AS tn, UPPER(IFNULL(r.paymode, 'CASH')) AS m
+    FROM (SELECT r.testcentre AS tc, r.programcode AS pc, r.testname AS tn, UPPER(IFNULL(r.paymode, 'CASH')) AS m, r.regcentre AS rc
           FROM registration r WHERE r.testdate = CAST(testdate AS DATE) AND IFNULL(r.status, '') <> 'Cancelled'
           UNION ALL
-          SELECT q.testcentre, q.programcode, NULL, 'PENDING' FROM regrequests q
+          SELECT q.testcentre, q.programcode, NULL, 'PENDING', q.regcentre FROM regrequests q
           WHERE q.regno IS NULL AND q.testdate = CAST(testdate AS DATE)) x
     LEFT JOIN testcentres t ON t.tccode = x.tc
-    WHERE IFNULL(controlcentre, '') = '' OR t.controlcentre = controlcentre
     GROUP BY x.tc, t.tcname, x.pc
+    HAVING IFNULL(controlcentre, '') = '' OR MAX(t.controlcentre) = controlcentre OR SUM(x.rc = controlcentre) > 0
     ORDER BY x.tc, x.pc;
 END $$
 

@@ -201,6 +201,15 @@ ALTER TABLE neftrequests ADD COLUMN IF NOT EXISTS Appl_user_id VARCHAR(50) NULL,
     ADD COLUMN IF NOT EXISTS Infosenton DATETIME NULL, ADD COLUMN IF NOT EXISTS Recorddt DATETIME NULL,
     ADD COLUMN IF NOT EXISTS accountno VARCHAR(100) NULL, ADD COLUMN IF NOT EXISTS utr VARCHAR(100) NULL;
 
+-- Online payments (sovereign_g2.sql) and Paytm status pulls (sovereign_outside.sql), used by Paytm View / Merge.
+CREATE TABLE IF NOT EXISTS onlinepayments (orderid VARCHAR(100) NOT NULL PRIMARY KEY);
+ALTER TABLE onlinepayments ADD COLUMN IF NOT EXISTS kind VARCHAR(10) NULL, ADD COLUMN IF NOT EXISTS amount BIGINT NULL,
+    ADD COLUMN IF NOT EXISTS usedfor VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS usedon DATETIME NULL;
+CREATE TABLE IF NOT EXISTS paytmconfirmation (ORDERID VARCHAR(200) NOT NULL PRIMARY KEY);
+ALTER TABLE paytmconfirmation ADD COLUMN IF NOT EXISTS TXNID VARCHAR(200) NULL, ADD COLUMN IF NOT EXISTS TXNAMOUNT VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS STATUS VARCHAR(200) NULL, ADD COLUMN IF NOT EXISTS PAYMENTMODE VARCHAR(200) NULL,
+    ADD COLUMN IF NOT EXISTS TXNDATE VARCHAR(200) NULL;
+
 -- Axis bank collection MIS lines (VerifyBank): one row a credited instrument, in the bank's column order; col 54 the
 -- instrument number matched with the program's instruments, 55 the instrument id found, 71 the match status
 -- ("Matched", "Manual", "Approval …"), 72 the bank's transaction id.
@@ -294,7 +303,8 @@ BEGIN
 END $$
 
 -- ---------------------------------------------------------------- NEFT
--- The credits a student may use: by application/enrolment number, UTR or account number; "Book", "Edfora"
+-- The credits a student may use: by application/enrolment number (also those a transfer reserved for it), UTR or
+-- account number; "Book", "Edfora"
 -- and "fee" (neft_type of the due being paid) pick the credits of that category.
 DROP FUNCTION IF EXISTS g3_nefttype $$
 CREATE FUNCTION g3_nefttype(category VARCHAR(50), actype VARCHAR(50)) RETURNS INT DETERMINISTIC
@@ -317,7 +327,8 @@ BEGIN
            IFNULL(n.usedforremark, '') AS usedforremark, IFNULL(n.revtremark, '') AS revtremark,
            IFNULL(n.usedforamount, 0) AS usedforamount, n.slno, IFNULL(n.recorddt, NOW()) AS recorddt
     FROM neftdetails n
-    WHERE IFNULL(n.txnno, '') <> '' AND (n.regno = neftdetail OR n.txnno = neftdetail OR n.accountno = neftdetail)
+    WHERE IFNULL(n.txnno, '') <> ''
+      AND (n.regno = neftdetail OR n.usedforremark = neftdetail OR n.txnno = neftdetail OR n.accountno = neftdetail)
       AND IFNULL(n.company, '') NOT IN ('USA', 'UQ') AND g3_nefttype(n.category, actype)
     ORDER BY n.recorddt;
 END $$
@@ -330,7 +341,8 @@ BEGIN
            IFNULL(n.usedforremark, '') AS usedforremark, IFNULL(n.revtremark, '') AS revtremark,
            IFNULL(n.usedforamount, 0) AS usedforamount, n.slno, IFNULL(n.recorddt, NOW()) AS recorddt
     FROM neftdetails n
-    WHERE IFNULL(n.txnno, '') <> '' AND (n.regno = neftdetail OR n.txnno = neftdetail OR n.accountno = neftdetail)
+    WHERE IFNULL(n.txnno, '') <> ''
+      AND (n.regno = neftdetail OR n.usedforremark = neftdetail OR n.txnno = neftdetail OR n.accountno = neftdetail)
       AND IFNULL(n.company, '') IN ('USA', 'UQ') AND g3_nefttype(n.category, actype)
     ORDER BY n.recorddt;
 END $$
@@ -417,8 +429,8 @@ BEGIN
     SELECT IF(ROW_COUNT() > 0, 'Saved', 'Error: NEFT credit not found') AS result;
 END $$
 
--- Applies an approved request: in-place lines change the credit's category/amount, transfers move the credit
--- to the destination account's student; a reverse transfer waits for execution (sp_updateneftrev).
+-- Applies an approved request: the request is approved; a transfer line reserves the credit for the student who holds
+-- the destination account (usedforremark); a reverse transfer waits for execution (sp_updateneftrev).
 DROP PROCEDURE IF EXISTS g3_applyneftmodify $$
 CREATE PROCEDURE g3_applyneftmodify(IN m BIGINT, IN user VARCHAR(50))
 BEGIN
@@ -1197,12 +1209,12 @@ CREATE FUNCTION g3_taxbalance(e VARCHAR(25), company VARCHAR(10), kind VARCHAR(1
          - IFNULL((SELECT SUM(p.amount) FROM payments p WHERE p.eno = e AND p.category = 'Tax Difference'
                      AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled') AND g3_company(p.favour) = company), 0)) $$
 
--- Instrumentid, insdate, balance, company, then the totals: Balance FL/ED/USA and Already Paid FL/ED/USA.
+-- Instrumentid, insdate, balance, company (SOLRENOR / ZALDEDOR / USA), then the totals: Balance FL/ED/USA and Already Paid FL/ED/USA.
 DROP PROCEDURE IF EXISTS sp_ToCollectTaxDiffInstrumentwise $$
 CREATE PROCEDURE sp_ToCollectTaxDiffInstrumentwise(IN eno VARCHAR(1000))
 BEGIN
     SELECT p.insid AS Instrumentid, DATE_FORMAT(p.dated, '%Y-%m-%d') AS insdate, g3_taxdiff(p.amount, p.instax) AS balance,
-           g3_company(p.favour) AS company,
+           CASE g3_company(p.favour) WHEN 'FL' THEN 'SOLRENOR' WHEN 'ED' THEN 'ZALDEDOR' ELSE 'USA' END AS company,
            g3_taxbalance(eno, 'FL', 'A') AS BalanceFL, g3_taxbalance(eno, 'ED', 'A') AS BalanceED, g3_taxbalance(eno, 'USA', 'A') AS BalanceUSA,
            (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND g3_company(x.favour) = 'FL') AS PaidFL,
            (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND g3_company(x.favour) = 'ED') AS PaidED,
@@ -1416,7 +1428,7 @@ BEGIN
             balance, createdon)
         VALUES (user, who, mode, insno, g3_date(insdate), drawn, amt,
             g3_date(vtill), usedfor, centre, acc, splfee, refno, amt, NOW());
-        SELECT CONCAT('W', LPAD(LAST_INSERT_ID(), 6, '0')) AS id;
+        SELECT LAST_INSERT_ID() AS id;
     END IF;
 END $$
 
@@ -1480,21 +1492,22 @@ BEGIN
     END IF;
 END $$
 
--- Approve (offline sheet): on to the L1 finalise; "" when done.
+-- Approve (offline sheet): on to the L1 finalise; col 0 the new status, "Error" when the sheet is not waiting.
 DROP PROCEDURE IF EXISTS sp_updatefeecalct1 $$
 CREATE PROCEDURE sp_updatefeecalct1(IN slno BIGINT, IN reason VARCHAR(1000))
 BEGIN
     UPDATE feecalcrequest f SET f.status = 'Waiting for L1 Finalise', f.reason = reason, f.actionon = NOW()
     WHERE f.slno = slno AND f.status IN ('Waiting for L1 Approval', 'Waiting for L2 Approval');
-    SELECT IF(ROW_COUNT() > 0, '', 'Error: the sheet is not waiting for approval') AS result;
+    SELECT IF(ROW_COUNT() > 0, 'Waiting for L1 Finalise', 'Error') AS result;
 END $$
 
+-- Deny: col 0 "Denied", "Error" when the sheet is not open.
 DROP PROCEDURE IF EXISTS sp_updatefeecalct $$
 CREATE PROCEDURE sp_updatefeecalct(IN slno BIGINT, IN reason VARCHAR(1000))
 BEGIN
     UPDATE feecalcrequest f SET f.status = 'Denied', f.reason = reason, f.actionon = NOW()
     WHERE f.slno = slno AND IFNULL(f.status, '') NOT IN ('Finalised', 'Denied');
-    SELECT IF(ROW_COUNT() > 0, '', 'Error: the sheet is not open') AS result;
+    SELECT IF(ROW_COUNT() > 0, 'Denied', 'Error') AS result;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_onlineapprove $$
@@ -1644,5 +1657,40 @@ BEGIN
         a.manual_remarks = ManualRemarks, a.approved_by = login, a.approved_on = NOW(),
         a.match_status = IF(Approvalcode = 'Manual', 'Manual Matched', 'Approved')
     WHERE a.axisb_txn_id = AxisbTxnId;
+END $$
+
+-- ---------------------------------------------------------------- Paytm (View, Merge)
+-- An order as pulled from Paytm, one fact a "."-separated part (amounts whole, dates without fractions).
+DROP PROCEDURE IF EXISTS sp_searchOrderid $$
+CREATE PROCEDURE sp_searchOrderid(IN orderid VARCHAR(200))
+BEGIN
+    IF EXISTS (SELECT 1 FROM paytmconfirmation p WHERE p.ORDERID = orderid) THEN
+        SELECT CONCAT_WS('.', CONCAT('Order ', p.ORDERID), CONCAT('Amount ', CAST(ROUND(p.TXNAMOUNT) AS SIGNED)),
+                         CONCAT('Status ', IFNULL(p.STATUS, '')), CONCAT('Txn ', IFNULL(p.TXNID, '')),
+                         CONCAT('Date ', LEFT(IFNULL(p.TXNDATE, ''), 19)), CONCAT('Mode ', IFNULL(p.PAYMENTMODE, '')),
+                         CONCAT('Used for ', IFNULL(o.usedfor, '-'))) AS details
+        FROM paytmconfirmation p LEFT JOIN onlinepayments o ON o.orderid = p.ORDERID WHERE p.ORDERID = orderid;
+    ELSE
+        SELECT CONCAT('Order ', orderid, ' not found. Pull its status first') AS details;
+    END IF;
+END $$
+
+-- Unused Paytm payments of the listed orders ("A,B,C") become one: the first holds their total; col 0 that balance.
+DROP PROCEDURE IF EXISTS sp_MergeOrderids $$
+CREATE PROCEDURE sp_MergeOrderids(IN orderid VARCHAR(200))
+BEGIN
+    DECLARE firstid VARCHAR(100);
+    DECLARE n INT;
+    DECLARE total BIGINT;
+    SELECT MIN(o.orderid), COUNT(*), SUM(o.amount) INTO firstid, n, total FROM onlinepayments o
+    WHERE FIND_IN_SET(o.orderid, REPLACE(orderid, ' ', '')) > 0 AND o.kind = 'Paytm' AND IFNULL(o.usedfor, '') = '';
+    IF n < 2 THEN
+        SELECT 0 AS balance;
+    ELSE
+        UPDATE onlinepayments o SET o.amount = IF(o.orderid = firstid, total, 0),
+            o.usedfor = IF(o.orderid = firstid, o.usedfor, LEFT(CONCAT('Merged:', firstid), 25)), o.usedon = IF(o.orderid = firstid, o.usedon, NOW())
+        WHERE FIND_IN_SET(o.orderid, REPLACE(orderid, ' ', '')) > 0 AND o.kind = 'Paytm' AND IFNULL(o.usedfor, '') = '';
+        SELECT total AS balance;
+    END IF;
 END $$
 DELIMITER ;

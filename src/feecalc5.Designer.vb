@@ -145,7 +145,7 @@ Partial Class feecalc5
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(106, 28)
         Me.Button1.TabIndex = 75
-        Me.Button1.Text = "Print Feecalc Sheet"
+        Me.Button1.Text = "Feecalc Sheet"
         Me.Button1.UseVisualStyleBackColor = False
         '
         'Button2

@@ -40,7 +40,7 @@ Public Class G2Tests
     End Function
 
     <Fact>
-    Public Sub NewRegistrationGivesSidRegIdRegistrationNumberAndHallTicket()
+    Public Sub NewRegistrationGivesSidRegIdRegistrationNumberHallTicketAndMail()
         SignIn()
         Dim td = Schedule(5)
         Dim home As New MiveZa.Home
@@ -53,6 +53,8 @@ Public Class G2Tests
         Dim mobile = "9" & DateTime.Now.ToString("HHmmssfff")
         Find(Of TextBox)(f, "txtPrefMob").Text = mobile
         Find(Of ComboBox)(f, "cmbPrefMob").Text = "Candidate"
+        Find(Of TextBox)(f, "txtPrefMail").Text = "asha@example.com"
+        Find(Of ComboBox)(f, "cmbPrefMail").Text = "Candidate"
         Find(Of TextBox)(f, "txtDOB").Text = "01012011"
         Find(Of ComboBox)(f, "cmbGender").Text = "Female"
         Find(Of TextBox)(f, "txtFN").Text = "Asha"
@@ -79,7 +81,10 @@ Public Class G2Tests
         Assert.Equal(19, regno.Length)
         Dim pdf = Path.GetTempPath() & regno & ".pdf"
         Find(Of Button)(f, "btnPrint").PerformClick()
+        Find(Of Button)(f, "btnEMail").PerformClick()
         home.Close()
+        Assert.Contains("EMail has been sent.", Messages)
+        Assert.Equal("asha@example.com", Query("SELECT sendto FROM emailqueue WHERE regno = @p0", regno).Rows(0)(0).ToString())
         Dim row = Query("SELECT candidatename, sid, paymode, amount, billno FROM registration WHERE regno = @p0", regno).Rows(0)
         Assert.Equal("Asha", row(0).ToString())
         Assert.Equal(sid, row(1).ToString())
@@ -262,10 +267,8 @@ Public Class G2Tests
         Assert.Contains("Nila", cells)
     End Sub
 
-    <Fact>
-    Public Sub NormalRegistrationPrintSavesTheRegistrationAndItsHallTicket()
-        SignIn()
-        Dim td = Schedule(4)
+    ''' <summary>RegNrl filled for a fresh candidate paying cash (its test fee found); the mobile in Tag.</summary>
+    Private Shared Function FilledRegNrl(td As Date) As Form
         Dim f As New MiveZa.RegNrl
         f.Show()
         Pump()
@@ -279,8 +282,8 @@ Public Class G2Tests
         Find(Of TextBox)(f, "fname1").Text = "Mohan"
         Find(Of TextBox)(f, "tdob").Text = "05052011"
         Find(Of RadioButton)(f, "rbfmale").Checked = True
-        Dim mobile = "9" & DateTime.Now.ToString("HHmmssfff")
-        Find(Of TextBox)(f, "cmobile").Text = mobile
+        f.Tag = "9" & DateTime.Now.ToString("HHmmssfff")
+        Find(Of TextBox)(f, "cmobile").Text = f.Tag.ToString()
         Find(Of RadioButton)(f, "rbpmob1").Checked = True
         Find(Of ComboBox)(f, "cmbstate").Text = "Telangana"
         Find(Of ComboBox)(f, "cmbCountry").Text = "India"
@@ -289,18 +292,40 @@ Public Class G2Tests
         Find(Of TextBox)(f, "tAdhaar").Text = aadhaar & MiveZa.global1.generateVerhoeff(aadhaar)
         Find(Of RadioButton)(f, "rbcash").Checked = True
         Assert.True(Find(Of Control)(f, "testfee").Text = "650", String.Join(" | ", Messages))
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub NormalRegistrationPrintSavesTheRegistrationAndItsHallTicket()
+        SignIn()
+        Dim td = Schedule(4)
+        Dim f = FilledRegNrl(td)
         Find(Of Button)(f, "printbutton").PerformClick()
         Dim regno = Find(Of Control)(f, "tregnot").Text
         f.Close()
         Assert.True(regno.Length = 19, String.Join(" | ", Messages))
         Dim row = Query("SELECT candidatename, candidatemobile, paymode, amount, testdate, billno, sid FROM registration WHERE regno = @p0", regno).Rows(0)
         Assert.Equal("Pooja", row(0).ToString())
-        Assert.Equal(mobile, row(1).ToString())
+        Assert.Equal(f.Tag.ToString(), row(1).ToString())
         Assert.Equal("CASH", row(2).ToString())
         Assert.Equal(650D, CDec(row(3)))
         Assert.Equal(td, CDate(row(4)))
         Assert.NotEqual("", row(5).ToString())
         Assert.True(File.Exists(Path.GetTempPath() & regno & ".pdf"), String.Join(" | ", Messages))
+    End Sub
+
+    <Fact>
+    Public Sub NormalRegistrationEmailSavesTheRegistrationAndQueuesItsMail()
+        SignIn()
+        Dim f = FilledRegNrl(Schedule(4))
+        Find(Of TextBox)(f, "cmail").Text = "pooja@example.com"
+        Find(Of RadioButton)(f, "rbpmail1").Checked = True
+        Find(Of Button)(f, "emailbutton").PerformClick()
+        Dim regno = Find(Of Control)(f, "tregnot").Text
+        f.Close()
+        Assert.True(regno.Length = 19, String.Join(" | ", Messages))
+        Assert.Equal("Pooja", Query("SELECT candidatename FROM registration WHERE regno = @p0", regno).Rows(0)(0).ToString())
+        Assert.Equal(1, Query("SELECT * FROM emailqueue WHERE regno = @p0 AND type = 'B'", regno).Rows.Count)
     End Sub
 
     <Fact>
@@ -343,6 +368,93 @@ Public Class G2Tests
         Assert.Equal("I" & eno, row(5).ToString())
         Assert.Equal("778899", row(7).ToString())
         Assert.Equal("Funds insufficient", row(13).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub TypedConcessionAddsItsDiscountRowsToTheFeeGrid()
+        SignIn()
+        Dim dg As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 11}
+        For Each v In {New Object() {"", "Course Fee", "FEE FL", "On Admission", "TF", 50000, 18, "", "", "", ""},
+                       New Object() {"", "Course Fee", "FEE FL", "01-06-2027", "TF", 40000, 18, "", "", "", ""},
+                       New Object() {"", "Books", "FEE FL", "On Admission", "BK", 5000, 18, "", "", "", ""},
+                       New Object() {"", "", "", "", "", 0, 0, "", "", "", ""}, New Object() {"", "", "", "", "", 0, 0, "", "", "", ""}}
+            dg.Rows.Add(v)
+        Next
+        MiveZa.global1.dg = dg
+        MiveZa.global1.lsc = New Label : MiveZa.global1.lfp = New Label
+        Dim f As New MiveZa.feecalc2
+        f.Show()
+        Find(Of TextBox)(f, "tscholname").Text = "Merit"
+        Find(Of TextBox)(f, "theads").Text = "TF"
+        Find(Of TextBox)(f, "tvalues").Text = "10"
+        Find(Of RadioButton)(f, "rbpercent").Checked = True
+        Find(Of Button)(f, "Button1").PerformClick()
+        Assert.Equal(7, dg.RowCount)
+        Assert.Equal({-5000D, -4000D}, {CDec(dg.Item(5, 5).Value), CDec(dg.Item(5, 6).Value)})
+        Assert.Equal(" - Merit", dg.Item(9, 5).Value.ToString())
+        Assert.Contains("Schol applied for 2 records.", Messages)
+        Assert.Equal("Total amount (WO tax) 86000", MiveZa.global1.lfp.Text)
+    End Sub
+
+    <Fact>
+    Public Sub AdditionalFeeOfATransferIsAddedToTheGridAndTheRequest()
+        SignIn()
+        Dim eno = "T" & DateTime.Now.ToString("ddHHmmssfff")
+        Query("INSERT INTO transferrequest (eno, status) VALUES (@p0, 'Approved')", eno)
+        Dim slno = Query("SELECT MAX(slno) FROM transferrequest WHERE eno = @p0", eno).Rows(0)(0).ToString()
+        MiveZa.global1.transrequest = slno
+        Dim dg As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 7}
+        MiveZa.global1.dg = dg
+        Dim f As New MiveZa.UpgADfee
+        f.Show()
+        Find(Of ComboBox)(f, "cmbco").Text = "FL"
+        Find(Of ComboBox)(f, "cmbcat").Text = "Additional"
+        Find(Of ComboBox)(f, "cmbmode").Text = "DD"
+        Find(Of Control)(f, "lfhead").Text = "AD"
+        Find(Of TextBox)(f, "tamount").Text = "2000"
+        Find(Of TextBox)(f, "tinsdate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "bend").PerformClick()
+        f.Close()
+        Assert.True(dg.RowCount = 1, String.Join(" | ", Messages))
+        Assert.Equal("AD", dg.Item(4, 0).Value.ToString())
+        Assert.Equal("2000", Query("SELECT adfee FROM transferrequest WHERE slno = @p0", slno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub FeeCalculatorConfirmsTheInstrumentsAndPrintsTheirFeeAdvice()
+        SignIn()
+        Dim regno = Reg("Arjun Das", "8000000006")
+        Query("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 50000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
+        MiveZa.global1.current_regno = regno
+        Dim pdf = Path.GetTempPath() & regno & ".pdf"
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Valid till - from today").ToList()
+                                        box.Controls.OfType(Of TextBox).First().Text = "30"
+                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        Dim f As New MiveZa.feecalc3
+        f.Show()
+        Pump()
+        Try
+            Find(Of Button)(f, "Button2").PerformClick()
+        Catch ex As Exception
+            Messages.Add("I have Instr.: " & ex.Message)
+        End Try
+        Assert.Equal(1, Query("SELECT * FROM duesm WHERE eno = @p0", regno).Rows.Count)
+        Try
+            Find(Of Button)(f, "Button3").PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
+        End Try
+        answer.Stop()
+        f.Close()
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+        Dim text = PdfText(pdf)
+        Assert.Contains("Arjun Das", text)
+        Assert.Contains("59000", text)
     End Sub
 
 End Class

@@ -65,13 +65,14 @@ Public Class G3Tests
         Dim grid = Find(Of DataGridView)(f, "dgschol")
         Assert.Equal(2, grid.RowCount)
         Assert.Equal("11800", grid.Item(10, 0).Value.ToString())
-        Try
-            Find(Of Button)(f, "Button2").PerformClick()
-        Catch ex As NullReferenceException When ex.StackTrace.Contains("Collectdues.Button2_Click")
-            ' The hand-off to feecalc5 (another part's screen) fails after the dues are saved.
-        End Try
+        Dim collect = Find(Of Button)(f, "Button2")
+        Dim host = Eform1()
+        collect.PerformClick()
         Pump()
+        Dim fees = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.feecalc5).Single()
+        Assert.Equal(2, Find(Of DataGridView)(fees, "dgschol1").RowCount)
         f.Close()
+        host.Hide()
         Dim saved = Query("SELECT amt, mode, clubid FROM duesm WHERE eno = @p0 ORDER BY clubid", eno)
         Assert.Equal(2, saved.Rows.Count)
         Assert.Equal("11800", saved.Rows(0)("amt").ToString())
@@ -173,13 +174,30 @@ Public Class G3Tests
         dues.Close()
         pays.Close()
         Assert.Contains("Request Saved", Messages)
-        Dim result = Query("CALL delduepay_t(@p0, '10001', 'APPROVED-ok')", eno).Rows(0)(0).ToString()
-        Assert.Equal("1 dues and 1 payments cancelled for " & eno, result)
+        Dim admin As New MiveZa.Admin
+        Find(Of Label)(admin, "Label1").Text = "Cancel Dues"
+        admin.Show()
+        Pump()
+        Dim requests = Find(Of DataGridView)(admin, "dgadmin")
+        Dim row = requests.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(4).Value) = eno).Index
+        Dim remark As New Timer With {.Interval = 100}
+        AddHandler remark.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("Enter Remark"))).ToList()
+                                        box.Controls.OfType(Of TextBox).First().Text = "ok"
+                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        remark.Start()
+        GetType(MiveZa.Admin).GetMethod("dgadmin_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(admin, {requests, New DataGridViewCellEventArgs(0, row)})
+        remark.Stop()
+        admin.Close()
+        Assert.Contains("1 dues and 1 payments cancelled for " & eno, Messages)
         Assert.Equal("Cancelled", Query("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno).Rows(0)(0).ToString())
     End Sub
 
     <Fact>
-    Public Sub UpiConfirmationRecordsTheCreditOnTheAccount()
+    Public Sub UpiConfirmationRecordsTheCreditAndMapsItToAStudent()
         SignIn()
         Dim refno = Unique("UPI")
         Dim account = "0272" & refno
@@ -203,6 +221,19 @@ Public Class G3Tests
         Dim credit = Query("SELECT amount, regno FROM neftdetails WHERE txnno = @p0", refno)
         Assert.Equal("2500", credit.Rows(0)(0).ToString())
         Assert.Equal(refno, credit.Rows(0)(1).ToString())
+
+        Dim other = Unique("G3U")
+        Query("INSERT INTO neftdetails (category, centre, regno, accountno) VALUES ('Course Fee', 'HY', @p0, @p1)", other, "1001" & other)
+        Dim follow As New MiveZa.UPIFollow
+        follow.Show()
+        Find(Of TextBox)(follow, "txtSenderUPI").Text = "kiran@upi"
+        Find(Of TextBox)(follow, "txtTxnRefNo").Text = refno
+        Find(Of TextBox)(follow, "txtNeftAcNo").Text = "1001" & other
+        Find(Of Button)(follow, "cmdProceed").PerformClick()
+        Pump()
+        follow.Close()
+        Assert.Contains("UPI " & refno & " mapped to " & other, Messages)
+        Assert.Equal(other, Query("SELECT regno FROM neftdetails WHERE txnno = @p0", refno).Rows(0)(0).ToString())
     End Sub
 
     <Fact>
@@ -465,6 +496,160 @@ Public Class G3Tests
         Dim now = Query("SELECT mode, amount FROM payments WHERE eno = @p0 AND insno = '303030'", eno)
         Assert.Equal("DD", now.Rows(0)("mode").ToString())
         Assert.Equal("5900.00", now.Rows(0)("amount").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub BankReconciliationImportsAMissingNeft()
+        SignIn()
+        Dim req = Unique("REQ")
+        Dim regno = Unique("G3B")
+        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno) VALUES ('Course Fee', 'HY', 9000, @p0, @p1)", regno, "1001" & regno)
+        Query("INSERT INTO neftrequests (Req_id, Appl_user_id, Req_dtls, Stts_flg, Corp_code, Err_cd, Err_desc, Req_dt_time, Amount, Infosenton, accountno, utr) " &
+              "VALUES (@p0, 'AXIS', 'credit', 'F', '1001', 'E12', 'Timeout', NOW(), 9000, NOW(), @p1, @p2)", req, "1001" & regno, "U" & req)
+        Dim f As New MiveZa.Bcollect
+        f.Show()
+        Pump()
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button4").PerformClick()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = req).Index
+        Answer = "Yes"
+        GetType(MiveZa.Bcollect).GetMethod("DataGridView1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(f, {grid, New DataGridViewCellEventArgs(11, row)})
+        Answer = "OK"
+        f.Close()
+        Assert.Contains("Successfully Imported.", Messages)
+        Dim credit = Query("SELECT amount, regno FROM neftdetails WHERE txnno = @p0", "U" & req)
+        Assert.Equal("9000", credit.Rows(0)("amount").ToString())
+        Assert.Equal(regno, credit.Rows(0)("regno").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub VerifyBankCorrectsTheInstrumentOfABankLine()
+        SignIn()
+        Dim txn = Unique("AX")
+        Query("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, ains, match_status) " &
+              "VALUES (@p0, 'HY', CURDATE(), '404040', 3000, '404040', 'Manual')", txn)
+        Dim f As New MiveZa.VerifyBank
+        f.Show()
+        Pump()
+        Find(Of Button)(f, "Button10").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(73).Value) = txn).Index
+        Assert.Equal("Click to Edit", grid.Item(0, row).Value)
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("Instrument ID to update"))).ToList()
+                                        box.Controls.OfType(Of TextBox).First().Text = "HY/G3/404040"
+                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        GetType(MiveZa.VerifyBank).GetMethod("DataGridView1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(f, {grid, New DataGridViewCellEventArgs(0, row)})
+        answer.Stop()
+        f.Close()
+        Assert.Contains("Updated", Messages)
+        Dim line = Query("SELECT instrument_id, match_status FROM axisbtxn WHERE axisb_txn_id = @p0", txn)
+        Assert.Equal("HY/G3/404040", line.Rows(0)(0).ToString())
+        Assert.Equal("Manual Matched", line.Rows(0)(1).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub ApprovalScreenApprovesTheFeeSheet()
+        SignIn()
+        Dim regno = Unique("G3A")
+        Query("INSERT INTO registration (regno, candidatename) VALUES (@p0, 'Divya S')", regno)
+        Query("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, say, raisedon) VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'FP1', '2026', NOW())", regno)
+        Query("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '777888', CURDATE(), 'Axis Bank', 25000)", regno)
+        Dim slno = Query("SELECT slno FROM feecalcrequest WHERE regno = @p0", regno).Rows(0)(0).ToString()
+        MiveZa.global1.current_regno = regno
+        Dim f As New MiveZa.approvalscreen
+        f.Show()
+        Pump()
+        Assert.Equal(slno, MiveZa.global1.current_req_id.ToString())
+        Assert.Equal("Total amount collected is 25000", Find(Of Label)(f, "Label2").Text)
+        For Each box In {"cbay", "cbsc", "cbprg", "cbfp", "cbschol", "cbins", "cbcts", "cbfull", "cbid"}
+            Find(Of CheckBox)(f, box).Checked = True
+        Next
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("remark for Approval"))).ToList()
+                                        box.Controls.OfType(Of TextBox).First().Text = "Documents verified"
+                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        Find(Of Button)(f, "Button1").PerformClick()
+        answer.Stop()
+        Pump()
+        f.Close()
+        Dim sheet = Query("SELECT status, reason FROM feecalcrequest WHERE slno = @p0", slno)
+        Assert.Equal("Waiting for L1 Finalise", sheet.Rows(0)("status").ToString())
+        Assert.Equal("Documents verified", sheet.Rows(0)("reason").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub TaxDifferenceInstrumentwiseCollectsEachInstrumentsBalance()
+        SignIn()
+        Dim eno = Enrol()
+        MiveZa.global1.current_centre = "HY"
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
+              "VALUES (@p0, @p1, 'DD', '121212', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T2", eno)
+        Dim f As New MiveZa.CollectTaxDiffInstwise
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        Assert.Equal(1, grid.RowCount)
+        Assert.Equal("SOLRENOR", grid.Item(4, 0).Value.ToString())
+        grid.Item(11, 0).Value = grid.Item(3, 0).Value.ToString()
+        grid.Item(12, 0).Value = "DD"
+        grid.Item(13, 0).Value = DateTime.Today.ToString("yyyy-MM-dd")
+        grid.Item(14, 0).Value = "565656"
+        grid.Item(15, 0).Value = "Axis Bank"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Inserted!")), String.Join(" | ", Messages))
+        Dim paid = Query("SELECT amount, insno FROM payments WHERE eno = @p0 AND category = 'Tax Difference'", eno)
+        Assert.Equal("600.00", paid.Rows(0)("amount").ToString())
+        Assert.Equal("565656", paid.Rows(0)("insno").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub NeftModificationAdminDeniesARefundRequest()
+        SignIn()
+        Dim regno = Unique("G3D")
+        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 4000, @p0, @p1, @p2, NOW())",
+              regno, "1001" & regno, "U" & regno)
+        Dim slno = Query("SELECT slno FROM neftdetails WHERE txnno = @p0", "U" & regno).Rows(0)(0).ToString()
+        Dim modid = Query("CALL sp_insertneftmodify(@p0, '10001', 'HY')", slno).Rows(0)(0).ToString()
+        Query("CALL sp_insertneftmodifydetails(@p0, 4000, 'Recommend for Reverse Transfer', 'Parent asked for refund', '55501234', 'UTIB0000001', 'R Parent', 'NEFT-Modification')", modid)
+        Dim f As New MiveZa.NEFTModificationAdmin
+        f.Show()
+        Pump()
+        Find(Of RadioButton)(f, "optRefund").Checked = True
+        Find(Of Button)(f, "btnView").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgadmin")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = modid).Index
+        Assert.Equal("55501234 / UTIB0000001 / R Parent", grid.Item(7, row).Value)
+        Dim reason As New Timer With {.Interval = 100}
+        AddHandler reason.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("Reason for Deny"))).ToList()
+                                        box.Controls.OfType(Of TextBox).First().Text = "Bank statement missing"
+                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        reason.Start()
+        GetType(MiveZa.NEFTModificationAdmin).GetMethod("dgadmin_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(f, {grid, New DataGridViewCellEventArgs(11, row)})
+        reason.Stop()
+        f.Close()
+        Dim request = Query("SELECT status, denyremarks FROM neftmodify WHERE modid = @p0", modid)
+        Assert.Equal("Denied", request.Rows(0)("status").ToString())
+        Assert.Equal("Bank statement missing", request.Rows(0)("denyremarks").ToString())
     End Sub
 
 End Class

@@ -60,6 +60,13 @@ Public Class HomeMenuTests
         Dim all = Items(strip.Items).ToList()
         all.ForEach(Sub(i) i.Enabled = True)
         Dim before = Application.OpenForms.Cast(Of Form).ToList()
+        Dim dialogs As New Timer With {.Interval = 200}
+        AddHandler dialogs.Tick, Sub()
+                                     For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                                         f.DialogResult = DialogResult.Cancel
+                                     Next
+                                 End Sub
+        dialogs.Start()
         Try
             For Each item In all.Where(Function(i) i.DropDownItems.Count = 0 AndAlso HasClick(i) AndAlso i.Name <> "ExitToolStripMenuItem")
                 Ui.Messages.Clear()
@@ -71,7 +78,7 @@ Public Class HomeMenuTests
                     failures.Add(ex.GetType().Name & ": " & ex.Message & " " & ex.StackTrace.Split(Chr(10)).FirstOrDefault(Function(l) l.Contains("MiveZa.")))
                 End Try
                 failures.AddRange(Ui.Messages.Where(Function(m) m.Contains("Exc") OrElse m.Contains("xception") OrElse m.Contains("PROCEDURE") OrElse m.Contains("doesn't exist")))
-                IO.File.AppendAllText("/tmp/menus-items.txt", item.Name & " (" & item.Text & ") panel7=" & String.Join(",", home.Controls.Find("Panel7", True)(0).Controls.Cast(Of Control).Select(Function(c) c.GetType().Name)) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form).Except(before).Select(Function(c) c.GetType().Name & If(c.TopLevel, "", "*"))) & " msgs=" & String.Join(" | ", Ui.Messages.Select(Function(m) m.Split(Chr(10))(0))) & " fail=" & (failures.Count - count) & vbLf)
+                If Environment.GetEnvironmentVariable("MENUS_LOG") IsNot Nothing Then IO.File.AppendAllText(Environment.GetEnvironmentVariable("MENUS_LOG"), item.Name & " (" & item.Text & ") panel7=" & String.Join(",", home.Controls.Find("Panel7", True)(0).Controls.Cast(Of Control).Select(Function(c) c.GetType().Name)) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form).Except(before).Select(Function(c) c.GetType().Name & If(c.TopLevel, "", "*"))) & " msgs=" & String.Join(" | ", Ui.Messages.Select(Function(m) m.Split(Chr(10))(0))) & " fail=" & (failures.Count - count) & vbLf)
                 For i = count To failures.Count - 1
                     failures(i) = item.Name & " (" & item.Text & "): " & failures(i)
                 Next
@@ -82,6 +89,7 @@ Public Class HomeMenuTests
             Next
         Finally
             Ui.Typed = Nothing
+            dialogs.Dispose()
             home.Hide()
         End Try
         Assert.True(failures.Count = 0, String.Join(Environment.NewLine, failures))

@@ -1,0 +1,130 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+''' <summary>
+''' The approval screen (enrapp) and the instrument screen (feecalc5), whose designers were missing, opened as
+''' their callers open them.
+''' </summary>
+Public Class DesignerTests
+
+    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
+        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(sql As String, ParamArray values() As Object) As String
+        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Return Convert.ToString(cmd.ExecuteScalar())
+        End Using
+    End Function
+
+    Private Shared Function Find(Of T As Control)(f As Control, name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Function MenuItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
+        For Each i In items.OfType(Of ToolStripMenuItem)()
+            If i.Name = name Then Return i
+            Dim inner = MenuItem(i.DropDownItems, name)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The program's default Eform1 (the shell its screens are hosted in).</summary>
+    Private Shared Function Shell() As Form
+        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
+    End Function
+
+    Private Shared Function Pane(second As Boolean) As SplitterPanel
+        Dim sc = CType(Shell().Controls.Find("SplitContainer1", True)(0), SplitContainer)
+        Return If(second, sc.Panel2, sc.Panel1)
+    End Function
+
+    <Fact>
+    Public Sub ApprovalMenuListsTheSheetWaitingToBeFinalised()
+        Ui.SignIn()
+        Dim regno = "26HY04" & DateTime.Now.ToString("MMddHHmmssfff")
+        Exec("INSERT INTO registration (regno, candidatename, regcentre) VALUES (@p0, 'Asha Menon', 'HY')", regno)
+        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate) " &
+             "VALUES (@p0, 'Waiting for L1 Finalise', 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', '2027', '10002', NOW(), CURDATE())", regno)
+        Dim home As New MiveZa.Home()
+        home.Show()
+        Ui.Pump()
+        Try
+            ' The seeded user has no approval rights (sp_Egetspls), which Home needs to enable the menu.
+            MiveZa.global1.current_AA = "L1,L2"
+            Dim item = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, "ManagerToolStripMenuItem")
+            item.Enabled = True
+            item.PerformClick()
+            Ui.Pump(500)
+            Dim scr = Pane(False).Controls.OfType(Of MiveZa.enrapp)().Single()
+            Dim grid = Find(Of DataGridView)(scr, "dgschol1")
+            Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = regno)
+            Assert.Equal("Asha Menon", row.Cells(0).Value)
+            Assert.Equal("Waiting for L1 Finalise", row.Cells(9).Value)
+            Assert.Equal("Finalise", row.Cells("Action").Value)
+            Assert.Equal("Total number of pending approvals for 10001 as L1,L2 = " & grid.RowCount, Find(Of Label)(scr, "lstat1").Text)
+            Assert.Equal(10, Find(Of DataGridView)(scr, "dgfilter").ColumnCount)
+            ' Finalise: the enrolment number is generated and the enrolment screen opens on it.
+            scr.GetType().GetMethod("dgschol1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(scr, {grid, New DataGridViewCellEventArgs(10, row.Index)})
+            Ui.Pump(500)
+            Assert.Contains("Enrollment no is to be generated.", Ui.Messages)
+            Assert.Equal("Finalised", Scalar("SELECT status FROM feecalcrequest WHERE regno = @p0", regno))
+            Dim eno = Scalar("SELECT eno FROM enrollment WHERE regno = @p0", regno)
+            Assert.Equal(eno, MiveZa.global1.current_eno)
+            Dim sc2 = CType(Shell().Controls.Find("SplitContainer2", True)(0), SplitContainer)
+            Assert.IsType(Of MiveZa.enrscr1)(sc2.Panel1.Controls(0))
+        Finally
+            home.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CollectDuesHandsTheDuesToTheInstrumentScreen()
+        Ui.SignIn()
+        Dim eno = "DSE" & DateTime.Now.ToString("ddHHmmssfff")
+        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
+             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = eno
+        For Each stale In Pane(True).Controls.OfType(Of Form)().ToList()
+            stale.Dispose()
+        Next
+        Shell().Show()
+        Dim dues As New MiveZa.Collectdues
+        dues.Show()
+        Ui.Pump()
+        Try
+            Find(Of Button)(dues, "Button2").PerformClick()
+            Ui.Pump()
+            Dim scr = Pane(True).Controls.OfType(Of MiveZa.feecalc5)().Single()
+            Dim grid = Find(Of DataGridView)(scr, "dgschol1")
+            Assert.Equal(2, grid.RowCount)
+            Assert.Equal("PDC", grid.Item(6, 1).Value)
+            Assert.Contains("Axis Bank", CType(grid.Columns(9), DataGridViewComboBoxColumn).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+            Assert.Equal("Total amount to be collected 17700", Find(Of Label)(scr, "lstat2").Text)
+            Assert.Equal("Proceed", Find(Of Button)(scr, "Button2").Text)
+            Assert.False(Find(Of Button)(scr, "Button1").Visible)
+        Finally
+            dues.Close()
+            Shell().Close()
+        End Try
+    End Sub
+
+End Class
