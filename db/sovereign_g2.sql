@@ -176,13 +176,6 @@ BEGIN
     RETURN v;
 END $$
 
--- Text to a name part: NULL, '' and placeholders ("First Name", ...) give ''.
-DROP FUNCTION IF EXISTS g2_txt $$
-CREATE FUNCTION g2_txt(s VARCHAR(500)) RETURNS VARCHAR(500) DETERMINISTIC
-BEGIN
-    RETURN TRIM(IFNULL(s, ''));
-END $$
-
 -- The test fee of a schedule (the schedule's own, else the installation's).
 DROP FUNCTION IF EXISTS g2_testfee $$
 CREATE FUNCTION g2_testfee(sid BIGINT) RETURNS INT READS SQL DATA

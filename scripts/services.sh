@@ -5,6 +5,7 @@
 # (HKLM\Software\Sovereign: Centre, strno) in Mono's registry for the seeded centre. Installs nothing (see setup.sh).
 #   scripts/services.sh          start (what is already running is left running)
 #   scripts/services.sh restart  the same, with the SQL Server stand-in rebuilt and restarted (after a change to it)
+#   scripts/services.sh fresh    the same, with the databases made anew from db/ first
 #   scripts/services.sh stop
 set -e
 cd "$(dirname "$0")/.."
@@ -39,6 +40,8 @@ if ! mariadb-admin --socket=$SOCK ping >/dev/null 2>&1; then
     echo $! >$RUN/mariadb.pid
     for i in $(seq 60); do mariadb-admin --socket=$SOCK ping >/dev/null 2>&1 && break; sleep 1; done
 fi
+# "fresh": the databases are made anew from db/ (the tests start from the seed rows alone)
+[ "$1" = fresh ] && mariadb --socket=$SOCK -e "DROP DATABASE IF EXISTS sovereign; DROP DATABASE IF EXISTS solrenor_azure;"
 mariadb --socket=$SOCK -e "CREATE DATABASE IF NOT EXISTS sovereign;
     CREATE USER IF NOT EXISTS 'tds'@'localhost' IDENTIFIED BY 'tds'; GRANT ALL ON *.* TO 'tds'@'localhost';"
 for f in db/*.sql; do mariadb --socket=$SOCK sovereign <"$f" || echo "services.sh: loading $f failed (see above)" >&2; done

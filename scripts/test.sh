@@ -3,7 +3,7 @@
 set -e
 cd "$(dirname "$0")/.."
 bash scripts/setup.sh
-bash scripts/services.sh
+bash scripts/services.sh fresh
 export MONO_IOMAP=all
 # the tests' desktop: a document the program opens is recorded, not shown
 export PATH="$PWD/tests/desktop:$PATH"

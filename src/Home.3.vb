@@ -354,7 +354,9 @@ Partial Public Class Home
         Try
 
             Dim filePath As String
-
+            Dim dlg As New OpenFileDialog
+            If dlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            filePath = dlg.FileName
 
             Dim imgSource As System.Drawing.Image = System.Drawing.Image.FromFile(filePath)
             Using imgSource

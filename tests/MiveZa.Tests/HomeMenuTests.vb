@@ -33,7 +33,7 @@ Public Class HomeMenuTests
     Public Sub EveryMenuItemOpensItsScreen()
         Ui.SignIn()
         MiveZa.global1.DEFAULTUSER = "14044"
-        MiveZa.global1.SPLR = "UPI,ENM,SMSD,MIS"
+        MiveZa.global1.SPLR = "UPI,ENM,SMSD,MIS,BAX,FUP,XAO,XED,XID"
         Dim stamp = DateTime.Now
         Dim regno = "26HY041" & stamp.ToString("HHddMMyymmss")
         Dim eno = "HY26" & stamp.ToString("HHmmssfff")
@@ -45,7 +45,7 @@ Public Class HomeMenuTests
              "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
         Ui.Typed = Function(prompt)
                        If prompt.ToLower().Contains("enrollment") Then Return eno
-                       If prompt.Contains("Date") Then Return stamp.ToString("dd-MMM-yyyy")
+                       If prompt.Contains("Date") Then Return stamp.ToString("ddMMyyyy")
                        If prompt.Contains("Slip") OrElse prompt.Contains("A/c") Then Return "1"
                        Return regno
                    End Function
@@ -78,7 +78,6 @@ Public Class HomeMenuTests
                     failures.Add(ex.GetType().Name & ": " & ex.Message & " " & ex.StackTrace.Split(Chr(10)).FirstOrDefault(Function(l) l.Contains("MiveZa.")))
                 End Try
                 failures.AddRange(Ui.Messages.Where(Function(m) m.Contains("Exc") OrElse m.Contains("xception") OrElse m.Contains("PROCEDURE") OrElse m.Contains("doesn't exist")))
-                If Environment.GetEnvironmentVariable("MENUS_LOG") IsNot Nothing Then IO.File.AppendAllText(Environment.GetEnvironmentVariable("MENUS_LOG"), item.Name & " (" & item.Text & ") panel7=" & String.Join(",", home.Controls.Find("Panel7", True)(0).Controls.Cast(Of Control).Select(Function(c) c.GetType().Name)) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form).Except(before).Select(Function(c) c.GetType().Name & If(c.TopLevel, "", "*"))) & " msgs=" & String.Join(" | ", Ui.Messages.Select(Function(m) m.Split(Chr(10))(0))) & " fail=" & (failures.Count - count) & vbLf)
                 For i = count To failures.Count - 1
                     failures(i) = item.Name & " (" & item.Text & "): " & failures(i)
                 Next

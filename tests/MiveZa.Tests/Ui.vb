@@ -15,11 +15,16 @@ Public Module Ui
     Public Typed As Func(Of String, String)
     Private WithEvents Watch As Timer
 
+    Private WatchThread As Threading.Thread
+
+    ''' <summary>Starts answering on this thread (a window timer ticks on the thread that made it).</summary>
     Public Sub StartWatch()
         Messages.Clear()
-        If Watch Is Nothing Then
+        If WatchThread IsNot Threading.Thread.CurrentThread Then
+            Watch?.Stop()
             Watch = New Timer With {.Interval = 100}
             Watch.Start()
+            WatchThread = Threading.Thread.CurrentThread
         End If
     End Sub
 
@@ -39,7 +44,8 @@ Public Module Ui
         Next
     End Sub
 
-    ''' <summary>Sets the connection strings and what login sets for a signed-in user.</summary>
+    ''' <summary>Sets the connection strings and what login sets for a signed-in user, after closing
+    ''' what an earlier test left open.</summary>
     Public Sub SignIn(Optional actype As String = "L3")
         MiveZa.global1.SetConnections()
         MiveZa.global1.DEFAULTUSER = "10001"
@@ -50,6 +56,12 @@ Public Module Ui
         MiveZa.global1.STRNO = "36ABCDE1234F1Z5"
         MiveZa.global1.DEFAULTCOMPANY = "FL"
         MiveZa.global1.STRATE = 18D
+        MiveZa.global1.clearvarirables()
+        Answer = "OK"
+        Typed = Nothing
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            f.Close()
+        Next
         StartWatch()
     End Sub
 
