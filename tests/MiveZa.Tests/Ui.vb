@@ -57,6 +57,8 @@ Public Module Ui
         MiveZa.global1.DEFAULTCOMPANY = "FL"
         MiveZa.global1.STRATE = 18D
         MiveZa.global1.clearvarirables()
+        MiveZa.global1.EnrollmentExport = False : MiveZa.global1.BankMIS_Vs_Payment = False
+        MiveZa.global1.current_screen = "" : MiveZa.global1.REPORTNUMBER = 0
         Answer = "OK"
         Typed = Nothing
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
