@@ -4,7 +4,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Group 1 screens (enrolment home, the new-enrolment input screens, approvals, FGS, eApplication) against the
-''' procedures of db/sovereign_g1.sql, hosted in the Eform1 shell as Home hosts them.
+''' procedures of db/sovereign.sql (part g1), hosted in the Eform1 shell as Home hosts them.
 ''' </summary>
 Public Class G1Tests
 

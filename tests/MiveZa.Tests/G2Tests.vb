@@ -3,7 +3,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Group 2 screens (registration, follow-ups, fee calculators, fee plans, transfer fee) against the
-''' procedures of db/sovereign_g2.sql.
+''' procedures of db/sovereign.sql (part g2).
 ''' </summary>
 Public Class G2Tests
 

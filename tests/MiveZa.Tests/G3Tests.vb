@@ -2,7 +2,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Group 3 screens (NEFT, collections, deposits, cancellations, bank master, UPI) against the procedures of
-''' db/sovereign_g3.sql, each opened as its caller opens it.
+''' db/sovereign.sql (part g3), each opened as its caller opens it.
 ''' </summary>
 Public Class G3Tests
 

@@ -2,7 +2,7 @@ Imports System.IO
 Imports OfficeOpenXml
 
 ''' <summary>
-''' Group 4 screens (exports, test schedule, MIS, transfers) against the procedures of db/sovereign_g4.sql.
+''' Group 4 screens (exports, test schedule, MIS, transfers) against the procedures of db/sovereign.sql (part g4).
 ''' </summary>
 Public Class G4Tests
 
