@@ -453,7 +453,7 @@ Public Class G2Tests
         f.Close()
         Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
         Dim text = PdfText(pdf)
-        Assert.Contains("Arjun Das", text)
+        Assert.True(text.Contains("Arjun Das"), String.Join(" | ", Messages))
         Assert.Contains("59000", text)
     End Sub
 
