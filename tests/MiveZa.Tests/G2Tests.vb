@@ -444,6 +444,7 @@ Public Class G2Tests
             Messages.Add("I have Instr.: " & ex.Message)
         End Try
         Assert.Equal(1, Query("SELECT * FROM duesm WHERE eno = @p0", regno).Rows.Count)
+        MiveZa.global1.current_regno = regno
         Try
             Find(Of Button)(f, "Button3").PerformClick()
         Catch ex As ComponentModel.Win32Exception
