@@ -12,7 +12,7 @@ Public Class UploadResult
     Private Sub UploadResult_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim dt As DataTable
         Dim dat As New DataTable
-        dat = enrcheck1("sp_cleanresulttemp")
+        dat = enrcheck1(CleanProcedure)
 
         Dim dlg As New OpenFileDialog
         With dlg
@@ -39,11 +39,11 @@ Public Class UploadResult
         sheetname = ""
         For i = 0 To conClientt.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing).Rows.Count - 1
             sheetname = conClientt.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing).Rows(i)("TABLE_NAME").ToString
-            If InStr(UCase(sheetname), UCase("Result")) > 0 Then
+            If InStr(UCase(sheetname), UCase(SheetWanted)) > 0 Then
                 Exit For
             End If
         Next
-        If InStr(UCase(sheetname), UCase("Result")) = 0 Then
+        If InStr(UCase(sheetname), UCase(SheetWanted)) = 0 Then
             conClientt.Close()
             MsgBox("Incorrect Sheet name.")
             Exit Sub
@@ -57,8 +57,8 @@ Public Class UploadResult
         Using sqlCon = New SqlConnection(conString)
             Using sqlBC = New SqlBulkCopy(sqlCon)
                 ' Columns are matched by position, so the sheet follows the column order of
-                ' dbo.result_temp.
-                sqlBC.DestinationTableName = "dbo.result_temp"
+                ' the staging table.
+                sqlBC.DestinationTableName = StagingTable
                 sqlBC.BulkCopyTimeout = 6000
                 sqlCon.Open()
                 Try
@@ -79,12 +79,18 @@ Public Class UploadResult
         dgresult.DataSource = Nothing
         dgresult.Refresh()
         dat = New DataTable
-        dat = enrcheck1("sp_insertresult")
+        dat = enrcheck1(InsertProcedure)
         If dat.Rows.Count > 0 Then
             dgresult.DataSource = dat
             dgresult.Refresh()
         End If
     End Sub
+
+    ' The sheet, its staging table and the procedures that empty it and move its rows on.
+    Protected Overridable ReadOnly Property SheetWanted As String = "Result"
+    Protected Overridable ReadOnly Property StagingTable As String = "dbo.result_temp"
+    Protected Overridable ReadOnly Property CleanProcedure As String = "sp_cleanresulttemp"
+    Protected Overridable ReadOnly Property InsertProcedure As String = "sp_insertresult"
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()

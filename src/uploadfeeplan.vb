@@ -1,92 +1,16 @@
-Imports System.Data.OleDb
-Imports System.Data.SqlClient
-
 ''' <summary>
 ''' Upload Feedetails: on open, reads the sheet named Feeplan of the chosen workbook into dbo.feeplan_temp, and sp_insertfeeplan moves the rows into the fee plans and shows the result.
 ''' </summary>
 Public Class uploadfeeplan
-    Dim strfilename = ""
-    Dim conClientt As New OleDbConnection
-    Dim conString As String = CN1
+    Inherits UploadResult
 
-    Private Sub uploadfeeplan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim dt As DataTable
-        Dim dat As New DataTable
-        dat = enrcheck1("sp_cleanfeeplantemp")
-
-        Dim dlg As New OpenFileDialog
-        With dlg
-            .InitialDirectory = "C:\"
-            .DefaultExt = "*.xls"
-            If (.ShowDialog() = Windows.Forms.DialogResult.OK) Then
-                strfilename = .FileName
-            Else
-                Exit Sub
-            End If
-        End With
-
-        Dim sheetname As String
-        If conClientt.State = ConnectionState.Open Then conClientt.Close()
-        If InStr(strfilename, ".xlsx") > 0 Then
-            conClientt.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strfilename & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
-        Else
-            conClientt.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strfilename & ";Extended Properties=""Excel 8.0;HDR=Yes"""
-        End If
-
-        conClientt.Open()
-
-        Dim i As Int16
-        sheetname = ""
-        For i = 0 To conClientt.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing).Rows.Count - 1
-            sheetname = conClientt.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing).Rows(i)("TABLE_NAME").ToString
-            If InStr(UCase(sheetname), UCase("Feeplan")) > 0 Then
-                Exit For
-            End If
-        Next
-        If InStr(UCase(sheetname), UCase("Feeplan")) = 0 Then
-            conClientt.Close()
-            MsgBox("Incorrect Sheet name.")
-            Exit Sub
-        End If
-
-        dt = New DataTable
-        Using bc = New OleDbDataAdapter(Convert.ToString("SELECT * FROM [") & sheetname & "]", conClientt)
-            bc.Fill(dt)
-        End Using
-        conClientt.Close()
-        Using sqlCon = New SqlConnection(conString)
-            Using sqlBC = New SqlBulkCopy(sqlCon)
-                ' Columns are matched by position, so the sheet follows the column order of
-                ' dbo.feeplan_temp.
-                sqlBC.DestinationTableName = "dbo.feeplan_temp"
-                sqlBC.BulkCopyTimeout = 6000
-                sqlCon.Open()
-                Try
-                    sqlBC.WriteToServer(dt)
-                    sqlCon.Close()
-                Catch ex As Exception
-                    sqlCon.Close()
-                    Dim err = ex.ToString
-                    If err.Length > 500 Then
-                        MsgBox(err.Substring(0, 500))
-                    Else
-                        MsgBox(err)
-                    End If
-                    Exit Sub
-                End Try
-            End Using
-        End Using
-        dgresult.DataSource = Nothing
-        dgresult.Refresh()
-        dat = New DataTable
-        dat = enrcheck1("sp_insertfeeplan")
-        If dat.Rows.Count > 0 Then
-            dgresult.DataSource = dat
-            dgresult.Refresh()
-        End If
+    Public Sub New()
+        Label1.Text = "Upload Fee Details"
+        lstat.Text = "Sheet name: Feeplan"
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Me.Close()
-    End Sub
+    Protected Overrides ReadOnly Property SheetWanted As String = "Feeplan"
+    Protected Overrides ReadOnly Property StagingTable As String = "dbo.feeplan_temp"
+    Protected Overrides ReadOnly Property CleanProcedure As String = "sp_cleanfeeplantemp"
+    Protected Overrides ReadOnly Property InsertProcedure As String = "sp_insertfeeplan"
 End Class
