@@ -612,6 +612,7 @@ Public Class escreen1
             End If
         End If
         myform3 = New escrren3
+        p7 = Panel7 : p8 = Panel8 : p9 = Panel9 : b3 = Button3
         myform3.TopLevel = False
         Eform1.SplitContainer2.Panel2.Controls.Add(myform3)
         myform3.FormBorderStyle = FormBorderStyle.None

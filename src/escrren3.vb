@@ -86,7 +86,7 @@ Public Class escrren3
         Panel4.BackColor = panc
         Panel5.BackColor = System.Drawing.Color.FromArgb(255, 255, 255)
         Panel5.ForeColor = System.Drawing.Color.FromArgb(0, 0, 0)
-        tcomplete.Text = Convert.ToDateTime(DateAdd(DateInterval.Day, 0, Today)).ToString("yyyy-MM-dd")
+        tcomplete.Value = Convert.ToDateTime(DateAdd(DateInterval.Day, 0, Today))
         tform.MinDate = DateAdd(DateInterval.Day, -1, Today)
         tform.MaxDate = Today
         tcomplete.MinDate = Today
@@ -131,7 +131,7 @@ Public Class escrren3
                     Exit Sub
                 End If
                 Dim joinedformat As String = Convert.ToDateTime(tc).ToString("yyyy-MM-dd")
-                tcomplete.Text = joinedformat
+                tcomplete.Value = Convert.ToDateTime(joinedformat)
             Catch ex As Exception
                 MsgBox("Please enter the date in ddMMyyyy format.")
                 Exit Sub
@@ -1039,7 +1039,7 @@ Public Class escrren3
 
 
     ''' <summary>
-    ''' Runs on every value change. It rewrites the text as yyyy-MM-dd and appends
+    ''' Runs on every value change. It sets the value to its date alone (yyyy-MM-dd) and appends
     ''' "DEL&lt;days&gt;," to e_exception, where days runs from the form date to today. Within the
     ''' Load limits that is 0 or 1; for example, yesterday adds "DEL1,". Every change appends again,
     ''' so changing the date back and forth leaves several markers.
@@ -1047,7 +1047,7 @@ Public Class escrren3
     Private Sub tform_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tform.ValueChanged
         Dim moditydate As String = Convert.ToDateTime(tform.Value).ToString("yyyy-MM-dd")
         Dim ds As Long = DateDiff(DateInterval.Day, tform.Value, Today)
-        tform.Text = moditydate
+        tform.Value = Convert.ToDateTime(moditydate)
         e_exception = e_exception & "DEL" & ds & ","
         tremark.Text = e_error
     End Sub

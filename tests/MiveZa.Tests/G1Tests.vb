@@ -233,6 +233,30 @@ Public Class G1Tests
     End Sub
 
     <Fact>
+    Public Sub PendingFormOpensWithTodayAsCompletionDateAndTheEnrolmentScreensPanels()
+        Dim regno = NewRegistration()
+        Dim f = OpenShell("Enrollment")
+        Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
+        Try
+            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Ui.Pump()
+            Ctl(Of ComboBox)(scr, "cmbprog").Text = "P101"
+            Ui.Pump()
+            Ctl(Of Button)(scr, "Button2").PerformClick()
+            Ui.Pump()
+            Dim pending = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escrren3)().Single()
+            Assert.Equal(regno, Ctl(Of TextBox)(pending, "tregno").Text)
+            Assert.Equal(Today, Ctl(Of DateTimePicker)(pending, "tcomplete").Value.Date)
+            Assert.Same(Ctl(Of Panel)(scr, "Panel7"), MiveZa.global1.p7)
+            Assert.Same(Ctl(Of Button)(scr, "Button3"), MiveZa.global1.b3)
+        Finally
+            answer.Stop()
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NewEnrolmentGoesFromTheRegistrationToFeePlanAndBatch()
         Dim regno = NewRegistration()
         Dim f = OpenShell("Enrollment")
