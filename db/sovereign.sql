@@ -1164,7 +1164,7 @@ CREATE PROCEDURE sp_getpendingenrs(IN userid VARCHAR(25), IN `right` VARCHAR(25)
 BEGIN
     SELECT r.candidatename AS Name_of_the_student, f.regno AS Registration_number, f.centre AS Study_centre,
            f.program AS Program_code, f.feeplan AS Feeplan_code, f.raisedby AS Raised_by,
-           DATE_FORMAT(f.raisedon, '%d-%m-%Y') AS Raised_on, DATE_FORMAT(f.formdate, '%d-%m-%Y') AS Form_collected_on,
+           DATE(f.raisedon) AS Raised_on, DATE(f.formdate) AS Form_collected_on,
            f.say AS Academic_year, f.status AS Status
     FROM feecalcrequest f LEFT JOIN registration r ON r.regno = f.regno
     WHERE g1_usercentre(userid, f.centre)
@@ -1172,7 +1172,7 @@ BEGIN
         OR (f.status = 'Waiting for L2 Approval' AND g1_hasright(`right`, 'L2')))
     UNION ALL
     SELECT r.candidatename, p.regno, p.centre, p.program, IFNULL(p.feeplan, ''), p.raisedby,
-           DATE_FORMAT(p.createdon, '%d-%m-%Y'), DATE_FORMAT(p.formcollectedon, '%d-%m-%Y'), p.say,
+           DATE(p.createdon), DATE(p.formcollectedon), p.say,
            CASE WHEN p.esmflag = 1 THEN 'Eschedule Error' WHEN p.etmflag = 1 THEN 'Result/Schol Error'
                 WHEN p.efmflag = 1 THEN 'Feeplan Error' ELSE 'Registration Error' END
     FROM pendingenr p LEFT JOIN registration r ON r.regno = p.regno

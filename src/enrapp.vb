@@ -375,7 +375,7 @@ Partial Public Class enrapp
         ' A cell never edited holds Nothing, which Visual Basic compares equal to "", so untouched
         ' filter cells add no clause.
         If Me.dgfilter(0, 0).Value <> "" Then
-            fstr1 = "[Name of the student] like  '%" & Trim(Me.dgfilter(0, 0).Value) & "%' and "
+            fstr1 = "[Name_of_the_student] like  '%" & Trim(Me.dgfilter(0, 0).Value) & "%' and "
         End If
 
         If Me.dgfilter(1, 0).Value <> "" Then
@@ -384,43 +384,43 @@ Partial Public Class enrapp
 
 
         If Me.dgfilter(2, 0).Value <> "" Then
-            fstr1 = fstr1 + "[Study Centre] like  '%" & Trim(Me.dgfilter(2, 0).Value) & "%' and "
+            fstr1 = fstr1 + "[Study_centre] like  '%" & Trim(Me.dgfilter(2, 0).Value) & "%' and "
         End If
 
         If Me.dgfilter(3, 0).Value <> "" Then
-            fstr1 = fstr1 + "[Program code] like  '%" & Trim(Me.dgfilter(3, 0).Value) & "%' and "
+            fstr1 = fstr1 + "[Program_code] like  '%" & Trim(Me.dgfilter(3, 0).Value) & "%' and "
         End If
 
         If Me.dgfilter(4, 0).Value <> "" Then
-            fstr1 = fstr1 + "[Feeplan code] like  '%" & Trim(Me.dgfilter(4, 0).Value) & "%' and "
+            fstr1 = fstr1 + "[Feeplan_code] like  '%" & Trim(Me.dgfilter(4, 0).Value) & "%' and "
         End If
 
         If Me.dgfilter(5, 0).Value <> "" Then
-            fstr1 = fstr1 + "[Raised by] like  '%" & Trim(Me.dgfilter(5, 0).Value) & "%' and "
+            fstr1 = fstr1 + "[Raised_by] like  '%" & Trim(Me.dgfilter(5, 0).Value) & "%' and "
         End If
 
         If Me.dgfilter(6, 0).Value <> "" Then
             ' Convert.ToDateTime throws on text it cannot parse as a date, so this aborts the
             ' filter. Both bounds come from the same date in dd MMM yyyy form.
-            fstr1 = fstr1 + "( [Raised on] >=  '" & Convert.ToDateTime(Trim(Me.dgfilter(6, 0).Value)).ToString("dd MMM yyyy") & "' and [Raised on] <='" & DateAdd(DateInterval.Day, 0, Convert.ToDateTime(Trim(Me.dgfilter(6, 0).Value))).ToString("dd MMM yyyy") & "') and "
+            fstr1 = fstr1 + "( [Raised_on] >=  '" & Convert.ToDateTime(Trim(Me.dgfilter(6, 0).Value)).ToString("dd MMM yyyy") & "' and [Raised_on] <='" & DateAdd(DateInterval.Day, 0, Convert.ToDateTime(Trim(Me.dgfilter(6, 0).Value))).ToString("dd MMM yyyy") & "') and "
         End If
 
         If Me.dgfilter(7, 0).Value <> "" Then
-            fstr1 = fstr1 + "( [Form collected on]  >=  '" & Convert.ToDateTime(Trim(Me.dgfilter(7, 0).Value)).ToString("dd MMM yyyy") & "' and [Form collected on]  <='" & DateAdd(DateInterval.Day, 0, Convert.ToDateTime(Trim(Me.dgfilter(7, 0).Value))).ToString("dd MMM yyyy") & "') and "
+            fstr1 = fstr1 + "( [Form_collected_on]  >=  '" & Convert.ToDateTime(Trim(Me.dgfilter(7, 0).Value)).ToString("dd MMM yyyy") & "' and [Form_collected_on]  <='" & DateAdd(DateInterval.Day, 0, Convert.ToDateTime(Trim(Me.dgfilter(7, 0).Value))).ToString("dd MMM yyyy") & "') and "
 
 
         End If
 
         If Me.dgfilter(8, 0).Value <> "" Then
-            fstr1 = fstr1 + "[AY] = '" & Trim(Me.dgfilter(8, 0).Value & "' and ")
+            fstr1 = fstr1 + "[Academic_year] = '" & Trim(Me.dgfilter(8, 0).Value & "' and ")
         End If
 
         If Me.dgfilter(9, 0).Value <> "" Then
-            fstr1 = fstr1 + "[Current status] = '" & Trim(Me.dgfilter(9, 0).Value & "'")
+            fstr1 = fstr1 + "[Status] = '" & Trim(Me.dgfilter(9, 0).Value & "'")
 
         End If
         ' Each one-character string trims every trailing copy of that character, in this order, to
-        ' drop the final " and ". For example "[AY] = 'X' and " ends as "[AY] = 'X' ".
+        ' drop the final " and ". For example "[Academic_year] = 'X' and " ends as "[Academic_year] = 'X' ".
         Dim d As String() = {" ", "d", "n", "a"}
         Dim i As Short
         For i = 0 To 3

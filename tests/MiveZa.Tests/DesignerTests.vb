@@ -77,7 +77,16 @@ Public Class DesignerTests
             Assert.Equal("Waiting for L1 Finalise", row.Cells(9).Value)
             Assert.Equal("Finalise", row.Cells("Action").Value)
             Assert.Equal("Total number of pending approvals for 10001 as L1,L2 = " & grid.RowCount, Find(Of Label)(scr, "lstat1").Text)
-            Assert.Equal(10, Find(Of DataGridView)(scr, "dgfilter").ColumnCount)
+            Dim filter = Find(Of DataGridView)(scr, "dgfilter")
+            Assert.Equal(10, filter.ColumnCount)
+            ' Filter on the name and the day raised, then clear the filter again.
+            filter(0, 0).Value = "Asha Men"
+            filter(6, 0).Value = Today.ToString("dd-MMM-yyyy")
+            Find(Of Button)(scr, "Button2").PerformClick()
+            Assert.Contains(grid.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells(1).Value) = regno)
+            Assert.All(grid.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Contains("Asha Men", CStr(r.Cells(0).Value)))
+            Find(Of Button)(scr, "Button1").PerformClick()
+            row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = regno)
             ' Finalise: the enrolment number is generated and the enrolment screen opens on it.
             scr.GetType().GetMethod("dgschol1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(scr, {grid, New DataGridViewCellEventArgs(10, row.Index)})
             Ui.Pump(500)
