@@ -41,11 +41,9 @@ Public Class strcollection1
         dates.Name = "c1"
         dates.HeaderText = "Instrument Date"
         dgschol.Columns.Insert(1, dates)
-        If cmb1 IsNot Nothing Then
-            For Each d In cmb1.Items
-                dates.Items.Add(Convert.ToDateTime(d).ToString("yyyy-MM-dd"))
-            Next
-        End If
+        For Each d In cmb1.Items
+            dates.Items.Add(Convert.ToDateTime(d).ToString("yyyy-MM-dd"))
+        Next
         If Not dates.Items.Contains(Label1.Text) And Label1.Text <> "." Then dates.Items.Add(Label1.Text)
         Dim amt As New DataGridViewTextBoxColumn
         amt.Name = "c2"

@@ -7,47 +7,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class DesignerTests
 
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(sql As String, ParamArray values() As Object) As String
-        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Return Convert.ToString(cmd.ExecuteScalar())
-        End Using
-    End Function
-
-    Private Shared Function Find(Of T As Control)(f As Control, name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
-
-    Private Shared Function MenuItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
-        For Each i In items.OfType(Of ToolStripMenuItem)()
-            If i.Name = name Then Return i
-            Dim inner = MenuItem(i.DropDownItems, name)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
-
-    ''' <summary>The program's default Eform1 (the shell its screens are hosted in).</summary>
-    Private Shared Function Shell() As Form
-        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
-    End Function
-
     Private Shared Function Pane(second As Boolean) As SplitterPanel
         Dim sc = CType(Shell().Controls.Find("SplitContainer1", True)(0), SplitContainer)
         Return If(second, sc.Panel2, sc.Panel1)

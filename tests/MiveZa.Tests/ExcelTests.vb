@@ -7,25 +7,6 @@ Imports OfficeOpenXml
 ''' </summary>
 Public Class ExcelTests
 
-    Private Shared Function Find(Of T As Control)(f As Form, name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
-
-    Private Shared Function Query(sql As String, ParamArray values() As Object) As DataTable
-        Dim dt As New DataTable
-        Using cn As New SqlClient.SqlConnection(MiveZa.global1.CN1)
-            Using cmd As New SqlClient.SqlCommand(sql, cn)
-                For i = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Using da As New SqlClient.SqlDataAdapter(cmd)
-                    da.Fill(dt)
-                End Using
-            End Using
-        End Using
-        Return dt
-    End Function
-
     <Fact>
     Public Sub MasterExportWritesTheStudyCentresOfTheProcedureToASheet()
         SignIn()

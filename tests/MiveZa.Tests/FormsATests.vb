@@ -15,19 +15,10 @@ Public Class FormsATests
 
     Private Shared Sub Click(home As Form, item As String)
         Dim strip = home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First()
-        Dim found = FindItem(strip.Items, item)
+        Dim found = MenuItem(strip.Items, item)
         found.PerformClick()
         Ui.Pump(500)
     End Sub
-
-    Private Shared Function FindItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
-        For Each i In items.OfType(Of ToolStripMenuItem)()
-            If i.Name = name Then Return i
-            Dim inner = FindItem(i.DropDownItems, name)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
 
     Private Shared Function Hosted(home As Form) As Control
         Return home.Controls.Find("Panel7", True)(0).Controls(0)
@@ -91,7 +82,7 @@ Public Class FormsATests
         Dim home = OpenHome()
         Try
             ' login enables Corporate for the users who have it
-            FindItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, "CorporateToolStripMenuItem").Enabled = True
+            MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, "CorporateToolStripMenuItem").Enabled = True
             Click(home, "ModifyTestScheduleToolStripMenuItem")
             Dim shell = Hosted(home)
             Assert.Equal("Schedule", shell.GetType().Name)

@@ -7,17 +7,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class FormsBTests
 
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>Shows the shell (its default instance, which the screens use) with enrscr1 in it.</summary>
     Private Shared Function OpenEnrolment(eno As String) As MiveZa.enrscr1
         Ui.SignIn()
@@ -43,22 +32,9 @@ Public Class FormsBTests
 
     Private Shared Sub Click(enr As Form, item As String)
         Dim strip = CType(enr.Controls.Find("MenuStrip1", True)(0), MenuStrip)
-        FindItem(strip.Items, item).PerformClick()
+        MenuItem(strip.Items, item).PerformClick()
         Ui.Pump()
     End Sub
-
-    Private Shared Function FindItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
-        For Each i In items.OfType(Of ToolStripMenuItem)()
-            If i.Name = name Then Return i
-            Dim inner = FindItem(i.DropDownItems, name)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Ctl(Of T As Control)(f As Control, name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
 
     <Fact>
     Public Sub BankMisVsPaymentsListsTheNeftPaymentsOfTheEnrolmentAgainstTheBankReceipts()
@@ -88,11 +64,11 @@ Public Class FormsBTests
             Click(enr, "CollectAdditionalToolStripMenuItem")
             Dim add = Panel(enr, "SplitContainer1", True).Controls(0)
             Assert.Equal("Additional", add.GetType().Name)
-            Ctl(Of ComboBox)(add, "cmbco").SelectedIndex = 0
-            Ctl(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
-            Ctl(Of TextBox)(add, "tamount").Text = "1500"
-            Ctl(Of ComboBox)(add, "cmbmode").SelectedItem = "CASH"
-            Ctl(Of Button)(add, "bend").PerformClick()
+            Find(Of ComboBox)(add, "cmbco").SelectedIndex = 0
+            Find(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
+            Find(Of TextBox)(add, "tamount").Text = "1500"
+            Find(Of ComboBox)(add, "cmbmode").SelectedItem = "CASH"
+            Find(Of Button)(add, "bend").PerformClick()
             Ui.Pump()
             Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Collected. Receipt No. RT"))
             Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
@@ -106,7 +82,6 @@ Public Class FormsBTests
         End Try
     End Sub
 
-
     <Fact>
     Public Sub CollectAdditionalByNeftTakesTheTransactionChosenOnTheNeftScreen()
         Dim eno = "FB" & DateTime.Now.ToString("HHmmssfff")
@@ -116,21 +91,21 @@ Public Class FormsBTests
         Try
             Click(enr, "CollectAdditionalToolStripMenuItem")
             Dim add = Panel(enr, "SplitContainer1", True).Controls(0)
-            Ctl(Of ComboBox)(add, "cmbco").SelectedIndex = 0
-            Ctl(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
-            Ctl(Of TextBox)(add, "tamount").Text = "2000"
-            Ctl(Of ComboBox)(add, "cmbmode").SelectedItem = "NEFT"
+            Find(Of ComboBox)(add, "cmbco").SelectedIndex = 0
+            Find(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
+            Find(Of TextBox)(add, "tamount").Text = "2000"
+            Find(Of ComboBox)(add, "cmbmode").SelectedItem = "NEFT"
             Ui.Pump()
             Dim neft = Panel(enr, "SplitContainer2", False).Controls(0)
             Assert.Equal("NEFT", neft.GetType().Name)
-            Dim grid = Ctl(Of DataGridView)(neft, "dgschol")
+            Dim grid = Find(Of DataGridView)(neft, "dgschol")
             Assert.Equal("UTR" & eno, CStr(grid.Item(1, 0).Value))
             grid.Item(2, 0).Value = True
-            Ctl(Of Button)(neft, "Button2").PerformClick()
+            Find(Of Button)(neft, "Button2").PerformClick()
             Ui.Pump()
             Assert.Equal(0, Panel(enr, "SplitContainer2", False).Controls.Count)
-            Assert.NotEqual("", Ctl(Of TextBox)(add, "tinsno").Text)
-            Ctl(Of Button)(add, "bend").PerformClick()
+            Assert.NotEqual("", Find(Of TextBox)(add, "tinsno").Text)
+            Find(Of Button)(add, "bend").PerformClick()
             Ui.Pump()
             Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Collected. Receipt No. RT"))
             Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))

@@ -8,55 +8,9 @@ Imports System.Reflection
 ''' </summary>
 Public Class G1Tests
 
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(sql As String, ParamArray values() As Object) As String
-        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Return Convert.ToString(cmd.ExecuteScalar())
-        End Using
-    End Function
-
-    ''' <summary>The shell's default instance (the one the screens size themselves against).</summary>
-    Private Shared Function Shell() As Form
-        Dim proj = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject")
-        Dim forms = proj.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
-    End Function
-
     Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
         Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
         Return If(second, sc.Panel2, sc.Panel1)
-    End Function
-
-    Private Shared Function Ctl(Of T As Control)(f As Control, name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
-
-    ''' <summary>Answers the VB input box titled <paramref name="title"/> with <paramref name="text"/>.</summary>
-    Private Shared Function AnswerInputBox(title As String, text As String) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = title).ToList()
-                                   box.Controls.OfType(Of TextBox).First().Text = text
-                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
     End Function
 
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
@@ -100,18 +54,9 @@ Public Class G1Tests
 
     Private Shared Sub Click(f As Form, item As String)
         Dim strip = CType(f.Controls.Find("MenuStrip1", True)(0), MenuStrip)
-        FindItem(strip.Items, item).PerformClick()
+        MenuItem(strip.Items, item).PerformClick()
         Ui.Pump()
     End Sub
-
-    Private Shared Function FindItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
-        For Each i In items.OfType(Of ToolStripMenuItem)()
-            If i.Name = name Then Return i
-            Dim inner = FindItem(i.DropDownItems, name)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
 
     ''' <summary>The academic year escreen1 selects (next year from September).</summary>
     Private Shared Function Ay() As String
@@ -131,9 +76,9 @@ Public Class G1Tests
         Dim eno = NewEnrolment(regno)
         Dim enr = OpenEnrolment(eno, regno)
         Try
-            Assert.Equal("Kiran Rao", Ctl(Of Label)(enr, "Lname").Text)
-            Assert.Equal("P101", Ctl(Of Label)(enr, "Lprogram").Text)
-            Assert.Equal("HYP101FP1", Ctl(Of Label)(enr, "Lfeeplan").Text)
+            Assert.Equal("Kiran Rao", Find(Of Label)(enr, "Lname").Text)
+            Assert.Equal("P101", Find(Of Label)(enr, "Lprogram").Text)
+            Assert.Equal("HYP101FP1", Find(Of Label)(enr, "Lfeeplan").Text)
             Assert.Equal("HY-P101-26-A", MiveZa.global1.current_batch)
         Finally
             Shell().Close()
@@ -239,17 +184,17 @@ Public Class G1Tests
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try
             Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Find(Of TextBox)(scr, "tregno").Text = regno
             Ui.Pump()
-            Ctl(Of ComboBox)(scr, "cmbprog").Text = "P101"
+            Find(Of ComboBox)(scr, "cmbprog").Text = "P101"
             Ui.Pump()
-            Ctl(Of Button)(scr, "Button2").PerformClick()
+            Find(Of Button)(scr, "Button2").PerformClick()
             Ui.Pump()
             Dim pending = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escrren3)().Single()
-            Assert.Equal(regno, Ctl(Of TextBox)(pending, "tregno").Text)
-            Assert.Equal(Today, Ctl(Of DateTimePicker)(pending, "tcomplete").Value.Date)
-            Assert.Same(Ctl(Of Panel)(scr, "Panel7"), MiveZa.global1.p7)
-            Assert.Same(Ctl(Of Button)(scr, "Button3"), MiveZa.global1.b3)
+            Assert.Equal(regno, Find(Of TextBox)(pending, "tregno").Text)
+            Assert.Equal(Today, Find(Of DateTimePicker)(pending, "tcomplete").Value.Date)
+            Assert.Same(Find(Of Panel)(scr, "Panel7"), MiveZa.global1.p7)
+            Assert.Same(Find(Of Button)(scr, "Button3"), MiveZa.global1.b3)
         Finally
             answer.Stop()
             f.Close()
@@ -263,32 +208,32 @@ Public Class G1Tests
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try
             Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-            Assert.Equal("HY", Ctl(Of ComboBox)(scr, "cmbstudy").Text)
-            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Assert.Equal("HY", Find(Of ComboBox)(scr, "cmbstudy").Text)
+            Find(Of TextBox)(scr, "tregno").Text = regno
             Ui.Pump()
             Dim details = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.escreen2)().Last()
-            Assert.Equal("Kiran Rao", Ctl(Of Label)(details, "lsname").Text)
-            Assert.Equal("Selected", Ctl(Of Label)(details, "lselection").Text)
-            Dim prog = Ctl(Of ComboBox)(scr, "cmbprog")
+            Assert.Equal("Kiran Rao", Find(Of Label)(details, "lsname").Text)
+            Assert.Equal("Selected", Find(Of Label)(details, "lselection").Text)
+            Dim prog = Find(Of ComboBox)(scr, "cmbprog")
             Assert.Contains("P101", prog.Items.Cast(Of Object).Select(Function(o) o.ToString()))
             prog.Text = "P101"
             Ui.Pump()
-            Assert.Equal("Open", Ctl(Of Label)(details, "lschedule").Text)
-            Assert.Equal("Available", Ctl(Of Label)(details, "lfeeplan").Text)
-            Ctl(Of Button)(scr, "Button1").PerformClick()
+            Assert.Equal("Open", Find(Of Label)(details, "lschedule").Text)
+            Assert.Equal("Available", Find(Of Label)(details, "lfeeplan").Text)
+            Find(Of Button)(scr, "Button1").PerformClick()
             Ui.Pump()
             Dim fee = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escreen4)().Single()
-            Assert.Equal(regno, Ctl(Of TextBox)(fee, "tregno").Text)
-            Dim fp = Ctl(Of ComboBox)(fee, "cmbfp")
+            Assert.Equal(regno, Find(Of TextBox)(fee, "tregno").Text)
+            Dim fp = Find(Of ComboBox)(fee, "cmbfp")
             fee.GetType().GetMethod("cmbfp_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fee, {fp, EventArgs.Empty})
             Assert.Contains("HYP101FP1", fp.Items.Cast(Of Object).Select(Function(o) o.ToString()))
             fp.Text = "HYP101FP1"
-            Dim batch = Ctl(Of ComboBox)(fee, "cmbbatch")
+            Dim batch = Find(Of ComboBox)(fee, "cmbbatch")
             fee.GetType().GetMethod("cmbbatch_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fee, {batch, EventArgs.Empty})
-            Assert.Contains("HY-P101-" & Ctl(Of ComboBox)(fee, "cmbay").Text.Substring(2, 2) & "-A", batch.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            Assert.Contains("HY-P101-" & Find(Of ComboBox)(fee, "cmbay").Text.Substring(2, 2) & "-A", batch.Items.Cast(Of Object).Select(Function(o) o.ToString()))
             batch.SelectedIndex = 0
             Try
-                Ctl(Of Button)(fee, "Button1").PerformClick()
+                Find(Of Button)(fee, "Button1").PerformClick()
             Catch ex As Exception
                 ' The fee calculator it opens next (feecalc3) is another part's.
             End Try
@@ -308,18 +253,18 @@ Public Class G1Tests
         Dim dialog As New Timer With {.Interval = 100}
         AddHandler dialog.Tick, Sub()
                                     For Each d In Application.OpenForms.OfType(Of MiveZa.escreen1A2)().ToList()
-                                        Ctl(Of ComboBox)(d, "cmbstate").SelectedItem = "Telangana::TS"
-                                        Ctl(Of Button)(d, "cmdProceed").PerformClick()
+                                        Find(Of ComboBox)(d, "cmbstate").SelectedItem = "Telangana::TS"
+                                        Find(Of Button)(d, "cmdProceed").PerformClick()
                                     Next
                                 End Sub
         dialog.Start()
         Try
             Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Find(Of TextBox)(scr, "tregno").Text = regno
             Ui.Pump()
             Assert.Equal("Telangana::TS", Scalar("SELECT state FROM registration WHERE regno = @p0", regno))
             Dim details = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.escreen2)().Last()
-            Assert.Equal("Telangana::TS", Ctl(Of Label)(details, "lblMS").Text)
+            Assert.Equal("Telangana::TS", Find(Of Label)(details, "lblMS").Text)
         Finally
             dialog.Stop()
             f.Close()
@@ -334,15 +279,15 @@ Public Class G1Tests
         Dim f = OpenShell("Enrollment")
         Try
             Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Find(Of TextBox)(scr, "tregno").Text = regno
             Ui.Pump()
-            Dim b3 = Ctl(Of Button)(scr, "Button3")
+            Dim b3 = Find(Of Button)(scr, "Button3")
             Assert.Equal("Form acknowledgement issued on 14-Dec-2026. Prepare feecalculation sheet.", b3.Text)
             Assert.True(b3.Enabled)
             Assert.Equal("HYP101FP1", MiveZa.global1.current_feeplan)
             Exec("UPDATE pendingenr SET efmflag = 1 WHERE regno = @p0", regno)
-            Ctl(Of TextBox)(scr, "tregno").Text = ""
-            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Find(Of TextBox)(scr, "tregno").Text = ""
+            Find(Of TextBox)(scr, "tregno").Text = regno
             Ui.Pump()
             Assert.Contains("Waiting for Error correction", b3.Text)
             Assert.False(b3.Enabled)
@@ -364,15 +309,15 @@ Public Class G1Tests
             Dim summary As New MiveZa.enrapp1 With {.TopLevel = False}
             Pane("SplitContainer1", True).Controls.Add(summary)
             summary.Show()
-            Dim grid = Ctl(Of DataGridView)(summary, "dgschol1")
+            Dim grid = Find(Of DataGridView)(summary, "dgschol1")
             Assert.Contains("Waiting for L1 Approval", grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
             Dim exc As New MiveZa.App_exception With {.TopLevel = False}
             Pane("SplitContainer2", False).Controls.Add(exc)
             exc.Show()
             Ui.Pump()
-            Dim lines = Ctl(Of ListBox)(exc, "ListBox1").Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+            Dim lines = Find(Of ListBox)(exc, "ListBox1").Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
             Assert.Contains(lines, Function(l) l.Contains("Exceptions: FPX3,"))
-            Ctl(Of Button)(exc, "Button1").PerformClick()
+            Find(Of Button)(exc, "Button1").PerformClick()
             Ui.Pump()
             Assert.Equal("Waiting for L2 Approval", Scalar("SELECT status FROM feecalcrequest WHERE slno = @p0", slno))
         Finally
@@ -388,27 +333,27 @@ Public Class G1Tests
         Dim f = OpenShell("Enrollment")
         Try
             Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Find(Of TextBox)(scr, "tregno").Text = regno
             Ui.Pump()
-            Assert.StartsWith("Fee calc sheet prepared on " & DateTime.Today.ToString("dd-MMM-yyyy"), Ctl(Of Button)(scr, "Button4").Text)
-            Assert.True(Ctl(Of Button)(scr, "Button7").Enabled)
+            Assert.StartsWith("Fee calc sheet prepared on " & DateTime.Today.ToString("dd-MMM-yyyy"), Find(Of Button)(scr, "Button4").Text)
+            Assert.True(Find(Of Button)(scr, "Button7").Enabled)
             Assert.Equal("HYP101FP1", MiveZa.global1.current_feeplan)
             MiveZa.global1.current_req_id = slno
             Dim answer = AnswerInputBox("Denial Request", "Wrong fee plan")
             Dim exc As New MiveZa.App_exception With {.TopLevel = False}
             Pane("SplitContainer2", False).Controls.Add(exc)
             exc.Show()
-            Ctl(Of Button)(exc, "Button2").PerformClick()
+            Find(Of Button)(exc, "Button2").PerformClick()
             Ui.Pump()
             answer.Stop()
             Assert.Equal("Denied", Scalar("SELECT status FROM feecalcrequest WHERE slno = @p0", slno))
             f.Close()
             f = OpenShell("Enrollment")
             scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-            Ctl(Of TextBox)(scr, "tregno").Text = regno
+            Find(Of TextBox)(scr, "tregno").Text = regno
             Ui.Pump()
-            Assert.Equal("Previous Request Denied", Ctl(Of Button)(scr, "Button2").Text)
-            Assert.True(Ctl(Of Button)(scr, "Button1").Enabled)
+            Assert.Equal("Previous Request Denied", Find(Of Button)(scr, "Button2").Text)
+            Assert.True(Find(Of Button)(scr, "Button1").Enabled)
         Finally
             f.Close()
         End Try
@@ -426,7 +371,7 @@ Public Class G1Tests
             Dim acc As New MiveZa.App_exception1 With {.TopLevel = False}
             Pane("SplitContainer2", True).Controls.Add(acc)
             acc.Show()
-            Dim grid = Ctl(Of DataGridView)(acc, "dgschol")
+            Dim grid = Find(Of DataGridView)(acc, "dgschol")
             Dim dues = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Val(r.Cells(5).Value.ToString())).Sum()
             Dim paid = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Val(r.Cells(6).Value.ToString())).Sum()
             acc.Close()
@@ -443,13 +388,13 @@ Public Class G1Tests
         Dim f As New MiveZa.FGS_escreen1
         f.Show()
         Try
-            Dim school = Ctl(Of ComboBox)(f, "cmbFGSSchoolCode")
+            Dim school = Find(Of ComboBox)(f, "cmbFGSSchoolCode")
             Assert.Contains("FGS01", school.Items.Cast(Of Object).Select(Function(o) o.ToString()))
             school.SelectedItem = "FGS01"
-            Dim cls = Ctl(Of ComboBox)(f, "cmbFGSClass")
+            Dim cls = Find(Of ComboBox)(f, "cmbFGSClass")
             Assert.Equal({"09", "10"}, cls.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
             cls.SelectedItem = "09"
-            Assert.Contains("FGS01-09-FP1", Ctl(Of ComboBox)(f, "cmbFGSFeePlanCode").Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            Assert.Contains("FGS01-09-FP1", Find(Of ComboBox)(f, "cmbFGSFeePlanCode").Items.Cast(Of Object).Select(Function(o) o.ToString()))
         Finally
             f.Close()
         End Try
@@ -471,17 +416,17 @@ Public Class G1Tests
         Try
             f.Show()
             Ui.Pump()
-            Assert.Equal("P101", Ctl(Of TextBox)(f, "sprogram").Text)
-            Assert.Equal("10012027", Ctl(Of TextBox)(f, "stestdate").Text)
-            Assert.Equal("500", Ctl(Of TextBox)(f, "testfee").Text)
-            Assert.Equal("Asha", Ctl(Of TextBox)(f, "sname1").Text)
-            Assert.True(Ctl(Of RadioButton)(f, "rbfemale").Checked)
-            Ctl(Of RadioButton)(f, "rbcash").Checked = True
-            Ctl(Of Button)(f, "Button3").PerformClick()
+            Assert.Equal("P101", Find(Of TextBox)(f, "sprogram").Text)
+            Assert.Equal("10012027", Find(Of TextBox)(f, "stestdate").Text)
+            Assert.Equal("500", Find(Of TextBox)(f, "testfee").Text)
+            Assert.Equal("Asha", Find(Of TextBox)(f, "sname1").Text)
+            Assert.True(Find(Of RadioButton)(f, "rbfemale").Checked)
+            Find(Of RadioButton)(f, "rbcash").Checked = True
+            Find(Of Button)(f, "Button3").PerformClick()
             Ui.Pump()
             Dim regno = Scalar("SELECT regno FROM registration WHERE formno = @p0", app)
             Assert.True(regno <> "", String.Join(" | ", Ui.Messages))
-            Assert.Contains(regno, Ctl(Of TextBox)(f, "TextBox3").Text)
+            Assert.Contains(regno, Find(Of TextBox)(f, "TextBox3").Text)
             Assert.Equal("Asha Menon", Scalar("SELECT candidatename FROM registration WHERE regno = @p0", regno))
             Assert.Equal("Done", Scalar("SELECT flag FROM eapplications WHERE eappsno = @p0", app))
         Finally

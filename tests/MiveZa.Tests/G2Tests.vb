@@ -7,29 +7,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class G2Tests
 
-    Private Shared Function Find(Of T As Control)(f As Control, name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
-
-    Private Shared Function Query(sql As String, ParamArray values() As Object) As DataTable
-        Dim dt As New DataTable
-        Using cn As New SqlClient.SqlConnection(MiveZa.global1.CN1)
-            Using cmd As New SqlClient.SqlCommand(sql, cn)
-                For i = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Using da As New SqlClient.SqlDataAdapter(cmd)
-                    da.Fill(dt)
-                End Using
-            End Using
-        End Using
-        Return dt
-    End Function
-
-    Private Shared Function Member(o As Object, name As String) As Object
-        Return o.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o)
-    End Function
-
     ''' <summary>Program 9001 (class 10) at test centre 901 on a date days from today, fee 650.</summary>
     Private Shared Function Schedule(days As Integer) As Date
         Dim td = DateTime.Today.AddDays(days)

@@ -6,27 +6,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class G3Tests
 
-    Private Shared Function Find(Of T As Control)(f As Control, name As String) As T
-        Dim found = f.Controls.Find(name, True)
-        Assert.True(found.Length > 0, name & " not in " & f.Name & ": " & String.Join(",", f.Controls.Cast(Of Control).Select(Function(c) c.Name)))
-        Return CType(found(0), T)
-    End Function
-
-    Private Shared Function Query(sql As String, ParamArray values() As Object) As DataTable
-        Dim dt As New DataTable
-        Using cn As New SqlClient.SqlConnection(MiveZa.global1.CN1)
-            Using cmd As New SqlClient.SqlCommand(sql, cn)
-                For i = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Using da As New SqlClient.SqlDataAdapter(cmd)
-                    da.Fill(dt)
-                End Using
-            End Using
-        End Using
-        Return dt
-    End Function
-
     ''' <summary>The program's default Eform1, the host its screens open in (shown, as it is when they run).</summary>
     Private Shared Function Eform1() As Form
         Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)

@@ -8,17 +8,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class HomeMenuTests
 
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     Private Shared Function Items(list As ToolStripItemCollection) As IEnumerable(Of ToolStripMenuItem)
         Return list.OfType(Of ToolStripMenuItem)().SelectMany(Function(i) {i}.Concat(Items(i.DropDownItems)))
     End Function

@@ -10,19 +10,6 @@ Public Class OutsideTests
 
     Private Const Dir As String = "/tmp/outside"
 
-    ''' <summary>Answers the VB input box titled <paramref name="title"/> with <paramref name="text"/>.</summary>
-    Private Shared Function AnswerInputBox(title As String, text As String) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = title).ToList()
-                                   box.Controls.OfType(Of TextBox).First().Text = text
-                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     <Fact>
     Public Sub RegistrationSmsReachesTheGatewayWithNumberAndText()
         Dim log = Path.Combine(Dir, "sms.log")

@@ -15,18 +15,6 @@ Public Class PdfTests
                     .Where(Function(c) c(2) = "image").Select(Function(c) CInt(c(3))).ToList()
     End Function
 
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Using cn As New SqlClient.SqlConnection(CStr(MiveZa.global1.CN1))
-            Using cmd As New SqlClient.SqlCommand(sql, cn)
-                For i = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                cn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
     Private Shared Function Picture(color As Color, format As Imaging.ImageFormat) As Byte()
         Using bmp As New Bitmap(60, 40), g = Graphics.FromImage(bmp), ms As New MemoryStream()
             g.Clear(color)

@@ -7,22 +7,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class ReportTests
 
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Using cn As New SqlClient.SqlConnection(MiveZa.global1.CN1)
-            Using cmd As New SqlClient.SqlCommand(sql, cn)
-                For i = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                cn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    Private Shared Function Member(o As Object, name As String) As Object
-        Return o.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o)
-    End Function
-
     <Fact>
     Public Sub PrintTestResultWritesThePdfOfTheRegistrationsResults()
         SignIn()

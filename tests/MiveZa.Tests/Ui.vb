@@ -1,3 +1,4 @@
+Imports System.Data.SqlClient
 Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -89,6 +90,70 @@ Public Module Ui
     ''' <summary>The text of a PDF (pdftotext).</summary>
     Public Function PdfText(path As String) As String
         Return Run("pdftotext", "-layout """ & path & """ -")
+    End Function
+
+    ''' <summary>Runs SQL on the program's database, its values as @p0, @p1 …, and returns its rows.</summary>
+    Public Function Query(sql As String, ParamArray values() As Object) As DataTable
+        Dim dt As New DataTable
+        Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
+            Using cmd As New SqlCommand(sql, cn)
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Using da As New SqlDataAdapter(cmd)
+                    da.Fill(dt)
+                End Using
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    Public Sub Exec(sql As String, ParamArray values() As Object)
+        Query(sql, values)
+    End Sub
+
+    ''' <summary>The first cell of the rows, as text ("" when there is none).</summary>
+    Public Function Scalar(sql As String, ParamArray values() As Object) As String
+        Dim dt = Query(sql, values)
+        Return If(dt.Rows.Count = 0, "", Convert.ToString(dt.Rows(0)(0)))
+    End Function
+
+    Public Function Find(Of T As Control)(f As Control, name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>The menu item of that name, at any depth.</summary>
+    Public Function MenuItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
+        For Each i In items.OfType(Of ToolStripMenuItem)()
+            If i.Name = name Then Return i
+            Dim inner = MenuItem(i.DropDownItems, name)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A property of an object, public or not.</summary>
+    Public Function Member(o As Object, name As String) As Object
+        Return o.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o)
+    End Function
+
+    ''' <summary>The shell's default instance (My.Forms.Eform1), which the screens host themselves in.</summary>
+    Public Function Shell() As Form
+        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
+    End Function
+
+    ''' <summary>Answers the VB input box titled <paramref name="title"/> with <paramref name="text"/> until stopped.</summary>
+    Public Function AnswerInputBox(title As String, text As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = title).ToList()
+                                   box.Controls.OfType(Of TextBox).First().Text = text
+                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
     End Function
 
 End Module
