@@ -13,13 +13,6 @@ Public Class FormsATests
         Return home
     End Function
 
-    Private Shared Sub Click(home As Form, item As String)
-        Dim strip = home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First()
-        Dim found = MenuItem(strip.Items, item)
-        found.PerformClick()
-        Ui.Pump(500)
-    End Sub
-
     Private Shared Function Hosted(home As Form) As Control
         Return home.Controls.Find("Panel7", True)(0).Controls(0)
     End Function

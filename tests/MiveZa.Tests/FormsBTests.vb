@@ -30,12 +30,6 @@ Public Class FormsBTests
         Return If(second, sc.Panel2, sc.Panel1)
     End Function
 
-    Private Shared Sub Click(enr As Form, item As String)
-        Dim strip = CType(enr.Controls.Find("MenuStrip1", True)(0), MenuStrip)
-        MenuItem(strip.Items, item).PerformClick()
-        Ui.Pump()
-    End Sub
-
     <Fact>
     Public Sub BankMisVsPaymentsListsTheNeftPaymentsOfTheEnrolmentAgainstTheBankReceipts()
         Dim eno = "FB" & DateTime.Now.ToString("HHmmssfff")

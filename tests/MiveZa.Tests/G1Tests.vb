@@ -52,12 +52,6 @@ Public Class G1Tests
         Return enr
     End Function
 
-    Private Shared Sub Click(f As Form, item As String)
-        Dim strip = CType(f.Controls.Find("MenuStrip1", True)(0), MenuStrip)
-        MenuItem(strip.Items, item).PerformClick()
-        Ui.Pump()
-    End Sub
-
     ''' <summary>The academic year escreen1 selects (next year from September).</summary>
     Private Shared Function Ay() As String
         Return CStr(If(DateTime.Today.Month > 8, DateTime.Today.Year + 1, DateTime.Today.Year))

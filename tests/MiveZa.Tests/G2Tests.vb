@@ -403,6 +403,10 @@ Public Class G2Tests
         Dim regno = Reg("Arjun Das", "8000000006")
         Query("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 50000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
         MiveZa.global1.current_regno = regno
+        ' The fee advice prints the student's details only beside a photo: with none of the student's,
+        ' the placeholder photo of the account 'dummy'.
+        Exec("DELETE FROM userpersonaldetails WHERE username = 'dummy'")
+        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES ('dummy', @p0)", Picture(Drawing.Color.Peru, Drawing.Imaging.ImageFormat.Jpeg))
         Dim pdf = Path.GetTempPath() & regno & ".pdf"
         Dim answer As New Timer With {.Interval = 100}
         AddHandler answer.Tick, Sub()
@@ -421,7 +425,6 @@ Public Class G2Tests
             Messages.Add("I have Instr.: " & ex.Message)
         End Try
         Assert.Equal(1, Query("SELECT * FROM duesm WHERE eno = @p0", regno).Rows.Count)
-        MiveZa.global1.current_regno = regno
         Try
             Find(Of Button)(f, "Button3").PerformClick()
         Catch ex As ComponentModel.Win32Exception

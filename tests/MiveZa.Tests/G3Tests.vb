@@ -8,8 +8,7 @@ Public Class G3Tests
 
     ''' <summary>The program's default Eform1, the host its screens open in (shown, as it is when they run).</summary>
     Private Shared Function Eform1() As Form
-        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Dim host = CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
+        Dim host = Shell()
         For Each stale In host.Controls.Find("SplitContainer1", True).Cast(Of SplitContainer).SelectMany(Function(c) c.Panel2.Controls.OfType(Of Form)).ToList()
             stale.Dispose()
         Next

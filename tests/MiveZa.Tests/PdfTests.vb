@@ -15,14 +15,6 @@ Public Class PdfTests
                     .Where(Function(c) c(2) = "image").Select(Function(c) CInt(c(3))).ToList()
     End Function
 
-    Private Shared Function Picture(color As Color, format As Imaging.ImageFormat) As Byte()
-        Using bmp As New Bitmap(60, 40), g = Graphics.FromImage(bmp), ms As New MemoryStream()
-            g.Clear(color)
-            bmp.Save(ms, format)
-            Return ms.ToArray()
-        End Using
-    End Function
-
     Private Shared Sub Click(button As Control)
         Try
             CType(button, Button).PerformClick()

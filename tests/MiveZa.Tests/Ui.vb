@@ -132,6 +132,21 @@ Public Module Ui
         Return Nothing
     End Function
 
+    ''' <summary>Clicks the menu item of that name in the form's MenuStrip1.</summary>
+    Public Sub Click(f As Form, item As String)
+        MenuItem(CType(f.Controls.Find("MenuStrip1", True)(0), MenuStrip).Items, item).PerformClick()
+        Pump(500)
+    End Sub
+
+    ''' <summary>A small picture of one colour, as the bytes of an image file.</summary>
+    Public Function Picture(color As Drawing.Color, format As Drawing.Imaging.ImageFormat) As Byte()
+        Using bmp As New Drawing.Bitmap(60, 40), g = Drawing.Graphics.FromImage(bmp), ms As New IO.MemoryStream()
+            g.Clear(color)
+            bmp.Save(ms, format)
+            Return ms.ToArray()
+        End Using
+    End Function
+
     ''' <summary>A property of an object, public or not.</summary>
     Public Function Member(o As Object, name As String) As Object
         Return o.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o)
