@@ -723,6 +723,12 @@ INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName, StartDate, 
 INSERT IGNORE INTO eschedules (centre, programcode, say, lastdate)
     SELECT 'HY', 'P101', CAST(YEAR(CURDATE()) + n AS CHAR), '2099-12-31' FROM (SELECT -1 AS n UNION SELECT 0 UNION SELECT 1) x;
 INSERT IGNORE INTO fgsfeeplans (schoolcode, class, feeplancode) VALUES ('FGS01', '09', 'FGS01-09-FP1'), ('FGS01', '10', 'FGS01-10-FP1');
+-- The companies whose pages and logos the enrolment reports and the E Contract print (ZALDEDOR MP, Elnotor MC,
+-- whose rows are in favour of BS), each with a blank placeholder logo (an 8x8 white PNG).
+INSERT IGNORE INTO companies (companycode, companyname) VALUES ('MP', 'ZALDEDOR Infotech Private Limited'),
+    ('MC', 'Elnotor Cognitions Pvt. Ltd.'), ('FF', 'FF'), ('HC', 'HC'), ('RC', 'RC'), ('SU', 'SU'), ('UQ', 'UQ');
+UPDATE companies SET logo = 0x89504E470D0A1A0A0000000D49484452000000080000000808020000004B6D29DC0000000F4944415478DA63F88F03300C2D0900BA1EBF4189E8B6BB0000000049454E44AE426082
+    WHERE companycode IN ('FL', 'MP', 'MC', 'FF', 'HC', 'RC', 'SU', 'UQ') AND logo IS NULL;
 
 DELIMITER $$
 
@@ -1595,6 +1601,133 @@ BEGIN
     UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2), 'MP', '2' FROM d HAVING COUNT(*) > 0
     UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2), 'MP', '3' FROM d HAVING COUNT(*) > 0
     UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2), 'MP', '4' FROM d HAVING COUNT(*) > 0;
+END $$
+
+-- Zaldedor / Elnotor pages of the enrolment report: the dues and payments in favour of the company the page
+-- names (MP; the Elnotor rows are in favour of BS, its logo is company MC's), as sp_getduesreport1 and
+-- sp_getpayreport_Zaldedor give them.
+
+-- The dues in favour of company c (particulars, amount, cn, feehead1), without those cancelled when lockdown is 1.
+DROP PROCEDURE IF EXISTS g1_companydues $$
+CREATE PROCEDURE g1_companydues(IN eno VARCHAR(25), IN c VARCHAR(10), IN lockdown INT)
+BEGIN
+    WITH d AS (SELECT * FROM dues x WHERE x.eno = eno AND x.favour = c AND (lockdown = 0 OR IFNULL(x.status, '') <> 'Cancelled'))
+    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
+           FORMAT(d.amount, 0) AS amount, c AS cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
+    FROM d
+    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 0), c, '2' FROM d HAVING COUNT(*) > 0
+    UNION ALL SELECT CONCAT('GST @ ', TRIM(TRAILING '.' FROM TRIM(TRAILING '0' FROM MAX(IFNULL(d.strate, 0)))), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 0), c, '3' FROM d HAVING COUNT(*) > 0
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 0), c, '4' FROM d HAVING COUNT(*) > 0;
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getduesreport1_Zaldedor $$
+CREATE PROCEDURE sp_getduesreport1_Zaldedor(IN eno VARCHAR(25))
+BEGIN
+    CALL g1_companydues(eno, 'MP', 0);
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getduesreport1_Mega $$
+CREATE PROCEDURE sp_getduesreport1_Mega(IN eno VARCHAR(25))
+BEGIN
+    CALL g1_companydues(eno, 'BS', 0);
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getduesreport1_Mega_Lockdown $$
+CREATE PROCEDURE sp_getduesreport1_Mega_Lockdown(IN eno VARCHAR(25))
+BEGIN
+    CALL g1_companydues(eno, 'BS', 1);
+END $$
+
+DROP PROCEDURE IF EXISTS sp_getpayreport_Megacosm $$
+CREATE PROCEDURE sp_getpayreport_Megacosm(IN eno VARCHAR(25))
+BEGIN
+    IF NOT EXISTS (SELECT 1 FROM payments p WHERE p.eno = eno AND p.favour = 'BS') THEN
+        SELECT '100' AS `S.No`, '' AS Mode, '' AS Dated, '' AS `DD/Chq. No`, '' AS Bank, '' AS Amount, '' AS Ref, 'BS' AS cn;
+    ELSE
+        SELECT x.sno AS `S.No`, x.mode AS Mode, x.dated AS Dated, x.insno AS `DD/Chq. No`, x.bank AS Bank, x.amount AS Amount,
+               x.ref AS Ref, 'BS' AS cn
+        FROM (SELECT CAST(ROW_NUMBER() OVER (ORDER BY p.dated, p.insno) AS CHAR) AS sno, p.mode, DATE_FORMAT(p.dated, '%d-%m-%Y') AS dated,
+                     p.insno, p.bank, FORMAT(p.amount, 0) AS amount, IFNULL(p.receiptno, '') AS ref, 0 AS k, p.dated AS d
+              FROM payments p WHERE p.eno = eno AND p.favour = 'BS'
+              UNION ALL SELECT '', '', '', '', 'Total', FORMAT(SUM(p.amount), 0), '', 1, NULL FROM payments p WHERE p.eno = eno AND p.favour = 'BS') x
+        ORDER BY x.k, x.d, x.sno;
+    END IF;
+END $$
+
+-- Details of > Dues and Payments (Insids1) and the E Contract (enrapp.createEcontract): the enrolment's dues
+-- per company, as sp_getduesreport1 gives them.
+DROP PROCEDURE IF EXISTS sp_getduesreport $$
+CREATE PROCEDURE sp_getduesreport(IN eno VARCHAR(25))
+BEGIN
+    CALL sp_getduesreport1(eno);
+END $$
+
+-- E Contract (enrapp.createECtop): the company (0 name, 1 name and registered address).
+DROP PROCEDURE IF EXISTS sp_getcompanyaddress1 $$
+CREATE PROCEDURE sp_getcompanyaddress1(IN ccode VARCHAR(20))
+BEGIN
+    SELECT c.companyname, CONCAT(c.companyname, IFNULL(CONCAT(', ', NULLIF(c.address, '')), '')) AS address
+    FROM companies c WHERE c.companycode = ccode;
+END $$
+
+-- The programme's duration in years.
+DROP PROCEDURE IF EXISTS sp_getprogramyears $$
+CREATE PROCEDURE sp_getprogramyears(IN pc VARCHAR(20))
+BEGIN
+    SELECT p.years FROM programs p WHERE p.programcode = pc AND IFNULL(p.years, '') <> '';
+END $$
+
+-- The study centre (0 name, 1 GSTIN).
+DROP PROCEDURE IF EXISTS sp_getscnamef1 $$
+CREATE PROCEDURE sp_getscnamef1(IN sc VARCHAR(20))
+BEGIN
+    SELECT c.centrename, c.strno FROM centres c WHERE c.centre = sc;
+END $$
+
+-- The contract's fee schedule, one instalment (the dues of one due date) after another: its fee heads
+-- (0 fee head, 1 actual amount, 2 waiver / scholarship, 3 fee payable, 4 tax, 5 amount to pay, 6 company,
+-- 7 instalment date, 8 fee head code, 9 instalment number, 10 '', 11 mode), then its "NET" row (5 the
+-- instalment's amount to pay); last the "SUM" row (1-5 the totals). The actual amount is worked back from
+-- the due's scholarship %.
+DROP PROCEDURE IF EXISTS sp_getecontractdetails $$
+CREATE PROCEDURE sp_getecontractdetails(IN eno VARCHAR(25))
+BEGIN
+    WITH d AS (SELECT IFNULL(NULLIF(x.feecategory, ''), x.feehead) AS head, x.amount AS payable,
+                      IF(IFNULL(x.scholper, 0) > 0 AND x.scholper < 100, ROUND(x.amount * 100 / (100 - x.scholper)), x.amount) AS actual,
+                      ROUND(x.amount * IFNULL(x.strate, 0) / 100) AS tax, x.favour, x.duedate, x.feehead, x.mode,
+                      DENSE_RANK() OVER (ORDER BY x.duedate) AS ins
+               FROM dues x WHERE x.eno = eno AND IFNULL(x.status, '') <> 'Cancelled')
+    SELECT r.head, r.actual, r.waiver, r.payable, r.tax, r.topay, r.cn, r.insdate, r.feehead, r.ins, r.kind, r.mode
+    FROM (SELECT d.head, CAST(d.actual AS CHAR) AS actual, CAST(d.actual - d.payable AS CHAR) AS waiver,
+                 CAST(d.payable AS CHAR) AS payable, CAST(d.tax AS CHAR) AS tax, CAST(d.payable + d.tax AS CHAR) AS topay,
+                 IFNULL(d.favour, '') AS cn, DATE_FORMAT(d.duedate, '%d-%m-%Y') AS insdate, IFNULL(d.feehead, '') AS feehead,
+                 d.ins, '' AS kind, IFNULL(d.mode, '') AS mode, 0 AS k
+          FROM d
+          UNION ALL
+          SELECT '', '', '', '', '', CAST(SUM(d.payable + d.tax) AS CHAR), '', DATE_FORMAT(MIN(d.duedate), '%d-%m-%Y'), '', d.ins, 'NET',
+                 IFNULL(GROUP_CONCAT(DISTINCT d.mode SEPARATOR '/'), ''), 1
+          FROM d GROUP BY d.ins
+          UNION ALL
+          SELECT '', CAST(SUM(d.actual) AS CHAR), CAST(SUM(d.actual - d.payable) AS CHAR), CAST(SUM(d.payable) AS CHAR),
+                 CAST(SUM(d.tax) AS CHAR), CAST(SUM(d.payable + d.tax) AS CHAR), '', '', '', 999999, 'SUM', '', 2
+          FROM d HAVING COUNT(*) > 0) r
+    ORDER BY r.ins, r.k, r.feehead;
+END $$
+
+-- A due's refundable date as the program writes it (yyyy-MM-dd, or dd-MM-yyyy / dd/MM/yyyy); NULL when it is none.
+DROP FUNCTION IF EXISTS g1_refunddate $$
+CREATE FUNCTION g1_refunddate(v VARCHAR(50)) RETURNS DATE DETERMINISTIC
+    RETURN CASE WHEN v REGEXP '^[0-9]{4}-[0-9]{2}-[0-9]{2}' THEN STR_TO_DATE(LEFT(v, 10), '%Y-%m-%d')
+                WHEN v REGEXP '^[0-9]{1,2}[-/][0-9]{1,2}[-/][0-9]{4}' THEN STR_TO_DATE(REPLACE(SUBSTRING_INDEX(v, ' ', 1), '/', '-'), '%d-%m-%Y')
+                ELSE NULL END $$
+
+-- The date by which an exit must be told (the exit clause): the earliest refund date of the enrolment's dues.
+DROP PROCEDURE IF EXISTS sp_getrefunddate $$
+CREATE PROCEDURE sp_getrefunddate(IN eno VARCHAR(25))
+BEGIN
+    SELECT MIN(g1_refunddate(d.refundable)) AS refunddate FROM dues d
+    WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND g1_refunddate(d.refundable) IS NOT NULL
+    HAVING COUNT(*) > 0;
 END $$
 
 -- Transfer report: the date of the enrolment's latest finalised (else approved) transfer, yyyy-MM-dd.
@@ -7424,8 +7557,6 @@ ALTER TABLE pendingenr ADD COLUMN IF NOT EXISTS regno VARCHAR(25) NULL, ADD COLU
   ADD COLUMN IF NOT EXISTS remark VARCHAR(500) NULL, ADD COLUMN IF NOT EXISTS status VARCHAR(50) NULL;
 
 -- Admin > Logo Upload: the student's photo (110x140 JPEG), keyed by the enrolment number of its file name
-CREATE TABLE IF NOT EXISTS strdt1 (enrollmentno VARCHAR(25) NULL);
-ALTER TABLE strdt1 ADD COLUMN IF NOT EXISTS studycentre VARCHAR(20) NULL, ADD COLUMN IF NOT EXISTS difference DECIMAL(12,2) NULL;
 
 CREATE TABLE IF NOT EXISTS studentphotos (eno VARCHAR(25) NOT NULL PRIMARY KEY, photo LONGBLOB NULL, createdon DATETIME NULL);
 
@@ -7737,7 +7868,7 @@ END $$
 -- The enrolment's details by position: 0 eno, 1 regno, 2 student id, 3 fee plan, 4 enrolment date,
 -- 5 enrolled by, 6 centre, 7 programme, 8 batch, 9 induction, 10 course commencement, 11 status,
 -- 12 bill date, 13 name, 14 father, 15 mother, 16 address, 17 birth date, 18 sex, 19 mobile,
--- 20 e-mail, 21 exit option, 22 rank, 23 '100' (date from column 4), 24 package, 25 its payment, 26 record id.
+-- 20 e-mail, 21 exit option (a number the E Contract reads, 0 for none), 22 rank, 23 '100' (date from column 4), 24 package, 25 its payment, 26 record id.
 DROP PROCEDURE IF EXISTS sp_getenoreport $$
 CREATE PROCEDURE sp_getenoreport(IN eno VARCHAR(25))
 BEGIN
@@ -7745,7 +7876,7 @@ BEGIN
            e.batchcode, '' AS induction, '' AS commencement, e.status, e.billdate, r.candidatename, r.fathername,
            r.mothername, CONCAT_WS(' / ', IFNULL(r.address, ''), IFNULL(r.address2, ''), IFNULL(r.city, ''), IFNULL(r.state, ''), IFNULL(r.pin, '')) AS address,
            r.dateofbirth, IF(r.sex IN ('1', 'M', 'Male', 'True', 'true'), 'Male', IF(IFNULL(r.sex, '') = '', '', 'Female')) AS sex,
-           r.candidatemobile, r.candidatemailid, IFNULL(e.exitoption, '') AS exitoption, '' AS srank, '100' AS dateflag,
+           r.candidatemobile, r.candidatemailid, IFNULL(NULLIF(e.exitoption, ''), '0') AS exitoption, '' AS srank, '100' AS dateflag,
            '' AS packagecode, '' AS packagepayment, e.eno AS recordid
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
     WHERE e.eno = eno;
@@ -7798,19 +7929,44 @@ ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS eno VARCHAR(25), ADD COLUMN IF NOT
   ADD COLUMN IF NOT EXISTS amount DECIMAL(12,2), ADD COLUMN IF NOT EXISTS tax DECIMAL(12,2),
   ADD COLUMN IF NOT EXISTS total DECIMAL(12,2), ADD COLUMN IF NOT EXISTS duedate DATE;
 
-CREATE TABLE IF NOT EXISTS enosearch (enrollmentno VARCHAR(25));
-ALTER TABLE enosearch ADD COLUMN IF NOT EXISTS regno VARCHAR(25), ADD COLUMN IF NOT EXISTS sname VARCHAR(100),
-  ADD COLUMN IF NOT EXISTS studycentre VARCHAR(10), ADD COLUMN IF NOT EXISTS batchcode VARCHAR(50),
-  ADD COLUMN IF NOT EXISTS course VARCHAR(100), ADD COLUMN IF NOT EXISTS totalfee DECIMAL(12,2),
-  ADD COLUMN IF NOT EXISTS paid DECIMAL(12,2), ADD COLUMN IF NOT EXISTS due DECIMAL(12,2),
-  ADD COLUMN IF NOT EXISTS duedate DATE, ADD COLUMN IF NOT EXISTS status VARCHAR(50),
-  ADD COLUMN IF NOT EXISTS canceldate DATE, ADD COLUMN IF NOT EXISTS cancelamount DECIMAL(12,2);
+-- enosearch (the cancel due request and acknowledgement, the batch demand note): one row an enrolment, its
+-- dues (totalfee, without those cancelled), paid, still due and the next due date, and its latest cancel
+-- dues request (canceldate, the amount asked to be cancelled, cancelstatus) from part g3's cancelduesreq.
+DROP TABLE IF EXISTS enosearch;
+CREATE OR REPLACE VIEW enosearch AS
+SELECT e.eno AS enrollmentno, e.regno, r.candidatename AS sname, e.cstudy AS studycentre, e.batchcode,
+       IFNULL(p.programname, e.cprogram) AS course, IFNULL(d.totalfee, 0) AS totalfee, IFNULL(y.paid, 0) AS paid,
+       IFNULL(d.totalfee, 0) - IFNULL(y.paid, 0) AS due, d.duedate, e.status,
+       DATE(c.reqon) AS canceldate, c.cancelamount, c.status AS cancelstatus
+FROM enrollment e
+LEFT JOIN registration r ON r.regno = e.regno
+LEFT JOIN programs p ON p.programcode = e.cprogram
+LEFT JOIN (SELECT x.eno, SUM(ROUND(x.amount * (1 + IFNULL(x.strate, 0) / 100))) AS totalfee,
+                  MIN(IF(IFNULL(x.status, '') IN ('Paid', 'Cancelled'), NULL, x.duedate)) AS duedate
+           FROM dues x WHERE IFNULL(x.status, '') <> 'Cancelled' GROUP BY x.eno) d ON d.eno = e.eno
+LEFT JOIN (SELECT x.eno, SUM(x.amount) AS paid FROM payments x
+           WHERE IFNULL(x.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') GROUP BY x.eno) y ON y.eno = e.eno
+LEFT JOIN (SELECT q.eno, q.reqon, q.status,
+                  (SELECT SUM(ROUND(z.amount * (1 + IFNULL(z.strate, 0) / 100))) FROM cancelduesreq z
+                   WHERE z.eno = q.eno AND DATE(z.reqon) = DATE(q.reqon) AND IFNULL(z.status, '') = IFNULL(q.status, '')) AS cancelamount
+           FROM cancelduesreq q
+           WHERE q.id = (SELECT MAX(w.id) FROM cancelduesreq w WHERE w.eno = q.eno)) c ON c.eno = e.eno;
 
-CREATE TABLE IF NOT EXISTS strdt1 (enrollmentno VARCHAR(25));
-ALTER TABLE strdt1 ADD COLUMN IF NOT EXISTS sname VARCHAR(100), ADD COLUMN IF NOT EXISTS studycentre VARCHAR(10),
-  ADD COLUMN IF NOT EXISTS batchcode VARCHAR(50), ADD COLUMN IF NOT EXISTS feepaid DECIMAL(12,2),
-  ADD COLUMN IF NOT EXISTS taxpaid DECIMAL(12,2), ADD COLUMN IF NOT EXISTS taxdue DECIMAL(12,2),
-  ADD COLUMN IF NOT EXISTS difference DECIMAL(12,2);
+-- strdt1 (Tax Difference Demand, STR followup, expstr): one row an enrolment with instruments, what they paid
+-- (feepaid), the tax difference they still owe at today's rate (taxdue, part g3's g3_taxdiff), what was
+-- collected of it as "Tax Difference" (taxpaid) and what is left (difference).
+DROP TABLE IF EXISTS strdt1;
+CREATE OR REPLACE VIEW strdt1 AS
+SELECT e.eno AS enrollmentno, r.candidatename AS sname, e.cstudy AS studycentre, e.batchcode,
+       t.feepaid, t.taxpaid, t.taxdue, GREATEST(0, t.taxdue - t.taxpaid) AS difference
+FROM (SELECT p.eno,
+             SUM(IF(IFNULL(p.category, '') <> 'Tax Difference', p.amount, 0)) AS feepaid,
+             SUM(IF(p.category = 'Tax Difference', p.amount, 0)) AS taxpaid,
+             SUM(IF(IFNULL(p.category, '') <> 'Tax Difference' AND p.instax IS NOT NULL AND p.instax < 100,
+                    g3_taxdiff(p.amount, p.instax), 0)) AS taxdue
+      FROM payments p WHERE IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') GROUP BY p.eno) t
+JOIN enrollment e ON e.eno = t.eno
+LEFT JOIN registration r ON r.regno = e.regno;
 
 -- deposit slips (header from sp_savefdepositslip1 / sp_savefdepositslipM, instruments per slip)
 CREATE TABLE IF NOT EXISTS depositslip (sno BIGINT AUTO_INCREMENT PRIMARY KEY);
