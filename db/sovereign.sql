@@ -493,7 +493,7 @@ BEGIN
         INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, category, favour, enteredby, enteredon,
                               paydate, centre, receiptno)
         VALUES (CONCAT(IFNULL(c, ''), 'I', LPAD(g4_next('insid'), 8, '0')), eno, mode, insno,
-                IFNULL(STR_TO_DATE(insdate, '%Y-%m-%d'), CURDATE()), bank, amount, CONCAT(feehead, ' - ', category),
+                IFNULL(g3_date(insdate), CURDATE()), bank, amount, CONCAT(feehead, ' - ', category),
                 company, `user`, NOW(), CURDATE(), c, r);
         SELECT r AS result;
     END IF;
@@ -883,7 +883,7 @@ DROP PROCEDURE IF EXISTS sp_checkenr8n $$
 CREATE PROCEDURE sp_checkenr8n(IN programcode VARCHAR(20), IN centrecode VARCHAR(20), IN validon VARCHAR(10))
 BEGIN
     DECLARE d DATE;
-    SET d = IFNULL(STR_TO_DATE(NULLIF(validon, ''), '%Y-%m-%d'), CURDATE());
+    SET d = IFNULL(g3_date(validon), CURDATE());
     SELECT f.centre, f.program, f.feeplancode, DATE_FORMAT(IFNULL(f.validto, '2099-12-31'), '%Y-%m-%d') AS validto
     FROM feeplans f
     WHERE f.centre = centrecode AND f.program = programcode AND IFNULL(f.active, 1) = 1
@@ -1018,7 +1018,7 @@ BEGIN
         SELECT 'Error: no pending request to update' AS result;
     ELSE
         UPDATE pendingenr p SET p.ndds = ndds, p.ddvalue = ddvalue, p.npdcs = npdcs, p.pdcvalue = pdcvalue,
-            p.formcollectedon = IFNULL(STR_TO_DATE(formcollectedon, '%Y-%m-%d'), CURDATE())
+            p.formcollectedon = IFNULL(g3_date(formcollectedon), CURDATE())
         WHERE p.id = pid;
         SELECT pid AS result;
     END IF;
@@ -1293,7 +1293,7 @@ BEGIN
             UPDATE dues d SET d.eno = e WHERE d.eno = regno;
             IF NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = e) THEN
                 INSERT INTO dues (eno, amount, strate, duedate, mode, feecategory, favour, clubid, splitid, status, createdon)
-                SELECT e, m.amt, m.st, g1_insdate(m.dt), m.mode, m.feecat, m.fav, m.clubid, m.splitid, 'Due', NOW()
+                SELECT e, ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100)), m.st, g1_insdate(m.dt), m.mode, m.feecat, m.fav, m.clubid, m.splitid, 'Due', NOW()
                 FROM duesm m WHERE m.eno = regno;
             END IF;
             IF NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = e) THEN
@@ -1625,13 +1625,13 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getpayreportold $$
 CREATE PROCEDURE sp_getpayreportold(IN eno VARCHAR(25), IN `date` VARCHAR(10))
 BEGIN
-    CALL g1_payreport(eno, '1900-01-01', IFNULL(STR_TO_DATE(NULLIF(`date`, ''), '%Y-%m-%d'), '2999-12-31'));
+    CALL g1_payreport(eno, '1900-01-01', IFNULL(g3_date(`date`), '2999-12-31'));
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getpayreport3 $$
 CREATE PROCEDURE sp_getpayreport3(IN eno VARCHAR(25), IN `date` VARCHAR(10))
 BEGIN
-    CALL g1_payreport(eno, IFNULL(STR_TO_DATE(NULLIF(`date`, ''), '%Y-%m-%d'), '1900-01-01'), '2999-12-31');
+    CALL g1_payreport(eno, IFNULL(g3_date(`date`), '1900-01-01'), '2999-12-31');
 END $$
 
 -- Dues paid or made before the transfer (particulars, amount).
@@ -1810,8 +1810,9 @@ BEGIN
         DELETE FROM feecalct WHERE feecalct.regno = RegNo AND feecalct.eno IS NULL;
         IF EXISTS (SELECT 1 FROM duesm m WHERE m.eno = RegNo) THEN
             INSERT INTO feecalct (regno, sname, course, installment, feehead, amount, tax, total, duedate, status)
-            SELECT RegNo, r.candidatename, f.program, ROW_NUMBER() OVER (ORDER BY g1_insdate(m.dt), m.id), m.feecat, m.amt,
-                   ROUND(m.amt * IFNULL(m.st, 0) / 100, 2), ROUND(m.amt * (1 + IFNULL(m.st, 0) / 100), 2), g1_insdate(m.dt),
+            SELECT RegNo, r.candidatename, f.program, ROW_NUMBER() OVER (ORDER BY g1_insdate(m.dt), m.id), m.feecat,
+                   ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100), 2), m.amt - ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100), 2), m.amt,
+                   g1_insdate(m.dt),
                    'Waiting for L1 Approval'
             FROM duesm m JOIN feeplans f ON f.feeplancode = fp LEFT JOIN registration r ON r.regno = RegNo WHERE m.eno = RegNo;
         ELSE
@@ -2281,7 +2282,8 @@ BEGIN
     END IF;
 END $$
 
--- Pays and numbers a RegID: the registration row with its number (col1) and invoice (col2).
+-- Pays and numbers a RegID: the registration row with its number (col1) and invoice (col2). Paid from a wallet
+-- (method 10, the wallet id in InsNo) the fee is debited from the wallet and its use recorded.
 DROP PROCEDURE IF EXISTS SR_P5 $$
 CREATE PROCEDURE SR_P5(IN Regid VARCHAR(20), IN regcentre VARCHAR(20), IN paymentmethod VARCHAR(20),
     IN TestFee VARCHAR(20), IN Insdated VARCHAR(20), IN Bank VARCHAR(20), IN InsNo VARCHAR(20), IN Regby VARCHAR(20))
@@ -2290,7 +2292,9 @@ BEGIN
     DECLARE rno VARCHAR(25);
     DECLARE inv VARCHAR(30);
     DECLARE pmode VARCHAR(20);
-    SELECT g2_schedule(q.programcode, q.testcentre, q.testdate) INTO sch FROM regrequests q WHERE q.regid = Regid;
+    DECLARE fee DECIMAL(12,2);
+    SELECT g2_schedule(q.programcode, q.testcentre, q.testdate), CAST(IFNULL(NULLIF(TestFee, ''), q.testfee) AS DECIMAL(12,2))
+    INTO sch, fee FROM regrequests q WHERE q.regid = Regid;
     IF NOT EXISTS (SELECT 1 FROM regrequests q WHERE q.regid = Regid) THEN
         SELECT 'Error: RegID not found.' AS status, '' AS regno, '' AS invoiceno;
     ELSEIF EXISTS (SELECT 1 FROM regrequests q WHERE q.regid = Regid AND q.regno IS NOT NULL) THEN
@@ -2298,6 +2302,8 @@ BEGIN
         WHERE q.regid = Regid;
     ELSEIF sch IS NULL THEN
         SELECT 'Error: The test schedule of this RegID no longer exists.' AS status, '' AS regno, '' AS invoiceno;
+    ELSEIF paymentmethod = '10' AND NOT EXISTS (SELECT 1 FROM wallet w WHERE w.walletid = InsNo AND IFNULL(w.balance, 0) >= fee) THEN
+        SELECT 'Error: Insufficient wallet balance.' AS status, '' AS regno, '' AS invoiceno;
     ELSE
         SET pmode = CASE paymentmethod WHEN '8' THEN 'Cash' WHEN '9' THEN 'Paytm' WHEN '7' THEN 'NEFT'
             WHEN '10' THEN 'Wallet' WHEN '11' THEN 'DD' WHEN '12' THEN 'Coupon' ELSE IFNULL(paymentmethod, 'Cash') END;
@@ -2316,9 +2322,13 @@ BEGIN
             s.prefmail, s.prefmailof, s.address1, s.address2, s.city, s.state, s.pin, s.country, s.aadhaar, s.schoolid,
             IFNULL(regcentre, q.regcentre), q.studycentre, q.testcentre, q.testdate, IFNULL(q.cdate, NOW()), q.programcode,
             (SELECT x.testname FROM schedules x WHERE x.scheduleid = sch), sch, q.regid, 'Registered', Regby, pmode,
-            q.testfee, CAST(IFNULL(NULLIF(TestFee, ''), q.testfee) AS DECIMAL(12,2)), inv, Bank, InsNo, Insdated
+            q.testfee, fee, inv, Bank, InsNo, Insdated
         FROM regrequests q JOIN students s ON s.sid = q.sid WHERE q.regid = Regid;
         UPDATE regrequests q SET q.regno = rno WHERE q.regid = Regid;
+        IF paymentmethod = '10' THEN
+            UPDATE wallet w SET w.balance = w.balance - fee WHERE w.walletid = InsNo;
+            INSERT INTO walletused (wcode, amt, code, usedby, usedon) VALUES (InsNo, fee, rno, Regby, NOW());
+        END IF;
         SELECT 'Success' AS status, rno AS regno, inv AS invoiceno;
     END IF;
 END $$
@@ -2591,7 +2601,7 @@ BEGIN
         r.candidatename = CONCAT_WS(' ', cfname, NULLIF(cmname, ''), NULLIF(clname, '')),
         r.fname1 = ffname, r.fname2 = fmname, r.fname3 = flname,
         r.fathername = CONCAT_WS(' ', ffname, NULLIF(fmname, ''), NULLIF(flname, '')),
-        r.dateofbirth = COALESCE(STR_TO_DATE(dob, '%Y-%m-%d'), STR_TO_DATE(dob, '%d%m%Y'), STR_TO_DATE(dob, '%d-%m-%Y')),
+        r.dateofbirth = g3_date(dob),
         r.sex = IF(sex = 1, 'Male', 'Female'), r.nationality = nationality, r.sid = sid, r.category = cat,
         r.previous = previous, r.pregnos = pregnos, r.enrolled = enrolled, r.enos = enos, r.percent = percent
     WHERE r.regno = regno;
@@ -2671,7 +2681,7 @@ END $$
 DROP PROCEDURE IF EXISTS g2_studentrow $$
 CREATE PROCEDURE g2_studentrow(IN rno VARCHAR(25), IN crp VARCHAR(10), IN eno VARCHAR(25))
 BEGIN
-    SELECT r.candidatename, IFNULL(r.fname1, r.fathername) AS ffirstname, DATE_FORMAT(r.dateofbirth, '%d%m%Y') AS dateofbirth,
+    SELECT r.candidatename, IFNULL(r.fname1, r.fathername) AS ffirstname, r.dateofbirth,
            IFNULL((SELECT e.sid FROM enrollment e WHERE e.eno = eno), r.sid) AS studid, r.candidatemobile,
            r.candidatemailid, r.fathermobile, r.fathermailid AS fathermail, r.mothermobile, r.mothermailid AS mothermail,
            r.mothername, r.address AS mailingaddress1, r.address2 AS mailingaddress2, r.city AS mailingcity, r.state,
@@ -3006,7 +3016,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getinsts1 $$
 CREATE PROCEDURE sp_getinsts1(IN regno VARCHAR(20))
 BEGIN
-    SELECT ROW_NUMBER() OVER (ORDER BY d.id) AS SNo, ROUND(d.amt * (1 + IFNULL(d.st, 0) / 100)) AS amount, d.dt AS insdate,
+    SELECT ROW_NUMBER() OVER (ORDER BY d.id) AS SNo, d.amt AS amount, d.dt AS insdate,
            d.fav AS favour, '' AS insno, d.mode, '' AS bank
     FROM duesm d WHERE d.eno = regno ORDER BY d.id;
 END $$
@@ -3106,7 +3116,7 @@ CREATE PROCEDURE sp_inserttransferdue(IN eno VARCHAR(25), IN scholtype VARCHAR(5
 BEGIN
     INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, favour, status, createdon)
     VALUES (eno, scholtype, feehead, amt, st,
-            COALESCE(STR_TO_DATE(duedate, '%Y-%m-%d'), STR_TO_DATE(duedate, '%d-%m-%Y'), STR_TO_DATE(duedate, '%d%m%Y'), CURDATE()),
+            IFNULL(g3_date(duedate), CURDATE()),
             `mode`, feecategory, 'FEE FL DBS', 'Due', NOW());
     SELECT 'Saved' AS status;
 END $$
@@ -3121,7 +3131,7 @@ BEGIN
     INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre,
         paydate, enteredon, payid, splitid, favour, status)
     VALUES (CONCAT(IFNULL(ccode, ''), 'T', LPAD(g2_next('transins'), 8, '0')), eno, `mode`, insno,
-            COALESCE(STR_TO_DATE(dated, '%Y-%m-%d'), STR_TO_DATE(dated, '%d-%m-%Y'), STR_TO_DATE(dated, '%d%m%Y')), drawnfrom,
+            g3_date(dated), drawnfrom,
             insamount, insdue, instax, cat, grem, eby, ccode, CURDATE(), NOW(), CAST(payid AS SIGNED), CAST(splitid AS SIGNED),
             fav, IF(`mode` = 'PDC', 'Pending', NULL));
     UPDATE dues d SET d.status = 'Paid'
@@ -3790,7 +3800,7 @@ CREATE PROCEDURE sp_collectdues(IN eno VARCHAR(50))
 BEGIN
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%d-%m-%Y') AS Insdate,
            MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
-           d.clubid, MAX(IFNULL(d.splitid, 0)) AS splitid
+           d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
     FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
     GROUP BY d.clubid ORDER BY MIN(d.duedate);
 END $$
@@ -4622,13 +4632,20 @@ BEGIN
     END IF;
 END $$
 
--- Approve (offline sheet): on to the L1 finalise; col 0 the new status, "Error" when the sheet is not waiting.
+-- Approve (offline sheet): on to L2 approval when the sheet has exceptions (as sp_updatefeecalct3), else to the L1
+-- finalise; col 0 the new status, "Error" when the sheet is not waiting.
 DROP PROCEDURE IF EXISTS sp_updatefeecalct1 $$
 CREATE PROCEDURE sp_updatefeecalct1(IN slno BIGINT, IN reason VARCHAR(1000))
 BEGIN
-    UPDATE feecalcrequest f SET f.status = 'Waiting for L1 Finalise', f.reason = reason, f.actionon = NOW()
+    UPDATE feecalcrequest f
+    SET f.status = IF(f.status = 'Waiting for L1 Approval' AND IFNULL(f.exceptioncode, '') REGEXP 'ESX|FPX|V1X|V2X|NOP|OANF|OPNC|ED,',
+                      'Waiting for L2 Approval', 'Waiting for L1 Finalise'), f.reason = reason, f.actionon = NOW()
     WHERE f.slno = slno AND f.status IN ('Waiting for L1 Approval', 'Waiting for L2 Approval');
-    SELECT IF(ROW_COUNT() > 0, 'Waiting for L1 Finalise', 'Error') AS result;
+    IF ROW_COUNT() = 0 THEN
+        SELECT 'Error' AS result;
+    ELSE
+        SELECT f.status AS result FROM feecalcrequest f WHERE f.slno = slno;
+    END IF;
 END $$
 
 -- Deny: col 0 "Denied", "Error" when the sheet is not open.
@@ -5484,6 +5501,7 @@ DROP FUNCTION IF EXISTS g4_date $$
 CREATE FUNCTION g4_date(d VARCHAR(30), fallback DATE) RETURNS DATE DETERMINISTIC
 BEGIN
     IF d IS NULL OR TRIM(d) = '' THEN RETURN fallback; END IF;
+    IF d REGEXP '^[0-9]{1,2}[-/][0-9]{1,2}[-/][0-9]{4}' THEN RETURN g3_date(d); END IF;
     RETURN CAST(d AS DATE);
 END $$
 
@@ -6703,7 +6721,7 @@ BEGIN
             address, address2, city, state, pin, country, regcentre, regdate, status, regby)
         SELECT d.regno, d.sid, TRIM(CONCAT_WS(' ', NULLIF(d.sname1, ''), NULLIF(d.sname2, ''), NULLIF(d.sname3, ''))),
                d.sname1, d.sname2, d.sname3, TRIM(CONCAT_WS(' ', NULLIF(d.fname1, ''), NULLIF(d.fname2, ''), NULLIF(d.fname3, ''))),
-               IF(d.sex = 1, '1', '0'), STR_TO_DATE(d.dob, '%d%m%Y'), d.class,
+               IF(d.sex = 1, '1', '0'), g3_date(d.dob), d.class,
                CASE d.prefmob WHEN 2 THEN d.fmob WHEN 3 THEN d.mmob ELSE d.smob END,
                CASE d.prefmail WHEN 2 THEN d.fmail WHEN 3 THEN d.mmail ELSE d.smail END,
                d.fmob, d.fmail, d.mmob, d.mmail, d.ca1, d.ca2, SUBSTRING_INDEX(d.city, '::', 1),
@@ -6961,7 +6979,7 @@ BEGIN
         SELECT 'Error: student not found' AS result;
     ELSE
         UPDATE registration r SET r.candidatename = cname,
-            r.dateofbirth = IFNULL(STR_TO_DATE(dob, '%d%m%Y'), r.dateofbirth), r.sex = IF(sex = 1, '1', '0'),
+            r.dateofbirth = IFNULL(g3_date(dob), r.dateofbirth), r.sex = IF(sex = 1, '1', '0'),
             r.fathername = fname, r.mothername = mname, r.candidatemobile = cmob, r.candidatemailid = cmail,
             r.address = ma1, r.address2 = ma2, r.city = mcity, r.state = mstate, r.pin = mpin, r.fathermobile = fmob,
             r.fathermailid = fmail, r.mothermobile = mmob, r.mothermailid = mmail, r.schoolid = schid, r.country = country
@@ -7146,7 +7164,7 @@ BEGIN
             INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
                 tobe, status, createdon)
             SELECT p.eno, p.scholtype, p.feehead, p.amount, p.strate,
-                   COALESCE(STR_TO_DATE(p.insdate, '%d-%m-%Y'), STR_TO_DATE(p.insdate, '%Y-%m-%d'), STR_TO_DATE(p.insdate, '%d/%m/%Y'), CURDATE()),
+                   IFNULL(g3_date(p.insdate), CURDATE()),
                    p.mode, p.feecategory, CAST(NULLIF(p.scholper, '') AS DECIMAL(10,2)), p.favour, p.refundable, p.tobe, 'Due', NOW()
             FROM pfdues p WHERE p.eno = eno
               AND p.stage = IF(EXISTS (SELECT 1 FROM pfdues q WHERE q.eno = eno AND q.stage = 'C'), 'C', 'P');
@@ -7164,7 +7182,7 @@ BEGIN
     DECLARE m INT;
     SELECT IFNULL(MAX(d.clubid), 0) INTO m FROM dues d WHERE d.eno = eno;
     SET @g4_club = m;
-    UPDATE dues d SET d.clubid = (@g4_club := @g4_club + 1), d.splitid = IFNULL(d.splitid, 0)
+    UPDATE dues d SET d.clubid = (@g4_club := @g4_club + 1)
     WHERE d.eno = eno AND d.clubid IS NULL ORDER BY d.duedate;
     SELECT 'OK' AS result;
 END $$
@@ -7175,7 +7193,7 @@ CREATE PROCEDURE sp_collection1(IN eno VARCHAR(1000))
 BEGIN
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%d-%m-%Y') AS Insdate,
            MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
-           d.clubid, MAX(IFNULL(d.splitid, 0)) AS splitid
+           d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
     FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
     GROUP BY d.clubid ORDER BY MIN(d.duedate);
 END $$
@@ -7228,8 +7246,7 @@ BEGIN
     INSERT INTO paymentsn (eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre, paydate,
         enteredon, payid, splitid, favour, status)
     VALUES (eno, mode, insno,
-        COALESCE(STR_TO_DATE(dated, '%d-%m-%Y'), STR_TO_DATE(dated, '%Y-%m-%d'), STR_TO_DATE(dated, '%d/%m/%Y'),
-                 STR_TO_DATE(dated, '%d%m%Y')),
+        g3_date(dated),
         drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode, IFNULL(g4_date(NULLIF(enteron, ''), NULL), CURDATE()), NOW(),
         payid, splitid, fav, IF(mode = 'PDC', 'Pending', NULL));
     SELECT 'Saved' AS result;

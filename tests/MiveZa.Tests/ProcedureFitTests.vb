@@ -1,0 +1,315 @@
+Imports System.IO
+
+''' <summary>
+''' Jobs whose procedures must give and take what their callers use (issue 12, items 1 to 6): dates in the forms
+''' the program sends, the date of birth as a date, an unsplit club without a split id, fees with their tax once,
+''' a wallet paying a registration, and an approval routed by its exceptions.
+''' </summary>
+Public Class ProcedureFitTests
+
+    Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
+        Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
+        Return If(second, sc.Panel2, sc.Panel1)
+    End Function
+
+    Private Shared Function OpenShell(screen As String) As Form
+        SignIn()
+        MiveZa.global1.current_screen = screen
+        Dim f = Shell()
+        f.Show()
+        Pump()
+        Return f
+    End Function
+
+    ''' <summary>A registration of centre HY with its student's details; its 19-character number.</summary>
+    Private Shared Function NewRegistration() As String
+        Dim regno = "26HY04" & DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "6")
+        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
+             "candidatemailid, address, city, pin, state, country, regcentre, regdate) VALUES (@p0, @p1, 'Kiran Rao', 'Mohan Rao', " &
+             "'2011-05-04', 'Male', '09', '9876500011', 'kiran@example.com', '1 Lake Road', 'Hyderabad', '500001', 'Telangana', 'India', 'HY', NOW())",
+             regno, "F" & regno.Substring(6))
+        Threading.Thread.Sleep(2)
+        Return regno
+    End Function
+
+    ''' <summary>An enrolment of the registration; its 13-character number.</summary>
+    Private Shared Function NewEnrolment(regno As String) As String
+        Dim eno = "HY27" & DateTime.Now.ToString("HHmmssfff")
+        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
+             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), 'Active', '2026')", eno, regno, "F" & regno.Substring(6))
+        Threading.Thread.Sleep(2)
+        Return eno
+    End Function
+
+    ' Item 1: Edit Details sends the date of birth as yyyy-MM-dd (from the ddMMyyyy box); sp_insertstuddet stores it.
+    <Fact>
+    Public Sub EditDetailsSavesTheDateOfBirthAndTheName()
+        SignIn()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Dim f = OpenShell("EditEno")
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = regno
+        Try
+            Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
+            Pane("SplitContainer1", False).Controls.Add(enr)
+            enr.Show()
+            Pump()
+            Click(enr, "EditDetailsToolStripMenuItem")
+            Dim ed = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.Updatedetails)().Single()
+            Assert.Equal("04052011", Find(Of TextBox)(ed, "tdob").Text)
+            Find(Of TextBox)(ed, "tdob").Text = "32082010"
+            Find(Of Button)(ed, "Button4").PerformClick()
+            Assert.Contains("From Date Conversion Error.", Messages)
+            Find(Of TextBox)(ed, "tdob").Text = "15082010"
+            Find(Of TextBox)(ed, "tcname").Text = "Kiran K Rao"
+            Find(Of ComboBox)(ed, "cmbstate").Text = "Telangana"
+            Find(Of Button)(ed, "Button4").PerformClick()
+            Assert.True(Messages.Contains("Successfully updated"), String.Join(" | ", Messages))
+            Dim row = Query("SELECT dateofbirth, candidatename FROM registration WHERE regno = @p0", regno).Rows(0)
+            Assert.Equal(New Date(2010, 8, 15), CDate(row(0)))
+            Assert.Equal("Kiran K Rao", row(1).ToString())
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Item 2: "already Regd./Enrld." (Direct enrolment of an existing student) fills Direct from the registration,
+    ' its date of birth as ddMMyyyy.
+    <Fact>
+    Public Sub PreviousDetailsFillDirectEnrolmentWithTheDateOfBirth()
+        SignIn()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Exec("INSERT IGNORE INTO users (userid, username, password, actype, centres, rights) VALUES ('10012', 'Direct Clerk', SHA2('x', 256), 'L3', 'HY', 'EDR')")
+        Dim f = OpenShell("Enrollment")
+        MiveZa.global1.DEFAULTUSER = "10012"
+        Dim answer As Timer = Nothing
+        Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+        Dim box = Find(Of CheckBox)(scr, "CheckBox2")
+        Dim enter = Function(number As String) As Control
+                        answer = AnswerInputBox("Previous Details", number)
+                        box.Checked = False
+                        box.Checked = True
+                        Pump()
+                        answer.Stop()
+                        Return Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.Direct)().LastOrDefault()
+                    End Function
+        Try
+            Dim d = enter(regno)
+            Assert.True(d IsNot Nothing, String.Join(" | ", Messages))
+            Assert.Equal("04052011", Find(Of TextBox)(d, "tdob").Text)
+            Assert.Equal("Kiran", Find(Of TextBox)(d, "sname1").Text)
+            Assert.True(Find(Of RadioButton)(d, "rbmale").Checked)
+            d = enter(eno)
+            Assert.Equal(regno, Find(Of TextBox)(d, "tregno").Text)
+            Assert.Equal("04052011", Find(Of TextBox)(d, "tdob").Text)
+            enter("26HY04999999999999X")
+            Assert.Contains("Registration details not found", Messages)
+        Finally
+            answer?.Stop()
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>An enrolment with two unpaid dues (clubs 1 and 2) never split, the second also in splitid 0's form.</summary>
+    Private Shared Function DuesOf(split As Integer) As String
+        Dim eno = NewEnrolment(NewRegistration())
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, NULL, 'Due'), " &
+             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 2, @p1, 'Due')", eno, split)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = eno
+        Return eno
+    End Function
+
+    ' Item 3: Collect dues merges two clubs never split; a club already split is refused.
+    <Fact>
+    Public Sub CollectDuesMergesUnsplitDuesAndRefusesASplitOne()
+        SignIn()
+        DuesOf(0)
+        Dim f As New MiveZa.Collectdues
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol")
+        Assert.Equal(2, grid.RowCount)
+        grid.Item(0, 0).Value = True
+        grid.Item(0, 1).Value = True
+        Find(Of Button)(f, "Button6").PerformClick()
+        Pump()
+        Assert.DoesNotContain(Messages, Function(m) m.Contains("splitted"))
+        Assert.Equal(1, grid.RowCount)
+        Assert.Equal("17700", grid.Item(10, 0).Value.ToString())
+        f.Close()
+
+        SignIn()
+        DuesOf(1)
+        f = New MiveZa.Collectdues
+        f.Show()
+        Pump()
+        grid = Find(Of DataGridView)(f, "dgschol")
+        For i = 0 To grid.RowCount - 1
+            grid.Item(0, i).Value = True
+        Next
+        Find(Of Button)(f, "Button6").PerformClick()
+        Pump()
+        f.Close()
+        Assert.Contains("Already splitted record can't be merged.", Messages)
+    End Sub
+
+    ' Item 4: the fee advice of feecalc3 gives each instrument its fee with the tax once (duesm holds Fee+Tax).
+    <Fact>
+    Public Sub FeeAdviceGivesTheInstrumentsTheirTaxOnce()
+        SignIn()
+        Dim regno = NewRegistration()
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES " &
+             "(@p0, 'TF', 60000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due'), " &
+             "(@p0, 'TF', 10000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
+        MiveZa.global1.current_regno = regno
+        Exec("DELETE FROM userpersonaldetails WHERE username = 'dummy'")
+        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES ('dummy', @p0)", Picture(Drawing.Color.Peru, Drawing.Imaging.ImageFormat.Jpeg))
+        Dim pdf = Path.GetTempPath() & regno & ".pdf"
+        Dim answer = AnswerInputBox("Valid till - from today", "30")
+        Dim f As New MiveZa.feecalc3
+        f.Show()
+        Pump()
+        Try
+            Find(Of Button)(f, "Button2").PerformClick()
+        Catch ex As Exception
+            Messages.Add("I have Instr.: " & ex.Message)
+        End Try
+        Try
+            Find(Of Button)(f, "Button3").PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
+        Finally
+            answer.Stop()
+            f.Close()
+        End Try
+        Assert.Equal("70800,11800", String.Join(",", Query("SELECT amt FROM duesm WHERE eno = @p0 ORDER BY id", regno).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString())))
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+        Dim text = PdfText(pdf)
+        Assert.Contains("70800", text)
+        Assert.Contains("11800", text)
+        Assert.DoesNotContain("83544", text)
+    End Sub
+
+    ''' <summary>Registration > New filled for a fresh student up to the RegID (test fee 650); the screen.</summary>
+    Private Shared Function NewRegistrationScreen(home As MiveZa.Home) As Control
+        Dim td = DateTime.Today.AddDays(6)
+        Exec("INSERT IGNORE INTO programs (programcode, programname, class) VALUES ('9001', 'Foundation Class 10', '10')")
+        Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES ('901', 'Hyderabad Test Centre', 'HY')")
+        Exec("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname, testfee) VALUES ('9001', '901', @p0, 'NSAT', 650)", td)
+        CType(Member(home, "NewToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+        Dim f = CType(Member(home, "Panel7"), Panel).Controls(0)
+        Find(Of RadioButton)(f, "optFresh").Checked = True
+        Find(Of Button)(f, "btnGo").PerformClick()
+        Find(Of RadioButton)(f, "optNoPreOTP").Checked = True
+        Find(Of TextBox)(f, "txtPrefMob").Text = "8" & DateTime.Now.ToString("HHmmssfff")
+        Find(Of ComboBox)(f, "cmbPrefMob").Text = "Candidate"
+        Find(Of TextBox)(f, "txtPrefMail").Text = "meena@example.com"
+        Find(Of ComboBox)(f, "cmbPrefMail").Text = "Candidate"
+        Find(Of TextBox)(f, "txtDOB").Text = "01012011"
+        Find(Of ComboBox)(f, "cmbGender").Text = "Female"
+        Find(Of TextBox)(f, "txtFN").Text = "Meena"
+        Find(Of TextBox)(f, "txtFFN").Text = "Ravi"
+        Find(Of TextBox)(f, "txtMFN").Text = "Lata"
+        Find(Of ComboBox)(f, "cmbCountry").Text = "India"
+        Find(Of ComboBox)(f, "cmbstate").Text = "Telangana::TS"
+        Find(Of TextBox)(f, "txtSchID").Text = "1"
+        Dim aadhaar = "4" & DateTime.Now.ToString("ddHHmmssff")
+        Find(Of TextBox)(f, "txtAadhaar").Text = aadhaar & MiveZa.global1.generateVerhoeff(aadhaar)
+        Find(Of Button)(f, "btnSID").PerformClick()
+        Find(Of TextBox)(f, "txtSC").Text = "HY"
+        Find(Of TextBox)(f, "txtCls").Text = "10"
+        Find(Of TextBox)(f, "txtPrg").Text = "9001"
+        Find(Of TextBox)(f, "txtTC").Text = "901"
+        Find(Of TextBox)(f, "txtTD").Text = td.ToString("ddMMyyyy")
+        Find(Of Button)(f, "btnRID").PerformClick()
+        Assert.True(Find(Of TextBox)(f, "txtTF").Text = "650", String.Join(" | ", Messages))
+        Return f
+    End Function
+
+    Private Shared Function NewWallet(balance As Integer) As String
+        Exec("INSERT INTO wallet (who, mode, amount, balance, centre) VALUES ('Meena Ravi', 'DD', @p0, @p0, 'HY')", balance)
+        Return Scalar("SELECT MAX(walletid) FROM wallet")
+    End Function
+
+    ' Item 5: Registration > New paid from a wallet debits the wallet and records its use; a wallet without enough
+    ' balance is refused.
+    <Fact>
+    Public Sub NewRegistrationPaidFromAWalletDebitsTheWallet()
+        SignIn()
+        Dim poor = NewWallet(500)
+        Dim rich = NewWallet(1000)
+        Dim home As New MiveZa.Home
+        home.Show()
+        Dim answer = AnswerInputBox("Wallet code", poor)
+        Try
+            Dim f = NewRegistrationScreen(home)
+            Find(Of RadioButton)(f, "optWallet").PerformClick()
+            Pump()
+            Assert.Contains("Wallet is has no enough funds", Messages)
+            answer.Stop()
+            answer = AnswerInputBox("Wallet code", rich)
+            Find(Of RadioButton)(f, "optWallet").PerformClick()
+            Pump()
+            Assert.True(Find(Of RadioButton)(f, "optWallet").Checked, String.Join(" | ", Messages))
+            Find(Of Button)(f, "btnRNo").PerformClick()
+            Dim regno = Find(Of Control)(f, "txtRegNo").Text
+            Assert.True(regno.Length = 19, String.Join(" | ", Messages))
+            Assert.Equal("Wallet", Scalar("SELECT paymode FROM registration WHERE regno = @p0", regno))
+            Assert.Equal("350", Scalar("SELECT balance FROM wallet WHERE walletid = @p0", rich))
+            Assert.Equal("500", Scalar("SELECT balance FROM wallet WHERE walletid = @p0", poor))
+            Dim used = Query("SELECT amt, code FROM walletused WHERE wcode = @p0", rich)
+            Assert.Equal(1, used.Rows.Count)
+            Assert.Equal("650", used.Rows(0)(0).ToString())
+            Assert.Equal(regno, used.Rows(0)(1).ToString())
+        Finally
+            answer.Stop()
+            home.Close()
+        End Try
+    End Sub
+
+    ' Item 6: the L1 approval (approvalscreen) sends a sheet with exceptions to L2 and one without to the L1 finalise;
+    ' a sheet without instruments is refused.
+    <Fact>
+    Public Sub L1ApprovalRoutesTheSheetByItsExceptions()
+        Dim sheets As New List(Of Integer)
+        Dim regnos As New List(Of String)
+        For Each exceptions In {"ESX,FPX3,", "", ""}
+            Dim regno = NewRegistration()
+            Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate, exceptioncode) " &
+                 "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', '2026', '10002', NOW(), CURDATE(), @p1)", regno, exceptions)
+            sheets.Add(CInt(Scalar("SELECT MAX(slno) FROM feecalcrequest WHERE regno = @p0", regno)))
+            regnos.Add(regno)
+            If regnos.Count < 3 Then
+                Exec("INSERT INTO paymentsn (eno, mode, insno, dated, bank, amount, centre) VALUES (@p0, 'DD', '112233', CURDATE(), 'SBI', 70800, 'HY')", regno)
+            End If
+        Next
+        Dim f = OpenShell("Approval")
+        Dim answer = AnswerInputBox("Approve Request", "Checked")
+        Try
+            For i = 0 To 2
+                MiveZa.global1.current_regno = regnos(i)
+                MiveZa.global1.current_req_id = sheets(i)
+                Dim scr As New MiveZa.approvalscreen With {.TopLevel = False}
+                Pane("SplitContainer2", True).Controls.Add(scr)
+                scr.Show()
+                For Each name In {"cbay", "cbsc", "cbprg", "cbfp", "cbschol", "cbins", "cbcts", "cbfull", "cbid"}
+                    Find(Of CheckBox)(scr, name).Checked = True
+                Next
+                Find(Of Button)(scr, "Button1").PerformClick()
+                Pump()
+            Next
+            Assert.Equal("Waiting for L2 Approval", Scalar("SELECT status FROM feecalcrequest WHERE slno = @p0", sheets(0)))
+            Assert.Equal("Waiting for L1 Finalise", Scalar("SELECT status FROM feecalcrequest WHERE slno = @p0", sheets(1)))
+            Assert.Equal("Waiting for L1 Approval", Scalar("SELECT status FROM feecalcrequest WHERE slno = @p0", sheets(2)))
+            Assert.Contains("Error in finding Payments. Please DENY this request and redo feecalculation sheet.", Messages)
+        Finally
+            answer.Stop()
+            f.Close()
+        End Try
+    End Sub
+
+End Class
