@@ -6738,13 +6738,14 @@ BEGIN
     SELECT COUNT(*) AS registrations FROM registration r WHERE r.sid = sid;
 END $$
 
--- Existing student (D2): a new registration for the SID with the details given; col 0 the regno.
+-- Existing student (D2): a new registration for the SID with the details given (the earlier registration's number that
+-- Direct holds is not reused); col 0 the regno.
 DROP PROCEDURE IF EXISTS sp_insertereg1 $$
 CREATE PROCEDURE sp_insertereg1(IN slno BIGINT, IN dc VARCHAR(10), IN regby VARCHAR(50))
 BEGIN
     DECLARE r VARCHAR(25);
     SELECT d.regno INTO r FROM edirect d WHERE d.slno = slno;
-    IF r IS NULL OR r = '' THEN
+    IF r IS NULL OR r = '' OR EXISTS (SELECT 1 FROM registration x WHERE x.regno = r) THEN
         SET r = CONCAT(DATE_FORMAT(NOW(), '%y%m%d%H%i%s'), LPAD(g4_next('directregno') MOD 10000000, 7, '0'));
         UPDATE edirect d SET d.regno = r WHERE d.slno = slno;
     END IF;

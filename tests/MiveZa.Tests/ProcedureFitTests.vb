@@ -74,6 +74,56 @@ Public Class ProcedureFitTests
         End Try
     End Sub
 
+    ''' <summary>The Enrollment shell, its user one with the right to enrol directly.</summary>
+    Private Shared Function OpenDirect() As Form
+        Exec("INSERT IGNORE INTO users (userid, username, password, actype, centres, rights) VALUES ('10012', 'Direct Clerk', SHA2('x', 256), 'L3', 'HY', 'EDR')")
+        Dim f = OpenShell("Enrollment")
+        MiveZa.global1.DEFAULTUSER = "10012"
+        Return f
+    End Function
+
+    ''' <summary>Fills Direct's required details (the name and date of birth as given) and saves.</summary>
+    Private Shared Sub SaveDirect(d As Control, name As String, dob As String)
+        Find(Of TextBox)(d, "sname1").Text = name
+        Find(Of TextBox)(d, "fname1").Text = "Suresh"
+        Find(Of RadioButton)(d, "rbmale").Checked = True
+        Find(Of TextBox)(d, "tdob").Text = dob
+        Find(Of TextBox)(d, "tclass").Text = "9"
+        Find(Of TextBox)(d, "cmobile").Text = "9" & DateTime.Now.ToString("HHmmssfff")
+        Find(Of RadioButton)(d, "mb1").Checked = True
+        Find(Of TextBox)(d, "cmail").Text = "ravi@example.com"
+        Find(Of RadioButton)(d, "m1").Checked = True
+        Find(Of Control)(d, "cmbstate").Text = "Telangana"
+        Find(Of Control)(d, "cmbCountry").Text = "India"
+        Find(Of Button)(d, "Button5").PerformClick()
+        Pump()
+    End Sub
+
+    ' Item 1: Direct enrolment of a new student sends the date of birth as yyyy-MM-dd; sp_insertereg registers it.
+    <Fact>
+    Public Sub DirectEnrolmentRegistersTheNewStudentWithTheDateOfBirth()
+        SignIn()
+        Dim f = OpenDirect()
+        Try
+            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+            Find(Of CheckBox)(scr, "CheckBox1").Checked = True
+            Pump()
+            Dim d = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.Direct)().Last()
+            SaveDirect(d, "Ravi", "31022012")
+            Assert.Contains("Invalid Date of birth", Messages)
+            SaveDirect(d, "Ravi", "05032012")
+            Dim regno = Find(Of TextBox)(d, "tregno").Text
+            Dim row = Query("SELECT dateofbirth, candidatename, sid, regcentre FROM registration WHERE regno = @p0", regno).Rows
+            Assert.True(row.Count = 1, String.Join(" | ", Messages))
+            Assert.Equal(New Date(2012, 3, 5), CDate(row(0)(0)))
+            Assert.Equal("Ravi", row(0)(1).ToString())
+            Assert.Equal(Find(Of TextBox)(d, "tsid").Text, row(0)(2).ToString())
+            Assert.Equal("HY", row(0)(3).ToString())
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' Item 2: "already Regd./Enrld." (Direct enrolment of an existing student) fills Direct from the registration,
     ' its date of birth as ddMMyyyy.
     <Fact>
@@ -81,9 +131,7 @@ Public Class ProcedureFitTests
         SignIn()
         Dim regno = NewRegistration()
         Dim eno = NewEnrolment(regno)
-        Exec("INSERT IGNORE INTO users (userid, username, password, actype, centres, rights) VALUES ('10012', 'Direct Clerk', SHA2('x', 256), 'L3', 'HY', 'EDR')")
-        Dim f = OpenShell("Enrollment")
-        MiveZa.global1.DEFAULTUSER = "10012"
+        Dim f = OpenDirect()
         Dim answer As Timer = Nothing
         Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
         Dim box = Find(Of CheckBox)(scr, "CheckBox2")
@@ -104,6 +152,10 @@ Public Class ProcedureFitTests
             d = enter(eno)
             Assert.Equal(regno, Find(Of TextBox)(d, "tregno").Text)
             Assert.Equal("04052011", Find(Of TextBox)(d, "tdob").Text)
+            SaveDirect(d, "Kiran", "04052011")
+            Dim rows = Query("SELECT regno, dateofbirth FROM registration WHERE sid = @p0 AND regno <> @p1", "F" & regno.Substring(6), regno).Rows
+            Assert.True(rows.Count = 1, String.Join(" | ", Messages))
+            Assert.Equal(New Date(2011, 5, 4), CDate(rows(0)(1)))
             enter("26HY04999999999999X")
             Assert.Contains("Registration details not found", Messages)
         Finally
@@ -192,6 +244,65 @@ Public Class ProcedureFitTests
         Assert.Contains("70800", text)
         Assert.Contains("11800", text)
         Assert.DoesNotContain("83544", text)
+    End Sub
+
+    ' Items 1 and 4: the fee calculator's instruments (dated in the form the screen writes) are submitted, and the fee
+    ' calculation sheet made from the instalments (Fee+Tax) gives each its tax once; a date that is no date is refused.
+    <Fact>
+    Public Sub FeeCalculatorSubmitsTheInstrumentsAndTheSheetCountsTheTaxOnce()
+        SignIn()
+        Dim regno = NewRegistration()
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES " &
+             "(@p0, 'TF', 60000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due'), " &
+             "(@p0, 'TF', 10000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
+        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HYP101FP1')", regno)
+        MiveZa.global1.current_regno = regno
+        Dim host = Shell()
+        For Each stale In Pane("SplitContainer1", True).Controls.OfType(Of Form)().ToList()
+            stale.Dispose()
+        Next
+        host.Show()
+        Dim f3 As New MiveZa.feecalc3
+        f3.Show()
+        Pump()
+        Try
+            Find(Of Button)(f3, "Button2").PerformClick()
+            Pump()
+            Dim f5 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Single()
+            Dim g = Find(Of DataGridView)(f5, "dgschol1")
+            Assert.Equal(2, g.RowCount)
+            Dim bank = CType(g.Columns(9), DataGridViewComboBoxColumn).Items(0)
+            For i = 0 To 1
+                g.Item(5, i).Value = g.Item(1, i).Value
+                g.Item(6, i).Value = "DD"
+                g.Item(7, i).Value = DateTime.Today.ToString("dd-MM-yyyy")
+                g.Item(8, i).Value = "55010" & i
+                g.Item(9, i).Value = bank
+                g.Item(10, i).Value = "Local"
+            Next
+            g.Item(7, 1).Value = "31-13-2026"
+            Find(Of Button)(f5, "Button2").PerformClick()
+            Assert.Contains("check Date/Date format in Row = 2, col= 7", Messages)
+            g.Item(7, 1).Value = DateTime.Today.ToString("dd-MM-yyyy")
+            Find(Of Button)(f5, "Button2").PerformClick()
+            Assert.True(Messages.Contains("Successfully submitted."), String.Join(" | ", Messages))
+            Dim paid = Query("SELECT dated, amount FROM paymentsn WHERE eno = @p0 ORDER BY insno", regno).Rows
+            Assert.Equal(2, paid.Count)
+            Assert.Equal(DateTime.Today, CDate(paid(0)(0)))
+            Assert.Equal(DateTime.Today, CDate(paid(1)(0)))
+            Try
+                Find(Of Button)(f5, "Button1").PerformClick()
+            Catch ex As ComponentModel.Win32Exception
+                ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
+            End Try
+            Dim lines = Query("SELECT amount, tax, total FROM feecalct WHERE regno = @p0 ORDER BY installment", regno).Rows
+            Assert.Equal(2, lines.Count)
+            Assert.Equal({60000D, 10800D, 70800D}, {CDec(lines(0)(0)), CDec(lines(0)(1)), CDec(lines(0)(2))})
+            Assert.Equal({10000D, 1800D, 11800D}, {CDec(lines(1)(0)), CDec(lines(1)(1)), CDec(lines(1)(2))})
+        Finally
+            f3.Close()
+            host.Hide()
+        End Try
     End Sub
 
     ''' <summary>Registration > New filled for a fresh student up to the RegID (test fee 650); the screen.</summary>
