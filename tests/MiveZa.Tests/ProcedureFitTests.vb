@@ -209,6 +209,47 @@ Public Class ProcedureFitTests
         Assert.Contains("Already splitted record can't be merged.", Messages)
     End Sub
 
+    ' Items 1 and 3: a transfer to another programme and fee plan, finalised, puts the planned dues (dated as transfer4
+    ' wrote them) on the enrolment; transfer8 lists them unsplit and merges two, and refuses to merge one alone.
+    <Fact>
+    Public Sub FinalisedFeePlanTransferListsThePlannedDuesAndMergesThem()
+        SignIn()
+        Dim regno = NewRegistration()
+        Dim eno = NewEnrolment(regno)
+        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sbatch, dbatch, sfeeplan, dfeeplan, status, ron, aon) " &
+             "VALUES (@p0, 'HY', 'HY', 'P101', 'P102', 'HY-P101-26-A', 'HY-P102-26-A', 'HYP101FP1', 'HYP102FP1', 'Approved', NOW(), NOW())", eno)
+        Exec("INSERT INTO pfdues (eno, scholtype, feehead, amount, strate, insdate, mode, feecategory, favour, refundable, tobe, stage) VALUES " &
+             "(@p0, 'Fee', 'TF', 40000, 18, '25-12-2026 00:00:00', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 'New', 'P'), " &
+             "(@p0, 'Fee', 'TF', 20000, 18, '2027-01-25', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 'New', 'P')", eno)
+        Dim f = OpenShell("EditEno")
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = regno
+        Try
+            Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
+            Pane("SplitContainer1", False).Controls.Add(enr)
+            enr.Show()
+            Pump()
+            Click(enr, "TransferToolStripMenuItem1")
+            Dim t8 = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
+            Dim grid = Find(Of DataGridView)(t8, "dgschol")
+            Assert.True(grid.RowCount = 2, String.Join(" | ", Messages))
+            Assert.Equal("25-12-2026", grid.Item(3, 0).Value.ToString())
+            Assert.Equal("25-01-2027", grid.Item(3, 1).Value.ToString())
+            Assert.Equal("HYP102FP1", Scalar("SELECT feeplancode FROM enrollment WHERE eno = @p0", eno))
+            grid.Item(0, 0).Value = True
+            Find(Of Button)(t8, "Button6").PerformClick()
+            Assert.Contains("Select 2 or more instruments to merge.", Messages)
+            grid.Item(0, 0).Value = True
+            grid.Item(0, 1).Value = True
+            Find(Of Button)(t8, "Button6").PerformClick()
+            Pump()
+            Assert.True(grid.RowCount = 1, String.Join(" | ", Messages))
+            Assert.Equal("70800", grid.Item(10, 0).Value.ToString())
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' Item 4: the fee advice of feecalc3 gives each instrument its fee with the tax once (duesm holds Fee+Tax).
     <Fact>
     Public Sub FeeAdviceGivesTheInstrumentsTheirTaxOnce()
