@@ -3787,7 +3787,7 @@ CREATE PROCEDURE sp_collectdues1(IN eno VARCHAR(50))
 BEGIN
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%d-%m-%Y') AS Insdate,
            MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
-           d.clubid, d.splitid
+           d.clubid, NULLIF(d.splitid, 0) AS splitid
     FROM dues d
     WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
       AND EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND IFNULL(x.splitid, 0) > 0 AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled'))

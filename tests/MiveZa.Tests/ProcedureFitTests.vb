@@ -164,11 +164,12 @@ Public Class ProcedureFitTests
         End Try
     End Sub
 
-    ''' <summary>An enrolment with two unpaid dues (clubs 1 and 2) never split, the second also in splitid 0's form.</summary>
+    ''' <summary>An enrolment with two unpaid dues (clubs 1 and 2), the first never split (split id 0, as the dues'
+    ''' procedures store it), the second of the split id given.</summary>
     Private Shared Function DuesOf(split As Integer) As String
         Dim eno = NewEnrolment(NewRegistration())
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, NULL, 'Due'), " &
+             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
              "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 2, @p1, 'Due')", eno, split)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_regno = eno
@@ -200,6 +201,7 @@ Public Class ProcedureFitTests
         f.Show()
         Pump()
         grid = Find(Of DataGridView)(f, "dgschol")
+        Assert.Equal({"", "1"}, {grid.Item(9, 0).Value.ToString(), grid.Item(9, 1).Value.ToString()})
         For i = 0 To grid.RowCount - 1
             grid.Item(0, i).Value = True
         Next
