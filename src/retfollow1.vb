@@ -135,7 +135,7 @@ Public Class retfollow1
         Dim paramx(2) As SqlParameter
         paramx(0) = New SqlParameter("@eno", SqlDbType.NVarChar, 25)
         paramx(0).Direction = ParameterDirection.Input
-        paramx(0).Value = current_eno
+        paramx(0).Value = teno.Text
         paramx(1) = New SqlParameter("@stat", SqlDbType.NVarChar, 25)
         paramx(1).Direction = ParameterDirection.Input
         paramx(1).Value = "Q"
@@ -155,7 +155,7 @@ Public Class retfollow1
                     Dim param(2) As SqlParameter
                     param(0) = New SqlParameter("@eno", SqlDbType.NVarChar, 25)
                     param(0).Direction = ParameterDirection.Input
-                    param(0).Value = current_eno
+                    param(0).Value = teno.Text
                     param(1) = New SqlParameter("@stat", SqlDbType.NVarChar, 25)
                     param(1).Direction = ParameterDirection.Input
                     param(1).Value = "B"
@@ -180,7 +180,7 @@ Public Class retfollow1
                     Dim param(2) As SqlParameter
                     param(0) = New SqlParameter("@eno", SqlDbType.NVarChar, 25)
                     param(0).Direction = ParameterDirection.Input
-                    param(0).Value = current_eno
+                    param(0).Value = teno.Text
                     param(1) = New SqlParameter("@stat", SqlDbType.NVarChar, 25)
                     param(1).Direction = ParameterDirection.Input
                     param(1).Value = "R"
