@@ -493,7 +493,8 @@ line_Exit:
                     ' ID is then asked for, and only when both the preferred mobile and RegID are
                     ' filled.
                     If dtCheckPayTMTransactionID.Rows(0)(0).ToString() <> "NA" Then
-                        txtInsNo.Text = dtCheckPayTMTransactionID.Rows(0)(0).ToString()
+                        PayTMWalid = dtCheckPayTMTransactionID.Rows(0)(0).ToString()
+                        txtInsNo.Text = PayTMWalid
                         ' A found transaction ID is locked in, together with the date and bank
                         ' fields, so it cannot be edited.
                         txtInsNo.Enabled = False
