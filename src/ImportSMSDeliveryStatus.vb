@@ -76,8 +76,8 @@ Public Class ImportSMSDeliveryStatus
 
                 cmd.Connection = sqlCon
                 sqlCon.Open()
-                While Not String.IsNullOrEmpty(reader.ReadLine())
-                    line = reader.ReadLine()
+                line = reader.ReadLine()
+                While Not String.IsNullOrEmpty(line)
                     ' Each report line is fixed-width and Mid is 1-based. The fields are chars
                     ' 1–19 date, 22–36 sender, 41–46 keyword, 52–61 mobile number, 66–125 link,
                     ' and 129 to the end message. Characters between these ranges are dropped.
@@ -114,7 +114,7 @@ Public Class ImportSMSDeliveryStatus
                         MessageBox.Show("Error occurred! Details: " + ex.Message)
 
                     End Try
-
+                    line = reader.ReadLine()
                 End While
 
                 reader.Close()
