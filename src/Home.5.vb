@@ -427,6 +427,7 @@ Partial Public Class Home
         Catch ex As Exception
         End Try
 
+        EnrollmentExport = False
         IASReportVar = "For Corporate"
 
         ExpInstAck.TopLevel = False

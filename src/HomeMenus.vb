@@ -322,6 +322,7 @@ Partial Public Class Home
             Catch ex As Exception
 
             End Try
+            REPORTNUMBER = 0
             expdues.TopLevel = False
             Panel7.Controls.Clear()
             Panel7.Controls.Add(expdues)
