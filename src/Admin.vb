@@ -224,8 +224,8 @@ Public Class Admin
         dgadmin.Refresh()
     End Sub
     ''' <summary>
-    ''' Button columns are inserted only after DataSource is set, so they sit among the bound
-    ''' columns at positions 5 to 7.
+    ''' The bound columns are made when DataSource is set, so the button columns are inserted in
+    ''' front of them at 0 to 2, where the click handler reads them; the bound columns follow from 3.
     ''' </summary>
     Private Sub loadcanceldues()
         dgadmin.Columns.Clear()
@@ -241,19 +241,19 @@ Public Class Admin
             dc1.Text = "Approve" 'Button Text
             ' On, so every cell in the column shows the column Text.
             dc1.UseColumnTextForButtonValue = True
-            dgadmin.Columns.Insert(5, dc1)
+            dgadmin.Columns.Insert(0, dc1)
             Dim dc2 As New DataGridViewButtonColumn
             dc2.Name = "DB"
             dc2.HeaderText = "Deny"
             dc2.Text = "Deny" 'Button Text
             dc2.UseColumnTextForButtonValue = True
-            dgadmin.Columns.Insert(6, dc2)
+            dgadmin.Columns.Insert(1, dc2)
             Dim dc3 As New DataGridViewButtonColumn
             dc3.Name = "SB"
             dc3.HeaderText = "Show"
             dc3.Text = "Show" 'Button Text
             dc3.UseColumnTextForButtonValue = True
-            dgadmin.Columns.Insert(7, dc3)
+            dgadmin.Columns.Insert(2, dc3)
         Else
             MsgBox("Error! Please try again")
         End If
