@@ -5,6 +5,8 @@ cd "$(dirname "$0")/.."
 bash scripts/setup.sh
 bash scripts/services.sh fresh
 export MONO_IOMAP=all
+# the machine's regional format, as a Windows machine's region is: India (Mono takes its culture, en-IN, from these)
+export LANG=en_IN.UTF-8 LC_ALL=en_IN.UTF-8
 # the tests' desktop: a document the program opens is recorded, not shown
 export PATH="$PWD/tests/desktop:$PATH"
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)

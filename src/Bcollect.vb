@@ -179,9 +179,7 @@ Public Class Bcollect
         mypath = Replace(mypath, "file:\", "")
         Dim lcStr = ""
         If butt = 1 Then
-            ' The lower-case name refers to the same file Download wrote, because Windows file
-            ' names ignore case.
-            lcStr = mypath & "bconcile.xls"
+            lcStr = mypath & "Bconcile.xls"
         ElseIf butt = 2 Then
             lcStr = mypath & "MisgNEFT.xls"
         End If

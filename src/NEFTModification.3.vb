@@ -413,7 +413,7 @@ Partial Public Class NEFTModification
             End If
 
             Dim fnny As String
-            fnny = fn
+            fnny = IO.Path.GetFileName(fn)
             ' The folder name is ddMMyyyy_<centre>_<modid>. modid is blank until Button2_Click
             ' gets an id back from a save, and it is reset to blank at the start of every save
             ' attempt.

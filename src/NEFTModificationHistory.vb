@@ -1056,7 +1056,7 @@ Public Class NEFTModificationHistory
                 Exit Sub
             End If
             Dim fcontent, ffolderName As String
-            fcontent = inputvar
+            fcontent = IO.Path.GetFileName(inputvar)
             ' The folder name is ddMMyyyy, then the centre code, then the request id, joined by
             ' underscores. Uploads for one request on the same day share one folder, while another
             ' day gives a new folder.

@@ -279,7 +279,7 @@ Partial Public Class enrscr1
 
                     Dim fname1 As String = Path.GetTempPath()
                     fname1 = Replace(fname1, "file:\", "")
-                    Dim tx1 As Object = fname1 + "\" & current_regno & ".jpg"
+                    Dim tx1 As Object = fname1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     ' This writes to the same path tested above, so the next run takes the cached
                     ' branch.
                     image.Save(tx1)
@@ -330,7 +330,7 @@ Partial Public Class enrscr1
                         Dim image As Drawing.Image = Drawing.Image.FromStream(stream, True)
                         Dim fname1 As String = Path.GetTempPath()
                         fname1 = Replace(fname1, "file:\", "")
-                        Dim tx1 As Object = fname1 + "\" & current_regno & ".jpg"
+                        Dim tx1 As Object = fname1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                         image.Save(tx1)
 
                         Dim mCP2 As New PdfPCell(iTextSharp.text.Image.GetInstance(tx1), True)

@@ -58,7 +58,7 @@ Partial Module global1
 							.CommandType = CommandType.StoredProcedure
 							.CommandText = storedProc
 							.Parameters.AddWithValue("@image_data", img_data)
-							Dim EnrollmentNo As String = imgName
+							Dim EnrollmentNo As String = IO.Path.GetFileName(imgName)
 							' Removes everything up to and including each backslash, leaving the
 							' file name, e.g. "C:\photos\12345.jpg" becomes "12345.jpg".
 							While InStr(EnrollmentNo, "\") > 0

@@ -1,0 +1,215 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' The jobs that rest on the machine's regional format (India: dd-MM-yyyy dates, which scripts/test.sh sets
+''' with LANG and LC_ALL) and on this machine's file names ("/" paths, names whose case counts).
+''' </summary>
+Public Class RegionTests
+
+    Private Shared Function Unique(prefix As String) As String
+        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
+    End Function
+
+    ''' <summary>An enrolment with two unpaid DD dues, 25-01-2026 and 25-02-2026 (clubs 1 and 2).</summary>
+    Private Shared Function Enrol() As String
+        Dim eno = Unique("RGE")
+        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'TF', 10000, 18, '2026-01-25', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
+             "(@p0, 'TF', 5000, 18, '2026-02-25', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = eno
+        Return eno
+    End Function
+
+    ''' <summary>Collect Dues' Collect: the instrument screen (feecalc5) the dues are handed to, in the shown shell.</summary>
+    Private Shared Function Collect(dues As MiveZa.Collectdues) As MiveZa.feecalc5
+        Dim host = Shell()
+        host.Show()
+        Find(Of Button)(dues, "Button2").PerformClick()
+        Pump()
+        Return CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.feecalc5).Last()
+    End Function
+
+    <Fact>
+    Public Sub InstrumentScreenKeepsTheDueDatesOfTheDues()
+        SignIn()
+        Enrol()
+        Dim dues As New MiveZa.Collectdues
+        dues.Show()
+        Pump()
+        Dim fees = Collect(dues)
+        Dim grid = Find(Of DataGridView)(fees, "dgschol1")
+        dues.Close()
+        Assert.Equal("25-01-2026", grid.Item(3, 0).Value)
+        Assert.Equal("25-02-2026", grid.Item(3, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub WalletOkPutsTheWalletsInstrumentOnTheRow()
+        SignIn()
+        Enrol()
+        Dim refno = Unique("RGW")
+        Exec("INSERT INTO wallet (who, mode, insno, insdate, drawn, amount, balance, validtill, centre, category, refno, splfee) " &
+             "VALUES ('Kiran Rao', 'DD', '818181', '2026-01-20', 'State Bank', 50000, 50000, '2026-12-31', 'HY', 'Course Fee', @p0, 0)", refno)
+        Dim wcode = Scalar("SELECT walletid FROM wallet WHERE refno = @p0", refno)
+        Dim dues As New MiveZa.Collectdues
+        dues.Show()
+        Pump()
+        Dim fees = Collect(dues)
+        Dim grid = Find(Of DataGridView)(fees, "dgschol1")
+        grid.Item(6, 0).Value = "Wallet"
+        grid.CurrentCell = grid.Item(6, 0)
+        Dim answer = AnswerInputBox("Wallet code", wcode)
+        GetType(MiveZa.feecalc5).GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(fees, {grid, New DataGridViewCellEventArgs(6, 0)})
+        answer.Stop()
+        Dim wallet = CType(Shell().Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.showwallet).Last()
+        wallet.OK_Button.PerformClick()
+        dues.Close()
+        Assert.Equal("2026-01-20", grid.Item(7, 0).Value)
+        Assert.Equal("Wallet", grid.Item(6, 0).Value)
+        Assert.Equal("State Bank", grid.Item(9, 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub MergeKeepsTheEarliestDueDateAndAddsTheFees()
+        SignIn()
+        Dim eno = Enrol()
+        Dim dues As New MiveZa.Collectdues
+        dues.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        grid.Item(0, 0).Value = True
+        grid.Item(0, 1).Value = True
+        Find(Of Button)(dues, "Button6").PerformClick()
+        Assert.Equal(1, grid.RowCount)
+        Assert.Equal("25-01-2026", grid.Item(3, 0).Value)
+        Assert.Equal("15000", grid.Item(6, 0).Value.ToString())
+        dues.Close()
+        Assert.Equal("3", Scalar("SELECT GROUP_CONCAT(DISTINCT clubid) FROM dues WHERE eno = @p0", eno))
+    End Sub
+
+    ''' <summary>A document of this machine (a "/" path) to upload, and the FTP folder the NEFT request's uploads go to.</summary>
+    Private Shared Function Document(modid As String, ByRef folder As String) As String
+        Dim doc = Path.Combine(Path.GetTempPath(), "letter" & modid & ".pdf")
+        File.WriteAllBytes(doc, Enumerable.Range(0, 2000).Select(Function(i) CByte(i Mod 251)).ToArray())
+        folder = Path.Combine("/tmp/outside/ftp/uploads", DateTime.Now.ToString("ddMMyyyy") & "_HY_" & modid)
+        Return doc
+    End Function
+
+    <Fact>
+    Public Sub NeftRequestUploadsAPickedDocumentUnderItsName()
+        SignIn()
+        Dim modid = (DateTime.Now.Ticks Mod 100000000).ToString(), folder = ""
+        Dim doc = Document(modid, folder)
+        Dim f As New MiveZa.NEFTModification()
+        f.Show() : Pump()
+        f.GetType().GetField("modid", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, modid)
+        f.PnlUploadDocument.Visible = True
+        f.cmbAction.Items.Add("Refund") : f.cmbAction.SelectedIndex = 0
+        f.txtOthers.Text = doc
+        f.cmdUpload.PerformClick()
+        Pump()
+        f.Close()
+        Assert.Contains("You have successfully uploaded the file : " & Path.GetFileName(doc), Messages)
+        Assert.Equal(File.ReadAllBytes(doc), File.ReadAllBytes(Path.Combine(folder, Path.GetFileName(doc))))
+    End Sub
+
+    <Fact>
+    Public Sub NeftHistoryUploadsAPickedDocumentUnderItsName()
+        SignIn()
+        Dim modid = (DateTime.Now.Ticks Mod 100000000).ToString(), folder = ""
+        Dim doc = Document(modid, folder)
+        Dim f As New MiveZa.NEFTModificationHistory()
+        f.Show() : Pump()
+        f.GetType().GetField("modid", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, modid)
+        f.PnlUploadDocument.Visible = True
+        f.cmbAction.Items.Add("Refund") : f.cmbAction.SelectedIndex = 0
+        f.txtOthers.Text = doc
+        f.cmdUpload.PerformClick()
+        Pump()
+        f.Close()
+        Assert.Contains("You have successfully uploaded the file : " & Path.GetFileName(doc), Messages)
+        Assert.Equal(File.ReadAllBytes(doc), File.ReadAllBytes(Path.Combine(folder, Path.GetFileName(doc))))
+    End Sub
+
+    <Fact>
+    Public Sub LogoUploadStoresThePictureUnderItsFileName()
+        SignIn()
+        Dim eno = Unique("RGL")
+        Dim dir = Path.Combine(Path.GetTempPath(), eno)
+        Directory.CreateDirectory(dir)
+        Dim picked = Path.Combine(dir, eno & ".jpg")
+        File.WriteAllBytes(picked, Picture(Drawing.Color.Teal, Drawing.Imaging.ImageFormat.Png))
+        Dim home As New MiveZa.Home()
+        home.Show() : Pump()
+        home.LogoUploadToolStripMenuItem.Enabled = True
+        ' the file dialog: the picked file's path typed into its name box, then Open
+        Dim pick As New Timer With {.Interval = 200}
+        AddHandler pick.Tick, Sub()
+                                  For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                                      Dim dialog = d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
+                                      Dim field = Function(n As String) dialog.GetType().BaseType.GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                                      CType(field("fileNameComboBox"), ComboBox).Text = picked
+                                      CType(field("openSaveButton"), Button).PerformClick()
+                                  Next
+                              End Sub
+        pick.Start()
+        home.LogoUploadToolStripMenuItem.PerformClick()
+        pick.Stop()
+        home.Close()
+        Assert.Empty(Messages)
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM studentphotos WHERE eno = @p0 AND photo IS NOT NULL", eno))
+    End Sub
+
+    <Fact>
+    Public Sub TransferReportPrintsTheStudentsPart()
+        SignIn()
+        Dim eno = Unique("HYFL"), sid = Unique("SRG")
+        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex) VALUES (@p0, @p1, 'RAVI VERMA', 'ANIL VERMA', '2010-04-05', 'M')", eno, sid)
+        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
+             "VALUES (@p0, @p0, @p1, 'HY', 'P101', 'HY-P101-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, sid)
+        Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF1', 'Tuition Fee', 40000, 18, '2025-06-02')", eno)
+        Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, receiptno) VALUES (@p0, 'DD', '771205', '2025-06-02', 'HDFC BANK', 47200, 'R-9002')", eno)
+        Exec("INSERT INTO usermaster (username, sid) VALUES (@p0, @p1)", "u" & sid, sid)
+        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES (@p0, @p1)", "u" & sid, Picture(Drawing.Color.Olive, Drawing.Imaging.ImageFormat.Jpeg))
+        MiveZa.global1.current_eno = eno
+        Dim screen As New MiveZa.enrscr1()
+        screen.Show() : Pump()
+        Dim report = CType(Member(screen, "TransferToolStripMenuItem3"), ToolStripMenuItem)
+        Try
+            report.PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
+        End Try
+        screen.Close()
+        Dim text = PdfText(Path.Combine(Path.GetTempPath(), eno & "_upgAck.pdf"))
+        Assert.Contains("RAVI VERMA", text)
+        Assert.Contains(sid, text)
+    End Sub
+
+    <Fact>
+    Public Sub BankReconciliationOpensTheSheetItDownloaded()
+        SignIn()
+        Dim f As New MiveZa.Bcollect
+        f.Show() : Pump()
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button2").PerformClick()
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim opened = "/tmp/miveza-opened.log"
+        Dim before = If(File.Exists(opened), File.ReadAllLines(opened).Length, 0)
+        Find(Of Button)(f, "Button3").PerformClick()
+        f.Close()
+        Assert.Empty(Messages)
+        For i = 1 To 50
+            If File.Exists(opened) AndAlso File.ReadAllLines(opened).Length > before Then Exit For
+            Pump(100)
+        Next
+        Assert.Equal(Path.GetTempPath() & "Bconcile.xls", File.ReadAllLines(opened).Skip(before).Single())
+    End Sub
+
+End Class
