@@ -6854,7 +6854,7 @@ BEGIN
             address, address2, city, state, pin, country, regcentre, regdate, status, regby)
         SELECT d.regno, d.sid, TRIM(CONCAT_WS(' ', NULLIF(d.sname1, ''), NULLIF(d.sname2, ''), NULLIF(d.sname3, ''))),
                d.sname1, d.sname2, d.sname3, TRIM(CONCAT_WS(' ', NULLIF(d.fname1, ''), NULLIF(d.fname2, ''), NULLIF(d.fname3, ''))),
-               IF(d.sex = 1, '1', '0'), g3_date(d.dob), d.class,
+               IF(d.sex = 1, 'Male', 'Female'), g3_date(d.dob), d.class,
                CASE d.prefmob WHEN 2 THEN d.fmob WHEN 3 THEN d.mmob ELSE d.smob END,
                CASE d.prefmail WHEN 2 THEN d.fmail WHEN 3 THEN d.mmail ELSE d.smail END,
                d.fmob, d.fmail, d.mmob, d.mmail, d.ca1, d.ca2, SUBSTRING_INDEX(d.city, '::', 1),
@@ -7113,7 +7113,7 @@ BEGIN
         SELECT 'Error: student not found' AS result;
     ELSE
         UPDATE registration r SET r.candidatename = cname,
-            r.dateofbirth = IFNULL(g3_date(dob), r.dateofbirth), r.sex = IF(sex = 1, '1', '0'),
+            r.dateofbirth = IFNULL(g3_date(dob), r.dateofbirth), r.sex = IF(sex = 1, 'Male', 'Female'),
             r.fathername = fname, r.mothername = mname, r.candidatemobile = cmob, r.candidatemailid = cmail,
             r.address = ma1, r.address2 = ma2, r.city = mcity, r.state = mstate, r.pin = mpin, r.fathermobile = fmob,
             r.fathermailid = fmail, r.mothermobile = mmob, r.mothermailid = mmail, r.schoolid = schid, r.country = country

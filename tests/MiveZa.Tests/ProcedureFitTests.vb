@@ -113,12 +113,13 @@ Public Class ProcedureFitTests
             Assert.Contains("Invalid Date of birth", Messages)
             SaveDirect(d, "Ravi", "05032012")
             Dim regno = Find(Of TextBox)(d, "tregno").Text
-            Dim row = Query("SELECT dateofbirth, candidatename, sid, regcentre FROM registration WHERE regno = @p0", regno).Rows
+            Dim row = Query("SELECT dateofbirth, candidatename, sid, regcentre, sex FROM registration WHERE regno = @p0", regno).Rows
             Assert.True(row.Count = 1, String.Join(" | ", Messages))
             Assert.Equal(New Date(2012, 3, 5), CDate(row(0)(0)))
             Assert.Equal("Ravi", row(0)(1).ToString())
             Assert.Equal(Find(Of TextBox)(d, "tsid").Text, row(0)(2).ToString())
             Assert.Equal("HY", row(0)(3).ToString())
+            Assert.Equal("Male", row(0)(4).ToString())
         Finally
             f.Close()
         End Try
