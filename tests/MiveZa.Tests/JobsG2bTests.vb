@@ -1,0 +1,87 @@
+''' <summary>
+''' Group 2 jobs that had no test, from the group's end: the transfer fee, the additional fee of a fee-plan
+''' transfer, each opened from the screen that opens it.
+''' </summary>
+Public Class JobsG2bTests
+
+    Private Shared Function Unique(prefix As String) As String
+        Threading.Thread.Sleep(2)
+        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
+    End Function
+
+    ''' <summary>The shell (its default instance, which the screens host themselves in), shown.</summary>
+    Private Shared Function Host() As Form
+        Dim f = Shell()
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Function Pane(f As Form, split As String, second As Boolean) As SplitterPanel
+        Dim sc = Find(Of SplitContainer)(f, split)
+        Return If(second, sc.Panel2, sc.Panel1)
+    End Function
+
+    ''' <summary>Enrolment > Collect > Transfer of an approved centre transfer, with a fee: the fee screen offers
+    ''' the banks, splits the tax out of the amount and refuses a fee above 5000.</summary>
+    <Fact>
+    Public Sub TransferFeeOffersTheBanksAndSplitsTheTaxOutOfTheAmount()
+        SignIn()
+        Dim eno = Unique("G2T")
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, enrdate) VALUES (@p0, @p0, 'HY', NOW())", eno)
+        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, status) VALUES (@p0, 'HY', 'SC', 'Approved')", eno)
+        MiveZa.global1.current_eno = eno
+        Dim shell = Host()
+        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
+        Pane(shell, "SplitContainer1", False).Controls.Add(enr)
+        enr.Show()
+        Typed = Function(prompt) "1180"
+        Click(enr, "TransferToolStripMenuItem1")
+        Typed = Nothing
+        Dim f = Pane(shell, "SplitContainer1", True).Controls.OfType(Of MiveZa.Transferfee).Single()
+        Dim banks = Find(Of ComboBox)(f, "cmbbank").Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+        Find(Of TextBox)(f, "tamt").Text = "1180"
+        Dim fee = Find(Of TextBox)(f, "tfee").Text, tax = Find(Of TextBox)(f, "ttax").Text
+        Find(Of TextBox)(f, "tamt").Text = "5600"
+        Pump()
+        Dim amount = Find(Of TextBox)(f, "tamt").Text
+        shell.Hide()
+        Assert.Contains("Axis Bank", banks)
+        Assert.Contains("State Bank of India", banks)
+        Assert.Equal({"1000", "180"}, {fee, tax})
+        Assert.Contains("Transfer fee should be less than 5000", Messages)
+        Assert.Equal("0", amount)
+    End Sub
+
+    ''' <summary>Fee-plan transfer (transfer4) > Add AD: the companies of the additional fees are offered, the
+    ''' chosen company's fee head is shown, and Collect adds the fee to the new plan's grid.</summary>
+    <Fact>
+    Public Sub AddAdOffersTheCompaniesAndTakesTheChosenOnesFeeHead()
+        SignIn()
+        Exec("INSERT IGNORE INTO additionalfees (company, category, feehead) VALUES ('ZQ', 'Additional Fee', 'AQ')")
+        Dim plan = Unique("FPAD")
+        Exec("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax) VALUES (@p0, 'FEE FL', 'Course Fee', 'On Admission', 'DD', 'TF', 50000, 18)", plan)
+        MiveZa.global1.new_feeplan = plan
+        Dim shell = Host()
+        Dim t As New MiveZa.transfer4 With {.TopLevel = False}
+        Pane(shell, "SplitContainer1", True).Controls.Add(t)
+        t.Show()
+        Find(Of Button)(t, "Button3").PerformClick()
+        Pump()
+        Dim f = Pane(shell, "SplitContainer2", False).Controls.OfType(Of MiveZa.UpgADfee).Single()
+        Dim company = Find(Of ComboBox)(f, "cmbco")
+        Assert.Contains("FL", company.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        company.SelectedItem = "ZQ"
+        Find(Of ComboBox)(f, "cmbcat").SelectedIndex = 0
+        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(company, {EventArgs.Empty})
+        Assert.Equal("AQ", Find(Of Control)(f, "lfhead").Text)
+        Find(Of ComboBox)(f, "cmbmode").Text = "DD"
+        Find(Of TextBox)(f, "tamount").Text = "2000"
+        Find(Of TextBox)(f, "tinsdate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "bend").PerformClick()
+        Dim grid = Find(Of DataGridView)(t, "dgnewfp")
+        Dim added = Enumerable.Range(0, 6).Select(Function(c) CStr(grid.Item(c, grid.RowCount - 1).Value)).ToList()
+        shell.Hide()
+        Assert.Equal({"ZQ - Additional Fee", "Course Fee", DateTime.Today.ToString("yyyy-MM-dd"), "DD", "AQ", "2000"}, added)
+    End Sub
+
+End Class
