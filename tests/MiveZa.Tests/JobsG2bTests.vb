@@ -84,4 +84,34 @@ Public Class JobsG2bTests
         Assert.Equal({"ZQ - Additional Fee", "Course Fee", DateTime.Today.ToString("yyyy-MM-dd"), "DD", "AQ", "2000"}, added)
     End Sub
 
+    ''' <summary>Enrollment > Scholarships: a sibling concession asks the sibling's enrolment number and is filled
+    ''' in only for an active enrolment.</summary>
+    <Fact>
+    Public Sub SiblingConcessionIsFilledOnlyForAnActiveSiblingEnrolment()
+        SignIn()
+        Dim sibling = "9" & DateTime.Now.ToString("MMddHHmmssff")
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, status, enrdate) VALUES (@p0, @p0, 'HY', 'Active', NOW())", sibling)
+        Dim refused = Unique("SIBLNG refused "), allowed = Unique("SIBLNG allowed ")
+        Exec("INSERT INTO Scholarship (ScholarshipName, ScholType, FeeHeads, SValue, ValueType, Programs, Centres) VALUES " &
+             "(@p0, 'Concessions', 'TF', '15', 'PER', '*', '*'), (@p1, 'Concessions', 'TF', '15', 'PER', '*', '*')", refused, allowed)
+        Dim home As New MiveZa.Home
+        home.Show()
+        Click(home, "ScholarshipsToolStripMenuItem")
+        Dim f = Find(Of Panel)(home, "Panel7").Controls(0)
+        Find(Of ComboBox)(f, "ComboBox2").SelectedItem = "Concessions"
+        Dim names = Find(Of ComboBox)(f, "ComboBox1")
+        Typed = Function(prompt) "1000000000001"
+        names.SelectedItem = refused
+        Dim heads = Find(Of TextBox)(f, "TextBox2").Text
+        Typed = Function(prompt) sibling
+        names.SelectedItem = allowed
+        Typed = Nothing
+        Dim filled = {Find(Of TextBox)(f, "TextBox2").Text, Find(Of TextBox)(f, "TextBox1").Text}
+        home.Close()
+        Assert.Contains("Error: sibling enrolment 1000000000001 not found or not active.", Messages)
+        Assert.Equal("", heads)
+        Assert.Equal({"TF", "15"}, filled)
+        Assert.Equal(sibling, MiveZa.global1.SiblingENo)
+    End Sub
+
 End Class
