@@ -114,4 +114,37 @@ Public Class JobsG2bTests
         Assert.Equal(sibling, MiveZa.global1.SiblingENo)
     End Sub
 
+    ''' <summary>Collect Dues > Collect selected Instr. (feecalc5): the amounts entered on the instruments are totalled.</summary>
+    <Fact>
+    Public Sub InstrumentScreenTotalsTheAmountsEntered()
+        SignIn()
+        Dim eno = Unique("G2C")
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
+             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = eno
+        Dim dues As New MiveZa.Collectdues
+        dues.Show()
+        Pump()
+        Dim shell = Host()
+        Find(Of Button)(dues, "Button2").PerformClick()
+        Pump()
+        Dim f = Pane(shell, "SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5).Last()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        Dim enter = Sub(col As Integer, row As Integer, text As String)
+                        grid.CurrentCell = grid(col, row)
+                        grid.BeginEdit(False)
+                        grid.EditingControl.Text = text
+                        grid.EndEdit()
+                    End Sub
+        enter(5, 0, "11800")
+        enter(5, 1, "5900")
+        Dim total = Find(Of Control)(f, "lstat3").Text
+        dues.Close()
+        shell.Hide()
+        Assert.Equal("Total amount collected 17700", total)
+    End Sub
+
 End Class
