@@ -22,7 +22,7 @@ Public Class JobsG2bTests
     End Function
 
     ''' <summary>Enrolment > Collect > Transfer of an approved centre transfer, with a fee: the fee screen offers
-    ''' the banks, splits the tax out of the amount and refuses a fee above 5000.</summary>
+    ''' the banks, splits the tax out of the amount, refuses a fee above 5000 and a future instrument date.</summary>
     <Fact>
     Public Sub TransferFeeOffersTheBanksAndSplitsTheTaxOutOfTheAmount()
         SignIn()
@@ -44,12 +44,19 @@ Public Class JobsG2bTests
         Find(Of TextBox)(f, "tamt").Text = "5600"
         Pump()
         Dim amount = Find(Of TextBox)(f, "tamt").Text
+        Find(Of TextBox)(f, "tamt").Text = "1180"
+        Find(Of TextBox)(f, "tdate").Text = DateTime.Today.AddDays(1).ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "tins").Text = "445566"
+        Find(Of ComboBox)(f, "cmbbank").Text = "Axis Bank"
+        Find(Of Button)(f, "Button2").PerformClick()
         shell.Hide()
         Assert.Contains("Axis Bank", banks)
         Assert.Contains("State Bank of India", banks)
         Assert.Equal({"1000", "180"}, {fee, tax})
         Assert.Contains("Transfer fee should be less than 5000", Messages)
         Assert.Equal("0", amount)
+        Assert.Contains("DD/CDC date can't be for future date", Messages)
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM dues WHERE eno = @p0", eno))
     End Sub
 
     ''' <summary>Fee-plan transfer (transfer4) > Add AD: the companies of the additional fees are offered, the
