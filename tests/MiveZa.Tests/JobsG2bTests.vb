@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Group 2 jobs that had no test, from the group's end: the transfer fee, the additional fee of a fee-plan
-''' transfer, each opened from the screen that opens it.
+''' transfer, the instruments' amounts of a collection and a sibling concession, each opened from Home's menu
+''' item or the screen that opens it.
 ''' </summary>
 Public Class JobsG2bTests
 
