@@ -160,9 +160,8 @@ Public Class ImportAdminBatch
                                 ds = enrcheckp("sp_checkAdminBatch", param)
                                 MsgBox("Successfully Imported")
                             Catch ex As Exception
-                                ' Duplicates are spotted only by this text in the exception, and
-                                ' the match is case-sensitive.
-                                If ex.ToString.Contains("Primary Key") Or ex.ToString.Contains("Unique Key") Then
+                                ' Duplicates are spotted only by SQL Server's words in the exception.
+                                If ex.ToString.Contains("PRIMARY KEY") Or ex.ToString.Contains("UNIQUE KEY") Then
                                     MsgBox("CentreCode, ProgramCode, Years, BatchName can not be duplicated.", MsgBoxStyle.OkOnly)
                                 Else
                                     Dim errormsg As String = ex.ToString

@@ -91,6 +91,22 @@ Public Class MariaDb
         End Using
     End Sub
 
+    ''' <summary>
+    ''' SQL Server's number, severity and text for a MariaDB error. A duplicate key (1062, "Duplicate entry 'v' for key
+    ''' 'k'") is error 2627: "Violation of PRIMARY KEY constraint" for the primary key, "UNIQUE KEY constraint" for
+    ''' another unique key, in the object table when it is known. Other errors keep MariaDB's number and text.
+    ''' </summary>
+    Public Shared Function SqlServerError(ex As MySqlException, table As String) As (Number As Integer, Severity As Integer, Message As String)
+        Dim dup = Regex.Match(ex.Message, "^Duplicate entry '(.*)' for key '(?:(\w+)\.)?(\w+)'$", RegexOptions.Singleline)
+        If ex.Number <> 1062 OrElse Not dup.Success Then Return (ex.Number, 16, ex.Message)
+        Dim obj = If(dup.Groups(2).Success, dup.Groups(2).Value, If(table, "").Replace("`", ""))
+        Dim key = dup.Groups(3).Value
+        Dim primary = key.Equals("PRIMARY", StringComparison.OrdinalIgnoreCase)
+        If primary AndAlso obj <> "" Then key = "PK_" & obj
+        Return (2627, 14, "Violation of " & If(primary, "PRIMARY", "UNIQUE") & " KEY constraint '" & key & "'. Cannot insert duplicate key" &
+                If(obj = "", "", " in object 'dbo." & obj & "'") & ". The duplicate key value is (" & dup.Groups(1).Value & ").")
+    End Function
+
     Private Shared Function ColumnTypes(r As DbDataReader) As List(Of TdsType)
         Dim schema = r.GetColumnSchema()
         Return Enumerable.Range(0, r.FieldCount).Select(Function(i) TdsType.ForColumn(schema(i), r.GetFieldType(i))).ToList()

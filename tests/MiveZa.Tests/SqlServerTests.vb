@@ -89,4 +89,109 @@ Public Class SqlServerTests
         Assert.Contains("HOME: False", out)
     End Sub
 
+    ''' <summary>A sheet "Sheet1" of these rows (the first the column names), written as an .xlsx file.</summary>
+    Private Shared Function Sheet(name As String, ParamArray rows()() As Object) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), name & ".xlsx")
+        Using p As New OfficeOpenXml.ExcelPackage()
+            Dim ws = p.Workbook.Worksheets.Add("Sheet1")
+            For r = 0 To rows.Length - 1
+                For c = 0 To rows(r).Length - 1
+                    ws.Cells(r + 1, c + 1).Value = rows(r)(c)
+                Next
+            Next
+            p.SaveAs(New IO.FileInfo(path))
+        End Using
+        Return path
+    End Function
+
+    <Fact>
+    Public Sub CollectAdditionalSaveAfterAFailedSaveWritesOneReceiptAndNoError()
+        Dim eno = "TE" & DateTime.Now.ToString("HHmmssfff")
+        Ui.SignIn()
+        MiveZa.global1.current_eno = eno : MiveZa.global1.current_regno = eno
+        MiveZa.global1.current_centre = "HY" : MiveZa.global1.current_screen = "EditEno"
+        Dim shell = Ui.Shell()
+        shell.Show()
+        Dim split = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer)
+        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
+        split.Panel1.Controls.Add(enr)
+        enr.Show()
+        Ui.Pump()
+        Try
+            Click(enr, "CollectAdditionalToolStripMenuItem")
+            Dim add = split.Panel2.Controls(0)
+            Find(Of ComboBox)(add, "cmbco").SelectedIndex = 0
+            Find(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
+            Find(Of ComboBox)(add, "cmbmode").SelectedItem = "CASH"
+            ' The first Save fails in the database (the amount is too large for its column) ...
+            Find(Of TextBox)(add, "tamount").Text = "100000000000"
+            Find(Of Button)(add, "bend").PerformClick()
+            Ui.Pump()
+            Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Error ") AndAlso m.Contains("Out of range value for column 'amount'"))
+            ' ... the next one on the same pooled connection succeeds, and the failure does not come back.
+            Ui.Messages.Clear()
+            Find(Of TextBox)(add, "tamount").Text = "1500"
+            Find(Of Button)(add, "bend").PerformClick()
+            Ui.Pump()
+            Assert.Equal(1, Ui.Messages.Count)
+            Assert.StartsWith("Collected. Receipt No. RT", Ui.Messages(0))
+            Assert.False(Find(Of Button)(add, "bend").Enabled)
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM payments WHERE eno = @p0", eno))
+        Finally
+            shell.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AdminBatchImportOfAnExistingBatchSaysItCannotBeDuplicated()
+        Ui.SignIn()
+        Dim batch = "D" & DateTime.Now.ToString("ddHHmmssfff")
+        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName, Capacity) VALUES ('HY', 'P101', '2026', @p0, '40')", batch)
+        Dim path = Sheet("adminbatchdup", {"CentreCode", "ProgramCode", "Years", "BatchName", "StartDate", "EndDate", "Capacity"},
+                         {"HY", "P101", "2026", batch, "01-04-2026", "31-03-2028", "60"})
+        Dim f As New MiveZa.ImportAdminBatch
+        f.Show()
+        Find(Of TextBox)(f, "txtFileName").Text = path
+        Find(Of Button)(f, "cmdImport").PerformClick()
+        Ui.Pump()
+        f.Close()
+        Assert.Equal({"CentreCode, ProgramCode, Years, BatchName can not be duplicated."}, Ui.Messages)
+        Assert.Equal("40", Scalar("SELECT GROUP_CONCAT(Capacity) FROM AdminBatches WHERE BatchName = @p0", batch))
+    End Sub
+
+    <Fact>
+    Public Sub CancelRegOfASheetNamingARegistrationTwiceFindsTheDuplicate()
+        Ui.SignIn()
+        Dim regno = "CR" & DateTime.Now.ToString("ddHHmmssfff")
+        Exec("INSERT INTO registration (regno, candidatename, status) VALUES (@p0, 'Ravi Kumar', 'Valid')", regno)
+        Dim path = Sheet("cancelregdup", {"regno", "reason", "requestedby"}, {regno, "Duplicate", "10001"}, {regno, "Again", "10001"})
+        ' Admin's Registration Cancel asks for the sheet in an open dialog: its file name is typed and Open clicked.
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Open").ToList()
+                                        Descendants(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
+                                        Descendants(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                    Next
+                                End Sub
+        Dim home As New MiveZa.Home()
+        home.Show()
+        Ui.Pump()
+        Try
+            answer.Start()
+            Click(home, "CancelRegToolStripMenuItem")
+            answer.Stop()
+            Ui.Pump()
+        Finally
+            answer.Stop()
+            home.Close()
+        End Try
+        Assert.Equal({"Duplicate Registration Number Found"}, Ui.Messages)
+        Assert.Equal("Valid", Scalar("SELECT status FROM registration WHERE regno = @p0", regno))
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM cancelreg WHERE regno = @p0", regno))
+    End Sub
+
+    Private Shared Function Descendants(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Descendants(x)))
+    End Function
+
 End Class
