@@ -1,8 +1,9 @@
 #!/bin/bash
 # Starts the stand-ins of the outside servers on this machine, and is safe to run again; the program's
 # settings (src/My/Settings.Outside.vb) point at them:
-#  - stubs/Outside: HTTP on 127.0.0.1:8125 for the SMS gateways and Paytm (what it gets: $OUTSIDE_DIR/sms.log, paytm.log;
-#    Paytm's orders: $OUTSIDE_DIR/paytm-orders.tsv);
+#  - stubs/Outside: HTTP on 127.0.0.1:8125 for the SMS gateways, the bulk SMS campaigns' XML and Paytm (what it gets:
+#    $OUTSIDE_DIR/sms.log, paytm.log; Paytm's orders: $OUTSIDE_DIR/paytm-orders.tsv), and the gateway's status page on
+#    http://localhost:80/api.xml, the fixed address SMS > Get Status reads (port 80: this script runs as root);
 #  - Debian's vsftpd on 127.0.0.1:2121, FTP and FTPS, user ftpuser / ftppwd, files in $OUTSIDE_DIR/ftp
 #    (uploads/, docs -> uploads, AirtelSMSStatusReport/), transfers in $OUTSIDE_DIR/ftp.log;
 #  - Mono's registry: HKCR\WinRAR\Shell\Open\Command names scripts/winrar (Debian's unar) for global1.UnRar.
@@ -33,7 +34,7 @@ mkdir -p "$OUTSIDE_DIR" /var/run/vsftpd/empty /var/tmp/MiveZa-D   # the last: se
 if ! port_open 8125; then
   dotnet build stubs/Outside/Outside.vbproj -v q -nologo --artifacts-path "$OUTSIDE_DIR/build" >"$OUTSIDE_DIR/build.log" 2>&1 \
     || { cat "$OUTSIDE_DIR/build.log" >&2; exit 1; }
-  OUTSIDE_DIR=$OUTSIDE_DIR nohup dotnet "$OUTSIDE_DIR/build/bin/Outside/debug/Outside.dll" 8125 >"$OUTSIDE_DIR/http.out" 2>&1 &
+  OUTSIDE_DIR=$OUTSIDE_DIR nohup dotnet "$OUTSIDE_DIR/build/bin/Outside/debug/Outside.dll" 8125 80 >"$OUTSIDE_DIR/http.out" 2>&1 &
   echo $! >"$OUTSIDE_DIR/http.pid"
   for i in $(seq 50); do port_open 8125 && break; sleep 0.2; done
 fi

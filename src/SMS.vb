@@ -178,7 +178,7 @@ Public Class SMS
                 ' The gateway is handed a URL ending in Lurl.Text plus ".xml", so the two must
                 ' stay identical. This request is built only after enrcheck6 returned at least one
                 ' row.
-                url = My.Settings.SmsGatewayUrl & "/api/v3/?method=sms.xml&api_key=YOUR_API_KEY&format=xml&xml=http://campus.example/sms/" + Lurl.Text + ".xml"
+                url = My.Settings.SmsGatewayUrl & "/api/v3/?method=sms.xml&api_key=YOUR_API_KEY&format=xml&xml=" & My.Settings.SmsXmlUrl & "/" + Lurl.Text + ".xml"
             Catch ex As Exception
                 MsgBox("Error 0 " + ex.ToString)
                 Exit Sub

@@ -246,8 +246,9 @@ Partial Module global1
         Info.WorkingDirectory = WorkingDirectory
         Dim Extract As New System.Diagnostics.Process
         Extract.StartInfo = Info
-        ' The extraction runs without waiting, so files may not exist yet when this returns.
+        ' The caller opens the extracted files next, so the extraction is waited for.
         Extract.Start()
+        Extract.WaitForExit()
 
     End Sub
 

@@ -21,6 +21,15 @@ Namespace My
             End Get
         End Property
 
+        ' Web server of the bulk SMS campaigns' XML (SMS screen), which the gateway fetches.
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8125/sms")>  _
+        Public ReadOnly Property SmsXmlUrl() As String
+            Get
+                Return CType(Me("SmsXmlUrl"), String)
+            End Get
+        End Property
+
         ' Paytm transaction status (Paytm screen).
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8125/paytm")>  _

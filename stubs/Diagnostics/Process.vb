@@ -35,6 +35,10 @@ Namespace Global.System.Diagnostics
             inner.Kill()
         End Sub
 
+        Public Sub WaitForExit()
+            inner.WaitForExit()
+        End Sub
+
         Public Function Start() As Boolean
             Dim file = StartInfo.FileName
             If StartInfo.UseShellExecute AndAlso (file.Contains("://") OrElse (IO.File.Exists(file) AndAlso Not file.EndsWith(".exe"))) Then

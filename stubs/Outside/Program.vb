@@ -1,7 +1,11 @@
 ' Stand-in for the outside HTTP servers the program calls (README.md names it): the two SMS
-' gateways (sovereign.sendsms1, SMS screen) and Paytm's transaction-status call (Paytm screen).
+' gateways (sovereign.sendsms1, SMS screen), the web server of the bulk SMS campaigns' XML (SMS
+' screen), the gateway's status page and Paytm's transaction-status call (Paytm screen).
 ' One listener on 127.0.0.1 (port: first argument, default 8125); the program's settings
-' PrioritySmsUrl, SmsGatewayUrl and PaytmUrl point at /prioritysms, /sms-gateway and /paytm.
+' PrioritySmsUrl, SmsGatewayUrl, SmsXmlUrl and PaytmUrl point at /prioritysms, /sms-gateway, /sms
+' and /paytm. The status page is http://localhost/api.xml, as SMS > Get Status reads it (port: second
+' argument; port 80 needs root). /sms/<campaign>.xml lists the messages the SMS screen queued under
+' that campaign (table smsqueue; MariaDB account as the SQL Server stand-in's, TDS_MARIADB overrides).
 ' What it is sent goes to sms.log and paytm.log in the folder OUTSIDE_DIR (default /tmp/outside).
 ' Paytm orders are read from paytm-orders.tsv there: ORDERID, TXNAMOUNT, PAYMENTMODE, TXNDATE.
 Imports System.IO
@@ -22,6 +26,22 @@ Module Program
         listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
         listener.Start()
         Console.WriteLine("outside: listening on 127.0.0.1:" & port & ", logs in " & Dir)
+        If args.Length > 1 Then
+            Dim status As New HttpListener()
+            status.Prefixes.Add("http://localhost:" & args(1) & "/")
+            Try
+                status.Start()
+                Console.WriteLine("outside: status page on http://localhost:" & args(1) & "/api.xml")
+                Threading.Tasks.Task.Run(Sub()
+                                             While True
+                                                 Dim c = status.GetContext()
+                                                 Threading.Tasks.Task.Run(Sub() Serve(c))
+                                             End While
+                                         End Sub)
+            Catch ex As Exception
+                Console.WriteLine("outside: no status page on port " & args(1) & ": " & ex.Message)
+            End Try
+        End If
         While True
             Dim ctx = listener.GetContext()
             Threading.Tasks.Task.Run(Sub() Serve(ctx))
@@ -38,6 +58,11 @@ Module Program
                 reply = PrioritySms(q)
             ElseIf path.StartsWith("/sms-gateway/api/v3") Then
                 reply = SmsGateway(q) : type = "text/xml"
+            ElseIf path.StartsWith("/sms/") AndAlso path.EndsWith(".xml") Then
+                reply = CampaignXml(ctx.Request.Url.AbsolutePath.Substring(5).Replace(".xml", "")) : type = "text/xml"
+                If reply Is Nothing Then ctx.Response.StatusCode = 404 : reply = "Not found: " & path : type = "text/plain"
+            ElseIf path = "/api.xml" Then
+                reply = SmsStatus() : type = "text/xml"
             ElseIf path.StartsWith("/paytm/oltp/handler_internal/txnstatus") Then
                 reply = PaytmStatus(q) : type = "application/json"
             Else
@@ -112,6 +137,38 @@ Module Program
             Next
         Next
         Return Xml("OK", "Campaign " & id & " queued: " & n & " message(s)")
+    End Function
+
+    ' The campaign's XML: one <sms> per message queued under it, Nothing when none is.
+    Private Function CampaignXml(campaign As String) As String
+        Dim doc As New XElement("xmlapi", New XElement("campaign", campaign))
+        Using cn As New MySqlConnector.MySqlConnection(If(Environment.GetEnvironmentVariable("TDS_MARIADB"),
+                "Server=/run/mysqld/mysqld.sock;User ID=tds;Password=tds") & ";Database=sovereign"),
+              cmd As New MySqlConnector.MySqlCommand("SELECT mobile, message, schedtime FROM smsqueue WHERE groupid = @g ORDER BY id", cn)
+            cmd.Parameters.AddWithValue("@g", campaign)
+            cn.Open()
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    doc.Add(New XElement("sms", New XElement("to", r(0)), New XElement("message", r(1)), New XElement("schedule", r(2))))
+                End While
+            End Using
+        End Using
+        Return If(doc.Elements("sms").Any(), New XDocument(doc).ToString(), Nothing)
+    End Function
+
+    ' The status page: each message the bulk gateway took (sms.log), delivered.
+    Private Function SmsStatus() As String
+        Dim log = Path.Combine(Dir, "sms.log")
+        Dim doc As New XElement("api", New XElement("status", "OK"))
+        SyncLock Lock
+            For Each l In If(File.Exists(log), File.ReadAllLines(log), {})
+                Dim f = l.Split(vbTab(0))
+                If f.Length < 6 OrElse f(1) <> "sms-gateway" OrElse f(2) = "" Then Continue For
+                doc.Add(New XElement("sms", New XElement("campaign", f(2)), New XElement("to", f(4)),
+                                     New XElement("status", "DELIVERED"), New XElement("time", f(0))))
+            Next
+        End SyncLock
+        Return New XDocument(doc).ToString()
     End Function
 
     Private Function IsNumberTag(n As String) As Boolean

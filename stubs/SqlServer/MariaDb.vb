@@ -57,9 +57,11 @@ Public Class MariaDb
 
     ''' <summary>
     ''' Runs sql with parameters (name without '@' → value) and writes each result set as COLMETADATA, ROWs and a
-    ''' done token (DONE in a batch, DONEINPROC in an RPC); a statement without results gives its row count.
+    ''' done token (DONE in a batch, DONEINPROC in an RPC); a statement without results gives its row count. keep, when
+    ''' given, gets the columns and rows of the first result set too.
     ''' </summary>
-    Public Sub Execute(sql As String, args As IEnumerable(Of KeyValuePair(Of String, Object)), o As TdsOut, doneToken As Byte)
+    Public Sub Execute(sql As String, args As IEnumerable(Of KeyValuePair(Of String, Object)), o As TdsOut, doneToken As Byte,
+                       Optional keep As DataTable = Nothing)
         If conn.State <> ConnectionState.Open Then conn.Open()
         Using cmd As New MySqlCommand(sql, conn)
             If args IsNot Nothing Then
@@ -74,6 +76,10 @@ Public Class MariaDb
                         results += 1
                         Dim types = ColumnTypes(r)
                         o.ColMetadata(Enumerable.Range(0, r.FieldCount).Select(Function(i) r.GetName(i)).ToList(), types)
+                        If results > 1 Then keep = Nothing
+                        For i = 0 To If(keep Is Nothing, -1, r.FieldCount - 1)
+                            keep.Columns.Add(r.GetName(i), r.GetFieldType(i))
+                        Next
                         Dim n = 0L
                         Dim values(r.FieldCount - 1) As Object
                         While r.Read()
@@ -81,6 +87,7 @@ Public Class MariaDb
                                 values(i) = r.GetValue(i)
                             Next
                             o.Row(types, values)
+                            keep?.Rows.Add(values)
                             n += 1
                         End While
                         o.DoneToken(doneToken, TdsOut.MORE Or TdsOut.COUNT, &HC1, n)
@@ -114,7 +121,8 @@ Public Class MariaDb
 
     ''' <summary>
     ''' Calls a stored procedure named as the program writes it ([nav_login], dbo.x, db.dbo.x): the RPC's parameters
-    ''' are matched by name (without '@') to the MariaDB procedure's; one not sent is NULL.
+    ''' are matched by name (without '@') to the MariaDB procedure's; one not sent is NULL. After sp_fillpreresult3, the
+    ''' database server's job puts its rows on the FTP host (PreResult).
     ''' </summary>
     Public Sub CallProcedure(name As String, args As List(Of KeyValuePair(Of String, Object)), o As TdsOut)
         Dim parts = Regex.Replace(name, "[\[\]`]", "").Split("."c)
@@ -144,7 +152,9 @@ Public Class MariaDb
             sent.Add(New KeyValuePair(Of String, Object)("p" & i, If(arg.Key Is Nothing, DBNull.Value, arg.Value)))
             placeholders.Add("@p" & i)
         Next
-        Execute("CALL `" & db & "`.`" & proc & "`(" & String.Join(", ", placeholders) & ")", sent, o, TdsOut.DONEINPROC)
+        Dim rows = If(proc.Equals(PreResult.Procedure, StringComparison.OrdinalIgnoreCase), New DataTable(), Nothing)
+        Execute("CALL `" & db & "`.`" & proc & "`(" & String.Join(", ", placeholders) & ")", sent, o, TdsOut.DONEINPROC, rows)
+        If rows IsNot Nothing Then PreResult.Put(rows)
     End Sub
 
     ''' <summary>SqlBulkCopy's metadata query: @@trancount, the table's columns (no rows), their collations.</summary>

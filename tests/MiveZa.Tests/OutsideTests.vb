@@ -86,4 +86,93 @@ Public Class OutsideTests
         Assert.Equal(bytes, File.ReadAllBytes(Path.Combine(dest, sno, name)))
     End Sub
 
+    <Fact>
+    Public Sub RegnAnalysisOpensTheArchivedRowsOfTheTestDate()
+        Ui.SignIn()
+        Dim stamp = DateTime.Now.Ticks
+        Dim day = New Date(2100, 1, 1).AddDays(stamp Mod 20000)
+        Dim tc = "RA" & (stamp Mod 100000000).ToString()
+        For Each r In {"Selected", "Selected", "Not Selected"}
+            Exec("INSERT INTO registration (regno, regcentre, testcentre, testdate, result, status) VALUES (@p0, 'HY', @p1, @p2, @p3, 'Valid')",
+                 "RA" & Guid.NewGuid().ToString("N").Substring(0, 20), tc, day, r)
+        Next
+        Dim xls = Path.Combine(Path.GetTempPath(), "SovereignFTP", "preresult.xls")
+        If File.Exists(xls) Then File.Delete(xls)
+        Dim home As New MiveZa.Home()
+        home.Show() : Ui.Pump()
+        Dim answer = AnswerInputBox("Registration Analysis", day.ToString("ddMMyyyy"))
+        Try
+            Click(home, "PreResultAnalysisToolStripMenuItem")
+        Finally
+            answer.Stop() : home.Close()
+        End Try
+        Assert.True(Ui.Messages.Count = 0, String.Join(" | ", Ui.Messages))
+        Dim lines = File.ReadAllLines(xls)
+        Assert.Equal("regcentre" & vbTab & "testcentre" & vbTab & "result" & vbTab & "registrations", lines(0))
+        Assert.Equal({"HY" & vbTab & tc & vbTab & "Not Selected" & vbTab & "1", "HY" & vbTab & tc & vbTab & "Selected" & vbTab & "2"},
+                     lines.Skip(1).Where(Function(l) l.Contains(tc)).OrderBy(Function(l) l).ToArray())
+        Assert.EndsWith("preresult.xls", File.ReadAllLines("/tmp/miveza-opened.log").Last())
+    End Sub
+
+    ''' <summary>
+    ''' SMS (Promotional): registrations of a new test centre picked by the screen's filter, the message queued and the
+    ''' campaign handed to the gateway. Returns the campaign's mobile numbers.
+    ''' </summary>
+    Private Shared Function SendCampaign(text As String) As String()
+        Dim stamp = DateTime.Now.Ticks
+        Dim tc = "SM" & (stamp Mod 100000000).ToString()
+        Dim mobiles = {"7" & (stamp Mod 1000000000).ToString("000000000"), "8" & (stamp Mod 1000000000).ToString("000000000")}
+        For Each m In mobiles
+            Exec("INSERT INTO registration (regno, candidatemobile, regcentre, testcentre, status) VALUES (@p0, @p1, 'HY', @p2, 'Valid')",
+                 "SM" & Guid.NewGuid().ToString("N").Substring(0, 20), m, tc)
+        Next
+        Dim f As New MiveZa.SMS()
+        f.Show() : Ui.Pump()
+        Find(Of RadioButton)(f, "rbpr").Checked = True
+        Find(Of RadioButton)(f, "rbreg").Checked = True
+        Find(Of TextBox)(f, "ttc").Text = tc
+        Find(Of TextBox)(f, "tsched").Text = DateTime.Now.AddHours(2).ToString("ddMMyyyy HH:mm")
+        Find(Of RichTextBox)(f, "rtmsg").Text = text
+        Find(Of Button)(f, "Bproceed").PerformClick()
+        Ui.Pump()
+        If Not f.IsDisposed Then f.Close()
+        Return mobiles
+    End Function
+
+    <Fact>
+    Public Sub PromotionalSmsReachesTheGatewayForEachQueuedNumber()
+        Ui.SignIn()
+        Dim log = Path.Combine(Dir, "sms.log")
+        Dim before = If(File.Exists(log), File.ReadAllLines(log).Length, 0)
+        Dim text = "Open house on Sunday " & DateTime.Now.Ticks
+        Dim mobiles = SendCampaign(text)
+        Assert.Single(Ui.Messages)
+        Assert.Matches("^Campaign \d+ queued: \d+ message\(s\)$", Ui.Messages(0))
+        Dim sent = File.ReadAllLines(log).Skip(before).Where(Function(l) l.Contains(vbTab & "sms-gateway" & vbTab)).ToList()
+        For Each m In mobiles
+            Assert.Contains(sent, Function(l) l.EndsWith(vbTab & m & vbTab & text))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SmsGetStatusShowsTheNumbersTheGatewayDelivered()
+        Ui.SignIn()
+        Dim mobiles = SendCampaign("Results are out " & DateTime.Now.Ticks)
+        Dim f As New MiveZa.SMS()
+        f.Show() : Ui.Pump()
+        Dim was = Console.Out
+        Dim shown As New StringWriter()
+        Console.SetOut(shown)
+        Try
+            Find(Of Button)(f, "Button2").PerformClick()
+        Finally
+            Console.SetOut(was)
+            f.Close()
+        End Try
+        Dim status = shown.ToString()
+        For Each m In mobiles
+            Assert.Matches(m & "\s*</to>\s*<status>>\s*DELIVERED", status)
+        Next
+    End Sub
+
 End Class
