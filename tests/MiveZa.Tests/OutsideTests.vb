@@ -98,6 +98,8 @@ Public Class OutsideTests
         Next
         Dim xls = Path.Combine(Path.GetTempPath(), "SovereignFTP", "preresult.xls")
         If File.Exists(xls) Then File.Delete(xls)
+        Dim opened = "/tmp/miveza-opened.log"
+        Dim before = If(File.Exists(opened), File.ReadAllLines(opened).Length, 0)
         Dim home As New MiveZa.Home()
         home.Show() : Ui.Pump()
         Dim answer = AnswerInputBox("Registration Analysis", day.ToString("ddMMyyyy"))
@@ -111,7 +113,7 @@ Public Class OutsideTests
         Assert.Equal("regcentre" & vbTab & "testcentre" & vbTab & "result" & vbTab & "registrations", lines(0))
         Assert.Equal({"HY" & vbTab & tc & vbTab & "Not Selected" & vbTab & "1", "HY" & vbTab & tc & vbTab & "Selected" & vbTab & "2"},
                      lines.Skip(1).Where(Function(l) l.Contains(tc)).OrderBy(Function(l) l).ToArray())
-        Assert.EndsWith("preresult.xls", File.ReadAllLines("/tmp/miveza-opened.log").Last())
+        Assert.Contains(File.ReadAllLines(opened).Skip(before), Function(l) l.EndsWith("SovereignFTP/preresult.xls") OrElse l.EndsWith("SovereignFTP\preresult.xls"))
     End Sub
 
     ''' <summary>
