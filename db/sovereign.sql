@@ -3918,7 +3918,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_collectdues1 $$
 CREATE PROCEDURE sp_collectdues1(IN eno VARCHAR(50))
 BEGIN
-    SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%d-%m-%Y') AS Insdate,
+    SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
            MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(d.splitid, 0) AS splitid
     FROM dues d
@@ -3931,7 +3931,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_collectdues $$
 CREATE PROCEDURE sp_collectdues(IN eno VARCHAR(50))
 BEGIN
-    SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%d-%m-%Y') AS Insdate,
+    SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
            MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
     FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
@@ -7325,7 +7325,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_collection1 $$
 CREATE PROCEDURE sp_collection1(IN eno VARCHAR(1000))
 BEGIN
-    SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%d-%m-%Y') AS Insdate,
+    SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
            MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
     FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')

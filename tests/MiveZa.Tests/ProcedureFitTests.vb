@@ -236,8 +236,8 @@ Public Class ProcedureFitTests
             Dim t8 = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
             Dim grid = Find(Of DataGridView)(t8, "dgschol")
             Assert.True(grid.RowCount = 2, String.Join(" | ", Messages))
-            Assert.Equal("25-12-2026", grid.Item(3, 0).Value.ToString())
-            Assert.Equal("25-01-2027", grid.Item(3, 1).Value.ToString())
+            Assert.Equal("2026-12-25", grid.Item(3, 0).Value.ToString())
+            Assert.Equal("2027-01-25", grid.Item(3, 1).Value.ToString())
             Assert.Equal("HYP102FP1", Scalar("SELECT feeplancode FROM enrollment WHERE eno = @p0", eno))
             grid.Item(0, 0).Value = True
             Find(Of Button)(t8, "Button6").PerformClick()

@@ -43,8 +43,14 @@ Public Class RegionTests
         Dim fees = Collect(dues)
         Dim grid = Find(Of DataGridView)(fees, "dgschol1")
         dues.Close()
-        Assert.Equal("25-01-2026", grid.Item(3, 0).Value)
-        Assert.Equal("25-02-2026", grid.Item(3, 1).Value)
+        Assert.Equal("2026-01-25", grid.Item(3, 0).Value)
+        Assert.Equal("2026-02-25", grid.Item(3, 1).Value)
+        ' an instrument of today for a past due is taken, and kept as the procedures read it
+        grid.Item(7, 0).Value = Today.ToString("ddMMyyyy")
+        grid.CurrentCell = grid.Item(7, 0)
+        GetType(MiveZa.feecalc5).GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(fees, {grid, New DataGridViewCellEventArgs(7, 0)})
+        Assert.Equal(Today.ToString("yyyy-MM-dd"), grid.Item(7, 0).Value)
     End Sub
 
     <Fact>
@@ -86,7 +92,7 @@ Public Class RegionTests
         grid.Item(0, 1).Value = True
         Find(Of Button)(dues, "Button6").PerformClick()
         Assert.Equal(1, grid.RowCount)
-        Assert.Equal("25-01-2026", grid.Item(3, 0).Value)
+        Assert.Equal("2026-01-25", grid.Item(3, 0).Value)
         Assert.Equal("15000", grid.Item(6, 0).Value.ToString())
         dues.Close()
         Assert.Equal("3", Scalar("SELECT GROUP_CONCAT(DISTINCT clubid) FROM dues WHERE eno = @p0", eno))
