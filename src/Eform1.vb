@@ -2,7 +2,8 @@
 ''' Shell that hosts the enrolment, approval, transfer, MIS and other screens: a title bar (ltitle),
 ''' SplitContainer1 in the upper Panel7 and SplitContainer2 in the lower Panel8. Callers place their
 ''' child forms in the split panels; the screens that Home opens with no child (current_screen set
-''' before Show) are placed here.
+''' before Show) are placed here, and the request is then spent, so that a later shell placed by
+''' another item does not place them again.
 ''' </summary>
 Public Class Eform1
 
@@ -26,6 +27,7 @@ Public Class Eform1
                 Paytm.Dock = DockStyle.Fill
                 Paytm.Show()
         End Select
+        If current_screen = "Enrollment" Or current_screen = "Paytm" Then current_screen = ""
     End Sub
 
 End Class

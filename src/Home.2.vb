@@ -404,12 +404,12 @@ Partial Public Class Home
         Catch ex As Exception
 
         End Try
-        feecalc3.TopLevel = False
+        feecalc.TopLevel = False
         Panel7.Controls.Clear()
-        Panel7.Controls.Add(feecalc3)
-        feecalc3.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
-        feecalc3.Dock = DockStyle.Fill
-        feecalc3.Show()
+        Panel7.Controls.Add(feecalc)
+        feecalc.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
+        feecalc.Dock = DockStyle.Fill
+        feecalc.Show()
 
     End Sub
 

@@ -461,7 +461,9 @@ Partial Public Class Home
             Eform1.Panel8.Dock = DockStyle.Fill
             Eform1.Show()
             ' A new transapp1 is created on each open, so the list of requests waiting for
-            ' approval is rebuilt each time.
+            ' approval is rebuilt each time. Its flag 3 gives each request the old, new and final
+            ' fee buttons beside Approve and Deny.
+            amt_tobe1 = 3
             Dim transferform11 As New transapp1
             transferform11.TopLevel = False
             Eform1.ltitle.Text = "Transfer Request(S) - Waiting for Approval"

@@ -205,6 +205,7 @@ Public Class escreen4
             Eform1.SplitContainer2.Panel1.Controls.Add(frm)
             frm.FormBorderStyle = Windows.Forms.FormBorderStyle.None
             frm.Dock = DockStyle.Fill
+            frm.Show()
             dg = frm.dgschol
         Else
             TAB_option = ""

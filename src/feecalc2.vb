@@ -74,9 +74,9 @@ Public Class feecalc2
                     lastrow = dg.RowCount
 
                     For j = 0 To myheads.Length - 1
-                        ' The last two grid rows are never scanned. The bound is read again for
-                        ' each head, so rows added for earlier heads are scanned too.
-                        For i = 0 To dg.RowCount - 3
+                        ' The bound is read again for each head, so rows added for earlier heads
+                        ' are scanned too.
+                        For i = 0 To dg.RowCount - 1
 
                             ' This is an exact match on the fee head, unlike Button4, which
                             ' matches by substring.

@@ -32,6 +32,7 @@ Partial Class feecalc3
         Me.Panel7 = New System.Windows.Forms.Panel()
         Me.lstat2 = New System.Windows.Forms.Label()
         Me.lstat1 = New System.Windows.Forms.Label()
+        Me.ltax = New System.Windows.Forms.Label()
         Me.Panel6 = New System.Windows.Forms.Panel()
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
@@ -95,6 +96,7 @@ Partial Class feecalc3
         '
         'Panel7
         '
+        Me.Panel7.Controls.Add(Me.ltax)
         Me.Panel7.Controls.Add(Me.lstat2)
         Me.Panel7.Controls.Add(Me.lstat1)
         Me.Panel7.Dock = System.Windows.Forms.DockStyle.Top
@@ -128,6 +130,12 @@ Partial Class feecalc3
         Me.lstat1.TabIndex = 69
         Me.lstat1.Text = "Total rows"
         Me.lstat1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'ltax
+        '
+        Me.ltax.Dock = System.Windows.Forms.DockStyle.Left
+        Me.ltax.Name = "ltax"
+        Me.ltax.Size = New System.Drawing.Size(40, 20)
         '
         'Panel6
         '
@@ -269,4 +277,5 @@ Partial Class feecalc3
     Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Button6 As System.Windows.Forms.Button
     Friend WithEvents lstat2 As System.Windows.Forms.Label
+    Friend WithEvents ltax As System.Windows.Forms.Label
 End Class

@@ -16,7 +16,7 @@ Partial Module global1
     Public EnrollmentExport, BankMIS_Vs_Payment As Boolean
     Public interdt As DataTable
     ' Controls of the screen in front, handed over by that screen.
-    Public tr, lab, b3, ls1, ls2, B1, B2, ltax, p7, p8, p9 As Object
+    Public tr, lab, b3, ls1, ls2, B1, B2, p7, p8, p9 As Object
     ' The instrument dates ticked for a split (strcollection), offered by strcollection1.
     Public cmb1 As New ComboBox
     ' Report logons (Crystal SetConnection) and FTP password, set at start from the settings.

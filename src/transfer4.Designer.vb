@@ -34,6 +34,8 @@ Partial Class transfer4
         Me.Button5 = New System.Windows.Forms.Button()
         Me.dgnewfp = New System.Windows.Forms.DataGridView()
         Me.Button3 = New System.Windows.Forms.Button()
+        Me.lstat1 = New System.Windows.Forms.Label()
+        Me.lstat2 = New System.Windows.Forms.Label()
         Me.Panel5.SuspendLayout()
         CType(Me.dgnewfp, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -77,6 +79,8 @@ Partial Class transfer4
         'Panel5
         '
         Me.Panel5.BackColor = System.Drawing.Color.Transparent
+        Me.Panel5.Controls.Add(Me.lstat2)
+        Me.Panel5.Controls.Add(Me.lstat1)
         Me.Panel5.Controls.Add(Me.Button3)
         Me.Panel5.Controls.Add(Me.Button2)
         Me.Panel5.Controls.Add(Me.Button1)
@@ -164,6 +168,22 @@ Partial Class transfer4
         Me.Button3.Text = "Add AD"
         Me.Button3.UseVisualStyleBackColor = False
         '
+        'lstat1
+        '
+        Me.lstat1.Location = New System.Drawing.Point(340, 201)
+        Me.lstat1.Name = "lstat1"
+        Me.lstat1.Size = New System.Drawing.Size(100, 34)
+        Me.lstat1.Text = "Total rows"
+        Me.lstat1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lstat2
+        '
+        Me.lstat2.Location = New System.Drawing.Point(440, 201)
+        Me.lstat2.Name = "lstat2"
+        Me.lstat2.Size = New System.Drawing.Size(112, 34)
+        Me.lstat2.Text = "Total amount"
+        Me.lstat2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
         'transfer4
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -193,4 +213,6 @@ Partial Class transfer4
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents lstat1 As System.Windows.Forms.Label
+    Friend WithEvents lstat2 As System.Windows.Forms.Label
 End Class

@@ -127,8 +127,10 @@ Public Class transfer4
         For Each ctrl As Control In Eform1.SplitContainer2.Panel1.Controls
             Eform1.SplitContainer2.Panel1.Controls.Remove(ctrl)
         Next
-        ' The shared dg is pointed at this grid before the next screen is created.
+        ' The shared dg and total labels are pointed at this screen's before the next screen is
+        ' created.
         dg = dgnewfp
+        lsc = lstat1 : lfp = lstat2
         Dim newForm As New feecalc2
         ' A Form must have TopLevel set to False before it can be added to another control's
         ' Controls collection.

@@ -28,8 +28,8 @@ Public Class transfer7
         moveup(dgcons, dg)
     End Sub
     ''' <summary>
-    ''' Appends every row of dg below the rows already in dgupfp. Source column j goes to target
-    ''' column j-1, so source column 0 and the last source column are never copied.
+    ''' Appends every row of dg below the rows already in dgupfp. dg is the new fee plan's grid
+    ''' (transfer4), in the same eleven columns, so source column j-1 goes to target column j-1.
     ''' </summary>
     Private Sub moveup(ByRef dgupfp, ByRef dg)
         Dim i As Integer
@@ -42,18 +42,18 @@ Public Class transfer7
             For i = 0 To dg.Rows.Count - 1 'B
                 dgupfp.Rows.Add(1)
                 g = g + 1
-                For j = 1 To dg.Columns.Count - 2
-                    ' Source column 9 maps to target column 8, "tobe". That column is always set
-                    ' to "Upgrade", whatever the source holds.
+                For j = 1 To dg.Columns.Count
+                    ' Target column 8 is "tobe". That column is always set to "Upgrade", whatever
+                    ' the source holds.
                     If j = 9 Then
                         dgupfp.Item(j - 1, g).value = "Upgrade"
                     Else
                         ' Empty source cells leave the new cell empty, and Button5_Click then
                         ' sends DBNull.
-                        If IsNothing(dg.Item(j, i).Value) Then
+                        If IsNothing(dg.Item(j - 1, i).Value) Then
 
                         Else
-                            dgupfp.Item(j - 1, g).Value = dg.Item(j, i).Value.ToString()
+                            dgupfp.Item(j - 1, g).Value = dg.Item(j - 1, i).Value.ToString()
                         End If
                     End If
                 Next
