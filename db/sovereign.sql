@@ -705,23 +705,23 @@ CREATE TABLE IF NOT EXISTS fgsfeeplans (schoolcode VARCHAR(20) NOT NULL, class V
     feeplancode VARCHAR(250) NOT NULL, PRIMARY KEY (schoolcode, class, feeplancode));
 
 -- ---------------------------------------------------------------- seed (what a first run of the screens needs)
-INSERT IGNORE INTO programs (programcode, programname, class, years) VALUES ('P101', 'Foundation Class 9', '09', '2'),
-    ('P201', 'Engineering Class 11', '11', '2');
+INSERT IGNORE INTO programs (programcode, programname, class, years) VALUES ('1001', 'Foundation Class 9', '09', '2'),
+    ('1101', 'Engineering Class 11', '11', '2');
 INSERT IGNORE INTO pendingreasons (reason, sortorder) VALUES ('Registration details incorrect', 1),
     ('Test result not found', 2), ('Scholarship not updated', 3), ('Feeplan related issues', 4),
     ('Enrolment Schedule closed', 5);
 INSERT IGNORE INTO feeplans (feeplancode, centre, program, feeplanname, validfrom, validto)
-    VALUES ('HYP101FP1', 'HY', 'P101', 'Foundation Class 9 - two instalments', '2020-01-01', '2099-12-31');
+    VALUES ('HY1001FP1', 'HY', '1001', 'Foundation Class 9 - two instalments', '2020-01-01', '2099-12-31');
 INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax, refundable)
-    SELECT 'HYP101FP1', 'FL', 'Course Fee', x.d, x.m, 'CF', x.fee, 18, 'No'
+    SELECT 'HY1001FP1', 'FL', 'Course Fee', x.d, x.m, 'CF', x.fee, 18, NULL
     FROM (SELECT '0' AS d, 'DD' AS m, 40000 AS fee UNION SELECT '90', 'PDC', 35000) x
-    WHERE NOT EXISTS (SELECT 1 FROM feeplandetails f WHERE f.feeplancode = 'HYP101FP1' AND f.insdate = x.d);
+    WHERE NOT EXISTS (SELECT 1 FROM feeplandetails f WHERE f.feeplancode = 'HY1001FP1' AND f.insdate = x.d);
 INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName, StartDate, EndDate, Capacity)
-    SELECT 'HY', 'P101', y.y, CONCAT('HY-P101-', y.y, '-A'), NULL, NULL, '60'
+    SELECT 'HY', '1001', y.y, CONCAT('HY-1001-', y.y, '-A'), NULL, NULL, '60'
     FROM (SELECT RIGHT(YEAR(CURDATE()) - 1, 2) AS y UNION SELECT RIGHT(YEAR(CURDATE()), 2) UNION SELECT RIGHT(YEAR(CURDATE()) + 1, 2)) y
-    WHERE NOT EXISTS (SELECT 1 FROM AdminBatches a WHERE a.CentreCode = 'HY' AND a.ProgramCode = 'P101' AND a.Years = y.y);
+    WHERE NOT EXISTS (SELECT 1 FROM AdminBatches a WHERE a.CentreCode = 'HY' AND a.ProgramCode = '1001' AND a.Years = y.y);
 INSERT IGNORE INTO eschedules (centre, programcode, say, lastdate)
-    SELECT 'HY', 'P101', CAST(YEAR(CURDATE()) + n AS CHAR), '2099-12-31' FROM (SELECT -1 AS n UNION SELECT 0 UNION SELECT 1) x;
+    SELECT 'HY', '1001', CAST(YEAR(CURDATE()) + n AS CHAR), '2099-12-31' FROM (SELECT -1 AS n UNION SELECT 0 UNION SELECT 1) x;
 INSERT IGNORE INTO fgsfeeplans (schoolcode, class, feeplancode) VALUES ('FGS01', '09', 'FGS01-09-FP1'), ('FGS01', '10', 'FGS01-10-FP1');
 
 DELIMITER $$
@@ -1500,15 +1500,12 @@ BEGIN
     END IF;
 END $$
 
--- The tax difference still to be paid: the enrolment's instruments taxed below today's rate.
+-- The tax difference still to be paid: the enrolment's instruments taxed below today's rate, less the tax differences
+-- already collected (each company's balance, as strcoll collects it).
 DROP PROCEDURE IF EXISTS spn_strdetail2 $$
 CREATE PROCEDURE spn_strdetail2(IN eno VARCHAR(25))
 BEGIN
-    DECLARE r DECIMAL(10,2);
-    SELECT CAST(s.value AS DECIMAL(10,2)) INTO r FROM settings s WHERE s.name = 'strate';
-    SELECT IFNULL(SUM(ROUND(p.amount * (r - p.instax) / (100 + p.instax), 0)), 0) AS taxdue
-    FROM payments p
-    WHERE p.eno = eno AND p.instax IS NOT NULL AND p.instax < r AND IFNULL(p.status, '') <> 'Bounced';
+    SELECT g3_taxbalance(eno, 'FL', 'A') + g3_taxbalance(eno, 'ED', 'A') + g3_taxbalance(eno, 'USA', 'A') AS taxdue;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getregno4eno $$
@@ -3771,6 +3768,13 @@ BEGIN
 END $$
 
 -- ---------------------------------------------------------------- collect dues (Collectdues, collectdues1)
+-- The enrolment a number stands for: a registration number that got enrolled gives its enrolment number (the dues,
+-- their instruments and splits are kept under it); any other number (an enrolment, a registration not yet enrolled) stays.
+DROP FUNCTION IF EXISTS g3_eno $$
+CREATE FUNCTION g3_eno(n VARCHAR(1000)) RETURNS VARCHAR(1000) READS SQL DATA
+    RETURN IFNULL((SELECT e.eno FROM enrollment e WHERE e.regno = n AND NOT EXISTS (SELECT 1 FROM enrollment x WHERE x.eno = n)
+                   ORDER BY e.enrdate DESC LIMIT 1), n) $$
+
 -- Dues already split into parts: one row a (club, split); none → Collectdues asks sp_collectdues.
 DROP PROCEDURE IF EXISTS sp_collectdues1 $$
 CREATE PROCEDURE sp_collectdues1(IN eno VARCHAR(50))
@@ -3806,7 +3810,7 @@ BEGIN
     ELSE
         INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
             clubid, splitid, status, createdon)
-        VALUES (regno, scholtype, feehead, amount, strate,
+        VALUES (g3_eno(regno), scholtype, feehead, amount, strate,
             IFNULL(g3_date(insdate), CURDATE()),
             mode, feecategory, scholper, favour, refundable, clubid, IFNULL(splitid, 0), 'Due', NOW());
         SELECT 'Saved' AS result;
@@ -3826,7 +3830,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_deleteduesm $$
 CREATE PROCEDURE sp_deleteduesm(IN eno VARCHAR(25))
 BEGIN
-    DELETE FROM duesm WHERE duesm.eno = eno;
+    DELETE FROM duesm WHERE duesm.eno = g3_eno(eno);
     SELECT ROW_COUNT() AS deleted;
 END $$
 
@@ -3834,26 +3838,26 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getsplitmode $$
 CREATE PROCEDURE sp_getsplitmode(IN eno VARCHAR(25))
 BEGIN
-    SELECT DISTINCT s.mode FROM splits s WHERE s.eno = eno AND IFNULL(s.mode, '') <> '';
+    SELECT DISTINCT s.mode FROM splits s WHERE s.eno = g3_eno(eno) AND IFNULL(s.mode, '') <> '';
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getsplitdate $$
 CREATE PROCEDURE sp_getsplitdate(IN eno VARCHAR(25))
 BEGIN
-    SELECT DISTINCT s.dt FROM splits s WHERE s.eno = eno AND IFNULL(s.dt, '') <> '' ORDER BY s.id;
+    SELECT DISTINCT s.dt FROM splits s WHERE s.eno = g3_eno(eno) AND IFNULL(s.dt, '') <> '' ORDER BY s.id;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_deletesplits1 $$
 CREATE PROCEDURE sp_deletesplits1(IN eno VARCHAR(25))
 BEGIN
-    DELETE FROM splits1 WHERE splits1.eno = eno;
+    DELETE FROM splits1 WHERE splits1.eno = g3_eno(eno);
     SELECT ROW_COUNT() AS deleted;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_insertsplit1 $$
 CREATE PROCEDURE sp_insertsplit1(IN eno VARCHAR(25), IN dt VARCHAR(25), IN amt INT, IN mode VARCHAR(10))
 BEGIN
-    INSERT INTO splits1 (eno, dt, amt, mode) VALUES (eno, dt, amt, mode);
+    INSERT INTO splits1 (eno, dt, amt, mode) VALUES (g3_eno(eno), dt, amt, mode);
     SELECT LAST_INSERT_ID() AS id;
 END $$
 
@@ -3862,8 +3866,8 @@ DROP PROCEDURE IF EXISTS sp_checksplit $$
 CREATE PROCEDURE sp_checksplit(IN eno VARCHAR(25))
 BEGIN
     DECLARE a, b BIGINT;
-    SELECT IFNULL(SUM(s.amt), 0) INTO a FROM splits s WHERE s.eno = eno;
-    SELECT IFNULL(SUM(s.amt), 0) INTO b FROM splits1 s WHERE s.eno = eno;
+    SELECT IFNULL(SUM(s.amt), 0) INTO a FROM splits s WHERE s.eno = g3_eno(eno);
+    SELECT IFNULL(SUM(s.amt), 0) INTO b FROM splits1 s WHERE s.eno = g3_eno(eno);
     SELECT IF(ABS(a - b) > 10, CONCAT('Split amounts (', b, ') do not match the selected instruments (', a, ')'), '') AS msg;
 END $$
 
@@ -3876,7 +3880,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getsplits1 $$
 CREATE PROCEDURE sp_getsplits1(IN eno VARCHAR(25))
 BEGIN
-    SELECT s.dt, s.mode, s.amt FROM splits1 s WHERE s.eno = eno ORDER BY s.id;
+    SELECT s.dt, s.mode, s.amt FROM splits1 s WHERE s.eno = g3_eno(eno) ORDER BY s.id;
 END $$
 
 -- ---------------------------------------------------------------- Elnotor collection (CollectionNew, CollectionNewReplacement)
@@ -4201,7 +4205,7 @@ CREATE PROCEDURE sp_canceldues7(IN eno VARCHAR(25))
 BEGIN
     SELECT d.eno, d.scholtype, d.feehead, d.amount, d.strate AS st, DATE_FORMAT(d.duedate, '%Y-%m-%d') AS duedate, d.mode,
            d.feecategory, d.scholper, d.favour, d.refundable, IFNULL(d.status, 'Due') AS duestatus
-    FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND d.refundable IN ('Yes', 'Y', 'Refundable')
+    FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND g3_isrefundable(d.refundable)
     ORDER BY d.duedate;
 END $$
 
@@ -4228,7 +4232,7 @@ BEGIN
     SELECT p.insid, p.eno, p.mode, p.insno, DATE_FORMAT(p.dated, '%Y-%m-%d') AS dated, p.bank, p.category, p.favour,
            p.amount, p.receiptno, IFNULL(p.status, '') AS status
     FROM payments p WHERE p.eno = eno AND IFNULL(p.status, '') NOT IN ('Cancelled', 'Replaced')
-      AND EXISTS (SELECT 1 FROM dues d WHERE d.eno = eno AND d.feecategory = p.category AND d.refundable IN ('Yes', 'Y', 'Refundable'))
+      AND EXISTS (SELECT 1 FROM dues d WHERE d.eno = eno AND d.feecategory = p.category AND g3_isrefundable(d.refundable))
     ORDER BY p.dated;
 END $$
 
@@ -4323,9 +4327,14 @@ CREATE FUNCTION g3_taxdiff(amount DECIMAL(12,2), rate DECIMAL(10,2)) RETURNS BIG
     RETURN GREATEST(0, ROUND(amount * ((SELECT CAST(s.value AS DECIMAL(10,2)) FROM settings s WHERE s.name = 'strate') - rate)
                              / (100 + rate), 0)) $$
 
+-- A fee line's Refundable is the date it is refundable to, as the screens read it (empty when it is not refundable).
+DROP FUNCTION IF EXISTS g3_isrefundable $$
+CREATE FUNCTION g3_isrefundable(refundable VARCHAR(50)) RETURNS INT DETERMINISTIC
+    RETURN IFNULL(refundable, '') REGEXP '^[0-9]{1,4}[-/.][0-9]{1,2}[-/.][0-9]{1,4}' $$
+
 DROP FUNCTION IF EXISTS g3_refundable $$
 CREATE FUNCTION g3_refundable(e VARCHAR(25), category VARCHAR(200)) RETURNS INT READS SQL DATA
-    RETURN IFNULL((SELECT MAX(d.refundable IN ('Yes', 'Y', 'Refundable')) FROM dues d WHERE d.eno = e AND d.feecategory = category), 0) $$
+    RETURN IFNULL((SELECT MAX(g3_isrefundable(d.refundable)) FROM dues d WHERE d.eno = e AND d.feecategory = category), 0) $$
 
 -- Tax difference still owed to a company (FL / ED / USA) on the refundable (R), non-refundable (N) or all (A)
 -- instruments, less what was collected as "Tax Difference" for the company.
@@ -4452,7 +4461,7 @@ BEGIN
     SELECT p.category AS Category, p.favour AS Favour, DATE_FORMAT(p.dated, '%Y-%m-%d') AS Insdate, p.mode AS Mode,
            CAST(ROUND(p.amount - IFNULL(p.insdue, p.amount)) AS SIGNED) AS stax,
            CAST(ROUND(IFNULL(p.insdue, p.amount)) AS SIGNED) AS Fee,
-           IFNULL((SELECT MIN(d.refundable) FROM dues d WHERE d.eno = p.eno AND d.feecategory = p.category), 'No') AS Refundable,
+           (SELECT MIN(d.refundable) FROM dues d WHERE d.eno = p.eno AND d.feecategory = p.category) AS Refundable,
            IFNULL(p.payid, 0) AS clubid, IFNULL(p.splitid, 0) AS splitid, CAST(ROUND(p.amount) AS SIGNED) AS FeeTax,
            p.eno AS enrollmentno, r.candidatename, r.fathername
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = IFNULL(e.regno, p.eno)
@@ -4474,11 +4483,11 @@ BEGIN
 END $$
 
 -- "Prepaid": an instrument the student has already given for this amount and not allocated:
--- amount, mode, date, number, bank, its id.
+-- amount (whole rupees, as the replacing instrument's amount is sent on), mode, date, number, bank, its id.
 DROP PROCEDURE IF EXISTS sp_getminstruments $$
 CREATE PROCEDURE sp_getminstruments(IN eno VARCHAR(20), IN amt INT)
 BEGIN
-    SELECT p.amount, p.mode, DATE_FORMAT(p.dated, '%Y-%m-%d') AS dated, p.insno, p.bank, p.insid
+    SELECT CAST(ROUND(p.amount) AS SIGNED) AS amount, p.mode, DATE_FORMAT(p.dated, '%Y-%m-%d') AS dated, p.insno, p.bank, p.insid
     FROM payments p WHERE p.eno = eno AND p.status = 'Prepaid' AND ABS(p.amount - amt) <= 10
     ORDER BY p.dated LIMIT 1;
 END $$
@@ -5227,7 +5236,7 @@ ALTER TABLE testseating ADD COLUMN IF NOT EXISTS sname VARCHAR(100), ADD COLUMN 
 CREATE TABLE IF NOT EXISTS mschedulet (
     slno VARCHAR(20) NULL,
     testcentre VARCHAR(10) NULL,
-    testdate VARCHAR(20) NULL,
+    testdate DATETIME NULL,
     regno VARCHAR(25) NULL,
     roomname VARCHAR(250) NULL,
     seatno VARCHAR(20) NULL,
@@ -5238,7 +5247,7 @@ CREATE TABLE IF NOT EXISTS mschedulet (
 );
 ALTER TABLE mschedulet ADD COLUMN IF NOT EXISTS slno VARCHAR(20) NULL,
     ADD COLUMN IF NOT EXISTS testcentre VARCHAR(10) NULL,
-    ADD COLUMN IF NOT EXISTS testdate VARCHAR(20) NULL,
+    ADD COLUMN IF NOT EXISTS testdate DATETIME NULL,
     ADD COLUMN IF NOT EXISTS regno VARCHAR(25) NULL,
     ADD COLUMN IF NOT EXISTS roomname VARCHAR(250) NULL,
     ADD COLUMN IF NOT EXISTS seatno VARCHAR(20) NULL,
@@ -5246,6 +5255,7 @@ ALTER TABLE mschedulet ADD COLUMN IF NOT EXISTS slno VARCHAR(20) NULL,
     ADD COLUMN IF NOT EXISTS omr1 VARCHAR(20) NULL,
     ADD COLUMN IF NOT EXISTS impby VARCHAR(50) NULL,
     ADD COLUMN IF NOT EXISTS centre VARCHAR(10) NULL;
+ALTER TABLE mschedulet MODIFY COLUMN testdate DATETIME NULL;
 
 -- SMS: messages queued for sending (campaigns, seating), delivery reports.
 CREATE TABLE IF NOT EXISTS smsqueue (
@@ -5463,10 +5473,10 @@ ALTER TABLE onlineusers ADD COLUMN IF NOT EXISTS sid VARCHAR(25) NULL,
 INSERT IGNORE INTO banks (bankname) VALUES ('Axis Bank'), ('HDFC Bank'), ('ICICI Bank'), ('State Bank of India');
 INSERT IGNORE INTO gststates (state, statecode) VALUES ('Karnataka', '29'), ('Telangana', '36'), ('Tamil Nadu', '33'),
     ('Maharashtra', '27'), ('Kerala', '32'), ('Andhra Pradesh', '37'), ('Delhi', '07');
-INSERT IGNORE INTO programs (programcode, programname, class, years) VALUES ('P101', 'Foundation Class 9', '09', '2'),
-    ('P201', 'Engineering Class 11', '11', '2');
+INSERT IGNORE INTO programs (programcode, programname, class, years) VALUES ('1001', 'Foundation Class 9', '09', '2'),
+    ('1101', 'Engineering Class 11', '11', '2');
 INSERT IGNORE INTO testcentres (tccode, tcname, address, city, state, controlcentre, capacity)
-    VALUES ('T01', 'Bengaluru Test Centre', 'MG Road', 'Bengaluru', 'Karnataka', 'C001', 200);
+    VALUES ('101', 'Bengaluru Test Centre', 'MG Road', 'Bengaluru', 'Karnataka', 'C001', 200);
 
 -- ---------------------------------------------------------------- helpers
 DELIMITER $$
@@ -5973,7 +5983,8 @@ BEGIN
 END $$
 
 -- ---------------------------------------------------------------- MIS (finance)
--- Registration (OTAT) collection by centre for one payment mode: col 0 REG_CENTRE, col 1 the amount.
+-- Registration (OTAT) collection by centre for one payment mode: col 0 REG_CENTRE, col 1 the amount. Its drill-down
+-- (MISFr's daily reports, rpt_cashdaily ...) lists the same registrations (g4_regcollectionrows).
 DROP PROCEDURE IF EXISTS g4_regcollection $$
 CREATE PROCEDURE g4_regcollection(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN modes VARCHAR(100))
 BEGIN
@@ -6417,9 +6428,9 @@ BEGIN
         SELECT CONCAT('Error: ', bad, ' registration number(s) not found; nothing imported') AS result;
     ELSE
         DELETE s FROM testseating s JOIN mschedulet m ON m.regno = s.regno AND m.impby = user
-            AND s.testdate = g4_date(LEFT(m.testdate, 10), CURDATE());
+            AND s.testdate = IFNULL(DATE(m.testdate), CURDATE());
         INSERT INTO testseating (regno, sname, testdate, testcentre, room, seatno, omr, omr1, impby, centre, slno)
-            SELECT m.regno, r.candidatename, g4_date(LEFT(m.testdate, 10), CURDATE()), m.testcentre, LEFT(m.roomname, 20),
+            SELECT m.regno, r.candidatename, IFNULL(DATE(m.testdate), CURDATE()), m.testcentre, LEFT(m.roomname, 20),
                    CAST(m.seatno AS UNSIGNED), m.omr, m.omr1, m.impby, m.centre, CAST(m.slno AS UNSIGNED)
             FROM mschedulet m JOIN registration r ON r.regno = m.regno WHERE m.impby = user;
         DELETE FROM mschedulet WHERE mschedulet.impby = user;
@@ -6547,8 +6558,8 @@ END $$
 DELIMITER ;
 
 INSERT IGNORE INTO testplans (tpcode, tpname, details) VALUES ('TP1', 'Admission Test', 'Two sessions of 90 minutes');
-INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname, tpcode)
-    VALUES ('P101', 'T01', CURDATE() + INTERVAL 7 DAY, 'Admission Test', 'TP1');
+INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname, tpcode, testfee)
+    VALUES ('1001', '101', CURDATE() + INTERVAL 7 DAY, 'Admission Test', 'TP1', 500);
 
 -- ---------------------------------------------------------------- masters: schools, banks, states
 CREATE TABLE IF NOT EXISTS g4_counters (name VARCHAR(30) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
@@ -7183,21 +7194,21 @@ END $$
 DROP PROCEDURE IF EXISTS sp_updateclubid $$
 CREATE PROCEDURE sp_updateclubid(IN eno VARCHAR(25), IN oldclubid INT, IN newclubid INT)
 BEGIN
-    UPDATE dues d SET d.clubid = newclubid WHERE d.eno = eno AND d.clubid = oldclubid;
+    UPDATE dues d SET d.clubid = newclubid WHERE d.eno = g3_eno(eno) AND d.clubid = oldclubid;
     SELECT ROW_COUNT() AS updated;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_deletesplits $$
 CREATE PROCEDURE sp_deletesplits(IN eno VARCHAR(25))
 BEGIN
-    DELETE FROM splits WHERE splits.eno = eno;
+    DELETE FROM splits WHERE splits.eno = g3_eno(eno);
     SELECT ROW_COUNT() AS deleted;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_insertsplit $$
 CREATE PROCEDURE sp_insertsplit(IN eno VARCHAR(25), IN dt VARCHAR(25), IN amt INT, IN mode VARCHAR(10), IN insid VARCHAR(10))
 BEGIN
-    INSERT INTO splits (eno, dt, amt, mode, insid) VALUES (eno, dt, amt, mode, insid);
+    INSERT INTO splits (eno, dt, amt, mode, insid) VALUES (g3_eno(eno), dt, amt, mode, insid);
     SELECT LAST_INSERT_ID() AS id;
 END $$
 
@@ -7207,7 +7218,7 @@ CREATE PROCEDURE sp_insertduesm(IN eno VARCHAR(1000), IN amt BIGINT, IN st DECIM
     IN feecat VARCHAR(200), IN fav VARCHAR(300), IN ref VARCHAR(20), IN clubid INT, IN splitid INT)
 BEGIN
     INSERT INTO duesm (eno, amt, st, dt, mode, feecat, fav, ref, clubid, splitid, createdon)
-    VALUES (eno, amt, st, dt, mode, feecat, fav, ref, clubid, splitid, NOW());
+    VALUES (g3_eno(eno), amt, st, dt, mode, feecat, fav, ref, clubid, splitid, NOW());
     SELECT LAST_INSERT_ID() AS id;
 END $$
 
@@ -7881,25 +7892,32 @@ BEGIN
   ORDER BY e.enrollmentno;
 END $$
 
+-- MIS > Finance > OTAT drill-down: the registrations counted in the figure (g4_regcollection's modes), of one centre
+-- or of all (rc NULL).
+DROP PROCEDURE IF EXISTS g4_regcollectionrows $$
+CREATE PROCEDURE g4_regcollectionrows(IN startdate DATE, IN enddate DATE, IN modes VARCHAR(100), IN rc VARCHAR(10))
+BEGIN
+  SELECT DATE(r.regdate) AS regdate, r.regcentre AS centre, r.regno, r.candidatename, r.paymode, r.amount FROM registration r
+  WHERE FIND_IN_SET(r.paymode, modes) > 0 AND DATE(r.regdate) BETWEEN startdate AND enddate AND (rc IS NULL OR r.regcentre = rc)
+  ORDER BY r.regdate, r.regcentre, r.regno;
+END $$
+
 DROP PROCEDURE IF EXISTS rpt_neftdaily $$
 CREATE PROCEDURE rpt_neftdaily(IN startdate DATE, IN enddate DATE)
 BEGIN
-  SELECT p.paydate, p.centre, p.eno, p.insno, p.bank, p.amount, p.receiptno FROM payments p
-  WHERE p.mode = 'NEFT' AND p.paydate BETWEEN startdate AND enddate ORDER BY p.paydate, p.centre;
+  CALL g4_regcollectionrows(startdate, enddate, 'NEFT', NULL);
 END $$
 
 DROP PROCEDURE IF EXISTS rpt_carddaily $$
 CREATE PROCEDURE rpt_carddaily(IN startdate DATE, IN enddate DATE)
 BEGIN
-  SELECT p.paydate, p.centre, p.eno, p.insno, p.amount, p.receiptno FROM payments p
-  WHERE p.mode = 'CARD' AND p.paydate BETWEEN startdate AND enddate ORDER BY p.paydate, p.centre;
+  CALL g4_regcollectionrows(startdate, enddate, 'Card,CARD,Paytm,UPI', NULL);
 END $$
 
 DROP PROCEDURE IF EXISTS rpt_cashdaily $$
 CREATE PROCEDURE rpt_cashdaily(IN startdate DATE, IN enddate DATE, IN rc VARCHAR(10))
 BEGIN
-  SELECT p.paydate, p.centre, p.eno, p.amount, p.receiptno FROM payments p
-  WHERE p.mode = 'CASH' AND p.paydate BETWEEN startdate AND enddate AND p.centre = rc ORDER BY p.paydate;
+  CALL g4_regcollectionrows(startdate, enddate, 'Cash', rc);
 END $$
 
 DROP PROCEDURE IF EXISTS rpt_regcollection $$

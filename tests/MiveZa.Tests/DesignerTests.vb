@@ -18,7 +18,7 @@ Public Class DesignerTests
         Dim regno = "26HY04" & DateTime.Now.ToString("MMddHHmmssfff")
         Exec("INSERT INTO registration (regno, candidatename, regcentre) VALUES (@p0, 'Asha Menon', 'HY')", regno)
         Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate) " &
-             "VALUES (@p0, 'Waiting for L1 Finalise', 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', '2027', '10002', NOW(), CURDATE())", regno)
+             "VALUES (@p0, 'Waiting for L1 Finalise', 'HY', '1001', 'HY1001FP1', 'HY-1001-26-A', '2027', '10002', NOW(), CURDATE())", regno)
         Dim home As New MiveZa.Home()
         home.Show()
         Ui.Pump()
@@ -67,8 +67,8 @@ Public Class DesignerTests
         Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
         Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
-             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', NULL, 1, 0, 'Due'), " &
+             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', NULL, 2, 0, 'Due')", eno)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_regno = eno
         For Each stale In Pane(True).Controls.OfType(Of Form)().ToList()

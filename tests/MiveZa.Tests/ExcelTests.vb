@@ -62,7 +62,7 @@ Public Class ExcelTests
             Dim ws = p.Workbook.Worksheets.Add("Sheet1")
             Dim row() As Object = {"CentreCode", "ProgramCode", "Years", "BatchName", "StartDate", "EndDate", "Capacity"}
             For c = 0 To row.Length - 1 : ws.Cells(1, c + 1).Value = row(c) : Next
-            row = {DEFAULTRCCODE, "P101", "2026", batch, "01-04-2026", "31-03-2028", "60"}
+            row = {DEFAULTRCCODE, "1001", "2026", batch, "01-04-2026", "31-03-2028", "60"}
             For c = 0 To row.Length - 1 : ws.Cells(2, c + 1).Value = row(c) : Next
             p.SaveAs(New FileInfo(path))
         End Using
@@ -75,7 +75,7 @@ Public Class ExcelTests
         Assert.Contains("Successfully Imported", Messages)
         Dim dt = Query("SELECT CentreCode, ProgramCode, Capacity FROM AdminBatches WHERE BatchName = @p0", batch)
         Assert.Equal(1, dt.Rows.Count)
-        Assert.Equal("P101", dt.Rows(0)("ProgramCode").ToString())
+        Assert.Equal("1001", dt.Rows(0)("ProgramCode").ToString())
         Assert.Equal("60", dt.Rows(0)("Capacity").ToString())
     End Sub
 

@@ -42,7 +42,7 @@ Public Class FormsATests
         Ui.SignIn()
         Using cn As New SqlConnection(CStr(MiveZa.global1.CN1))
             cn.Open()
-            Dim cmd As New SqlCommand("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, treason, tmode, rby, ron, status) VALUES (@eno, @centre, 'C002', 'P101', 'P101', 'moving', 'Centre', '10001', GETDATE(), 'Raised')", cn)
+            Dim cmd As New SqlCommand("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, treason, tmode, rby, ron, status) VALUES (@eno, @centre, 'C002', '1001', '1001', 'moving', 'Centre', '10001', GETDATE(), 'Raised')", cn)
             cmd.Parameters.AddWithValue("@centre", MiveZa.global1.DEFAULTRCCODE)
             cmd.Parameters.AddWithValue("@eno", "FA" & DateTime.Now.ToString("HHmmssfff"))
             cmd.ExecuteNonQuery()

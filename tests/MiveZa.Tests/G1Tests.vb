@@ -28,7 +28,7 @@ Public Class G1Tests
     Private Shared Function NewEnrolment(regno As String) As String
         Dim eno = "HY26" & DateTime.Now.ToString("HHmmssfff")
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
-             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
         Return eno
     End Function
 
@@ -60,7 +60,7 @@ Public Class G1Tests
     ''' <summary>A fee calculation sheet of the registration waiting for the given level.</summary>
     Private Shared Function NewFeeSheet(regno As String, status As String, exceptions As String) As Integer
         Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate, exceptioncode) " &
-             "VALUES (@p0, @p1, 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', @p3, '10002', NOW(), CURDATE(), @p2)", regno, status, exceptions, Ay())
+             "VALUES (@p0, @p1, 'HY', '1001', 'HY1001FP1', 'HY-1001-26-A', @p3, '10002', NOW(), CURDATE(), @p2)", regno, status, exceptions, Ay())
         Return CInt(Scalar("SELECT MAX(slno) FROM feecalcrequest WHERE regno = @p0", regno))
     End Function
 
@@ -71,9 +71,9 @@ Public Class G1Tests
         Dim enr = OpenEnrolment(eno, regno)
         Try
             Assert.Equal("Kiran Rao", Find(Of Label)(enr, "Lname").Text)
-            Assert.Equal("P101", Find(Of Label)(enr, "Lprogram").Text)
-            Assert.Equal("HYP101FP1", Find(Of Label)(enr, "Lfeeplan").Text)
-            Assert.Equal("HY-P101-26-A", MiveZa.global1.current_batch)
+            Assert.Equal("1001", Find(Of Label)(enr, "Lprogram").Text)
+            Assert.Equal("HY1001FP1", Find(Of Label)(enr, "Lfeeplan").Text)
+            Assert.Equal("HY-1001-26-A", MiveZa.global1.current_batch)
         Finally
             Shell().Close()
         End Try
@@ -114,13 +114,13 @@ Public Class G1Tests
         Dim regno = NewRegistration()
         Dim eno = NewEnrolment(regno)
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sbatch, dbatch, status, ron, aon) " &
-             "VALUES (@p0, 'HY', 'HY', 'P101', 'P101', 'HY-P101-26-A', 'HY-P101-26-B', 'Approved', NOW(), NOW())", eno)
+             "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'HY-1001-26-A', 'HY-1001-26-B', 'Approved', NOW(), NOW())", eno)
         Dim enr = OpenEnrolment(eno, regno)
         Dim answer = AnswerInputBox("Transfer Fee", "0")
         Try
             Click(enr, "TransferToolStripMenuItem1")
             Assert.Contains("Finalised", Ui.Messages)
-            Assert.Equal("HY-P101-26-B", Scalar("SELECT batchcode FROM enrollment WHERE eno = @p0", eno))
+            Assert.Equal("HY-1001-26-B", Scalar("SELECT batchcode FROM enrollment WHERE eno = @p0", eno))
             Assert.Equal("1", Scalar("SELECT finalised FROM transferrequest WHERE eno = @p0", eno))
         Finally
             answer.Stop()
@@ -131,7 +131,7 @@ Public Class G1Tests
     <Fact>
     Public Sub FeeCalculationSheetPrintsTheSheetLinesOfTheRegistration()
         Dim regno = NewRegistration()
-        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HYP101FP1')", regno)
+        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1')", regno)
         Exec("CALL sp_VerifyAndUpdatefeecalct(@p0)", regno)
         Dim eno = NewEnrolment(regno)
         Dim pdf = Path.Combine(Path.GetTempPath(), regno & ".pdf")
@@ -154,12 +154,12 @@ Public Class G1Tests
         Dim regno = NewRegistration()
         Dim eno = NewEnrolment(regno)
         Exec("INSERT INTO pendingenr (regno, centre, program, say, ndds, ddvalue, npdcs, pdcvalue, formcollectedon, createdon) " &
-             "VALUES (@p0, 'HY', 'P101', '2026', 2, 40000, 1, 35000, CURDATE(), NOW())", regno)
+             "VALUES (@p0, 'HY', '1001', '2026', 2, 40000, 1, 35000, CURDATE(), NOW())", regno)
         Dim pdf = Path.Combine(Path.GetTempPath(), regno & ".pdf")
         If File.Exists(pdf) Then File.Delete(pdf)
         Dim enr = OpenEnrolment(eno, regno)
         Try
-            MiveZa.global1.current_program = "P101"
+            MiveZa.global1.current_program = "1001"
             MiveZa.global1.current_centre = "HY"
             Click(enr, "FormAckToolStripMenuItem1")
             Assert.True(File.Exists(pdf), String.Join(" | ", Ui.Messages))
@@ -180,7 +180,7 @@ Public Class G1Tests
             Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
             Find(Of TextBox)(scr, "tregno").Text = regno
             Ui.Pump()
-            Find(Of ComboBox)(scr, "cmbprog").Text = "P101"
+            Find(Of ComboBox)(scr, "cmbprog").Text = "1001"
             Ui.Pump()
             Find(Of Button)(scr, "Button2").PerformClick()
             Ui.Pump()
@@ -209,8 +209,8 @@ Public Class G1Tests
             Assert.Equal("Kiran Rao", Find(Of Label)(details, "lsname").Text)
             Assert.Equal("Selected", Find(Of Label)(details, "lselection").Text)
             Dim prog = Find(Of ComboBox)(scr, "cmbprog")
-            Assert.Contains("P101", prog.Items.Cast(Of Object).Select(Function(o) o.ToString()))
-            prog.Text = "P101"
+            Assert.Contains("1001", prog.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            prog.Text = "1001"
             Ui.Pump()
             Assert.Equal("Open", Find(Of Label)(details, "lschedule").Text)
             Assert.Equal("Available", Find(Of Label)(details, "lfeeplan").Text)
@@ -220,18 +220,18 @@ Public Class G1Tests
             Assert.Equal(regno, Find(Of TextBox)(fee, "tregno").Text)
             Dim fp = Find(Of ComboBox)(fee, "cmbfp")
             fee.GetType().GetMethod("cmbfp_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fee, {fp, EventArgs.Empty})
-            Assert.Contains("HYP101FP1", fp.Items.Cast(Of Object).Select(Function(o) o.ToString()))
-            fp.Text = "HYP101FP1"
+            Assert.Contains("HY1001FP1", fp.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            fp.Text = "HY1001FP1"
             Dim batch = Find(Of ComboBox)(fee, "cmbbatch")
             fee.GetType().GetMethod("cmbbatch_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fee, {batch, EventArgs.Empty})
-            Assert.Contains("HY-P101-" & Find(Of ComboBox)(fee, "cmbay").Text.Substring(2, 2) & "-A", batch.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            Assert.Contains("HY-1001-" & Find(Of ComboBox)(fee, "cmbay").Text.Substring(2, 2) & "-A", batch.Items.Cast(Of Object).Select(Function(o) o.ToString()))
             batch.SelectedIndex = 0
             Try
                 Find(Of Button)(fee, "Button1").PerformClick()
             Catch ex As Exception
                 ' The fee calculator it opens next (feecalc3) is another part's.
             End Try
-            Assert.Equal("HYP101FP1", Scalar("SELECT feeplancode FROM feeplanregmap WHERE regno = @p0", regno))
+            Assert.Equal("HY1001FP1", Scalar("SELECT feeplancode FROM feeplanregmap WHERE regno = @p0", regno))
             Assert.Equal(batch.Text, MiveZa.global1.current_batch)
         Finally
             answer.Stop()
@@ -269,7 +269,7 @@ Public Class G1Tests
     Public Sub RegistrationWithAnAcknowledgedPendingFormOffersItsFeeSheet()
         Dim regno = NewRegistration()
         Exec("INSERT INTO pendingenr (regno, centre, program, feeplan, say, ndds, ddvalue, formcollectedon, createdon) " &
-             "VALUES (@p0, 'HY', 'P101', 'HYP101FP1', @p1, 2, 40000, '2026-12-14', NOW())", regno, Ay())
+             "VALUES (@p0, 'HY', '1001', 'HY1001FP1', @p1, 2, 40000, '2026-12-14', NOW())", regno, Ay())
         Dim f = OpenShell("Enrollment")
         Try
             Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
@@ -278,7 +278,7 @@ Public Class G1Tests
             Dim b3 = Find(Of Button)(scr, "Button3")
             Assert.Equal("Form acknowledgement issued on 14-Dec-2026. Prepare feecalculation sheet.", b3.Text)
             Assert.True(b3.Enabled)
-            Assert.Equal("HYP101FP1", MiveZa.global1.current_feeplan)
+            Assert.Equal("HY1001FP1", MiveZa.global1.current_feeplan)
             Exec("UPDATE pendingenr SET efmflag = 1 WHERE regno = @p0", regno)
             Find(Of TextBox)(scr, "tregno").Text = ""
             Find(Of TextBox)(scr, "tregno").Text = regno
@@ -331,7 +331,7 @@ Public Class G1Tests
             Ui.Pump()
             Assert.StartsWith("Fee calc sheet prepared on " & DateTime.Today.ToString("dd-MMM-yyyy"), Find(Of Button)(scr, "Button4").Text)
             Assert.True(Find(Of Button)(scr, "Button7").Enabled)
-            Assert.Equal("HYP101FP1", MiveZa.global1.current_feeplan)
+            Assert.Equal("HY1001FP1", MiveZa.global1.current_feeplan)
             MiveZa.global1.current_req_id = slno
             Dim answer = AnswerInputBox("Denial Request", "Wrong fee plan")
             Dim exc As New MiveZa.App_exception With {.TopLevel = False}
@@ -400,17 +400,17 @@ Public Class G1Tests
         Dim app = "EA" & DateTime.Now.ToString("HHmmssfff")
         Exec("INSERT INTO webprofiles (username, firstname, lastname, dateofbirth, sex, fathername, email) " &
              "VALUES (@p0, 'Asha', 'Menon', '2010-02-03', 'Female', 'Ravi Menon', 'asha@example.com')", app & "u")
-        Exec("INSERT INTO schedules (programcode, testcentrecode, testdate, testname, testfee) VALUES ('P101', 'T01', '2027-01-10', 'Admission Test', 500) " &
+        Exec("INSERT INTO schedules (programcode, testcentrecode, testdate, testname, testfee) VALUES ('1001', '101', '2027-01-10', 'Admission Test', 500) " &
              "ON DUPLICATE KEY UPDATE testfee = 500")
-        Dim sch = Scalar("SELECT scheduleid FROM schedules WHERE programcode = 'P101' AND testcentrecode = 'T01' AND testdate = '2027-01-10'")
+        Dim sch = Scalar("SELECT scheduleid FROM schedules WHERE programcode = '1001' AND testcentrecode = '101' AND testdate = '2027-01-10'")
         Exec("INSERT INTO eapplications (eappsno, username, programcode, testcentre, testdate, scheduleid, flag) " &
-             "VALUES (@p0, @p1, 'P101', 'T01', '2027-01-10', @p2, 'N')", app, app & "u", sch)
+             "VALUES (@p0, @p1, '1001', '101', '2027-01-10', @p2, 'N')", app, app & "u", sch)
         Dim answer = AnswerInputBox("e Registration ID", app)
         Dim f As New MiveZa.eApplication
         Try
             f.Show()
             Ui.Pump()
-            Assert.Equal("P101", Find(Of TextBox)(f, "sprogram").Text)
+            Assert.Equal("1001", Find(Of TextBox)(f, "sprogram").Text)
             Assert.Equal("10012027", Find(Of TextBox)(f, "stestdate").Text)
             Assert.Equal("500", Find(Of TextBox)(f, "testfee").Text)
             Assert.Equal("Asha", Find(Of TextBox)(f, "sname1").Text)

@@ -26,8 +26,8 @@ Public Class G3Tests
         Query("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
         Query("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
         Query("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-              "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
-              "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+              "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', NULL, 1, 0, 'Due'), " &
+              "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', NULL, 2, 0, 'Due')", eno)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_regno = eno
         Return eno
@@ -540,7 +540,7 @@ Public Class G3Tests
         SignIn()
         Dim regno = Unique("G3A")
         Query("INSERT INTO registration (regno, candidatename) VALUES (@p0, 'Divya S')", regno)
-        Query("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, say, raisedon) VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'FP1', '2026', NOW())", regno)
+        Query("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, say, raisedon) VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'FP1', '2026', NOW())", regno)
         Query("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '777888', CURDATE(), 'Axis Bank', 25000)", regno)
         Dim slno = Query("SELECT slno FROM feecalcrequest WHERE regno = @p0", regno).Rows(0)(0).ToString()
         MiveZa.global1.current_regno = regno

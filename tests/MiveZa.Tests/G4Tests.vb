@@ -12,7 +12,7 @@ Public Class G4Tests
         Dim regno = "G4" & DateTime.Now.ToString("ddHHmmssfff")
         Dim testdate = DateTime.Today.AddDays(3).ToString("yyyy-MM-dd")
         Query("INSERT INTO registration (regno, candidatename, currentclass, regcentre, testcentre, testdate, regdate, programcode, testname) " &
-              "VALUES (@p0, 'Meera Das', '09', 'C001', 'T01', @p1, NOW(), 'P101', 'Admission Test')", regno, testdate)
+              "VALUES (@p0, 'Meera Das', '09', 'C001', '101', @p1, NOW(), '1001', 'Admission Test')", regno, testdate)
         Return regno
     End Function
 
@@ -42,8 +42,8 @@ Public Class G4Tests
     Public Sub SeatingPlanListsTheScheduledCentreAndTheRegisteredCountsByClass()
         SignInC001()
         Dim testdate = DateTime.Today.AddDays(3).ToString("yyyy-MM-dd")
-        Query("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('P101', 'T01', @p0, 'Admission Test')", testdate)
-        Dim registered = CInt(Query("SELECT COUNT(*) FROM registration WHERE testdate = @p0 AND testcentre = 'T01' AND currentclass = '09'", testdate).Rows(0)(0))
+        Query("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('1001', '101', @p0, 'Admission Test')", testdate)
+        Dim registered = CInt(Query("SELECT COUNT(*) FROM registration WHERE testdate = @p0 AND testcentre = '101' AND currentclass = '09'", testdate).Rows(0)(0))
         Dim f As New MiveZa.testschedule
         f.Show()
         Pump()
@@ -52,8 +52,8 @@ Public Class G4Tests
         dates.SelectedItem = testdate
         Pump()
         Dim centres = Find(Of ComboBox)(f, "cmbtest")
-        Assert.Contains("T01 - Bengaluru Test Centre", centres.Items.Cast(Of Object).Select(Function(o) o.ToString()))
-        centres.Text = "T01 - Bengaluru Test Centre"
+        Assert.Contains("101 - Bengaluru Test Centre", centres.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        centres.Text = "101 - Bengaluru Test Centre"
         Dim status = Find(Of DataGridView)(f, "dgstatus")
         Find(Of Button)(f, "btnp").PerformClick()
         Dim class9 = status.Item(5, 0).Value.ToString()
@@ -65,7 +65,7 @@ Public Class G4Tests
     Public Sub CheckScheduleListsTheSchedulesOfTheTestDate()
         SignInC001()
         Dim testdate = DateTime.Today.AddDays(3)
-        Query("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('P101', 'T01', @p0, 'Admission Test')", testdate.ToString("yyyy-MM-dd"))
+        Query("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('1001', '101', @p0, 'Admission Test')", testdate.ToString("yyyy-MM-dd"))
         Dim f As New MiveZa.ChkRegSchedule
         f.Show()
         Find(Of TextBox)(f, "t_testdate").Text = testdate.ToString("ddMMyyyy")
@@ -73,7 +73,7 @@ Public Class G4Tests
         Pump()
         Dim grid = Find(Of DataGridView)(f, "dgresult")
         Dim col = Function(n As String) grid.Columns(n).Index
-        Dim found = grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(col("TestCentre")).Value) = "T01" AndAlso CStr(r.Cells(col("Program")).Value) = "P101").ToList()
+        Dim found = grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(col("TestCentre")).Value) = "101" AndAlso CStr(r.Cells(col("Program")).Value) = "1001").ToList()
         Dim registrations = CInt(found.Single().Cells(col("Registrations")).Value)
         f.Close()
         Assert.True(registrations >= 1)
@@ -106,10 +106,10 @@ Public Class G4Tests
     Public Sub CentreTransferRequestIsSavedAsRaised()
         SignInC001()
         Dim eno = "G4" & DateTime.Now.ToString("ddHHmmssfff")
-        Query("INSERT INTO enrollment (eno, cstudy, cprogram, batchcode, feeplancode) VALUES (@p0, 'C001', 'P101', 'B1', 'FP1')", eno)
+        Query("INSERT INTO enrollment (eno, cstudy, cprogram, batchcode, feeplancode) VALUES (@p0, 'C001', '1001', 'B1', 'FP1')", eno)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_centre = "C001"
-        MiveZa.global1.current_program = "P101"
+        MiveZa.global1.current_program = "1001"
         MiveZa.global1.current_batch = "B1"
         MiveZa.global1.current_feeplan = "FP1"
         MiveZa.global1.transoption = "Centre"

@@ -35,7 +35,7 @@ Public Class HomeMenuTests
              "'2011-05-04', 'M', '09', '9876500011', 'kiran@example.com', '1 Lake Road', 'Hyderabad', '500001', 'Telangana', 'HY', 'SEL', NOW())",
              regno, "S" & regno.Substring(6))
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
-             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
         Ui.Typed = Function(prompt)
                        If prompt.ToLower().Contains("enrollment") Then Return eno
                        If prompt.Contains("Date") Then Return stamp.ToString("ddMMyyyy")

@@ -53,7 +53,7 @@ Public Class PdfTests
         Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, candidatemobile, candidatemailid, address, city) " &
              "VALUES (@p0, @p1, 'MEERA NAIR', 'SURESH NAIR', '2010-04-05', 'F', '9876543210', 'meera@example.com', '12 Lake Road', 'Hyderabad')", regno, sid)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
-             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, regno, sid)
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, regno, sid)
         Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF1', 'Tuition Fee', 40000, 18, '2025-06-02')", eno)
         Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF2', 'Tuition Fee', 30000, 18, '2025-10-02')", eno)
         Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, receiptno) VALUES (@p0, 'DD', '771204', '2025-06-02', 'HDFC BANK', 47200, 'R-9001')", eno)
@@ -83,7 +83,7 @@ Public Class PdfTests
         Assert.Matches("ENROLMENT +REPORT", text)
         Assert.Contains(regno, text)
         Assert.Contains("MEERA NAIR", text)
-        Assert.Contains("P101-Foundation Class 9", text)
+        Assert.Contains("1001-Foundation Class 9", text)
         Assert.Matches("Tuition Fee \(due 02-06-2025\) +40,000", text)
         Assert.Matches("GST @ 18% +12,600", text)
         Assert.Matches("Grand Total \(.?\) +82,600", text)

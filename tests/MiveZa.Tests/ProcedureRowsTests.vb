@@ -1,0 +1,224 @@
+Imports System.IO
+Imports System.Reflection
+Imports OfficeOpenXml
+
+''' <summary>
+''' Jobs whose procedures must give their callers what they read (issue 12, items 7 to 13), each run from its start.
+''' </summary>
+Public Class ProcedureRowsTests
+
+    Private Shared Function Unique(prefix As String) As String
+        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
+    End Function
+
+    Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
+        Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
+        Return If(second, sc.Panel2, sc.Panel1)
+    End Function
+
+    ''' <summary>An enrolled student (registration and enrolment numbers differ) with the screens' globals set.</summary>
+    Private Shared Function Enrol(regno As String, eno As String) As String
+        Exec("INSERT INTO registration (regno, candidatename, fathername, regcentre) VALUES (@p0, 'Kiran Rao', 'Mohan Rao', 'HY')", regno)
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, feeplancode, enrdate, status) VALUES (@p0, @p1, 'HY', '1001', 'HY1001FP1', NOW(), 'Active')", eno, regno)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = regno
+        MiveZa.global1.current_centre = "HY"
+        MiveZa.global1.current_feeplan = "HY1001FP1"
+        Return eno
+    End Function
+
+    ''' <summary>Enrolment home (enrscr1) in the shell, as the enrolment search opens it.</summary>
+    Private Shared Function OpenEnrolment() As MiveZa.enrscr1
+        MiveZa.global1.current_screen = "EditEno"
+        Shell().Show()
+        Pump()
+        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
+        Pane("SplitContainer1", False).Controls.Add(enr)
+        enr.Show()
+        Pump()
+        Return enr
+    End Function
+
+    ' ------------------------------------------------------------------ 7: registration numbers of the seeded schedule
+    <Fact>
+    Public Sub EApplicationMailsTheHallTicketsOfTheSeededSchedule()
+        SignIn()
+        Dim sch = Scalar("SELECT scheduleid FROM schedules WHERE programcode = '1001' AND testcentrecode = '101' ORDER BY scheduleid LIMIT 1")
+        Dim apps = {Unique("EM1"), Unique("EM2"), Unique("EM3")}
+        For Each app In apps
+            Exec("INSERT INTO webprofiles (username, firstname, lastname, dateofbirth, sex, fathername, email) " &
+                 "VALUES (@p0, 'Asha', 'Menon', '2010-02-03', 'Female', 'Ravi Menon', @p1)", app & "u", app & "@example.com")
+            Exec("INSERT INTO eapplications (eappsno, username, programcode, testcentre, testdate, scheduleid, flag) " &
+                 "SELECT @p0, @p1, s.programcode, s.testcentrecode, s.testdate, s.scheduleid, 'N' FROM schedules s WHERE s.scheduleid = @p2", app, app & "u", sch)
+            Threading.Thread.Sleep(5)
+        Next
+        For i = 0 To 2
+            Dim answer = AnswerInputBox("e Registration ID", apps(i))
+            Dim f As New MiveZa.eApplication
+            Try
+                f.Show()
+                Pump()
+                If i < 2 Then
+                    Find(Of RadioButton)(f, "rbcash").Checked = True
+                Else
+                    ' a DD whose date is not ddMMyyyy: refused before anything is queued
+                    Find(Of RadioButton)(f, "rbdd").Checked = True
+                    Find(Of TextBox)(f, "insdated").Text = "31-02-2027"
+                End If
+                Find(Of Button)(f, "Button2").PerformClick()
+                Pump()
+            Finally
+                answer.Stop()
+                f.Close()
+            End Try
+        Next
+        For i = 0 To 1
+            Dim regno = Scalar("SELECT regno FROM registration WHERE formno = @p0", apps(i))
+            Assert.Matches("^[0-9]{19}$", regno)
+            Dim mail = Query("SELECT wac, sendto, type FROM emailqueue WHERE regno = @p0", regno)
+            Assert.Equal(1, mail.Rows.Count)
+            Assert.Equal(MiveZa.global1.Regnowac(regno), mail.Rows(0)("wac").ToString())
+            Assert.Equal(apps(i) & "@example.com", mail.Rows(0)("sendto").ToString())
+        Next
+        Assert.Equal(2, Messages.Where(Function(m) m = "Hallticket will be emailed within 24 hrs.").Count())
+        Assert.Contains("Error in instrumentdate.", Messages)
+        Assert.Equal("", Scalar("SELECT regno FROM registration WHERE formno = @p0", apps(2)))
+    End Sub
+
+    ' ------------------------------------------------------------------ 8: a prepaid instrument replacing a PDC
+    <Fact>
+    Public Sub ReplacementTakesOverThePrepaidInstrument()
+        SignIn()
+        Dim eno = Enrol(Unique("RR8"), Unique("HY8"))
+        Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) VALUES " &
+             "(@p0, @p1, 'PDC', '202020', @p2, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 2, 0, 'Pending'), " &
+             "(@p3, @p1, 'DD', '414141', CURDATE(), 'ICICI Bank', 2360, 2000, 'HY', 'FEE FL DBS', 'Course Fee', NULL, NULL, 'Prepaid')",
+             eno & "/P2", eno, due, eno & "/PP")
+        Dim enr = OpenEnrolment()
+        Click(enr, "ReplacementToolStripMenuItem")
+        Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single()
+        Dim pdcs = Find(Of DataGridView)(f, "dgschol")
+        Assert.Equal(1, pdcs.RowCount)
+        pdcs.Item(0, 0).Value = True
+        Dim answer = AnswerInputBox("Number of splits.", "2")
+        Try
+            Find(Of Button)(f, "Button5").PerformClick()
+            Pump()
+        Finally
+            answer.Stop()
+        End Try
+        Dim splitter = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1).Single()
+        Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
+        parts.Item(0, 0).Value = "DD" : parts.Item(1, 0).Value = due : parts.Item(2, 0).Value = "3540"
+        parts.Item(0, 1).Value = "DD" : parts.Item(1, 1).Value = due : parts.Item(2, 1).Value = "2360"
+        Find(Of Button)(splitter, "Button6").PerformClick()
+        Pump()
+        Dim entry = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2).Single()
+        Dim grid = Find(Of DataGridView)(entry, "dgschol1")
+        Assert.Equal(2, grid.RowCount)
+        Dim rowOf = Function(amount As String) grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = amount).Index
+        Dim setMode = Sub(row As Integer, mode As String)
+                          grid.CurrentCell = grid(6, row)
+                          grid(6, row).Value = mode
+                          entry.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(entry, {grid, New DataGridViewCellEventArgs(6, row)})
+                      End Sub
+        ' no instrument was given beforehand for 3540
+        Dim big = rowOf("3540")
+        setMode(big, "Prepaid")
+        Assert.Contains("Not Found", Messages)
+        setMode(big, "DD")
+        grid(5, big).Value = "3540" : grid(7, big).Value = DateTime.Today.ToString("yyyy-MM-dd")
+        grid(8, big).Value = "303030" : grid(9, big).Value = "Axis Bank"
+        Dim small = rowOf("2360")
+        setMode(small, "Prepaid")
+        Assert.Equal("2360", CStr(grid(5, small).Value))
+        Find(Of Button)(entry, "Button2").PerformClick()
+        Pump()
+        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Replaced!")), String.Join(" | ", Messages))
+        Dim rows = Query("SELECT insid, insno, amount, IFNULL(status, '') AS status FROM payments WHERE eno = @p0 ORDER BY insno", eno)
+        Assert.Equal({"202020 Replaced", "303030 ", "414141 "}, rows.Rows.Cast(Of DataRow).Select(Function(r) r("insno") & " " & r("status")).ToArray())
+        Assert.Equal("2", Scalar("SELECT payid FROM payments WHERE insid = @p0", eno & "/PP"))
+    End Sub
+
+    ' ------------------------------------------------------------------ 9: tax difference already collected
+    <Fact>
+    Public Sub CollectTaxDifferenceOffersOnlyWhatIsStillDue()
+        SignIn()
+        Dim eno = Enrol(Unique("RT9"), Unique("HY9"))
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) VALUES " &
+             "(@p0, @p1, 'DD', '123123', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee'), " &
+             "(@p2, @p1, 'PDC', '123124', CURDATE(), 5600, 5000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T1", eno, eno & "/T2")
+        Dim prompts As New List(Of String)
+        Typed = Function(prompt)
+                    prompts.Add(prompt)
+                    Return "YES"
+                End Function
+        Dim enr = OpenEnrolment()
+        Click(enr, "CollectSTDiffToolStripMenuItem")
+        Assert.Contains(prompts, Function(p) p.Contains("A service tax due of rupees 900 exists"))
+        Dim f = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.strcoll).Single()
+        Find(Of RadioButton)(f, "rbrefig").Checked = True
+        Dim company = Find(Of ComboBox)(f, "ccompany")
+        company.SelectedItem = "SOLRENOR"
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(company, {EventArgs.Empty})
+        Assert.Equal("900", Find(Of TextBox)(f, "tbal").Text)
+        Find(Of ComboBox)(f, "cmode").SelectedItem = "DD"
+        Find(Of ComboBox)(f, "cbank").SelectedItem = "Axis Bank"
+        Find(Of TextBox)(f, "tinsno").Text = "889900"
+        Find(Of TextBox)(f, "tdate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "tamt").Text = "600"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Assert.Contains("Balance and Collection Mismatch", Messages)
+        Find(Of TextBox)(f, "tamt").Text = "900"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        Assert.Equal("900.00", Scalar("SELECT amount FROM payments WHERE eno = @p0 AND category = 'Tax Difference'", eno))
+        prompts.Clear()
+        Click(enr, "CollectSTDiffToolStripMenuItem")
+        Assert.Empty(prompts)
+        Assert.Contains("No Service tax difference to be collected as on date.", Messages)
+    End Sub
+
+    ' ------------------------------------------------------------------ 10: rows saved by registration number, read by enrolment
+    <Fact>
+    Public Sub CollectDuesKeepsTheExcessAndTheInstrumentsUnderTheEnrolment()
+        SignIn()
+        Dim regno = Unique("RD10")
+        Dim eno = Enrol(regno, Unique("HY10"))
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', NULL, 1, 0, 'Due'), " &
+             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', NULL, 2, 0, 'Due')", eno)
+        Dim enr = OpenEnrolment()
+        Click(enr, "CollectDuesToolStripMenuItem")
+        Dim f = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues).Single()
+        Dim grid = Find(Of DataGridView)(f, "dgschol")
+        Assert.Equal(2, grid.RowCount)
+        grid(0, 0).Value = True : grid(0, 1).Value = True
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.Contains("Please select single instrument in which excess payment is made.", Messages)
+        grid(0, 1).Value = False
+        Dim answer = AnswerInputBox("Excess Payment", "1180")
+        Try
+            Find(Of Button)(f, "Button3").PerformClick()
+            Pump()
+        Finally
+            answer.Stop()
+        End Try
+        Assert.Equal(3, grid.RowCount)
+        Dim dues = Query("SELECT scholtype, amount FROM dues WHERE eno = @p0 ORDER BY amount", eno)
+        Assert.Equal({"Excess 1000", " 5000", " 10000"}, dues.Rows.Cast(Of DataRow).Select(Function(r) r("scholtype").ToString() & " " & CLng(r("amount"))).ToArray())
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM dues WHERE eno = @p0", regno))
+        ' collected: the instruments to collect are kept for the enrolment the instrument screen works on
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        Assert.True(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5).Any(), String.Join(" | ", Messages))
+        Dim saved = Query("SELECT amt FROM duesm WHERE eno = @p0 ORDER BY amt", eno)
+        Assert.Equal({"1180", "5900", "11800"}, saved.Rows.Cast(Of DataRow).Select(Function(r) CLng(r("amt")).ToString()).ToArray())
+        ' the due added shows again, on the instrument it was added to, when the dues are opened anew
+        Click(enr, "CollectDuesToolStripMenuItem")
+        Dim again = Find(Of DataGridView)(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues).Single(), "dgschol")
+        Assert.Equal({"1 11000", "2 5000"}, again.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(8).Value & " " & r.Cells(6).Value).ToArray())
+    End Sub
+
+End Class
