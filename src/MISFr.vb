@@ -60,7 +60,7 @@ Public Class MISFr
             ' Only the cash report takes this third value, so the other two reports never set it.
             rptDoc.ParameterFields("@rc").AllowCustomValues = True
             rptDoc.ParameterFields("@rc").CurrentValues.Clear()
-            rptDoc.ParameterFields("@rc").CurrentValues.AddValue(rc)
+            rptDoc.ParameterFields("@rc").CurrentValues.AddValue(MISF1.rc)
 
             CrystalReportViewer1.ShowGroupTreeButton = False
             CrystalReportViewer1.ReportSource = rptDoc

@@ -221,4 +221,182 @@ Public Class ProcedureRowsTests
         Assert.Equal({"1 11000", "2 5000"}, again.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(8).Value & " " & r.Cells(6).Value).ToArray())
     End Sub
 
+    ' ------------------------------------------------------------------ 11: Refundable held as a date
+    <Fact>
+    Public Sub ReplacementMegaAddsTheExcessWithTheDuesRefundableDate()
+        SignIn()
+        Dim eno = Enrol(Unique("RM11"), Unique("HY11"))
+        Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'BS', 3000, 0, @p1, 'PDC', 'Books', 'Books Elnotor', '2027-03-31', 1, 0, 'Paid'), " &
+             "(@p0, 'TF', 8000, 18, @p1, 'PDC', 'Tab', 'Elnotor Tab', NULL, 2, 0, 'Paid')", eno, due)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) VALUES " &
+             "(@p0, @p1, 'PDC', '515151', @p2, 'HDFC Bank', 3000, 3000, 'HY', 'Books Elnotor', 'Books', 1, 0, 'Pending'), " &
+             "(@p3, @p1, 'PDC', '525252', @p2, 'HDFC Bank', 9440, 8000, 'HY', 'Elnotor Tab', 'Tab', 2, 0, 'Pending')", eno & "/B1", eno, due, eno & "/B2")
+        Dim enr = OpenEnrolment()
+        Click(enr, "ReplacementToolStripMenuItem1")
+        Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.ReplacementMega).Single()
+        Dim grid = Find(Of DataGridView)(f, "dgschol")
+        Assert.Equal(2, grid.RowCount)
+        Dim excess = Sub(row As Integer, amount As String)
+                         For i = 0 To grid.RowCount - 1
+                             grid(0, i).Value = (i = row)
+                         Next
+                         Dim answer = AnswerInputBox("Excess Payment", amount)
+                         Try
+                             Find(Of Button)(f, "Button1").PerformClick()
+                             Pump()
+                         Finally
+                             answer.Stop()
+                         End Try
+                     End Sub
+        excess(0, "-5")
+        Assert.Contains("Value can not be less than a rupee.", Messages)
+        excess(0, "500")
+        excess(1, "1180")
+        Assert.Equal(4, grid.RowCount)
+        Dim added = Query("SELECT feecategory, amount, IFNULL(refundable, '') AS refundable FROM dues WHERE eno = @p0 AND scholtype LIKE 'Excess%' ORDER BY amount", eno)
+        Assert.Equal({"Books 500 2027-03-31", "Tab 1000 "}, added.Rows.Cast(Of DataRow).Select(Function(r) r("feecategory") & " " & CLng(r("amount")) & " " & r("refundable")).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub FeePlanTransferPlansTheNewPlansDuesWithTheirRefundableDates()
+        SignIn()
+        Dim eno = Enrol(Unique("RF11"), Unique("HY11"))
+        Dim plan = Unique("HYFP")
+        Exec("INSERT INTO feeplans (feeplancode, centre, program, feeplanname, validfrom, validto) VALUES (@p0, 'HY', '1001', 'one year', '2020-01-01', '2099-12-31')", plan)
+        Exec("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax, refundable) VALUES " &
+             "(@p0, 'FL', 'Course Fee', '0', 'DD', 'CF', 40000, 18, NULL), (@p0, 'FL', 'Caution Deposit', '0', 'DD', 'CD', 5000, 0, '2027-03-31')", plan)
+        MiveZa.global1.transoption = "Fee1"
+        MiveZa.global1.current_program = "1001" : MiveZa.global1.current_batch = "HY-1001-26-A"
+        MiveZa.global1.new_batch = "HY-1001-26-A"
+        Shell().Show()
+        Dim f As New MiveZa.transfer3
+        f.Show()
+        Pump()
+        Dim plans = Find(Of ComboBox)(f, "cmbfeeplan")
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plans, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+        plans.SelectedItem = plan
+        Find(Of ComboBox)(f, "cmbmode").SelectedIndex = 0
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.Contains("Please select mode / give reason", Messages)
+        Find(Of TextBox)(f, "treason").Text = "one-year plan"
+        Find(Of Button)(f, "Button3").PerformClick()
+        Pump()
+        f.Close()
+        Dim page = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer4).Single()
+        Assert.Equal(2, Find(Of DataGridView)(page, "dgnewfp").RowCount)
+        Find(Of Button)(page, "Button1").PerformClick()
+        Assert.Contains("Saved 2 records", Messages)
+        Dim planned = Query("SELECT feecategory, IFNULL(refundable, '') AS refundable FROM pfdues WHERE eno = @p0 ORDER BY feecategory", eno)
+        Assert.Equal({"Caution Deposit 2027-03-31", "Course Fee "}, planned.Rows.Cast(Of DataRow).Select(Function(r) r("feecategory") & " " & r("refundable")).ToArray())
+    End Sub
+
+    ' ------------------------------------------------------------------ 12: the seating plan's test date
+    ''' <summary>Answers the open-file dialog with the path until stopped.</summary>
+    Private Shared Function AnswerOpenFile(path As String) As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Text = "Open").ToList()
+                                   Dim all = Flatten(box).ToList()
+                                   Dim label = all.OfType(Of Label).First(Function(l) l.Text = "File name:")
+                                   all.OfType(Of ComboBox).OrderBy(Function(c) Math.Abs(c.Top - label.Top)).First().Text = path
+                                   all.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function Flatten(c As Control) As IEnumerable(Of Control)
+        Return {c}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) Flatten(x)))
+    End Function
+
+    <Fact>
+    Public Sub SeatingPlanImportSeatsTheRegistrationsOnTheirTestDate()
+        SignIn()
+        Dim regnos = {Unique("SP1"), Unique("SP2")}
+        Threading.Thread.Sleep(2)
+        Dim missing = Unique("SPX")
+        For Each r In regnos
+            Exec("INSERT INTO registration (regno, candidatename, regcentre) VALUES (@p0, 'Meera Das', 'HY')", r)
+            Threading.Thread.Sleep(2)
+        Next
+        Dim testdate = New Date(2027, 3, 5)
+        Dim sheet = Function(rows As String()) As String
+                        Dim path = IO.Path.GetTempPath() & Unique("seating") & ".xlsx"
+                        Using p As New ExcelPackage()
+                            Dim ws = p.Workbook.Worksheets.Add("xpschedule")
+                            Dim head = {"Slno", "Testcentre", "Testdate", "Regno", "Roomname", "Seatno", "Session1OMR", "Session2OMR", "Regcentre", "SovUser"}
+                            For c = 0 To head.Length - 1 : ws.Cells(1, c + 1).Value = head(c) : Next
+                            For i = 0 To rows.Length - 1
+                                ws.Cells(i + 2, 1).Value = i + 1 : ws.Cells(i + 2, 2).Value = "101"
+                                ws.Cells(i + 2, 3).Value = testdate : ws.Cells(i + 2, 3).Style.Numberformat.Format = "dd-mm-yyyy"
+                                ws.Cells(i + 2, 4).Value = rows(i) : ws.Cells(i + 2, 5).Value = "R1" : ws.Cells(i + 2, 6).Value = i + 1
+                            Next
+                            p.SaveAs(New FileInfo(path))
+                        End Using
+                        Return path
+                    End Function
+        Dim f As New MiveZa.testschedule
+        f.Show()
+        Pump()
+        For Each rows In New String()() {New String() {regnos(0), missing}, regnos}
+            Dim answer = AnswerOpenFile(sheet(rows))
+            Try
+                Find(Of Button)(f, "Button5").PerformClick()
+                Pump()
+            Finally
+                answer.Stop()
+            End Try
+        Next
+        f.Close()
+        Assert.Contains(Messages, Function(m) m.StartsWith("Please correct the Error(s) and try import again,") AndAlso m.EndsWith("1 registration number(s) not found; nothing imported"))
+        Assert.Contains("Completed importing..2 seats imported", Messages)
+        Dim seats = Query("SELECT regno, DATE_FORMAT(testdate, '%Y-%m-%d') AS d, seatno FROM testseating WHERE regno IN (@p0, @p1, @p2) ORDER BY seatno", regnos(0), regnos(1), missing)
+        Assert.Equal({regnos(0) & " " & testdate.ToString("yyyy-MM-dd") & " 1", regnos(1) & " " & testdate.ToString("yyyy-MM-dd") & " 2"},
+                     seats.Rows.Cast(Of DataRow).Select(Function(r) r("regno") & " " & r("d") & " " & r("seatno")).ToArray())
+    End Sub
+
+    ' ------------------------------------------------------------------ 13: OTAT figure and its drill-down
+    <Fact>
+    Public Sub OtatCashFigureAndItsDrillDownReadTheSameRegistrations()
+        SignIn()
+        Dim day = New Date(2035, 1, 1).AddDays(CInt(DateTime.Now.Ticks Mod 3000))
+        Dim regnos = {Unique("OC1"), Unique("OC2"), Unique("OC3"), Unique("OC4")}
+        Exec("INSERT INTO registration (regno, candidatename, regcentre, paymode, amount, regdate) VALUES " &
+             "(@p0, 'Asha', 'HY', 'Cash', 500, @p4), (@p1, 'Ravi', 'HY', 'Cash', 700, @p4), " &
+             "(@p2, 'Meera', 'HY', 'Card', 900, @p4), (@p3, 'Kiran', 'C001', 'Cash', 300, @p4)", regnos(0), regnos(1), regnos(2), regnos(3), day)
+        Exec("INSERT INTO payments (insid, eno, mode, dated, paydate, amount, centre) VALUES (@p0, @p1, 'CASH', @p2, @p2, 4000, 'HY')", Unique("OCP"), Unique("OCE"), day)
+        Dim home As New MiveZa.Home()
+        home.Show()
+        Pump()
+        Try
+            Dim item = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, "FinanceToolStripMenuItem2")
+            item.Enabled = True
+            item.PerformClick()
+            Pump()
+            Dim mis = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.MISF).Single()
+            Click(mis, "CashToolStripMenuItem")
+            Dim f = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.MISF1).Single()
+            Find(Of TextBox)(f, "t_date1").Text = day.AddDays(1).ToString("ddMMyyyy")
+            Find(Of TextBox)(f, "t_date2").Text = day.ToString("ddMMyyyy")
+            Find(Of Button)(f, "Button1").PerformClick()
+            Assert.Contains("Start date can't be higher than End date", Messages)
+            Find(Of TextBox)(f, "t_date1").Text = day.ToString("ddMMyyyy")
+            Find(Of Button)(f, "Button1").PerformClick()
+            Pump()
+            Dim figure = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
+            Dim hy = figure.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "HY")
+            Assert.Equal(1200D, CDec(hy.Cells(1).Value))
+            f.GetType().GetMethod("dataGridView1_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {figure, New DataGridViewCellEventArgs(0, hy.Index)})
+            Pump()
+            Dim detail = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.MISFr).Single()
+            Dim rows = CType(Find(Of DataGridView)(detail, "grid").DataSource, DataTable)
+            Assert.Equal({regnos(0) & " 500", regnos(1) & " 700"}, rows.Rows.Cast(Of DataRow).Select(Function(r) r("regno") & " " & CLng(r("amount"))).ToArray())
+        Finally
+            home.Close()
+        End Try
+    End Sub
+
 End Class
