@@ -1,0 +1,145 @@
+Imports System.IO
+Imports System.Reflection
+Imports OfficeOpenXml
+
+''' <summary>
+''' Group 3's jobs that had no test (NEFT admin and history, collections, deposits, bank master ...), each
+''' opened from Home's menu item or the screen that opens it, as the program does, on rows the test makes.
+''' </summary>
+Public Class JobsG3aTests
+
+    Public Sub New()
+        MiveZa.global1.SetConnections()
+    End Sub
+
+    Private Shared Function Unique(prefix As String) As String
+        Threading.Thread.Sleep(2)
+        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
+    End Function
+
+    ''' <summary>Signs in, opens Home and clicks its menu item; returns the screen Home puts in Panel7.</summary>
+    Private Shared Function Open(item As String) As Form
+        SignIn()
+        Dim home As New MiveZa.Home()
+        home.Show()
+        Pump()
+        Dim mi As ToolStripItem = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
+        Dim up = mi
+        While up IsNot Nothing
+            up.Enabled = True
+            up = up.OwnerItem
+        End While
+        mi.PerformClick()
+        Pump()
+        Return CType(home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+    End Function
+
+    ''' <summary>Clicks a cell of the screen's grid as the user does (its CellContentClick handler).</summary>
+    Private Shared Sub ClickCell(f As Form, grid As String, col As Integer, row As Integer)
+        f.GetType().GetMethod(grid & "_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(f, {Find(Of DataGridView)(f, grid), New DataGridViewCellEventArgs(col, row)})
+        Pump()
+    End Sub
+
+    ''' <summary>The grid's row whose cell in that column holds the value.</summary>
+    Private Shared Function RowOf(grid As DataGridView, col As Integer, value As String) As Integer
+        Return grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(col).Value) = value).Index
+    End Function
+
+    ''' <summary>Answers the next Save As dialog with the path.</summary>
+    Private Shared Function SaveAs(path As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Save As").ToList()
+                                   Dim all As New List(Of Control)
+                                   Dim walk As Action(Of Control) = Sub(c)
+                                                                        all.Add(c)
+                                                                        For Each k As Control In c.Controls
+                                                                            walk(k)
+                                                                        Next
+                                                                    End Sub
+                                   walk(d)
+                                   all.First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = path
+                                   d.AcceptButton.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>The cells of the first sheet of a workbook, row by row.</summary>
+    Private Shared Function Sheet(path As String) As List(Of String())
+        Dim rows As New List(Of String())
+        Using p As New ExcelPackage(New FileInfo(path))
+            Dim ws = p.Workbook.Worksheets(1)
+            For r = 1 To ws.Dimension.End.Row
+                rows.Add(Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) ws.Cells(r, c).Text).ToArray())
+            Next
+        End Using
+        Return rows
+    End Function
+
+    ''' <summary>A NEFT credit of a new registration and a modify request raised on it; returns the request id.</summary>
+    Private Shared Function NeftRequest(action As String, amount As Integer, ByRef regno As String) As String
+        regno = Unique("J3N")
+        Exec("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', @p1, @p0, @p2, @p3, NOW())",
+             regno, amount, "1001" & regno, "U" & regno)
+        Dim slno = Scalar("SELECT slno FROM neftdetails WHERE txnno = @p0", "U" & regno)
+        Dim modid = Scalar("CALL sp_insertneftmodify(@p0, '10001', 'HY')", slno)
+        Exec("CALL sp_insertneftmodifydetails(@p0, @p1, @p2, 'Wrong account', '55501234', 'UTIB0000001', 'R Parent', 'NEFT-Modification')", modid, amount, action)
+        Return modid
+    End Function
+
+    <Fact>
+    Public Sub NeftAdminListsApprovedReverseTransfersMarksThemExecutedAndExportsThem()
+        Dim regno As String = Nothing
+        Dim modid = NeftRequest("Recommend for Reverse Transfer", 6100, regno)
+        Exec("CALL sp_approveneftmodify(@p0, '10001', 'Recommend for Reverse Transfer')", modid)
+        Dim f = Open("NEFTApprovalToolStripMenuItem")
+        Find(Of TextBox)(f, "t_neftdt1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_neftdt2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of RadioButton)(f, "rbapprove").Checked = True
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgadmin1")
+        Dim row = RowOf(grid, 10, modid)
+        Assert.Equal({"U" & regno, "6100", "55501234"}, {grid.Item(1, row).Value, grid.Item(11, row).Value, grid.Item(13, row).Value})
+        grid.Item(0, row).Value = True
+        Find(Of TextBox)(f, "tremark").Text = "Refunded by cheque"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Assert.Contains("1 records updated successfully.", Messages)
+        Assert.Equal("Refunded by cheque", Scalar("SELECT revtremark FROM neftdetails WHERE txnno = @p0", "U" & regno))
+        Assert.Equal("Executed", Scalar("SELECT status FROM neftmodify WHERE modid = @p0", modid))
+
+        Dim file = Path.Combine(Path.GetTempPath(), "RevTransfer" & modid & ".xlsx")
+        Dim answer = SaveAs(file)
+        Find(Of Button)(f, "Button3").PerformClick()
+        answer.Stop()
+        Dim rows = Sheet(file)
+        Assert.Equal("Modified ID", rows(0)(10))
+        Assert.Contains(rows, Function(r) r(10) = modid And r(1) = "U" & regno)
+    End Sub
+
+    <Fact>
+    Public Sub NeftModificationAdminVerifiesAsksForMoreDocumentsAndApproves()
+        Dim regno As String = Nothing
+        Dim modid = NeftRequest("Trans. to another student (No change in Category)", 4200, regno)
+        Exec("INSERT INTO NEFTModificationUploadedDocuments (CC, UserID, FilePath, Category, Document, Modid) VALUES ('HY', '10001', @p1, 'Transfer', 'Parent letter', @p0)",
+             modid, "x_HY_" & modid)
+        Dim f = Open("NEFTApprovalToolStripMenuItem1")
+        Find(Of RadioButton)(f, "optTransfer").Checked = True
+        Find(Of Button)(f, "btnView").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgadmin")
+        ClickCell(f, "dgadmin", 12, RowOf(grid, 0, modid))
+        Dim verify = Find(Of DataGridView)(f, "DGVerify")
+        Assert.Equal({"1001" & regno, "U" & regno, "4200"}, {verify.Item(0, 0).Value, verify.Item(1, 0).Value, verify.Item(6, 0).Value})
+        Assert.StartsWith("Parent letter/", Find(Of ComboBox)(f, "cmbDocument").Items(0).ToString())
+        Find(Of TextBox)(f, "txtMoreDocument").Text = "Bank statement"
+        Find(Of Button)(f, "cmdMoreDocument").PerformClick()
+        Assert.Contains("Successfully Updated.", Messages)
+        Assert.Equal("Bank statement", Scalar("SELECT moredocuments FROM neftmodify WHERE modid = @p0", modid))
+        ClickCell(f, "dgadmin", 10, RowOf(grid, 0, modid))
+        Assert.Equal("Approved", Scalar("SELECT status FROM neftmodify WHERE modid = @p0", modid))
+        Assert.DoesNotContain(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value) = modid)
+    End Sub
+
+End Class
