@@ -142,4 +142,34 @@ Public Class JobsG3aTests
         Assert.DoesNotContain(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value) = modid)
     End Sub
 
+    <Fact>
+    Public Sub NeftModificationMarksTheDocumentsTheChosenActionNeeds()
+        Dim f = Open("StatusToolStripMenuItem")
+        Dim action = Find(Of ComboBox)(f, "cmbAction")
+        action.Items.Add("Recommend for Reverse Transfer")
+        action.SelectedIndex = 0
+        For Each needed In {"cmdBrowseNMF", "cmdPBS", "cmdCCL", "cmdHWRL"}
+            Assert.Equal(System.Drawing.Color.Red, Find(Of Button)(f, needed).BackColor)
+        Next
+        Assert.NotEqual(System.Drawing.Color.Red, Find(Of Button)(f, "cmdSSCS").BackColor)
+    End Sub
+
+    <Fact>
+    Public Sub NeftModificationHistoryShowsMyRequestAndOpensItsUpload()
+        Dim regno As String = Nothing
+        Dim modid = NeftRequest("Trans. to same SID", 3300, regno)
+        Dim f = Open("NEFTModificationHistoryToolStripMenuItem1")
+        Dim ids = Find(Of ComboBox)(f, "cmbReqID")
+        Assert.Contains(modid, ids.Items.Cast(Of String))
+        ids.Text = modid
+        Find(Of Button)(f, "cmdProceed").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgadmin")
+        Assert.Equal(1, grid.RowCount)
+        Assert.Equal({"3300", "Trans. to same SID", "Upload Document"}, {grid.Item(4, 0).Value, grid.Item(5, 0).Value, grid.Item(11, 0).Value})
+        Typed = Function(prompt) If(prompt.Contains("Your Request id : " & modid), "yes", "")
+        ClickCell(f, "dgadmin", 11, 0)
+        Assert.True(Find(Of Panel)(f, "PnlUploadDocument").Visible)
+        Assert.Equal("Trans. to same SID", Find(Of ComboBox)(f, "cmbAction").Text)
+    End Sub
+
 End Class
