@@ -79,6 +79,20 @@ Public Class JobsG3aTests
         Return rows
     End Function
 
+    ''' <summary>An enrolment of its own registration with two unpaid dues (10000 now, 5000 in 30 days, tax 18%).</summary>
+    Private Shared Function Enrol() As String
+        Dim eno = Unique("J3E")
+        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
+             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = eno
+        MiveZa.global1.current_centre = "HY"
+        Return eno
+    End Function
+
     ''' <summary>A NEFT credit of a new registration and a modify request raised on it; returns the request id.</summary>
     Private Shared Function NeftRequest(action As String, amount As Integer, ByRef regno As String) As String
         regno = Unique("J3N")
@@ -170,6 +184,31 @@ Public Class JobsG3aTests
         ClickCell(f, "dgadmin", 11, 0)
         Assert.True(Find(Of Panel)(f, "PnlUploadDocument").Visible)
         Assert.Equal("Trans. to same SID", Find(Of ComboBox)(f, "cmbAction").Text)
+    End Sub
+
+    <Fact>
+    Public Sub CancelDuesTotalsTheTickedDuesAndPayments()
+        SignIn()
+        Dim eno = Enrol()
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, status) VALUES (@p0, @p1, 'PDC', '778800', CURDATE(), 5900, 'HY', 'Pending'), " &
+             "(@p2, @p1, 'PDC', '778801', CURDATE(), 2950, 'HY', 'Pending')", eno & "/P1", eno, eno & "/P2")
+        MiveZa.global1.cancelD = "M"
+        Dim dues As New MiveZa.canceldues
+        Dim pays As New MiveZa.canceldues1
+        dues.Show()
+        pays.Show()
+        Pump()
+        For Each f As Form In {dues, pays}
+            Dim grid = Find(Of DataGridView)(f, "dgschol1")
+            Assert.Equal("Total rows 2", Find(Of Label)(f, "lstat1").Text)
+            grid.Item(0, 0).Value = True
+            grid.Item(0, 1).Value = True
+            ClickCell(f, "dgschol1", 0, 1)
+        Next
+        Assert.Equal("Total Amount 15000", Find(Of Label)(dues, "lstat2").Text)
+        Assert.Equal("Total Amount 8850", Find(Of Label)(pays, "lstat2").Text)
+        dues.Close()
+        pays.Close()
     End Sub
 
 End Class
