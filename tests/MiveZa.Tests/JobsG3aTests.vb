@@ -211,4 +211,26 @@ Public Class JobsG3aTests
         pays.Close()
     End Sub
 
+    <Fact>
+    Public Sub BankReconcilationShowsTheDaysCollectionsAndDownloadsThem()
+        Dim centre = "B" & DateTime.Now.ToString("HHmmssfff")
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, paydate) VALUES " &
+             "(@p1, 'J3BC', 'DD', '100001', '2001-02-03', 4000, @p0, '2001-02-03'), (@p2, 'J3BC', 'DD', '100002', '2001-02-03', 2500, @p0, '2001-02-03')",
+             centre, centre & "/1", centre & "/2")
+        Exec("INSERT INTO depositslipins (sno, insid, amount) VALUES (0, @p0, 4000)", centre & "/1")
+        Dim f = Open("BankCollectionToolStripMenuItem")
+        Find(Of TextBox)(f, "t_date1").Text = "03022001"
+        Find(Of TextBox)(f, "t_date2").Text = "03022001"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim row = grid.Rows(RowOf(grid, 1, centre))
+        Assert.Equal({"DD", "2", "6500.00", "4000.00", "2500.00"}, Enumerable.Range(2, 5).Select(Function(c) row.Cells(c).FormattedValue.ToString()).ToArray())
+        Dim file = Path.Combine(Path.GetTempPath(), "Bconcile.xls")
+        IO.File.Delete(file)
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim lines = IO.File.ReadAllLines(file)
+        Assert.StartsWith("COLLECTEDON" & vbTab & "CENTRE" & vbTab & "MODE", lines(0))
+        Assert.Contains(lines, Function(l) l.Contains(centre & vbTab & "DD" & vbTab & "2" & vbTab & "6500.00" & vbTab & "4000.00" & vbTab & "2500.00"))
+    End Sub
+
 End Class
