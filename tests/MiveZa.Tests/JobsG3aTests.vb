@@ -79,6 +79,13 @@ Public Class JobsG3aTests
         Return rows
     End Function
 
+    ''' <summary>The rows a report viewer on the control shows, each as its cells' text.</summary>
+    Private Shared Function ViewerRows(host As Control) As List(Of String)
+        Dim viewer = host.Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer).Single()
+        Return viewer.Controls.OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).
+            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+    End Function
+
     ''' <summary>An enrolment of its own registration with two unpaid dues (10000 now, 5000 in 30 days, tax 18%).</summary>
     Private Shared Function Enrol() As String
         Dim eno = Unique("J3E")
@@ -231,6 +238,49 @@ Public Class JobsG3aTests
         Dim lines = IO.File.ReadAllLines(file)
         Assert.StartsWith("COLLECTEDON" & vbTab & "CENTRE" & vbTab & "MODE", lines(0))
         Assert.Contains(lines, Function(l) l.Contains(centre & vbTab & "DD" & vbTab & "2" & vbTab & "6500.00" & vbTab & "4000.00" & vbTab & "2500.00"))
+    End Sub
+
+    <Fact>
+    Public Sub DepositSlipListsTheCentresSlipsAndPrintsTheChosenOne()
+        Dim insid = Unique("HY/J3/")
+        Dim slip = "P" & DateTime.Now.ToString("HHmmssfff")
+        Dim today = DateTime.Today.ToString("yyyy-MM-dd")
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
+             "VALUES (@p0, 'J3DEP', 'DD', '454545', CURDATE(), 'State Bank', 3456, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
+        Exec("CALL sp_savefdepositslip1(@p0, 'HY', @p1)", slip, today)
+        Exec("CALL sp_savefdepositslip2(@p0, @p1, @p2)", insid, today, slip)
+        Dim f = Open("DepositSlipToolStripMenuItem")
+        Find(Of RadioButton)(f, "RbPrint").Checked = True
+        Dim centres = Find(Of CheckedListBox)(f, "clstudy")
+        centres.SelectedIndex = centres.Items.IndexOf("HY - Hyderabad Centre")
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        f.GetType().GetMethod("CmbSlip_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
+        Dim slips = Find(Of ComboBox)(f, "CmbSlip")
+        slips.SelectedItem = slip
+        Assert.Equal(slip, slips.SelectedItem)
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Assert.Contains(ViewerRows(Find(Of Panel)(f, "Panel9")), Function(r) r.Contains(insid) And r.Contains("3456"))
+    End Sub
+
+    <Fact>
+    Public Sub DepositSlipExportsTheInstrumentsDueForDeposit()
+        Dim insid = Unique("HY/J3/")
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
+             "VALUES (@p0, 'J3DEP', 'DD', '464646', CURDATE(), 'State Bank', 7654, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
+        Dim f = Open("DepositSlipToolStripMenuItem")
+        Dim centres = Find(Of CheckedListBox)(f, "clstudy")
+        centres.SetItemChecked(centres.Items.IndexOf("HY - Hyderabad Centre"), True)
+        Find(Of RadioButton)(f, "Rbcreate").Checked = True
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim file = Path.Combine(Path.GetTempPath(), "DueforDeposit" & DateTime.Now.ToString("HHmmssfff") & ".xlsx")
+        Dim answer = SaveAs(file)
+        Find(Of Button)(f, "Bexport").PerformClick()
+        answer.Stop()
+        Dim rows = Sheet(file)
+        Assert.Contains(rows, Function(r) r(1) = insid And r.Any(Function(c) c.StartsWith("7654")))
     End Sub
 
 End Class
