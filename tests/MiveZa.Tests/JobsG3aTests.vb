@@ -283,4 +283,28 @@ Public Class JobsG3aTests
         Assert.Contains(rows, Function(r) r(1) = insid And r.Any(Function(c) c.StartsWith("7654")))
     End Sub
 
+    <Fact>
+    Public Sub ManualDepositNamesTheStudentReadsTheDateAndAddsAndDeletesRows()
+        SignIn()
+        Dim eno = Enrol()
+        Dim host = Open("CreateDirectInstToolStripMenuItem")
+        Dim f = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.ManualDeposit).Single()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        If grid.RowCount = 0 Then Find(Of Button)(f, "bend").PerformClick()
+        For Each cell In {New With {.Col = 1, .Text = eno}, New With {.Col = 3, .Text = "SOLRENOR"}, New With {.Col = 7, .Text = "03022026"}}
+            grid.Item(cell.Col, 0).Value = cell.Text
+            grid.CurrentCell = grid.Item(cell.Col, 0)
+            f.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {grid, New DataGridViewCellEventArgs(cell.Col, 0)})
+        Next
+        Assert.Equal({"Kiran Rao", "2026-02-03"}, {grid.Item(2, 0).Value, grid.Item(7, 0).Value})
+        Find(Of Button)(f, "bend").PerformClick()
+        Assert.Equal("2 Instrument(s)", Find(Of Label)(f, "Lrows").Text)
+        Assert.Equal("SOLRENOR", grid.Item(3, 1).Value)
+        Assert.True(grid.Columns(3).ReadOnly)
+        grid.CurrentCell = grid.Item(1, 1)
+        Find(Of Button)(f, "Button1").PerformClick()
+        Assert.Equal("1 Instrument(s)", Find(Of Label)(f, "Lrows").Text)
+        Assert.Equal(eno, grid.Item(1, 0).Value)
+    End Sub
+
 End Class
