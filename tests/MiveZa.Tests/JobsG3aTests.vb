@@ -307,4 +307,59 @@ Public Class JobsG3aTests
         Assert.Equal(eno, grid.Item(1, 0).Value)
     End Sub
 
+    <Fact>
+    Public Sub BankMasterDailyStatementCarriesTheClosingBalanceAndTakesAnAdjustment()
+        Dim acno = Unique("9190")
+        Dim host = Open("FinanceToolStripMenuItem2")
+        Exec("CALL spf_insertbankmaster(@p0, 'SOLRENOR Ltd', 'NEFT', 'Fee', 'Axis Bank', 'Ameerpet')", acno)
+        Dim split = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer)
+        Click(split.Panel1.Controls.OfType(Of MiveZa.MISF).Single(), "BankMasterToolStripMenuItem")
+        Dim f = split.Panel2.Controls.OfType(Of MiveZa.FbankMaster).Single()
+        Find(Of Button)(f, "Button5").PerformClick()
+        Dim account = Find(Of ComboBox)(f, "cmb_acnum")
+        account.SelectedItem = acno
+        Dim valuedate = Find(Of DateTimePicker)(f, "dtp_valuedt")
+        Dim lostFocus = GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance)
+        valuedate.Value = New Date(2020, 1, 10)
+        lostFocus.Invoke(valuedate, {EventArgs.Empty})
+        Assert.Equal("As on 2020-01-10", Find(Of Label)(f, "L_date").Text)
+        For Each box In {New With {.Name = "t_opbal", .Text = "1000"}, New With {.Name = "t_fee", .Text = "500"}, New With {.Name = "t_other", .Text = "0"},
+                         New With {.Name = "t_bankc", .Text = "20"}, New With {.Name = "t_trans", .Text = "100"}}
+            Find(Of TextBox)(f, box.Name).Text = box.Text
+        Next
+        Typed = Function(prompt) If(prompt.Contains("Closing Balance for 10-Jan-2020 is 1380."), "Yes", "No")
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.Contains("Statement saved. Closing balance 1380.00", Messages)
+        valuedate.Value = New Date(2020, 1, 11)
+        lostFocus.Invoke(valuedate, {EventArgs.Empty})
+        Assert.Equal({"1380.00", "As on 2020-01-10"}, {Find(Of TextBox)(f, "t_opbal").Text, Find(Of Label)(f, "L_date").Text})
+
+        Find(Of Button)(f, "Button6").PerformClick()
+        Find(Of DateTimePicker)(f, "Dtp_vd").Value = New Date(2020, 1, 9)
+        Find(Of TextBox)(f, "tfee").Text = "75"
+        Find(Of Button)(f, "Button8").PerformClick()
+        Assert.Contains("Adjustment saved", Messages)
+        Assert.Equal("75.00 2020-01-09", Scalar("SELECT CONCAT(feecredits, ' ', valuedate) FROM fbankadjust WHERE acnumber = @p0 AND statementdate = '2020-01-11'", acno))
+    End Sub
+
+    <Fact>
+    Public Sub BankMasterViewsListTheAccountsAndTheirLatestStatements()
+        Dim acno = Unique("9191")
+        Dim host = Open("FinanceToolStripMenuItem2")
+        Exec("CALL spf_insertbankmaster(@p0, 'SOLRENOR Ltd', 'DD', 'Fee', 'HDFC Bank', 'Kukatpally')", acno)
+        Exec("CALL spf_insertdailybankst(@p0, '2020-03-01', 500, 100, 0, 0, 0, '')", acno)
+        Exec("CALL spf_insertdailybankst(@p0, '2020-03-02', 600, 50, 0, 10, 0, '')", acno)
+        Dim split = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer)
+        Click(split.Panel1.Controls.OfType(Of MiveZa.MISF).Single(), "BankMasterToolStripMenuItem")
+        Dim f = split.Panel2.Controls.OfType(Of MiveZa.FbankMaster).Single()
+        Dim shown = Function() As List(Of String)
+                        Return Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single().Rows.Cast(Of DataGridViewRow).
+                            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+                    End Function
+        Find(Of Button)(f, "Button4").PerformClick()
+        Assert.Contains(acno & " SOLRENOR Ltd DD Fee HDFC Bank Kukatpally", shown())
+        Find(Of Button)(f, "Button7").PerformClick()
+        Assert.Contains(shown(), Function(r) r.StartsWith(acno & " SOLRENOR Ltd HDFC Bank") And r.EndsWith(" 640.00"))
+    End Sub
+
 End Class
