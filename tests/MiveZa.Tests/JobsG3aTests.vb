@@ -59,7 +59,7 @@ Public Class JobsG3aTests
                                                                         Next
                                                                     End Sub
                                    walk(d)
-                                   all.First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = path
+                                   all.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
                                    d.AcceptButton.PerformClick()
                                Next
                            End Sub
@@ -360,6 +360,34 @@ Public Class JobsG3aTests
         Assert.Contains(acno & " SOLRENOR Ltd DD Fee HDFC Bank Kukatpally", shown())
         Find(Of Button)(f, "Button7").PerformClick()
         Assert.Contains(shown(), Function(r) r.StartsWith(acno & " SOLRENOR Ltd HDFC Bank") And r.EndsWith(" 640.00"))
+    End Sub
+
+    <Fact>
+    Public Sub VerifyBankListsPickupsAndDataFlagsAndExportsTheFlaggedLines()
+        Dim kept = Unique("K")
+        Dim other = Unique("O")
+        Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, data_flag, match_status) VALUES " &
+             "(@p0, 'HY', '2001-05-06', '515151', 2100, @p0, 'Manual'), (@p1, 'HY', '2001-05-06', '525252', 3200, @p1, 'Manual')", kept, other)
+        Dim f = Open("VerifyBankStmtToolStripMenuItem")
+        Dim pickups = Find(Of CheckedListBox)(f, "clstudy")
+        Assert.Equal({"00$DIRECT", "01$HY"}, pickups.Items.Cast(Of String).ToArray())
+        pickups.SetItemChecked(1, True)
+        Find(Of DateTimePicker)(f, "crdate1").Value = New Date(2001, 5, 6)
+        Find(Of DateTimePicker)(f, "crdate2").Value = New Date(2001, 5, 6)
+        Dim flags = Find(Of CheckedListBox)(f, "cltype")
+        Assert.Contains(other, flags.Items.Cast(Of String))
+        flags.SetItemChecked(flags.Items.IndexOf(kept), True)
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(flags, {EventArgs.Empty})
+        Find(Of Button)(f, "Button10").PerformClick()
+        Assert.Equal("Total number of records found is 1", Find(Of Label)(f, "Label6").Text)
+        Dim file = Path.Combine(Path.GetTempPath(), "AxisTransaction" & kept & ".xlsx")
+        Dim answer = SaveAs(file)
+        f.GetType().GetMethod("LinkLabel1_LinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, New LinkLabelLinkClickedEventArgs(Nothing)})
+        answer.Stop()
+        Dim rows = Sheet(file)
+        Assert.Equal(2, rows.Count)
+        Assert.Equal({"instrument_no", "515151"}, {rows(0)(6), rows(1)(6)})
+        Assert.Equal(kept, rows(1)(72))
     End Sub
 
 End Class
