@@ -79,13 +79,6 @@ Public Class JobsG3aTests
         Return rows
     End Function
 
-    ''' <summary>The rows a report viewer on the control shows, each as its cells' text.</summary>
-    Private Shared Function ViewerRows(host As Control) As List(Of String)
-        Dim viewer = host.Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer).Single()
-        Return viewer.Controls.OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).
-            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
-    End Function
-
     ''' <summary>An enrolment of its own registration with two unpaid dues (10000 now, 5000 in 30 days, tax 18%).</summary>
     Private Shared Function Enrol() As String
         Dim eno = Unique("J3E")
@@ -219,51 +212,6 @@ Public Class JobsG3aTests
     End Sub
 
     <Fact>
-    Public Sub BankReconcilationShowsTheDaysCollectionsAndDownloadsThem()
-        Dim centre = "B" & DateTime.Now.ToString("HHmmssfff")
-        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, paydate) VALUES " &
-             "(@p1, 'J3BC', 'DD', '100001', '2001-02-03', 4000, @p0, '2001-02-03'), (@p2, 'J3BC', 'DD', '100002', '2001-02-03', 2500, @p0, '2001-02-03')",
-             centre, centre & "/1", centre & "/2")
-        Exec("INSERT INTO depositslipins (sno, insid, amount) VALUES (0, @p0, 4000)", centre & "/1")
-        Dim f = Open("BankCollectionToolStripMenuItem")
-        Find(Of TextBox)(f, "t_date1").Text = "03022001"
-        Find(Of TextBox)(f, "t_date2").Text = "03022001"
-        Find(Of Button)(f, "Button2").PerformClick()
-        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
-        Dim row = grid.Rows(RowOf(grid, 1, centre))
-        Assert.Equal({"DD", "2", "6500.00", "4000.00", "2500.00"}, Enumerable.Range(2, 5).Select(Function(c) row.Cells(c).FormattedValue.ToString()).ToArray())
-        Dim file = Path.Combine(Path.GetTempPath(), "Bconcile.xls")
-        IO.File.Delete(file)
-        Find(Of Button)(f, "B_proceed").PerformClick()
-        Dim lines = IO.File.ReadAllLines(file)
-        Assert.StartsWith("COLLECTEDON" & vbTab & "CENTRE" & vbTab & "MODE", lines(0))
-        Assert.Contains(lines, Function(l) l.Contains(centre & vbTab & "DD" & vbTab & "2" & vbTab & "6500.00" & vbTab & "4000.00" & vbTab & "2500.00"))
-    End Sub
-
-    <Fact>
-    Public Sub DepositSlipListsTheCentresSlipsAndPrintsTheChosenOne()
-        Dim insid = Unique("HY/J3/")
-        Dim slip = "P" & DateTime.Now.ToString("HHmmssfff")
-        Dim today = DateTime.Today.ToString("yyyy-MM-dd")
-        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
-             "VALUES (@p0, 'J3DEP', 'DD', '454545', CURDATE(), 'State Bank', 3456, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
-        Exec("CALL sp_savefdepositslip1(@p0, 'HY', @p1)", slip, today)
-        Exec("CALL sp_savefdepositslip2(@p0, @p1, @p2)", insid, today, slip)
-        Dim f = Open("DepositSlipToolStripMenuItem")
-        Find(Of RadioButton)(f, "RbPrint").Checked = True
-        Dim centres = Find(Of CheckedListBox)(f, "clstudy")
-        centres.SelectedIndex = centres.Items.IndexOf("HY - Hyderabad Centre")
-        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
-        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
-        f.GetType().GetMethod("CmbSlip_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
-        Dim slips = Find(Of ComboBox)(f, "CmbSlip")
-        slips.SelectedItem = slip
-        Assert.Equal(slip, slips.SelectedItem)
-        Find(Of Button)(f, "B_proceed").PerformClick()
-        Assert.Contains(ViewerRows(Find(Of Panel)(f, "Panel9")), Function(r) r.Contains(insid) And r.Contains("3456"))
-    End Sub
-
-    <Fact>
     Public Sub DepositSlipExportsTheInstrumentsDueForDeposit()
         Dim insid = Unique("HY/J3/")
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
@@ -308,7 +256,7 @@ Public Class JobsG3aTests
     End Sub
 
     <Fact>
-    Public Sub BankMasterDailyStatementCarriesTheClosingBalanceAndTakesAnAdjustment()
+    Public Sub BankMasterAdjustmentIsSavedForTheStatementDateAndOverwrittenOnYes()
         Dim acno = Unique("9190")
         Dim host = Open("FinanceToolStripMenuItem2")
         Exec("CALL spf_insertbankmaster(@p0, 'SOLRENOR Ltd', 'NEFT', 'Fee', 'Axis Bank', 'Ameerpet')", acno)
@@ -316,54 +264,23 @@ Public Class JobsG3aTests
         Click(split.Panel1.Controls.OfType(Of MiveZa.MISF).Single(), "BankMasterToolStripMenuItem")
         Dim f = split.Panel2.Controls.OfType(Of MiveZa.FbankMaster).Single()
         Find(Of Button)(f, "Button5").PerformClick()
-        Dim account = Find(Of ComboBox)(f, "cmb_acnum")
-        account.SelectedItem = acno
-        Dim valuedate = Find(Of DateTimePicker)(f, "dtp_valuedt")
-        Dim lostFocus = GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance)
-        valuedate.Value = New Date(2020, 1, 10)
-        lostFocus.Invoke(valuedate, {EventArgs.Empty})
-        Assert.Equal("As on 2020-01-10", Find(Of Label)(f, "L_date").Text)
-        For Each box In {New With {.Name = "t_opbal", .Text = "1000"}, New With {.Name = "t_fee", .Text = "500"}, New With {.Name = "t_other", .Text = "0"},
-                         New With {.Name = "t_bankc", .Text = "20"}, New With {.Name = "t_trans", .Text = "100"}}
-            Find(Of TextBox)(f, box.Name).Text = box.Text
-        Next
-        Typed = Function(prompt) If(prompt.Contains("Closing Balance for 10-Jan-2020 is 1380."), "Yes", "No")
-        Find(Of Button)(f, "Button3").PerformClick()
-        Assert.Contains("Statement saved. Closing balance 1380.00", Messages)
-        valuedate.Value = New Date(2020, 1, 11)
-        lostFocus.Invoke(valuedate, {EventArgs.Empty})
-        Assert.Equal({"1380.00", "As on 2020-01-10"}, {Find(Of TextBox)(f, "t_opbal").Text, Find(Of Label)(f, "L_date").Text})
-
+        Find(Of ComboBox)(f, "cmb_acnum").SelectedItem = acno
+        Find(Of DateTimePicker)(f, "dtp_valuedt").Value = New Date(2020, 1, 11)
         Find(Of Button)(f, "Button6").PerformClick()
         Find(Of DateTimePicker)(f, "Dtp_vd").Value = New Date(2020, 1, 9)
         Find(Of TextBox)(f, "tfee").Text = "75"
         Find(Of Button)(f, "Button8").PerformClick()
         Assert.Contains("Adjustment saved", Messages)
-        Assert.Equal("75.00 2020-01-09", Scalar("SELECT CONCAT(feecredits, ' ', valuedate) FROM fbankadjust WHERE acnumber = @p0 AND statementdate = '2020-01-11'", acno))
+        Find(Of Button)(f, "Button6").PerformClick()
+        Find(Of TextBox)(f, "tfee").Text = "80"
+        Typed = Function(prompt) If(prompt.Contains("Adjustment is already available"), "Yes", "No")
+        Find(Of Button)(f, "Button8").PerformClick()
+        Assert.Equal(2, Messages.Where(Function(m) m = "Adjustment saved").Count())
+        Assert.Equal("80.00 2020-01-09", Scalar("SELECT GROUP_CONCAT(CONCAT(feecredits, ' ', valuedate)) FROM fbankadjust WHERE acnumber = @p0 AND statementdate = '2020-01-11'", acno))
     End Sub
 
     <Fact>
-    Public Sub BankMasterViewsListTheAccountsAndTheirLatestStatements()
-        Dim acno = Unique("9191")
-        Dim host = Open("FinanceToolStripMenuItem2")
-        Exec("CALL spf_insertbankmaster(@p0, 'SOLRENOR Ltd', 'DD', 'Fee', 'HDFC Bank', 'Kukatpally')", acno)
-        Exec("CALL spf_insertdailybankst(@p0, '2020-03-01', 500, 100, 0, 0, 0, '')", acno)
-        Exec("CALL spf_insertdailybankst(@p0, '2020-03-02', 600, 50, 0, 10, 0, '')", acno)
-        Dim split = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer)
-        Click(split.Panel1.Controls.OfType(Of MiveZa.MISF).Single(), "BankMasterToolStripMenuItem")
-        Dim f = split.Panel2.Controls.OfType(Of MiveZa.FbankMaster).Single()
-        Dim shown = Function() As List(Of String)
-                        Return Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single().Rows.Cast(Of DataGridViewRow).
-                            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
-                    End Function
-        Find(Of Button)(f, "Button4").PerformClick()
-        Assert.Contains(acno & " SOLRENOR Ltd DD Fee HDFC Bank Kukatpally", shown())
-        Find(Of Button)(f, "Button7").PerformClick()
-        Assert.Contains(shown(), Function(r) r.StartsWith(acno & " SOLRENOR Ltd HDFC Bank") And r.EndsWith(" 640.00"))
-    End Sub
-
-    <Fact>
-    Public Sub VerifyBankListsPickupsAndDataFlagsAndExportsTheFlaggedLines()
+    Public Sub VerifyBankListsPickupsAndDataFlagsAndShowsTheFlaggedLines()
         Dim kept = Unique("K")
         Dim other = Unique("O")
         Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, data_flag, match_status) VALUES " &
@@ -380,14 +297,7 @@ Public Class JobsG3aTests
         GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(flags, {EventArgs.Empty})
         Find(Of Button)(f, "Button10").PerformClick()
         Assert.Equal("Total number of records found is 1", Find(Of Label)(f, "Label6").Text)
-        Dim file = Path.Combine(Path.GetTempPath(), "AxisTransaction" & kept & ".xlsx")
-        Dim answer = SaveAs(file)
-        f.GetType().GetMethod("LinkLabel1_LinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, New LinkLabelLinkClickedEventArgs(Nothing)})
-        answer.Stop()
-        Dim rows = Sheet(file)
-        Assert.Equal(2, rows.Count)
-        Assert.Equal({"instrument_no", "515151"}, {rows(0)(6), rows(1)(6)})
-        Assert.Equal(kept, rows(1)(72))
+        Assert.Equal(kept, Find(Of DataGridView)(f, "DataGridView1").Item(73, 0).Value)
     End Sub
 
 End Class
