@@ -300,4 +300,34 @@ Public Class JobsG3aTests
         Assert.Equal(kept, Find(Of DataGridView)(f, "DataGridView1").Item(73, 0).Value)
     End Sub
 
+    <Fact>
+    Public Sub NeftCancelHandsTheDueBackToTheFeeScreenAsPdc()
+        SignIn()
+        Enrol()
+        Dim host = Shell()
+        For Each stale In host.Controls.Find("SplitContainer1", True).Cast(Of SplitContainer).SelectMany(Function(c) c.Panel2.Controls.OfType(Of Form)).ToList()
+            stale.Dispose()
+        Next
+        host.Show()
+        Dim dues As New MiveZa.Collectdues
+        dues.Show()
+        Pump()
+        Find(Of Button)(dues, "Button2").PerformClick()
+        Dim fees = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.feecalc5).Single()
+        Dim grid = Find(Of DataGridView)(fees, "dgschol1")
+        grid.Item(6, 0).Value = "NEFT"
+        grid.CurrentCell = grid.Item(6, 0)
+        fees.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fees, {grid, New DataGridViewCellEventArgs(6, 0)})
+        Dim neft = CType(host.Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.NEFT).Single()
+        Assert.False(grid.Enabled)
+        Find(Of Button)(neft, "Button1").PerformClick()
+        Dim mode = grid.Item(6, 0).Value
+        Dim enabled = grid.Enabled
+        dues.Close()
+        host.Hide()
+        Assert.Equal("PDC", mode)
+        Assert.True(enabled)
+        Assert.True(neft.IsDisposed)
+    End Sub
+
 End Class
