@@ -34,12 +34,32 @@ Public Class JobsG3aTests
         Return CType(home.Controls.Find("Panel7", True)(0).Controls(0), Form)
     End Function
 
+    ''' <summary>The program's shell (Eform1), shown and without the screens an earlier test left in its right pane.</summary>
+    Private Shared Function EmptyShell() As Form
+        Dim f = Shell()
+        For Each stale In f.Controls.Find("SplitContainer1", True).Cast(Of SplitContainer).SelectMany(Function(c) c.Panel2.Controls.OfType(Of Form)).ToList()
+            stale.Dispose()
+        Next
+        f.Show()
+        Return f
+    End Function
+
     ''' <summary>Clicks a cell of the screen's grid as the user does (its CellContentClick handler).</summary>
     Private Shared Sub ClickCell(f As Form, grid As String, col As Integer, row As Integer)
         f.GetType().GetMethod(grid & "_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
             Invoke(f, {Find(Of DataGridView)(f, grid), New DataGridViewCellEventArgs(col, row)})
         Pump()
     End Sub
+
+    ''' <summary>Types into a cell of the screen's grid and leaves it (its CellEndEdit handler); returns the messages it gave.</summary>
+    Private Shared Function Type(f As Form, grid As String, col As Integer, row As Integer, text As String) As String
+        Dim g = Find(Of DataGridView)(f, grid)
+        Messages.Clear()
+        g.Item(col, row).Value = text
+        g.CurrentCell = g.Item(col, row)
+        f.GetType().GetMethod(grid & "_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {g, New DataGridViewCellEventArgs(col, row)})
+        Return String.Join(" | ", Messages)
+    End Function
 
     ''' <summary>The grid's row whose cell in that column holds the value.</summary>
     Private Shared Function RowOf(grid As DataGridView, col As Integer, value As String) As Integer
@@ -304,11 +324,7 @@ Public Class JobsG3aTests
     Public Sub NeftCancelHandsTheDueBackToTheFeeScreenAsPdc()
         SignIn()
         Enrol()
-        Dim host = Shell()
-        For Each stale In host.Controls.Find("SplitContainer1", True).Cast(Of SplitContainer).SelectMany(Function(c) c.Panel2.Controls.OfType(Of Form)).ToList()
-            stale.Dispose()
-        Next
-        host.Show()
+        Dim host = EmptyShell()
         Dim dues As New MiveZa.Collectdues
         dues.Show()
         Pump()
@@ -328,6 +344,51 @@ Public Class JobsG3aTests
         Assert.Equal("PDC", mode)
         Assert.True(enabled)
         Assert.True(neft.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub NewCollectionChecksEachInstrumentsAmountDateAndNumberAsTyped()
+        SignIn()
+        Enrol()
+        Dim host = EmptyShell()
+        Dim dues As New MiveZa.CollectionNew
+        dues.Show()
+        Pump()
+        Find(Of Button)(dues, "Button2").PerformClick()
+        Dim f = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.CollectionNewReplacement).Single()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        Try
+            Assert.Equal("", Type(f, "dgschol1", 5, 0, "11805"))
+            Assert.Equal("Total amount collected 11805", Find(Of Label)(f, "lstat3").Text)
+            Assert.Equal("Amount Mismatch", Type(f, "dgschol1", 5, 1, "5880"))
+            Assert.Equal("", Type(f, "dgschol1", 7, 0, DateTime.Today.ToString("ddMMyyyy")))
+            Assert.Equal(DateTime.Today.ToString("yyyy-MM-dd"), grid.Item(7, 0).Value)
+            Assert.Equal("Please check your instrument date", Type(f, "dgschol1", 7, 1, DateTime.Today.AddDays(5).ToString("ddMMyyyy")))
+            Assert.Equal("Please enter 6 digits Instrument No", Type(f, "dgschol1", 8, 0, "12345"))
+        Finally
+            dues.Close()
+            host.Hide()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TaxDifferenceInstrumentwiseChecksTheDateAndNumberAsTyped()
+        SignIn()
+        Dim eno = Enrol()
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
+             "VALUES (@p0, @p1, 'DD', '131313', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T3", eno)
+        Dim f As New MiveZa.CollectTaxDiffInstwise
+        f.Show()
+        Pump()
+        Try
+            Assert.Equal("", Type(f, "dgschol1", 13, 0, DateTime.Today.ToString("ddMMyyyy")))
+            Assert.Equal(DateTime.Today.ToString("yyyy-MM-dd"), Find(Of DataGridView)(f, "dgschol1").Item(13, 0).Value)
+            Assert.Equal("Please check your instrument date", Type(f, "dgschol1", 13, 0, DateTime.Today.AddDays(3).ToString("ddMMyyyy")))
+            Assert.Equal("Date format Error.", Type(f, "dgschol1", 13, 0, DateTime.Today.ToString("dd-MM-yyyy")))
+            Assert.Equal("Please enter 6 digits Instrument No", Type(f, "dgschol1", 14, 0, "1234567"))
+        Finally
+            f.Close()
+        End Try
     End Sub
 
 End Class
