@@ -1,0 +1,394 @@
+Imports System.IO
+Imports System.Reflection
+Imports OfficeOpenXml
+
+''' <summary>
+''' Group 3's jobs that had no test (NEFT admin and history, collections, deposits, bank master ...), each
+''' opened from Home's menu item or the screen that opens it, as the program does, on rows the test makes.
+''' </summary>
+Public Class JobsG3aTests
+
+    Public Sub New()
+        MiveZa.global1.SetConnections()
+    End Sub
+
+    Private Shared Function Unique(prefix As String) As String
+        Threading.Thread.Sleep(2)
+        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
+    End Function
+
+    ''' <summary>Signs in, opens Home and clicks its menu item; returns the screen Home puts in Panel7.</summary>
+    Private Shared Function Open(item As String) As Form
+        SignIn()
+        Dim home As New MiveZa.Home()
+        home.Show()
+        Pump()
+        Dim mi As ToolStripItem = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
+        Dim up = mi
+        While up IsNot Nothing
+            up.Enabled = True
+            up = up.OwnerItem
+        End While
+        mi.PerformClick()
+        Pump()
+        Return CType(home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+    End Function
+
+    ''' <summary>The program's shell (Eform1), shown and without the screens an earlier test left in its right pane.</summary>
+    Private Shared Function EmptyShell() As Form
+        Dim f = Shell()
+        For Each stale In f.Controls.Find("SplitContainer1", True).Cast(Of SplitContainer).SelectMany(Function(c) c.Panel2.Controls.OfType(Of Form)).ToList()
+            stale.Dispose()
+        Next
+        f.Show()
+        Return f
+    End Function
+
+    ''' <summary>Clicks a cell of the screen's grid as the user does (its CellContentClick handler).</summary>
+    Private Shared Sub ClickCell(f As Form, grid As String, col As Integer, row As Integer)
+        f.GetType().GetMethod(grid & "_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(f, {Find(Of DataGridView)(f, grid), New DataGridViewCellEventArgs(col, row)})
+        Pump()
+    End Sub
+
+    ''' <summary>Types into a cell of the screen's grid and leaves it (its CellEndEdit handler); returns the messages it gave.</summary>
+    Private Shared Function Type(f As Form, grid As String, col As Integer, row As Integer, text As String) As String
+        Dim g = Find(Of DataGridView)(f, grid)
+        Messages.Clear()
+        g.Item(col, row).Value = text
+        g.CurrentCell = g.Item(col, row)
+        f.GetType().GetMethod(grid & "_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {g, New DataGridViewCellEventArgs(col, row)})
+        Return String.Join(" | ", Messages)
+    End Function
+
+    ''' <summary>The grid's row whose cell in that column holds the value.</summary>
+    Private Shared Function RowOf(grid As DataGridView, col As Integer, value As String) As Integer
+        Return grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(col).Value) = value).Index
+    End Function
+
+    ''' <summary>Answers the next Save As dialog with the path.</summary>
+    Private Shared Function SaveAs(path As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Save As").ToList()
+                                   Dim all As New List(Of Control)
+                                   Dim walk As Action(Of Control) = Sub(c)
+                                                                        all.Add(c)
+                                                                        For Each k As Control In c.Controls
+                                                                            walk(k)
+                                                                        Next
+                                                                    End Sub
+                                   walk(d)
+                                   all.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                   d.AcceptButton.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>The cells of the first sheet of a workbook, row by row.</summary>
+    Private Shared Function Sheet(path As String) As List(Of String())
+        Dim rows As New List(Of String())
+        Using p As New ExcelPackage(New FileInfo(path))
+            Dim ws = p.Workbook.Worksheets(1)
+            For r = 1 To ws.Dimension.End.Row
+                rows.Add(Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) ws.Cells(r, c).Text).ToArray())
+            Next
+        End Using
+        Return rows
+    End Function
+
+    ''' <summary>An enrolment of its own registration with two unpaid dues (10000 now, 5000 in 30 days, tax 18%).</summary>
+    Private Shared Function Enrol() As String
+        Dim eno = Unique("J3E")
+        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
+             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = eno
+        MiveZa.global1.current_centre = "HY"
+        Return eno
+    End Function
+
+    ''' <summary>A NEFT credit of a new registration and a modify request raised on it; returns the request id.</summary>
+    Private Shared Function NeftRequest(action As String, amount As Integer, ByRef regno As String) As String
+        regno = Unique("J3N")
+        Exec("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', @p1, @p0, @p2, @p3, NOW())",
+             regno, amount, "1001" & regno, "U" & regno)
+        Dim slno = Scalar("SELECT slno FROM neftdetails WHERE txnno = @p0", "U" & regno)
+        Dim modid = Scalar("CALL sp_insertneftmodify(@p0, '10001', 'HY')", slno)
+        Exec("CALL sp_insertneftmodifydetails(@p0, @p1, @p2, 'Wrong account', '55501234', 'UTIB0000001', 'R Parent', 'NEFT-Modification')", modid, amount, action)
+        Return modid
+    End Function
+
+    <Fact>
+    Public Sub NeftAdminListsApprovedReverseTransfersMarksThemExecutedAndExportsThem()
+        Dim regno As String = Nothing
+        Dim modid = NeftRequest("Recommend for Reverse Transfer", 6100, regno)
+        Exec("CALL sp_approveneftmodify(@p0, '10001', 'Recommend for Reverse Transfer')", modid)
+        Dim f = Open("NEFTApprovalToolStripMenuItem")
+        Find(Of TextBox)(f, "t_neftdt1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_neftdt2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of RadioButton)(f, "rbapprove").Checked = True
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgadmin1")
+        Dim row = RowOf(grid, 10, modid)
+        Assert.Equal({"U" & regno, "6100", "55501234"}, {grid.Item(1, row).Value, grid.Item(11, row).Value, grid.Item(13, row).Value})
+        grid.Item(0, row).Value = True
+        Find(Of TextBox)(f, "tremark").Text = "Refunded by cheque"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Assert.Contains("1 records updated successfully.", Messages)
+        Assert.Equal("Refunded by cheque", Scalar("SELECT revtremark FROM neftdetails WHERE txnno = @p0", "U" & regno))
+        Assert.Equal("Executed", Scalar("SELECT status FROM neftmodify WHERE modid = @p0", modid))
+
+        Dim file = Path.Combine(Path.GetTempPath(), "RevTransfer" & modid & ".xlsx")
+        Dim answer = SaveAs(file)
+        Find(Of Button)(f, "Button3").PerformClick()
+        answer.Stop()
+        Dim rows = Sheet(file)
+        Assert.Equal("Modified ID", rows(0)(10))
+        Assert.Contains(rows, Function(r) r(10) = modid And r(1) = "U" & regno)
+    End Sub
+
+    <Fact>
+    Public Sub NeftModificationAdminVerifiesAsksForMoreDocumentsAndApproves()
+        Dim regno As String = Nothing
+        Dim modid = NeftRequest("Trans. to another student (No change in Category)", 4200, regno)
+        Exec("INSERT INTO NEFTModificationUploadedDocuments (CC, UserID, FilePath, Category, Document, Modid) VALUES ('HY', '10001', @p1, 'Transfer', 'Parent letter', @p0)",
+             modid, "x_HY_" & modid)
+        Dim f = Open("NEFTApprovalToolStripMenuItem1")
+        Find(Of RadioButton)(f, "optTransfer").Checked = True
+        Find(Of Button)(f, "btnView").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgadmin")
+        ClickCell(f, "dgadmin", 12, RowOf(grid, 0, modid))
+        Dim verify = Find(Of DataGridView)(f, "DGVerify")
+        Assert.Equal({"1001" & regno, "U" & regno, "4200"}, {verify.Item(0, 0).Value, verify.Item(1, 0).Value, verify.Item(6, 0).Value})
+        Assert.StartsWith("Parent letter/", Find(Of ComboBox)(f, "cmbDocument").Items(0).ToString())
+        Find(Of TextBox)(f, "txtMoreDocument").Text = "Bank statement"
+        Find(Of Button)(f, "cmdMoreDocument").PerformClick()
+        Assert.Contains("Successfully Updated.", Messages)
+        Assert.Equal("Bank statement", Scalar("SELECT moredocuments FROM neftmodify WHERE modid = @p0", modid))
+        ClickCell(f, "dgadmin", 10, RowOf(grid, 0, modid))
+        Assert.Equal("Approved", Scalar("SELECT status FROM neftmodify WHERE modid = @p0", modid))
+        Assert.DoesNotContain(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value) = modid)
+    End Sub
+
+    <Fact>
+    Public Sub NeftModificationMarksTheDocumentsTheChosenActionNeeds()
+        Dim f = Open("StatusToolStripMenuItem")
+        Dim action = Find(Of ComboBox)(f, "cmbAction")
+        action.Items.Add("Recommend for Reverse Transfer")
+        action.SelectedIndex = 0
+        For Each needed In {"cmdBrowseNMF", "cmdPBS", "cmdCCL", "cmdHWRL"}
+            Assert.Equal(System.Drawing.Color.Red, Find(Of Button)(f, needed).BackColor)
+        Next
+        Assert.NotEqual(System.Drawing.Color.Red, Find(Of Button)(f, "cmdSSCS").BackColor)
+    End Sub
+
+    <Fact>
+    Public Sub NeftModificationHistoryShowsMyRequestAndOpensItsUpload()
+        Dim regno As String = Nothing
+        Dim modid = NeftRequest("Trans. to same SID", 3300, regno)
+        Dim f = Open("NEFTModificationHistoryToolStripMenuItem1")
+        Dim ids = Find(Of ComboBox)(f, "cmbReqID")
+        Assert.Contains(modid, ids.Items.Cast(Of String))
+        ids.Text = modid
+        Find(Of Button)(f, "cmdProceed").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgadmin")
+        Assert.Equal(1, grid.RowCount)
+        Assert.Equal({"3300", "Trans. to same SID", "Upload Document"}, {grid.Item(4, 0).Value, grid.Item(5, 0).Value, grid.Item(11, 0).Value})
+        Typed = Function(prompt) If(prompt.Contains("Your Request id : " & modid), "yes", "")
+        ClickCell(f, "dgadmin", 11, 0)
+        Assert.True(Find(Of Panel)(f, "PnlUploadDocument").Visible)
+        Assert.Equal("Trans. to same SID", Find(Of ComboBox)(f, "cmbAction").Text)
+    End Sub
+
+    <Fact>
+    Public Sub CancelDuesTotalsTheTickedDuesAndPayments()
+        SignIn()
+        Dim eno = Enrol()
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, status) VALUES (@p0, @p1, 'PDC', '778800', CURDATE(), 5900, 'HY', 'Pending'), " &
+             "(@p2, @p1, 'PDC', '778801', CURDATE(), 2950, 'HY', 'Pending')", eno & "/P1", eno, eno & "/P2")
+        MiveZa.global1.cancelD = "M"
+        Dim dues As New MiveZa.canceldues
+        Dim pays As New MiveZa.canceldues1
+        dues.Show()
+        pays.Show()
+        Pump()
+        For Each f As Form In {dues, pays}
+            Dim grid = Find(Of DataGridView)(f, "dgschol1")
+            Assert.Equal("Total rows 2", Find(Of Label)(f, "lstat1").Text)
+            grid.Item(0, 0).Value = True
+            grid.Item(0, 1).Value = True
+            ClickCell(f, "dgschol1", 0, 1)
+        Next
+        Assert.Equal("Total Amount 15000", Find(Of Label)(dues, "lstat2").Text)
+        Assert.Equal("Total Amount 8850", Find(Of Label)(pays, "lstat2").Text)
+        dues.Close()
+        pays.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DepositSlipExportsTheInstrumentsDueForDeposit()
+        Dim insid = Unique("HY/J3/")
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
+             "VALUES (@p0, 'J3DEP', 'DD', '464646', CURDATE(), 'State Bank', 7654, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
+        Dim f = Open("DepositSlipToolStripMenuItem")
+        Dim centres = Find(Of CheckedListBox)(f, "clstudy")
+        centres.SetItemChecked(centres.Items.IndexOf("HY - Hyderabad Centre"), True)
+        Find(Of RadioButton)(f, "Rbcreate").Checked = True
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim file = Path.Combine(Path.GetTempPath(), "DueforDeposit" & DateTime.Now.ToString("HHmmssfff") & ".xlsx")
+        Dim answer = SaveAs(file)
+        Find(Of Button)(f, "Bexport").PerformClick()
+        answer.Stop()
+        Dim rows = Sheet(file)
+        Assert.Contains(rows, Function(r) r(1) = insid And r.Any(Function(c) c.StartsWith("7654")))
+    End Sub
+
+    <Fact>
+    Public Sub ManualDepositNamesTheStudentReadsTheDateAndAddsAndDeletesRows()
+        SignIn()
+        Dim eno = Enrol()
+        Dim host = Open("CreateDirectInstToolStripMenuItem")
+        Dim f = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.ManualDeposit).Single()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        If grid.RowCount = 0 Then Find(Of Button)(f, "bend").PerformClick()
+        For Each cell In {New With {.Col = 1, .Text = eno}, New With {.Col = 3, .Text = "SOLRENOR"}, New With {.Col = 7, .Text = "03022026"}}
+            grid.Item(cell.Col, 0).Value = cell.Text
+            grid.CurrentCell = grid.Item(cell.Col, 0)
+            f.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {grid, New DataGridViewCellEventArgs(cell.Col, 0)})
+        Next
+        Assert.Equal({"Kiran Rao", "2026-02-03"}, {grid.Item(2, 0).Value, grid.Item(7, 0).Value})
+        Find(Of Button)(f, "bend").PerformClick()
+        Assert.Equal("2 Instrument(s)", Find(Of Label)(f, "Lrows").Text)
+        Assert.Equal("SOLRENOR", grid.Item(3, 1).Value)
+        Assert.True(grid.Columns(3).ReadOnly)
+        grid.CurrentCell = grid.Item(1, 1)
+        Find(Of Button)(f, "Button1").PerformClick()
+        Assert.Equal("1 Instrument(s)", Find(Of Label)(f, "Lrows").Text)
+        Assert.Equal(eno, grid.Item(1, 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub BankMasterAdjustmentIsSavedForTheStatementDateAndOverwrittenOnYes()
+        Dim acno = Unique("9190")
+        Dim host = Open("FinanceToolStripMenuItem2")
+        Exec("CALL spf_insertbankmaster(@p0, 'SOLRENOR Ltd', 'NEFT', 'Fee', 'Axis Bank', 'Ameerpet')", acno)
+        Dim split = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer)
+        Click(split.Panel1.Controls.OfType(Of MiveZa.MISF).Single(), "BankMasterToolStripMenuItem")
+        Dim f = split.Panel2.Controls.OfType(Of MiveZa.FbankMaster).Single()
+        Find(Of Button)(f, "Button5").PerformClick()
+        Find(Of ComboBox)(f, "cmb_acnum").SelectedItem = acno
+        Find(Of DateTimePicker)(f, "dtp_valuedt").Value = New Date(2020, 1, 11)
+        Find(Of Button)(f, "Button6").PerformClick()
+        Find(Of DateTimePicker)(f, "Dtp_vd").Value = New Date(2020, 1, 9)
+        Find(Of TextBox)(f, "tfee").Text = "75"
+        Find(Of Button)(f, "Button8").PerformClick()
+        Assert.Contains("Adjustment saved", Messages)
+        Find(Of Button)(f, "Button6").PerformClick()
+        Find(Of TextBox)(f, "tfee").Text = "80"
+        Typed = Function(prompt) If(prompt.Contains("Adjustment is already available"), "Yes", "No")
+        Find(Of Button)(f, "Button8").PerformClick()
+        Assert.Equal(2, Messages.Where(Function(m) m = "Adjustment saved").Count())
+        Assert.Equal("80.00 2020-01-09", Scalar("SELECT GROUP_CONCAT(CONCAT(feecredits, ' ', valuedate)) FROM fbankadjust WHERE acnumber = @p0 AND statementdate = '2020-01-11'", acno))
+    End Sub
+
+    <Fact>
+    Public Sub VerifyBankListsPickupsAndDataFlagsAndShowsTheFlaggedLines()
+        Dim kept = Unique("K")
+        Dim other = Unique("O")
+        Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, data_flag, match_status) VALUES " &
+             "(@p0, 'HY', '2001-05-06', '515151', 2100, @p0, 'Manual'), (@p1, 'HY', '2001-05-06', '525252', 3200, @p1, 'Manual')", kept, other)
+        Dim f = Open("VerifyBankStmtToolStripMenuItem")
+        Dim pickups = Find(Of CheckedListBox)(f, "clstudy")
+        Assert.Equal({"00$DIRECT", "01$HY"}, pickups.Items.Cast(Of String).ToArray())
+        pickups.SetItemChecked(1, True)
+        Find(Of DateTimePicker)(f, "crdate1").Value = New Date(2001, 5, 6)
+        Find(Of DateTimePicker)(f, "crdate2").Value = New Date(2001, 5, 6)
+        Dim flags = Find(Of CheckedListBox)(f, "cltype")
+        Assert.Contains(other, flags.Items.Cast(Of String))
+        flags.SetItemChecked(flags.Items.IndexOf(kept), True)
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(flags, {EventArgs.Empty})
+        Find(Of Button)(f, "Button10").PerformClick()
+        Assert.Equal("Total number of records found is 1", Find(Of Label)(f, "Label6").Text)
+        Assert.Equal(kept, Find(Of DataGridView)(f, "DataGridView1").Item(73, 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub NeftCancelHandsTheDueBackToTheFeeScreenAsPdc()
+        SignIn()
+        Enrol()
+        Dim host = EmptyShell()
+        Dim dues As New MiveZa.Collectdues
+        dues.Show()
+        Pump()
+        Find(Of Button)(dues, "Button2").PerformClick()
+        Dim fees = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.feecalc5).Single()
+        Dim grid = Find(Of DataGridView)(fees, "dgschol1")
+        grid.Item(6, 0).Value = "NEFT"
+        grid.CurrentCell = grid.Item(6, 0)
+        fees.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fees, {grid, New DataGridViewCellEventArgs(6, 0)})
+        Dim neft = CType(host.Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.NEFT).Single()
+        Assert.False(grid.Enabled)
+        Find(Of Button)(neft, "Button1").PerformClick()
+        Dim mode = grid.Item(6, 0).Value
+        Dim enabled = grid.Enabled
+        dues.Close()
+        host.Hide()
+        Assert.Equal("PDC", mode)
+        Assert.True(enabled)
+        Assert.True(neft.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub NewCollectionChecksEachInstrumentsAmountDateAndNumberAsTyped()
+        SignIn()
+        Enrol()
+        Dim host = EmptyShell()
+        Dim dues As New MiveZa.CollectionNew
+        dues.Show()
+        Pump()
+        Find(Of Button)(dues, "Button2").PerformClick()
+        Dim f = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.CollectionNewReplacement).Single()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        Try
+            Assert.Equal("", Type(f, "dgschol1", 5, 0, "11805"))
+            Assert.Equal("Total amount collected 11805", Find(Of Label)(f, "lstat3").Text)
+            Assert.Equal("Amount Mismatch", Type(f, "dgschol1", 5, 1, "5880"))
+            Assert.Equal("", Type(f, "dgschol1", 7, 0, DateTime.Today.ToString("ddMMyyyy")))
+            Assert.Equal(DateTime.Today.ToString("yyyy-MM-dd"), grid.Item(7, 0).Value)
+            Assert.Equal("Please check your instrument date", Type(f, "dgschol1", 7, 1, DateTime.Today.AddDays(5).ToString("ddMMyyyy")))
+            Assert.Equal("Please enter 6 digits Instrument No", Type(f, "dgschol1", 8, 0, "12345"))
+        Finally
+            dues.Close()
+            host.Hide()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TaxDifferenceInstrumentwiseChecksTheDateAndNumberAsTyped()
+        SignIn()
+        Dim eno = Enrol()
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
+             "VALUES (@p0, @p1, 'DD', '131313', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T3", eno)
+        Dim f As New MiveZa.CollectTaxDiffInstwise
+        f.Show()
+        Pump()
+        Try
+            Assert.Equal("", Type(f, "dgschol1", 13, 0, DateTime.Today.ToString("ddMMyyyy")))
+            Assert.Equal(DateTime.Today.ToString("yyyy-MM-dd"), Find(Of DataGridView)(f, "dgschol1").Item(13, 0).Value)
+            Assert.Equal("Please check your instrument date", Type(f, "dgschol1", 13, 0, DateTime.Today.AddDays(3).ToString("ddMMyyyy")))
+            Assert.Equal("Date format Error.", Type(f, "dgschol1", 13, 0, DateTime.Today.ToString("dd-MM-yyyy")))
+            Assert.Equal("Please enter 6 digits Instrument No", Type(f, "dgschol1", 14, 0, "1234567"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+End Class
