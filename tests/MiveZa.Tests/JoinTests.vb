@@ -90,12 +90,12 @@ Public Class JoinTests
         SignIn()
         Dim eno = Unique("T16")
         Dim plan = Unique("FP16")
-        Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, batchcode, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'P101', 'B1', 'FP1', NOW())", eno)
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, batchcode, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', '1001', 'B1', 'FP1', NOW())", eno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 30000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", eno)
-        Exec("INSERT INTO feeplans (feeplancode, centre, program, feeplanname) VALUES (@p0, 'HY', 'P101', 'Upgrade plan')", plan)
+        Exec("INSERT INTO feeplans (feeplancode, centre, program, feeplanname) VALUES (@p0, 'HY', '1001', 'Upgrade plan')", plan)
         Exec("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax) VALUES (@p0, 'FEE FL', 'Course Fee', '01-06-2027', 'PDC', 'TF', 40000, 18)", plan)
         MiveZa.global1.current_eno = eno : MiveZa.global1.current_regno = eno
-        MiveZa.global1.current_centre = "HY" : MiveZa.global1.current_program = "P101"
+        MiveZa.global1.current_centre = "HY" : MiveZa.global1.current_program = "1001"
         MiveZa.global1.current_batch = "B1" : MiveZa.global1.current_feeplan = "FP1"
         Dim shell = OpenShell()
         Dim request As New MiveZa.transfer2 With {.TopLevel = False}
@@ -140,7 +140,7 @@ Public Class JoinTests
     Public Sub TransferApprovalShowsTheRequestsFeesAndApprovesIt()
         SignIn()
         Dim eno = Unique("A16")
-        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, treason, tmode, rby, ron, status) VALUES (@p0, 'HY', 'HY', 'P101', 'P101', 'upgrade', 'Fee', '10001', NOW(), 'Forwarded')", eno)
+        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, treason, tmode, rby, ron, status) VALUES (@p0, 'HY', 'HY', '1001', '1001', 'upgrade', 'Fee', '10001', NOW(), 'Forwarded')", eno)
         Exec("INSERT INTO pfdues (eno, feehead, amount, strate, insdate, mode, feecategory, favour, tobe, stage) VALUES (@p0, 'TF', 40000, 18, '01-06-2027', 'PDC', 'Course Fee', 'FEE FL', 'Upgrade', 'C')", eno)
         Dim slno = Scalar("SELECT slno FROM transferrequest WHERE eno = @p0", eno)
         Dim home = OpenHome()

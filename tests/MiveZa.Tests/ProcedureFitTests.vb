@@ -36,7 +36,7 @@ Public Class ProcedureFitTests
     Private Shared Function NewEnrolment(regno As String) As String
         Dim eno = "HY27" & DateTime.Now.ToString("HHmmssfff")
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
-             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), 'Active', '2026')", eno, regno, "F" & regno.Substring(6))
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), 'Active', '2026')", eno, regno, "F" & regno.Substring(6))
         Threading.Thread.Sleep(2)
         Return eno
     End Function
@@ -220,7 +220,7 @@ Public Class ProcedureFitTests
         Dim regno = NewRegistration()
         Dim eno = NewEnrolment(regno)
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sbatch, dbatch, sfeeplan, dfeeplan, status, ron, aon) " &
-             "VALUES (@p0, 'HY', 'HY', 'P101', 'P102', 'HY-P101-26-A', 'HY-P102-26-A', 'HYP101FP1', 'HYP102FP1', 'Approved', NOW(), NOW())", eno)
+             "VALUES (@p0, 'HY', 'HY', '1001', '1002', 'HY-1001-26-A', 'HY-1002-26-A', 'HY1001FP1', 'HY1002FP1', 'Approved', NOW(), NOW())", eno)
         Exec("INSERT INTO pfdues (eno, scholtype, feehead, amount, strate, insdate, mode, feecategory, favour, refundable, tobe, stage) VALUES " &
              "(@p0, 'Fee', 'TF', 40000, 18, '25-12-2026 00:00:00', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 'New', 'P'), " &
              "(@p0, 'Fee', 'TF', 20000, 18, '2027-01-25', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 'New', 'P')", eno)
@@ -238,7 +238,7 @@ Public Class ProcedureFitTests
             Assert.True(grid.RowCount = 2, String.Join(" | ", Messages))
             Assert.Equal("2026-12-25", grid.Item(3, 0).Value.ToString())
             Assert.Equal("2027-01-25", grid.Item(3, 1).Value.ToString())
-            Assert.Equal("HYP102FP1", Scalar("SELECT feeplancode FROM enrollment WHERE eno = @p0", eno))
+            Assert.Equal("HY1002FP1", Scalar("SELECT feeplancode FROM enrollment WHERE eno = @p0", eno))
             grid.Item(0, 0).Value = True
             Find(Of Button)(t8, "Button6").PerformClick()
             Assert.Contains("Select 2 or more instruments to merge.", Messages)
@@ -299,7 +299,7 @@ Public Class ProcedureFitTests
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES " &
              "(@p0, 'TF', 60000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due'), " &
              "(@p0, 'TF', 10000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
-        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HYP101FP1')", regno)
+        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1')", regno)
         MiveZa.global1.current_regno = regno
         Dim host = Shell()
         For Each stale In Pane("SplitContainer1", True).Controls.OfType(Of Form)().ToList()
@@ -435,7 +435,7 @@ Public Class ProcedureFitTests
         For Each exceptions In {"ESX,FPX3,", "", ""}
             Dim regno = NewRegistration()
             Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate, exceptioncode) " &
-                 "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', '2026', '10002', NOW(), CURDATE(), @p1)", regno, exceptions)
+                 "VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'HY1001FP1', 'HY-1001-26-A', '2026', '10002', NOW(), CURDATE(), @p1)", regno, exceptions)
             sheets.Add(CInt(Scalar("SELECT MAX(slno) FROM feecalcrequest WHERE regno = @p0", regno)))
             regnos.Add(regno)
             If regnos.Count < 3 Then

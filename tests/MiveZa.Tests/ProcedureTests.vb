@@ -20,7 +20,7 @@ Public Class ProcedureTests
              "address, city, regcentre) VALUES (@p0, @p1, 'Asha Verma', 'Ravi Verma', '2011-03-09', 'F', '9876500022', " &
              "'asha@example.com', '4 Hill Road', 'Hyderabad', 'HY')", regno, "S" & stamp)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, billdate, status, exitoption) " &
-             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-27-A', 'HYP101FP1', NOW(), '2026-05-20', 'Active', @p3)", eno, regno, "S" & stamp, exitoption)
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-27-A', 'HY1001FP1', NOW(), '2026-05-20', 'Active', @p3)", eno, regno, "S" & stamp, exitoption)
         Return eno
     End Function
 

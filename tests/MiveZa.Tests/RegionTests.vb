@@ -177,7 +177,7 @@ Public Class RegionTests
         Dim eno = Unique("HYFL"), sid = Unique("SRG")
         Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex) VALUES (@p0, @p1, 'RAVI VERMA', 'ANIL VERMA', '2010-04-05', 'M')", eno, sid)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
-             "VALUES (@p0, @p0, @p1, 'HY', 'P101', 'HY-P101-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, sid)
+             "VALUES (@p0, @p0, @p1, 'HY', '1001', 'HY-1001-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, sid)
         Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF1', 'Tuition Fee', 40000, 18, '2025-06-02')", eno)
         Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, receiptno) VALUES (@p0, 'DD', '771205', '2025-06-02', 'HDFC BANK', 47200, 'R-9002')", eno)
         Exec("INSERT INTO usermaster (username, sid) VALUES (@p0, @p1)", "u" & sid, sid)

@@ -146,9 +146,9 @@ Public Class SqlServerTests
     Public Sub AdminBatchImportOfAnExistingBatchSaysItCannotBeDuplicated()
         Ui.SignIn()
         Dim batch = "D" & DateTime.Now.ToString("ddHHmmssfff")
-        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName, Capacity) VALUES ('HY', 'P101', '2026', @p0, '40')", batch)
+        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName, Capacity) VALUES ('HY', '1001', '2026', @p0, '40')", batch)
         Dim path = Sheet("adminbatchdup", {"CentreCode", "ProgramCode", "Years", "BatchName", "StartDate", "EndDate", "Capacity"},
-                         {"HY", "P101", "2026", batch, "01-04-2026", "31-03-2028", "60"})
+                         {"HY", "1001", "2026", batch, "01-04-2026", "31-03-2028", "60"})
         Dim f As New MiveZa.ImportAdminBatch
         f.Show()
         Find(Of TextBox)(f, "txtFileName").Text = path
