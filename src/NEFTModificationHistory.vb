@@ -878,7 +878,8 @@ Public Class NEFTModificationHistory
 
                     PnlUploadDocument.Visible = True
                     ' The action comes from the grid row and is locked, so the category used for
-                    ' the upload matches the confirmed request.
+                    ' the upload matches the confirmed request and its documents are marked.
+                    FillAction(modid)
                     cmbAction.Text = DocAction
                     cmbAction.Enabled = False
                     Panel11.Visible = True

@@ -204,6 +204,7 @@ Public Class JobsG3aTests
         ClickCell(f, "dgadmin", 11, 0)
         Assert.True(Find(Of Panel)(f, "PnlUploadDocument").Visible)
         Assert.Equal("Trans. to same SID", Find(Of ComboBox)(f, "cmbAction").Text)
+        Assert.Equal(System.Drawing.Color.Red, Find(Of Button)(f, "cmdBrowseNMF").BackColor)
     End Sub
 
     <Fact>
