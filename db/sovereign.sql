@@ -7320,11 +7320,12 @@ BEGIN
     END IF;
 END $$
 
--- Dues without a club get one each (by due date).
+-- Dues without a club get one each (by due date); a registration number means its enrolment's.
 DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
 BEGIN
     DECLARE m INT;
+    SET eno = g3_eno(eno);
     SELECT IFNULL(MAX(d.clubid), 0) INTO m FROM dues d WHERE d.eno = eno;
     SET @g4_club = m;
     UPDATE dues d SET d.clubid = (@g4_club := @g4_club + 1)
@@ -7332,10 +7333,12 @@ BEGIN
     SELECT 'OK' AS result;
 END $$
 
--- The dues to collect, one row a club: Category, Favour, Insdate, Mode, stax, Fee, Refundable, clubid, splitid.
+-- The dues to collect, one row a club: Category, Favour, Insdate, Mode, stax, Fee, Refundable, clubid, splitid
+-- (of its enrolment when given a registration number: escreen1 opens feecalc3 on an enrolled one).
 DROP PROCEDURE IF EXISTS sp_collection1 $$
 CREATE PROCEDURE sp_collection1(IN eno VARCHAR(1000))
 BEGIN
+    SET eno = g3_eno(eno);
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
            MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
