@@ -1,0 +1,467 @@
+Imports System.IO
+Imports OfficeOpenXml
+
+''' <summary>
+''' Group 4's jobs that had no test (exports, MIS, test schedules, masters, search), each opened from
+''' Home's menu item as the program opens it, on rows the test makes.
+''' </summary>
+Public Class JobsG4Tests
+
+    Private Shared ReadOnly Today As Date = DateTime.Today
+    Private Shared ReadOnly D1 As String = Today.AddDays(-2).ToString("ddMMyyyy")
+    Private Shared ReadOnly D2 As String = Today.AddDays(2).ToString("ddMMyyyy")
+
+    Public Sub New()
+        MiveZa.global1.SetConnections()
+    End Sub
+
+    ''' <summary>Signs in, opens Home and clicks its menu item; returns the screen Home puts in Panel7.</summary>
+    Private Shared Function Open(item As String, Optional splr As String = "") As Form
+        SignIn()
+        MiveZa.global1.SPLR = splr
+        Dim home As New MiveZa.Home()
+        home.Show()
+        Pump()
+        Dim mi As ToolStripItem = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
+        Dim up = mi
+        While up IsNot Nothing
+            up.Enabled = True
+            up = up.OwnerItem
+        End While
+        mi.PerformClick()
+        Pump()
+        Return CType(home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+    End Function
+
+    ''' <summary>Sets the from/to date boxes and clicks the button.</summary>
+    Private Shared Sub Go(f As Form, button As String, Optional from As String = Nothing, Optional upto As String = Nothing)
+        Find(Of TextBox)(f, "t_date1").Text = If(from, D1)
+        Find(Of TextBox)(f, "t_date2").Text = If(upto, D2)
+        Find(Of Button)(f, button).PerformClick()
+        Pump()
+    End Sub
+
+    ''' <summary>Removes earlier exports named by the pattern (in the temp folder).</summary>
+    Private Shared Sub Clear(pattern As String)
+        For Each p In Directory.GetFiles(Path.GetTempPath(), pattern)
+            File.Delete(p)
+        Next
+    End Sub
+
+    ''' <summary>The rows of the first sheet of the export named by the pattern, each by its header.</summary>
+    Private Shared Function Sheet(pattern As String) As List(Of Dictionary(Of String, String))
+        Dim file = Directory.GetFiles(Path.GetTempPath(), pattern).SingleOrDefault()
+        Assert.True(file IsNot Nothing, pattern & " was not written: " & String.Join(" | ", Messages))
+        Dim rows As New List(Of Dictionary(Of String, String))
+        Using p As New ExcelPackage(New FileInfo(file))
+            Dim ws = p.Workbook.Worksheets(1)
+            For r = 2 To ws.Dimension.End.Row
+                Dim row As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                For c = 1 To ws.Dimension.End.Column
+                    row(ws.Cells(1, c).Text) = ws.Cells(r, c).Text
+                Next
+                rows.Add(row)
+            Next
+        End Using
+        Return rows
+    End Function
+
+    Private Shared Function Row(rows As List(Of Dictionary(Of String, String)), column As String, value As String) As Dictionary(Of String, String)
+        Dim found = rows.Where(Function(r) r(column) = value).ToList()
+        Assert.True(found.Count = 1, value & " in " & column & ": " & found.Count & " rows of " & rows.Count)
+        Return found(0)
+    End Function
+
+    ''' <summary>A registration and its enrolment at the centre; returns the enrolment number.</summary>
+    Private Shared Function Student(Optional centre As String = "HY", Optional result As String = Nothing) As String
+        Threading.Thread.Sleep(2)
+        Dim eno = "J4" & DateTime.Now.ToString("ddHHmmssfff")
+        Exec("INSERT INTO registration (regno, candidatename, candidatemobile, currentclass, regcentre, testcentre, testdate, regdate, programcode, result) " &
+             "VALUES (@p0, 'Asha Nair', '9876512345', '09', @p1, 'T01', @p2, NOW(), 'P101', @p3)", "R" & eno, centre, Today, result)
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, batchcode, feeplancode, enrdate, billdate, status) " &
+             "VALUES (@p0, @p1, @p2, 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), NOW(), 'Active')", eno, "R" & eno, centre)
+        Return eno
+    End Function
+
+    Private Shared Sub Payment(eno As String, insid As String, mode As String, amount As Integer, Optional bank As String = "HDFC Bank",
+                               Optional status As String = Nothing, Optional category As String = "Course Fee", Optional instax As Object = Nothing)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, paydate, centre, category, status, statusdate, instax, enteredby) " &
+             "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p4, 'HY', @p7, @p8, IF(@p8 IS NULL, NULL, NOW()), @p9, '10001')",
+             insid, eno, mode, insid.Substring(insid.Length - 6), Today, bank, amount, category, status, If(instax, DBNull.Value))
+    End Sub
+
+    ''' <summary>Raises a protected event method of a control (OnLostFocus, OnCellClick …) as the user's action does.</summary>
+    Private Shared Sub Raise(c As Control, method As String, e As EventArgs)
+        c.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    ' ---------------------------------------------------------------- exports
+
+    <Fact>
+    Public Sub FeeduesDataExportsTheCentresDuesWithTheirTax()
+        Dim eno = Student()
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour) VALUES (@p0, 'TF', 10000, 18, @p1, 'PDC', 'Course Fee', 'FL')", eno, Today)
+        Dim f = Open("FeeduesToolStripMenuItem", "XID")
+        Clear("ExportDues.xlsx")
+        Go(f, "B_proceed")
+        Assert.Equal("1800", Row(Sheet("ExportDues.xlsx"), "eno", eno)("tax"))
+    End Sub
+
+    <Fact>
+    Public Sub ReportOnExitExportsTheEnrolmentsThatTookTheExitOption()
+        Dim eno = Student()
+        Exec("UPDATE enrollment SET exitoption = 'Exit after Year 1', exitdate = NOW() WHERE eno = @p0", eno)
+        Dim f = Open("ReportOnExitToolStripMenuItem")
+        Clear("ExportDues.xlsx")
+        Go(f, "B_proceed", upto:=Today.AddDays(60).ToString("ddMMyyyy"))
+        Assert.Equal("Exit after Year 1", Row(Sheet("ExportDues.xlsx"), "eno", eno)("exitoption"))
+    End Sub
+
+    <Fact>
+    Public Sub EnrollmentDataExportsTheEnrolmentsOfTheDates()
+        Dim eno = Student()
+        Dim f = Open("EnrollmentDataToolStripMenuItem", "XED")
+        Clear("EnrollmentData.xlsx")
+        Find(Of RadioButton)(f, "rbenr").Checked = True
+        Go(f, "B_proceed")
+        Assert.Equal("Asha Nair", Row(Sheet("EnrollmentData.xlsx"), "eno", eno)("candidatename"))
+    End Sub
+
+    <Fact>
+    Public Sub AxisBankExportListsTheAxisTransfersOnly()
+        Dim eno = Student()
+        Payment(eno, eno & "A1", "NEFT", 5000, "Axis Bank")
+        Payment(eno, eno & "A2", "NEFT", 6000, "HDFC Bank")
+        Dim f = Open("ExportAxisBankDataToolStripMenuItem")
+        Clear("CorFinExportAxisBtxn.xlsx")
+        Go(f, "Button4")
+        Dim rows = Sheet("CorFinExportAxisBtxn.xlsx")
+        Assert.Equal("5000", Row(rows, "insid", eno & "A1")("amount").Split("."c)(0))
+        Assert.DoesNotContain(rows, Function(r) r("insid") = eno & "A2")
+    End Sub
+
+    <Fact>
+    Public Sub BouncingInstrumentsExportsTheBouncedWithWhatWasRecovered()
+        Dim eno = Student()
+        Payment(eno, eno & "B1", "PDC", 7000, status:="Bounced")
+        Exec("INSERT INTO payments (insid, eno, mode, amount, grem, paydate) VALUES (@p0, @p1, 'DD', 7000, @p2, @p3)", eno & "B2", eno, "against " & (eno & "B1").Substring((eno & "B1").Length - 6), Today)
+        Dim f = Open("BouncingInstrumentsToolStripMenuItem")
+        Clear("ExpBouncedData.xlsx")
+        Go(f, "B_proceed")
+        Dim bounced = Row(Sheet("ExpBouncedData.xlsx"), "insid", eno & "B1")
+        Assert.Equal("7000", bounced("recovered").Split("."c)(0))
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmationExportListsTheConfirmedNeftReceipts()
+        Dim eno = Student()
+        Payment(eno, eno & "C1", "NEFT", 8200)
+        Dim f = Open("ExportConfirmationDataToolStripMenuItem")
+        Clear("CorFinExportConfirmation.xlsx")
+        Go(f, "Button4")
+        Assert.Equal("R" & eno, Row(Sheet("CorFinExportConfirmation.xlsx"), "insid", eno & "C1")("regno"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportFeeduesDataExportsTheDuesOfTheBilledEnrolments()
+        Dim eno = Student()
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour) VALUES (@p0, 'TF', 20000, 18, @p1, 'PDC', 'Course Fee', 'FL')", eno, Today.AddDays(90))
+        Dim f = Open("ExportFeeduesDataToolStripMenuItem")
+        Clear("ExportDuesData_Bill*.xlsx")
+        Find(Of RadioButton)(f, "optBillDate").Checked = True
+        Go(f, "B_proceed")
+        Assert.Equal("3600", Row(Sheet("ExportDuesData_Bill*.xlsx"), "eno", eno)("tax"))
+    End Sub
+
+    <Fact>
+    Public Sub EnrolmentExportGivesTheFeeAndWhatWasPaid()
+        Dim eno = Student()
+        Exec("INSERT INTO dues (eno, feehead, amount, duedate) VALUES (@p0, 'TF', 30000, @p1), (@p0, 'TF', 20000, @p1)", eno, Today)
+        Payment(eno, eno & "E1", "DD", 12000)
+        Payment(eno, eno & "E2", "PDC", 9000, status:="Bounced")
+        Dim f = Open("ExportEnrolmentDataToolStripMenuItem")
+        Clear("CorFinEnrollmentDat.xlsx")
+        Find(Of RadioButton)(f, "rbedate").Checked = True
+        Go(f, "B_proceed")
+        Dim r = Row(Sheet("CorFinEnrollmentDat.xlsx"), "eno", eno)
+        Assert.Equal("50000", r("totalfee").Split("."c)(0))
+        Assert.Equal("12000", r("paid").Split("."c)(0))
+    End Sub
+
+    <Fact>
+    Public Sub FeedetailsExportListsTheNeftAdvicesValidInTheDates()
+        Dim eno = Student()
+        Exec("INSERT INTO neftdetails (regno, category, centre, amount, programcode, validtill, accountno) VALUES (@p0, 'Registration', 'HY', 1500, 'P101', @p1, @p2)", "R" & eno, Today, "AC" & eno)
+        Dim f = Open("ExportFeedetailsToolStripMenuItem1")
+        Clear("Feedetails.xlsx")
+        Find(Of RadioButton)(f, "optValidity").Checked = True
+        Go(f, "B_proceed")
+        Assert.Equal("1500", Row(Sheet("Feedetails.xlsx"), "accountno", "AC" & eno)("amount"))
+    End Sub
+
+    <Fact>
+    Public Sub NeftModificationExportListsTheRequestsLines()
+        Dim eno = Student()
+        Exec("INSERT INTO neftmodify (neftslno, raisedby, centre, raisedon, status) VALUES ('77', '10001', 'HY', NOW(), 'Raised')")
+        Dim modid = Scalar("SELECT MAX(modid) FROM neftmodify")
+        Exec("INSERT INTO neftmodifydetails (modid, regno, oldamount, newamount, category, mode) VALUES (@p0, @p1, 5000, 4500, 'Course Fee', 'NEFT')", modid, "R" & eno)
+        Dim f = Open("ExportNEFTModificationDetailsToolStripMenuItem")
+        Clear("NEFTModifyDetails_2.xlsx")
+        Find(Of RadioButton)(f, "optNMD").Checked = True
+        Go(f, "btnDownload")
+        Assert.Equal("4500", Row(Sheet("NEFTModifyDetails_2.xlsx"), "regno", "R" & eno)("newamount"))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentsExportListsTheInstrumentsDatedInTheDates()
+        Dim eno = Student()
+        Payment(eno, eno & "P1", "DD", 4400)
+        Dim f = Open("ExportPaymentsDataToolStripMenuItem")
+        Clear("CorFinExportPayments.xlsx")
+        Find(Of RadioButton)(f, "RadioButton1").Checked = True
+        Go(f, "B_proceed")
+        Assert.Equal(eno, Row(Sheet("CorFinExportPayments.xlsx"), "insid", eno & "P1")("eno"))
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationDataExportsAndCountsTheRegistrationsOfTheTestDates()
+        Dim eno = Student()
+        Dim f = Open("ExportRegistrationDataToolStripMenuItem")
+        Clear("CorRegData.xlsx")
+        Find(Of RadioButton)(f, "Rbtdate").Checked = True
+        Go(f, "B_proceed")
+        Assert.Equal("Asha Nair", Row(Sheet("CorRegData.xlsx"), "regno", "R" & eno)("candidatename"))
+        Find(Of Button)(f, "Button2").PerformClick()
+        Dim count = Scalar("SELECT COUNT(*) FROM registration WHERE testdate BETWEEN @p0 AND @p1", Today.AddDays(-2), Today.AddDays(2))
+        Assert.Equal(count, Find(Of Label)(f, "Label2").Text)
+    End Sub
+
+    <Fact>
+    Public Sub ResultExportListsTheTestResultsOfTheDates()
+        Dim eno = Student()
+        Exec("INSERT INTO TestResultsNew (regno, sname, testname, testdate, subject, marks, maxmarks) VALUES (@p0, 'Asha Nair', 'NSAT', @p1, 'Physics', 47, 60)", "R" & eno, Today)
+        Dim f = Open("ExportResultDataToolStripMenuItem")
+        Clear("ExportResult.xlsx")
+        Go(f, "B_proceed")
+        Assert.Equal("47", Row(Sheet("ExportResult.xlsx"), "regno", "R" & eno)("marks").Split("."c)(0))
+    End Sub
+
+    <Fact>
+    Public Sub ValidationExportListsTheInstrumentsWithTheirStatus()
+        Dim eno = Student()
+        Payment(eno, eno & "V1", "PDC", 3300, status:="Cleared")
+        Dim f = Open("ExportValidationDataToolStripMenuItem")
+        Clear("CorFinExportValidation.xlsx")
+        Go(f, "B_proceed")
+        Assert.Equal("Cleared", Row(Sheet("CorFinExportValidation.xlsx"), "insid", eno & "V1")("status"))
+    End Sub
+
+    <Fact>
+    Public Sub RpiMasterDataExportsTheEnrolmentsOfTheNumbersDigits()
+        Dim eno = "9" & DateTime.Now.ToString("ddHHmmssfff") & "1"
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, status) VALUES (@p0, NULL, 'HY', 'P101', 'Active')", eno)
+        Dim f = Open("ExportRPIMasterDataToolStripMenuItem1")
+        Clear("RPI_Masterdata_*.xlsx")
+        For i = 1 To 9
+            Find(Of TextBox)(f, "txtR" & i).Text = eno(i - 1).ToString()
+        Next
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        Dim rows = Sheet("RPI_Masterdata_*.xlsx")
+        Assert.Equal("P101", Row(rows, "eno", eno)("cprogram"))
+        Assert.All(rows, Sub(r) Assert.StartsWith(eno.Substring(0, 9), r("eno")))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentsDataExportsTheCentresInstruments()
+        Dim eno = Student()
+        Payment(eno, eno & "Q1", "DD", 2100)
+        Dim f = Open("PaymentsToolStripMenuItem", "XID")
+        Clear("PaymentDataInstDate.xlsx")
+        Find(Of RadioButton)(f, "RadioButton1").Checked = True
+        Go(f, "B_proceed")
+        Assert.Equal(eno, Row(Sheet("PaymentDataInstDate.xlsx"), "insid", eno & "Q1")("eno"))
+    End Sub
+
+    <Fact>
+    Public Sub SelectedNotJoinedExportsTheSelectedWhoDidNotEnrol()
+        Dim joined = Student(result:="Selected")
+        Dim regno = "RS" & DateTime.Now.ToString("ddHHmmssfff")
+        Exec("INSERT INTO registration (regno, candidatename, regcentre, testdate, result) VALUES (@p0, 'Vikram Shah', 'HY', @p1, 'Selected')", regno, Today)
+        Dim f = Open("SelectedNotJoinedToolStripMenuItem", "XED")
+        Clear("ExportSNJ.xlsx")
+        Go(f, "B_proceed")
+        Dim rows = Sheet("ExportSNJ.xlsx")
+        Assert.Equal("Vikram Shah", Row(rows, "regno", regno)("candidatename"))
+        Assert.DoesNotContain(rows, Function(r) r("regno") = "R" & joined)
+    End Sub
+
+    <Fact>
+    Public Sub TaxDifferenceReportExportsTheDemandAndTheCollection()
+        Dim eno = Student()
+        Payment(eno, eno & "T1", "DD", 11500, instax:=15)
+        Payment(eno, eno & "T2", "DD", 100, category:="Tax Difference")
+        Dim owed = Scalar("SELECT difference FROM strdt1 WHERE enrollmentno = @p0", eno)
+        Dim f = Open("STDifferenceDemandToolStripMenuItem1")
+        Clear("CorFinExportTaxDifference.xlsx")
+        Find(Of Button)(f, "Button5").PerformClick()
+        Pump()
+        Assert.Equal(CDec(owed), CDec(Row(Sheet("CorFinExportTaxDifference.xlsx"), "enrollmentno", eno)("difference")))
+        Clear("CorFinExportTaxDifference.xlsx")
+        Find(Of Button)(f, "Button6").PerformClick()
+        Pump()
+        Assert.Equal("100", Row(Sheet("CorFinExportTaxDifference.xlsx"), "enrollmentno", eno)("taxpaid").Split("."c)(0))
+    End Sub
+
+    <Fact>
+    Public Sub StrCollectionExportsTheTaxCollectedAtTheCentres()
+        Dim eno = Student()
+        Payment(eno, eno & "S1", "DD", 250, category:="Tax Difference")
+        Dim f = Open("STRCollectionToolStripMenuItem1")
+        Clear("Exportpayc2.xlsx")
+        Go(f, "B_proceed")
+        Assert.Equal(eno, Row(Sheet("Exportpayc2.xlsx"), "insid", eno & "S1")("eno"))
+    End Sub
+
+    <Fact>
+    Public Sub SmsDeliveryStatusExportsTheDaysReportOfTheMobile()
+        Dim mobile = "98" & DateTime.Now.ToString("ddHHmmssf")
+        Dim day = Today.AddDays(-5)
+        Exec("INSERT INTO SMSDeliveryStatus (DeliveryDate, Sender, Keyword, MobNo, DeliveryLink, DeliveryMsg) VALUES (@p0, 'SOVRGN', 'REG', @p1, 'http://l.example/1', 'DELIVRD')", day.ToString("yyyy-MM-dd") & " 10:15:00", mobile)
+        Dim f = Open("SMSDeliveryStatusToolStripMenuItem")
+        Find(Of DateTimePicker)(f, "Date1").Value = day
+        Find(Of Button)(f, "cmdDownload").PerformClick()
+        Pump()
+        Assert.Contains("Ready to Export", Messages)
+        Clear("SMSDeliveryReport" & day.ToString("ddMMyyyy") & ".xlsx")
+        Find(Of TextBox)(f, "txtMobileNo").Text = mobile
+        Find(Of Button)(f, "cmdExport").PerformClick()
+        Pump()
+        Dim rows = Sheet("SMSDeliveryReport" & day.ToString("ddMMyyyy") & ".xlsx")
+        Assert.Equal("DELIVRD", Row(rows, "MobNo", mobile)("DeliveryMsg"))
+        Assert.Single(rows)
+    End Sub
+
+    ' ---------------------------------------------------------------- masters, search, batches
+
+    <Fact>
+    Public Sub StudyAndTestCentresListTheCentresOfTheFilter()
+        Dim tc = "Q" & DateTime.Now.ToString("mmssf")
+        Exec("INSERT INTO testcentres (tccode, tcname, city, controlcentre) VALUES (@p0, 'Lakeview Hall', 'Mysuru', 'HY')", tc)
+        Dim f = Open("TestCentresToolStripMenuItem1")
+        Find(Of TextBox)(f, "t_search").Text = tc
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgtest")
+        Assert.Equal("Lakeview Hall", grid.Rows(0).Cells("Name").Value.ToString())
+        Assert.Equal("Displaying 1 rows.", Find(Of Label)(f, "lstat1").Text)
+        f = Open("StudyCentresToolStripMenuItem1")
+        Find(Of TextBox)(f, "t_search").Text = "HY"
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        grid = Find(Of DataGridView)(f, "dgtest")
+        Dim name = Scalar("SELECT centrename FROM centres WHERE centre = 'HY'")
+        Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Code").Value) = "HY" AndAlso CStr(r.Cells("Name").Value) = name)
+    End Sub
+
+    <Fact>
+    Public Sub ViewExistingScholarshipsListsTheValidOrTheExpired()
+        Dim name = "Merit " & DateTime.Now.ToString("ddHHmmssfff")
+        Exec("INSERT INTO Scholarship (ScholarshipName, ScholType, FeeHeads, SValue, ValidFrom, ValidTill) VALUES (@p0, 'Percent', 'TF', '10', @p1, @p2)", name, Today.AddDays(-30), Today.AddDays(-1))
+        Dim f = Open("ViewExistingToolStripMenuItem")
+        Find(Of RadioButton)(f, "optExpired").Checked = True
+        Find(Of Button)(f, "btnView").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgresult")
+        Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("ScholarshipName").Value) = name)
+        Find(Of RadioButton)(f, "optValid").Checked = True
+        Find(Of Button)(f, "btnView").PerformClick()
+        Assert.DoesNotContain(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("ScholarshipName").Value) = name)
+    End Sub
+
+    <Fact>
+    Public Sub EnrolmentSearchShowsTheStudentOfTheMobile()
+        Dim eno = Student()
+        Dim mobile = "97" & eno.Substring(eno.Length - 8)
+        Exec("UPDATE registration SET candidatemobile = @p0, fathername = 'Gopal Nair' WHERE regno = @p1", mobile, "R" & eno)
+        Dim f = Open("SearchToolStripMenuItem1")
+        Find(Of TextBox)(f, "t_search").Text = mobile
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Assert.Equal("Found records 1", Find(Of Label)(f, "Ltotal").Text)
+        Assert.Equal("Asha Nair", Find(Of Control)(f, "lsname").Text)
+        Assert.Equal("Gopal Nair", Find(Of Control)(f, "lfname").Text)
+        Assert.Equal(eno, Find(Of Control)(f, "leno").Text)
+    End Sub
+
+    <Fact>
+    Public Sub MergeSidGivesTheListedStudentsTheRetainedSid()
+        Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
+        Dim regnos = {"2604" & stamp & "0001", "2604" & stamp & "0002", "2604" & stamp & "0003"}
+        For i = 0 To 2
+            Exec("INSERT INTO registration (regno, sid, candidatename, dateofbirth, regcentre) VALUES (@p0, @p1, 'Ravi Kumar', '2011-02-03', 'HY')", regnos(i), "S" & stamp & i)
+        Next
+        Dim f = Open("MergeSIDToolStripMenuItem")
+        MiveZa.global1.DEFAULTUSER = "M" & stamp
+        Dim n = 0
+        Typed = Function(prompt) regnos(Math.Min(n, 2))
+        For n = 0 To 2
+            Find(Of Button)(f, "cmdAdd").PerformClick()
+            Pump()
+        Next
+        Typed = Nothing
+        Dim grid = Find(Of DataGridView)(f, "DG1")
+        Assert.Equal(3, grid.Rows.Count)
+        grid.Rows(0).Cells(0).Value = True
+        Raise(grid, "OnCellClick", New DataGridViewCellEventArgs(0, 0))
+        Find(Of Button)(f, "cmdMerge").PerformClick()
+        Assert.False(grid.Visible)
+        Assert.Equal("S" & stamp & "0", Scalar("SELECT sid FROM registration WHERE regno = @p0", regnos(1)))
+        Assert.Equal("S" & stamp & "0", Scalar("SELECT sid FROM registration WHERE regno = @p0", regnos(2)))
+    End Sub
+
+    <Fact>
+    Public Sub BatchDetailsInsertsFindsAndEndsTheEnrolmentsBatch()
+        Dim eno = Student()
+        Dim batch = "HY-B" & eno.Substring(eno.Length - 6)
+        Dim f = Open("DetailsToolStripMenuItem", "BAX")
+        Find(Of TextBox)(f, "tsearch").Text = eno
+        Dim yes = AnswerInputBox("Insert Batch", "YES")
+        Find(Of Button)(f, "Button3").PerformClick()
+        Pump()
+        yes.Stop()
+        Find(Of TextBox)(f, "teno").Text = eno
+        Find(Of TextBox)(f, "tstudy").Text = "HY"
+        Find(Of TextBox)(f, "tbatch").Text = batch
+        Find(Of Button)(f, "binsert").PerformClick()
+        Assert.Contains("Successfully Inserted.", Messages)
+        Assert.Equal(batch, Scalar("SELECT batchcode FROM enrollment WHERE eno = @p0", eno))
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.Equal("Found records 1", Find(Of Label)(f, "Ltotal").Text)
+        Assert.Equal(batch, Find(Of TextBox)(f, "tbatch").Text)
+        Find(Of TextBox)(f, "treason").Text = "left the batch"
+        Find(Of Button)(f, "bend").PerformClick()
+        Assert.Contains("Successfully Ended.", Messages)
+        Assert.StartsWith("left the batch-10001", Scalar("SELECT reason FROM batchassociation WHERE eno = @p0 AND endedon IS NOT NULL", eno))
+    End Sub
+
+    <Fact>
+    Public Sub StudentListExportsTheBatchOfTheCentreAndClass()
+        Dim eno = Student()
+        Dim batch = "HY-L" & eno.Substring(eno.Length - 6)
+        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', 'P101', '2026', @p0)", batch)
+        Exec("UPDATE enrollment SET batchcode = @p0 WHERE eno = @p1", batch, eno)
+        Dim f = Open("DetailsToolStripMenuItem1", "BAX")
+        Dim centre = Find(Of ComboBox)(f, "cmbcentre")
+        centre.SelectedItem = "HY"
+        Dim cls = Find(Of ComboBox)(f, "cmbclass")
+        cls.SelectedItem = "09"
+        Raise(cls, "OnLostFocus", EventArgs.Empty)
+        Dim batches = Find(Of ComboBox)(f, "cmbbatch")
+        Assert.Contains(batch, batches.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        batches.SelectedItem = batch
+        Clear("ExportClassBatch.xlsx")
+        Find(Of Button)(f, "Button3").PerformClick()
+        Pump()
+        Dim rows = Sheet("ExportClassBatch.xlsx")
+        Assert.Equal("Asha Nair", Row(rows, "eno", eno)("candidatename"))
+        Assert.Single(rows)
+    End Sub
+
+End Class
