@@ -15,11 +15,15 @@ Public Class JobsG4Tests
         MiveZa.global1.SetConnections()
     End Sub
 
+    ''' <summary>The program's Home (its default instance, which screens name as Home).</summary>
+    Private Shared Home As MiveZa.Home
+
     ''' <summary>Signs in, opens Home and clicks its menu item; returns the screen Home puts in Panel7.</summary>
     Private Shared Function Open(item As String, Optional splr As String = "") As Form
         SignIn()
         MiveZa.global1.SPLR = splr
-        Dim home As New MiveZa.Home()
+        Dim forms = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Home = CType(forms.GetType().GetProperty("Home").GetValue(forms), MiveZa.Home)
         home.Show()
         Pump()
         Dim mi As ToolStripItem = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
@@ -462,6 +466,131 @@ Public Class JobsG4Tests
         Dim rows = Sheet("ExportClassBatch.xlsx")
         Assert.Equal("Asha Nair", Row(rows, "eno", eno)("candidatename"))
         Assert.Single(rows)
+    End Sub
+
+    ' ---------------------------------------------------------------- MIS (Finance)
+
+    ''' <summary>Home > MIS > Finance, then the MIS menu's item: the report screen it puts beside the menu.</summary>
+    Private Shared Function Mis(item As String) As Form
+        Dim shell = Open("FinanceToolStripMenuItem2")
+        Dim split = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer)
+        Click(CType(split.Panel1.Controls(0), Form), item)
+        Return split.Panel2.Controls.OfType(Of Form).Last()
+    End Function
+
+    Private Shared Function Grid(f As Form) As DataGridView
+        Return Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
+    End Function
+
+    Private Shared Function OddDay() As Date
+        Return New Date(1995, 1, 1).AddDays(DateTime.Now.Ticks \ 10000 Mod 7000)
+    End Function
+
+    <Fact>
+    Public Sub TabSalesAndCollectionTotalTheTabletsOfTheDates()
+        Dim day = OddDay()
+        Exec("INSERT INTO tabsales (regno, centre, tabmodel, salesdate, amount, collectedon, collected) VALUES ('RT1', 'HY', 'Tab A', @p0, 12000, @p0, 11000), ('RT2', 'HY', 'Tab A', @p0, 3500, @p0, 3500)", day)
+        Dim f = Mis("SalesToolStripMenuItem1")
+        Go(f, "Button1", day.ToString("ddMMyyyy"), day.ToString("ddMMyyyy"))
+        Assert.Equal(2, Grid(f).RowCount)
+        Assert.EndsWith("15,500 __ 2 row(s)", Find(Of Label)(f, "Label1").Text)
+        f = Mis("CollectionToolStripMenuItem1")
+        Go(f, "Button1", day.ToString("ddMMyyyy"), day.ToString("ddMMyyyy"))
+        Assert.EndsWith("14,500 __ 2 row(s)", Find(Of Label)(f, "Label1").Text)
+    End Sub
+
+    <Fact>
+    Public Sub NeftModifyListsTheModificationsRaisedInTheDates()
+        Dim day = OddDay()
+        Exec("INSERT INTO neftmodify (neftslno, raisedby, centre, raisedon, status) VALUES ('91', '10001', 'HY', @p0, 'Raised')", day)
+        Dim f = Mis("NEFTModifyToolStripMenuItem")
+        Go(f, "Button1", day.ToString("ddMMyyyy"), day.ToString("ddMMyyyy"))
+        Dim g = Grid(f)
+        Assert.Equal(1, g.RowCount)
+        Assert.Equal("91", g.Rows(0).Cells("neftslno").Value.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub MisEnrollmentDataExportsTheEnrolmentsWithFeeAndPaid()
+        Dim eno = Student()
+        Exec("INSERT INTO dues (eno, feehead, amount, duedate) VALUES (@p0, 'TF', 40000, @p1)", eno, Today)
+        Payment(eno, eno & "M1", "DD", 15000)
+        Dim f = Mis("EnrollmentDataToolStripMenuItem")
+        Clear("EnrData.xlsx")
+        Go(f, "Button1")
+        Dim r = Row(Sheet("EnrData.xlsx"), "eno", eno)
+        Assert.Equal("40000", r("totalfee").Split("."c)(0))
+        Assert.Equal("15000", r("paid").Split("."c)(0))
+    End Sub
+
+    ' ---------------------------------------------------------------- test schedules
+
+    <Fact>
+    Public Sub SeatingPlanIsFinalisedExportedAndSentBySms()
+        Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
+        Dim tc = "Z" & stamp.Substring(9, 2)
+        Dim day = Today.AddDays(20 + CInt(stamp.Substring(8, 1)))
+        Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES (@p0, 'Seating Hall', 'HY')", tc)
+        Exec("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('P101', @p0, @p1, 'Admission Test')", tc, day)
+        Dim regnos = {"RZ" & stamp & "1", "RZ" & stamp & "2"}
+        For Each r In regnos
+            Exec("INSERT INTO registration (regno, candidatename, candidatemobile, currentclass, regcentre, testcentre, testdate, testname) " &
+                 "VALUES (@p0, 'Nila Rao', '9800011122', '09', 'HY', @p1, @p2, 'Admission Test')", r, tc, day)
+        Next
+        Dim class9 = Scalar("SELECT COUNT(*) FROM registration WHERE testcentre = @p0 AND testdate = @p1 AND currentclass = '09'", tc, day)
+        Dim f = Open("TestScheduleToolStripMenuItem")
+        Find(Of ComboBox)(f, "cmbtdate").SelectedItem = day.ToString("yyyy-MM-dd")
+        Pump()
+        Find(Of ComboBox)(f, "cmbtest").Text = tc & " - Seating Hall"
+        Find(Of TextBox)(f, "sessions").Text = "1"
+        Find(Of TextBox)(f, "availroom").Text = "1"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Dim board = Find(Of DataGridView)(f, "board")
+        board.Item(1, 0).Value = "40"
+        board.Item(2, 0).Value = "Hall A"
+        board.Item(7, 0).Value = class9
+        board.Item(16, 0).Value = "5001"
+        board.Item(17, 0).Value = "6001"
+        Find(Of Button)(f, "Button4").PerformClick()
+        Pump()
+        Assert.Contains("Finalised.", Messages)
+        Dim seated = Query("SELECT regno, room FROM testseating WHERE testcentre = @p0 AND testdate = @p1", tc, day).Rows.Cast(Of DataRow).ToDictionary(Function(r) CStr(r(0)), Function(r) CStr(r(1)))
+        Assert.Equal("Hall A", seated(regnos(0)))
+        Assert.Equal("Hall A", seated(regnos(1)))
+        Clear("ExportRegDataSeatindPlan.xlsx")
+        Find(Of Button)(f, "Button15").PerformClick()
+        Pump()
+        Assert.Equal("Hall A", Row(Sheet("ExportRegDataSeatindPlan.xlsx"), "Regno", regnos(1))("Roomname"))
+        Find(Of Button)(f, "Button13").PerformClick()
+        Dim sms = CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+        Find(Of Button)(sms, "btnp").PerformClick()
+        Assert.Contains("SMS sent.", Messages)
+        Assert.Contains("room Hall A", Scalar("SELECT message FROM smsqueue WHERE message LIKE @p0", "%" & regnos(0)))
+    End Sub
+
+    <Fact>
+    Public Sub ModifyTestScheduleShowsTheScheduleAndStopsItsOnlineRegistration()
+        Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
+        Dim tc = "Y" & stamp.Substring(9, 2)
+        Dim day = Today.AddDays(40 + CInt(stamp.Substring(8, 1)))
+        Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES (@p0, 'Schedule Hall', 'HY')", tc)
+        Exec("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('P101', @p0, @p1, 'Admission Test')", tc, day)
+        Exec("UPDATE schedules SET stoponline = 0 WHERE testcentrecode = @p0 AND testdate = @p1", tc, day)
+        Dim shell = Open("ModifyTestScheduleToolStripMenuItem")
+        Dim split1 = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer)
+        Dim search = CType(split1.Panel1.Controls(0), Form)
+        Find(Of TextBox)(search, "tprogram").Text = "P101"
+        Find(Of TextBox)(search, "ttest").Text = tc
+        Find(Of TextBox)(search, "tdate").Text = day.ToString("ddMMyyyy")
+        Find(Of Button)(search, "binsert").PerformClick()
+        Dim shown = Find(Of DataGridView)(shell, "dgshow")
+        Assert.Equal("Open", shown.Rows(0).Cells("online").Value.ToString())
+        Dim flags = CType(split1.Panel2.Controls(0), Form)
+        Find(Of CheckBox)(flags, "c1").Checked = True
+        Find(Of Button)(flags, "binsert").PerformClick()
+        shown = Find(Of DataGridView)(shell, "dgshow")
+        Assert.Equal("Stopped", shown.Rows(0).Cells("online").Value.ToString())
+        Assert.Equal("1", Scalar("SELECT stoponline FROM schedules WHERE testcentrecode = @p0 AND testdate = @p1", tc, day))
     End Sub
 
 End Class
