@@ -526,7 +526,7 @@ Public Class JobsG4Tests
     ' ---------------------------------------------------------------- test schedules
 
     <Fact>
-    Public Sub SeatingPlanIsFinalisedExportedAndSentBySms()
+    Public Sub SeatingPlanIsFinalisedExportedPrintedAndSentBySms()
         Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
         Dim tc = "Z" & stamp.Substring(9, 2)
         Dim day = Today.AddDays(20 + CInt(stamp.Substring(8, 1)))
@@ -561,6 +561,16 @@ Public Class JobsG4Tests
         Find(Of Button)(f, "Button15").PerformClick()
         Pump()
         Assert.Equal("Hall A", Row(Sheet("ExportRegDataSeatindPlan.xlsx"), "Regno", regnos(1))("Roomname"))
+        Find(Of Button)(f, "Button7").PerformClick()
+        Pump()
+        Dim report = Find(Of DataGridView)(Home.Controls.Find("Panel7", True)(0), "grid")
+        Dim lines = report.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+        Assert.Contains(lines, Function(l) l.Contains(regnos(0)) AndAlso l.Contains("Hall A"))
+        f = CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+        Find(Of Button)(f, "Button1").PerformClick()
+        f = CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+        Find(Of ComboBox)(f, "cmbtdate").SelectedItem = day.ToString("yyyy-MM-dd")
+        Find(Of ComboBox)(f, "cmbtest").Text = tc & " - Seating Hall"
         Find(Of Button)(f, "Button13").PerformClick()
         Dim sms = CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
         Find(Of Button)(sms, "btnp").PerformClick()
@@ -591,6 +601,52 @@ Public Class JobsG4Tests
         shown = Find(Of DataGridView)(shell, "dgshow")
         Assert.Equal("Stopped", shown.Rows(0).Cells("online").Value.ToString())
         Assert.Equal("1", Scalar("SELECT stoponline FROM schedules WHERE testcentrecode = @p0 AND testdate = @p1", tc, day))
+    End Sub
+
+    ''' <summary>Answers the file dialogs the screen opens with the file: types its name and clicks Open.</summary>
+    Private Shared Function PickFile(path As String) As Timer
+        Dim t As New Timer With {.Interval = 150}
+        AddHandler t.Tick, Sub()
+                               For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible).ToList()
+                                   Dim all = d.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control))).ToList()
+                                   Dim name = all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                   name.Text = path
+                                   all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub UploadTestScheduleAsksForAnUnknownPlanThenSavesTheSchedules()
+        Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
+        Dim plan = "TP" & stamp
+        Dim day = Today.AddDays(60 + CInt(stamp.Substring(9, 2)))
+        Dim path = IO.Path.GetTempPath() & "schedules" & stamp & ".xlsx"
+        Using p As New ExcelPackage()
+            Dim ws = p.Workbook.Worksheets.Add("Schedules")
+            Dim cells = {"programcode", "testcentrecode", "testdate", "testname", "tpcode", "P101", "U" & stamp.Substring(9, 2), day.ToString("yyyy-MM-dd"), "Upload Test", plan}
+            For c = 0 To 4
+                ws.Cells(1, c + 1).Value = cells(c)
+                ws.Cells(2, c + 1).Value = cells(c + 5)
+            Next
+            p.SaveAs(New FileInfo(path))
+        End Using
+        Dim pick = PickFile(path)
+        Try
+            Dim f = Open("UploadTestscheduleToolStripMenuItem")
+            Assert.Contains("Please insert Test Plan details", Messages)
+            Find(Of TextBox)(f, "tpcode").Text = plan
+            Find(Of TextBox)(f, "tpname").Text = "Upload plan"
+            Find(Of TextBox)(f, "tdetails").Text = "One session"
+            Find(Of Button)(f, "Button3").PerformClick()
+            Assert.Equal("Upload plan", Scalar("SELECT tpname FROM testplans WHERE tpcode = @p0", plan))
+            f = Open("UploadTestscheduleToolStripMenuItem")
+            Assert.Equal("Upload Test", Scalar("SELECT testname FROM schedules WHERE tpcode = @p0 AND testdate = @p1", plan, day))
+        Finally
+            pick.Stop()
+        End Try
     End Sub
 
 End Class
