@@ -526,7 +526,7 @@ Public Class JobsG4Tests
     ' ---------------------------------------------------------------- test schedules
 
     <Fact>
-    Public Sub SeatingPlanIsFinalisedExportedPrintedAndSentBySms()
+    Public Sub SeatingPlanIsFinalisedReloadedExportedPrintedAndSentBySms()
         Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
         Dim tc = "Z" & stamp.Substring(9, 2)
         Dim day = Today.AddDays(20 + CInt(stamp.Substring(8, 1)))
@@ -557,6 +557,10 @@ Public Class JobsG4Tests
         Dim seated = Query("SELECT regno, room FROM testseating WHERE testcentre = @p0 AND testdate = @p1", tc, day).Rows.Cast(Of DataRow).ToDictionary(Function(r) CStr(r(0)), Function(r) CStr(r(1)))
         Assert.Equal("Hall A", seated(regnos(0)))
         Assert.Equal("Hall A", seated(regnos(1)))
+        Find(Of Button)(f, "Button2").PerformClick()
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.Equal("Hall A", board.Item(2, 0).Value.ToString())
+        Assert.Equal(class9, board.Item(7, 0).Value.ToString())
         Clear("ExportRegDataSeatindPlan.xlsx")
         Find(Of Button)(f, "Button15").PerformClick()
         Pump()
@@ -647,6 +651,101 @@ Public Class JobsG4Tests
         Finally
             pick.Stop()
         End Try
+    End Sub
+
+    ''' <summary>A workbook in the temp folder with one sheet of a header row and the rows given.</summary>
+    Private Shared Function Workbook(sheet As String, ParamArray rows()() As Object) As String
+        Dim path = IO.Path.GetTempPath() & sheet & DateTime.Now.ToString("HHmmssfff") & ".xlsx"
+        Using p As New ExcelPackage()
+            Dim ws = p.Workbook.Worksheets.Add(sheet)
+            For r = 0 To rows.Length - 1
+                For c = 0 To rows(r).Length - 1
+                    ws.Cells(r + 1, c + 1).Value = rows(r)(c)
+                Next
+            Next
+            p.SaveAs(New FileInfo(path))
+        End Using
+        Return path
+    End Function
+
+    <Fact>
+    Public Sub CreateCouponsImportsTheSheetsCoupons()
+        Dim code = "CP" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim pick = PickFile(Workbook("Sheet1", {"CouponCode", "Discount", "ValidTill"}, {code, "500", Today.AddDays(30).ToString("yyyy-MM-dd")}))
+        Try
+            Dim f = Open("CreateCouponsToolStripMenuItem")
+            Dim grid = Find(Of DataGridView)(f, "dgresult")
+            Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("CouponCode").Value) = code AndAlso CStr(r.Cells("Result").Value) = "Created")
+            Assert.Equal("500.00", Scalar("SELECT Discount FROM RCoupon WHERE CouponCode = @p0", code))
+        Finally
+            pick.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BatchImportAssociatesTheSheetsEnrolmentsWithTheirBatches()
+        Dim eno = Student()
+        Dim batch = "HY-I" & eno.Substring(eno.Length - 6)
+        Dim pick = PickFile(Workbook("Sheet1", {"eno", "batch", "cstudy"}, {eno, batch, "HY"}))
+        Try
+            Dim f = Open("DetailsToolStripMenuItem", "BAX")
+            Find(Of Button)(f, "Button2").PerformClick()
+            Pump()
+        Finally
+            pick.Stop()
+        End Try
+        Assert.Contains("1 associations imported", Messages)
+        Assert.Equal(batch, Scalar("SELECT batchcode FROM enrollment WHERE eno = @p0", eno))
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationCountSplitsTheTestDatesRegistrationsByCentreAndClass()
+        Dim day = OddDay()
+        For i = 1 To 3
+            Exec("INSERT INTO registration (regno, candidatename, currentclass, regcentre, testcentre, testdate) VALUES (@p0, 'Count Student', @p1, 'HY', 'T01', @p2)",
+                 "RC" & DateTime.Now.ToString("ddHHmmssfff") & i, If(i = 3, "10", "09"), day)
+        Next
+        Dim f = Open("RegistrationDataToolStripMenuItem", "XED")
+        Find(Of TextBox)(f, "t_td").Text = day.ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button4").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "dgins")
+        Dim counts = grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("TestCentre").Value) = "T01").ToDictionary(Function(r) CStr(r.Cells("Class").Value), Function(r) CInt(r.Cells("Registrations").Value))
+        Assert.Equal(2, counts("09"))
+        Assert.Equal(1, counts("10"))
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationAddsSchoolsAndPicksOneOfThoseFound()
+        Dim name = "Lotus Vidya " & DateTime.Now.ToString("ddHHmmssfff")
+        Dim reg = Open("NewToolStripMenuItem")
+        Find(Of RadioButton)(reg, "optFresh").Checked = True
+        Find(Of Button)(reg, "btnGo").PerformClick()
+        Dim ids As New List(Of String)
+        For Each suffix In {" East", " West"}
+            Find(Of Button)(reg, "btnAddSchool").PerformClick()
+            Dim add = Application.OpenForms.OfType(Of MiveZa.AddSch).Single()
+            Find(Of TextBox)(add, "tname").Text = name & suffix
+            Find(Of TextBox)(add, "spin").Text = "560001"
+            Raise(Find(Of TextBox)(add, "spin"), "OnLostFocus", EventArgs.Empty)
+            Dim city = Find(Of ComboBox)(add, "cmbcity")
+            Assert.Contains("Bengaluru North", city.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+            city.Text = "Bengaluru North"
+            Find(Of Button)(add, "OK_Button").PerformClick()
+            Dim added = Messages.Last()
+            Assert.StartsWith("School Added with ID ", added)
+            ids.Add(added.Substring("School Added with ID ".Length))
+        Next
+        Assert.Equal(name & " West", Scalar("SELECT schoolname FROM schools WHERE schoolid = @p0", ids(1)))
+        Find(Of TextBox)(reg, "txtSchName").Text = name
+        Find(Of Button)(reg, "btnFetchSchool").PerformClick()
+        Pump()
+        Dim pick = Application.OpenForms.OfType(Of MiveZa.SchoolsN).Single()
+        Dim found = Find(Of DataGridView)(pick, "dgschool")
+        Assert.Equal(2, found.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        found.ClearSelection()
+        found.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = name & " West").Selected = True
+        Find(Of Button)(pick, "B_Proceed").PerformClick()
+        Assert.Equal(ids(1), Find(Of TextBox)(reg, "txtSchID").Text)
     End Sub
 
 End Class
