@@ -16,12 +16,13 @@ Public Class JobsG4Tests
     End Sub
 
     ''' <summary>The program's Home (its default instance, which screens name as Home).</summary>
-    Private Shared Home As MiveZa.Home
+    Friend Shared Home As MiveZa.Home
 
     ''' <summary>Signs in, opens Home and clicks its menu item; returns the screen Home puts in Panel7.</summary>
-    Private Shared Function Open(item As String, Optional splr As String = "") As Form
+    Friend Shared Function Open(item As String, Optional splr As String = "", Optional approver As String = "") As Form
         SignIn()
         MiveZa.global1.SPLR = splr
+        MiveZa.global1.current_AA = approver
         Dim forms = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
         Home = CType(forms.GetType().GetProperty("Home").GetValue(forms), MiveZa.Home)
         home.Show()
@@ -38,7 +39,7 @@ Public Class JobsG4Tests
     End Function
 
     ''' <summary>Sets the from/to date boxes and clicks the button.</summary>
-    Private Shared Sub Go(f As Form, button As String, Optional from As String = Nothing, Optional upto As String = Nothing)
+    Friend Shared Sub Go(f As Form, button As String, Optional from As String = Nothing, Optional upto As String = Nothing)
         Find(Of TextBox)(f, "t_date1").Text = If(from, D1)
         Find(Of TextBox)(f, "t_date2").Text = If(upto, D2)
         Find(Of Button)(f, button).PerformClick()
@@ -46,14 +47,14 @@ Public Class JobsG4Tests
     End Sub
 
     ''' <summary>Removes earlier exports named by the pattern (in the temp folder).</summary>
-    Private Shared Sub Clear(pattern As String)
+    Friend Shared Sub Clear(pattern As String)
         For Each p In Directory.GetFiles(Path.GetTempPath(), pattern)
             File.Delete(p)
         Next
     End Sub
 
     ''' <summary>The rows of the first sheet of the export named by the pattern, each by its header.</summary>
-    Private Shared Function Sheet(pattern As String) As List(Of Dictionary(Of String, String))
+    Friend Shared Function Sheet(pattern As String) As List(Of Dictionary(Of String, String))
         Dim file = Directory.GetFiles(Path.GetTempPath(), pattern).SingleOrDefault()
         Assert.True(file IsNot Nothing, pattern & " was not written: " & String.Join(" | ", Messages))
         Dim rows As New List(Of Dictionary(Of String, String))
@@ -70,14 +71,14 @@ Public Class JobsG4Tests
         Return rows
     End Function
 
-    Private Shared Function Row(rows As List(Of Dictionary(Of String, String)), column As String, value As String) As Dictionary(Of String, String)
+    Friend Shared Function Row(rows As List(Of Dictionary(Of String, String)), column As String, value As String) As Dictionary(Of String, String)
         Dim found = rows.Where(Function(r) r(column) = value).ToList()
         Assert.True(found.Count = 1, value & " in " & column & ": " & found.Count & " rows of " & rows.Count)
         Return found(0)
     End Function
 
     ''' <summary>A registration and its enrolment at the centre; returns the enrolment number.</summary>
-    Private Shared Function Student(Optional centre As String = "HY", Optional result As String = Nothing) As String
+    Friend Shared Function Student(Optional centre As String = "HY", Optional result As String = Nothing) As String
         Threading.Thread.Sleep(2)
         Dim eno = "J4" & DateTime.Now.ToString("ddHHmmssfff")
         Exec("INSERT INTO registration (regno, candidatename, candidatemobile, currentclass, regcentre, testcentre, testdate, regdate, programcode, result) " &
@@ -87,7 +88,7 @@ Public Class JobsG4Tests
         Return eno
     End Function
 
-    Private Shared Sub Payment(eno As String, insid As String, mode As String, amount As Integer, Optional bank As String = "HDFC Bank",
+    Friend Shared Sub Payment(eno As String, insid As String, mode As String, amount As Integer, Optional bank As String = "HDFC Bank",
                                Optional status As String = Nothing, Optional category As String = "Course Fee", Optional instax As Object = Nothing)
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, paydate, centre, category, status, statusdate, instax, enteredby) " &
              "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p4, 'HY', @p7, @p8, IF(@p8 IS NULL, NULL, NOW()), @p9, '10001')",
@@ -95,7 +96,7 @@ Public Class JobsG4Tests
     End Sub
 
     ''' <summary>Raises a protected event method of a control (OnLostFocus, OnCellClick …) as the user's action does.</summary>
-    Private Shared Sub Raise(c As Control, method As String, e As EventArgs)
+    Friend Shared Sub Raise(c As Control, method As String, e As EventArgs)
         c.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
     End Sub
 
@@ -471,18 +472,18 @@ Public Class JobsG4Tests
     ' ---------------------------------------------------------------- MIS (Finance)
 
     ''' <summary>Home > MIS > Finance, then the MIS menu's item: the report screen it puts beside the menu.</summary>
-    Private Shared Function Mis(item As String) As Form
+    Friend Shared Function Mis(item As String) As Form
         Dim shell = Open("FinanceToolStripMenuItem2")
         Dim split = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer)
         Click(CType(split.Panel1.Controls(0), Form), item)
         Return split.Panel2.Controls.OfType(Of Form).Last()
     End Function
 
-    Private Shared Function Grid(f As Form) As DataGridView
+    Friend Shared Function Grid(f As Form) As DataGridView
         Return Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
     End Function
 
-    Private Shared Function OddDay() As Date
+    Friend Shared Function OddDay() As Date
         Return New Date(1995, 1, 1).AddDays(DateTime.Now.Ticks \ 10000 Mod 7000)
     End Function
 
@@ -608,7 +609,7 @@ Public Class JobsG4Tests
     End Sub
 
     ''' <summary>Answers the file dialogs the screen opens with the file: types its name and clicks Open.</summary>
-    Private Shared Function PickFile(path As String) As Timer
+    Friend Shared Function PickFile(path As String) As Timer
         Dim t As New Timer With {.Interval = 150}
         AddHandler t.Tick, Sub()
                                For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible).ToList()
