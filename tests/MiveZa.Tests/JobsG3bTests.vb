@@ -85,4 +85,58 @@ Public Class JobsG3bTests
         Assert.Equal("Scholarship not eligible", sheet.Rows(0)("reason").ToString())
     End Sub
 
+    <Fact>
+    Public Sub PaytmViewsAnOrderAndMergesUnusedOrders()
+        Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
+        Dim first = "ORD" & stamp & "A", second = "ORD" & stamp & "B"
+        Dim shell = JobsG4Tests.Open("PaytmToolStripMenuItem")
+        Exec("INSERT INTO onlinepayments (orderid, kind, amount) VALUES (@p0, 'Paytm', 700), (@p1, 'Paytm', 550)", first, second)
+        Exec("INSERT INTO paytmconfirmation (ORDERID, TXNID, TXNAMOUNT, STATUS, TXNDATE, PAYMENTMODE) VALUES (@p0, 'T9001', '700.00', 'TXN_SUCCESS', '2026-12-01 10:00:00.0', 'UPI')", first)
+        Dim paytm = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.Paytm)().Single()
+        Dim answer = AnswerInputBox("Search Order ID", first)
+        Click(paytm, "ViewToolStripMenuItem")
+        answer.Stop()
+        Dim view = Find(Of Control)(paytm, "vrtb").Text
+        Assert.Contains("Amount 700", view)
+        Assert.Contains("Status TXN_SUCCESS", view)
+        answer = AnswerInputBox("Merge OrderIDs", first & "," & second)
+        Click(paytm, "MergeToolStripMenuItem")
+        answer.Stop()
+        Assert.Contains("Merged and the current balance is 1250", Messages)
+        Assert.Equal("1250", Scalar("SELECT amount FROM onlinepayments WHERE orderid = @p0", first))
+        Assert.Equal("Merged:" & first, Scalar("SELECT usedfor FROM onlinepayments WHERE orderid = @p0", second))
+    End Sub
+
+    <Fact>
+    Public Sub BankStatementCarriesTheClosingBalanceToTheNextDay()
+        Dim ac = "91" & DateTime.Now.ToString("ddHHmmssfff")
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO fbankmaster (acnumber, company, collmode, colltype, bankname, brname) VALUES (@p0, 'FL', 'Cheque', 'Fee', 'Axis Bank', 'MG Road')", ac)
+        Dim f = JobsG4Tests.Mis("BankMasterToolStripMenuItem")
+        Find(Of Button)(f, "Button4").PerformClick()
+        Dim master = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
+        Assert.Contains(master.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("acnumber").Value) = ac AndAlso CStr(r.Cells("bankname").Value) = "Axis Bank")
+        Find(Of Button)(f, "Button5").PerformClick()
+        Find(Of ComboBox)(f, "cmb_acnum").SelectedItem = ac
+        Dim day = Find(Of DateTimePicker)(f, "dtp_valuedt")
+        Dim opening = Find(Of TextBox)(f, "t_opbal")
+        Dim yes = AnswerInputBox("Confirmation of Closing balance", "YES")
+        For Each d In {Today.AddDays(-1), Today}
+            day.Value = d
+            JobsG4Tests.Raise(day, "OnLostFocus", EventArgs.Empty)
+            If d < Today Then opening.Text = "100000"
+            For Each box In {"t_fee", "t_other", "t_bankc", "t_trans"}
+                Find(Of TextBox)(f, box).Text = If(box = "t_fee", "25000", If(box = "t_bankc", "100", "0"))
+            Next
+            Find(Of Button)(f, "Button3").PerformClick()
+        Next
+        yes.Stop()
+        Assert.Equal("124900", opening.Text.Split("."c)(0))
+        Assert.Contains("Statement saved. Closing balance 149800.00", Messages)
+        Find(Of Button)(f, "Button7").PerformClick()
+        Dim latest = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
+        Dim row = latest.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("acnumber").Value) = ac)
+        Assert.Equal(149800D, CDec(row.Cells("closingbal").Value))
+    End Sub
+
 End Class
