@@ -139,4 +139,55 @@ Public Class JobsG3bTests
         Assert.Equal(149800D, CDec(row.Cells("closingbal").Value))
     End Sub
 
+    <Fact>
+    Public Sub DepositSlipPrintsAnEarlierSlipOfTheCentre()
+        Dim slip = "P" & DateTime.Now.ToString("HHmmssfff")
+        Dim day = JobsG4Tests.OddDay()
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO depositslip (slipno, centre, depositdate, createdby) VALUES (@p0, 'HY', @p1, '10001')", slip, day)
+        Dim sno = Scalar("SELECT sno FROM depositslip WHERE slipno = @p0", slip)
+        Exec("INSERT INTO depositslipins (sno, insid, eno, name, mode, insno, insdate, bank, amount) VALUES (@p0, @p1, 'E77', 'Asha Nair', 'DD', '310022', @p2, 'Canara Bank', 6100)", sno, "HY/" & slip, day)
+        Dim f = JobsG4Tests.Open("DepositSlipToolStripMenuItem")
+        Find(Of RadioButton)(f, "RbPrint").Checked = True
+        Dim centres = Find(Of CheckedListBox)(f, "clstudy")
+        centres.SelectedItem = "HY - Hyderabad Centre"
+        Find(Of TextBox)(f, "t_date1").Text = day.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = day.ToString("ddMMyyyy")
+        Dim slips = Find(Of ComboBox)(f, "CmbSlip")
+        JobsG4Tests.Raise(slips, "OnClick", EventArgs.Empty)
+        Assert.Contains(slip, slips.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        slips.SelectedItem = slip
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        Dim viewer = Find(Of Panel)(f, "Panel9").Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer).Single()
+        Dim shown = viewer.Controls.OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).
+            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+        Assert.Contains(shown, Function(r) r.Contains("310022") AndAlso r.Contains("6100"))
+    End Sub
+
+    <Fact>
+    Public Sub BankReconciliationShowsAndDownloadsWhatWasCollectedAndDeposited()
+        Dim stamp = DateTime.Now.ToString("HHmmssfff")
+        Dim centre = "B" & stamp.Substring(5)
+        Dim day = JobsG4Tests.OddDay()
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO payments (insid, eno, mode, amount, paydate, centre) VALUES (@p0, 'E1', 'DD', 5000, @p2, @p3), (@p1, 'E2', 'DD', 4000, @p2, @p3)", "BC" & stamp & "1", "BC" & stamp & "2", day, centre)
+        Exec("INSERT INTO depositslipins (sno, insid, amount) VALUES (0, @p0, 5000)", "BC" & stamp & "1")
+        Dim f = JobsG4Tests.Open("BankCollectionToolStripMenuItem")
+        Find(Of TextBox)(f, "t_date1").Text = day.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = day.ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button2").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Centre").Value) = centre)
+        Assert.Equal(2, CInt(row.Cells("Instruments").Value))
+        Assert.Equal(5000D, CDec(row.Cells("Deposited").Value))
+        Assert.Equal(4000D, CDec(row.Cells("NotDeposited").Value))
+        Dim file = Path.GetTempPath() & "Bconcile.xls"
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim lines = IO.File.ReadAllLines(file)
+        Assert.StartsWith("COLLECTEDON" & vbTab & "CENTRE" & vbTab, lines(0))
+        Assert.Matches(centre & "\tDD\t2\t9000(\.00)?\t5000(\.00)?\t4000(\.00)?\t", lines.Single(Function(l) l.Contains(centre)))
+    End Sub
+
 End Class
