@@ -190,4 +190,29 @@ Public Class JobsG3bTests
         Assert.Matches(centre & "\tDD\t2\t9000(\.00)?\t5000(\.00)?\t4000(\.00)?\t", lines.Single(Function(l) l.Contains(centre)))
     End Sub
 
+    <Fact>
+    Public Sub VerifyBankExportsTheBankLinesToTheChosenWorkbook()
+        Dim txn = "AXE" & DateTime.Now.ToString("ddHHmmssfff")
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, ains, match_status) " &
+             "VALUES (@p0, 'HY', CURDATE(), '515151', 4700, '515151', 'Manual')", txn)
+        Dim f = JobsG4Tests.Open("VerifyBankStmtToolStripMenuItem")
+        Find(Of Button)(f, "Button10").PerformClick()
+        Dim file = Path.GetTempPath() & txn & ".xlsx"
+        Dim pick = JobsG4Tests.PickFile(file)
+        Try
+            Dim link = Find(Of LinkLabel)(f, "LinkLabel1")
+            JobsG4Tests.Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+        Finally
+            pick.Stop()
+        End Try
+        Assert.True(IO.File.Exists(file), String.Join(" | ", Messages))
+        Using p As New OfficeOpenXml.ExcelPackage(New FileInfo(file))
+            Dim ws = p.Workbook.Worksheets(1)
+            Dim headers = Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) ws.Cells(1, c).Text).ToList()
+            Dim row = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(r) ws.Cells(r, headers.IndexOf("axisb_txn_id") + 1).Text.Contains(txn))
+            Assert.Contains("4700", ws.Cells(row, headers.IndexOf("credit_amount") + 1).Text)
+        End Using
+    End Sub
+
 End Class

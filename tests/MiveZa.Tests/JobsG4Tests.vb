@@ -608,7 +608,7 @@ Public Class JobsG4Tests
         Assert.Equal("1", Scalar("SELECT stoponline FROM schedules WHERE testcentrecode = @p0 AND testdate = @p1", tc, day))
     End Sub
 
-    ''' <summary>Answers the file dialogs the screen opens with the file: types its name and clicks Open.</summary>
+    ''' <summary>Answers the file dialogs the screen opens with the file: types its name and clicks Open (or Save).</summary>
     Friend Shared Function PickFile(path As String) As Timer
         Dim t As New Timer With {.Interval = 150}
         AddHandler t.Tick, Sub()
@@ -616,7 +616,7 @@ Public Class JobsG4Tests
                                    Dim all = d.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control))).ToList()
                                    Dim name = all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                    name.Text = path
-                                   all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                   all.OfType(Of Button).First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
                                Next
                            End Sub
         t.Start()
