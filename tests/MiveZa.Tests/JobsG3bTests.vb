@@ -215,4 +215,53 @@ Public Class JobsG3bTests
         End Using
     End Sub
 
+    ''' <summary>Home > Enrollment > Edit for the enrolment: the shell with the enrolment screen in its upper left pane.</summary>
+    Private Shared Function EditEnrolment(eno As String) As MiveZa.enrscr1
+        Dim answer = AnswerInputBox("Enrollment Edit", eno)
+        Dim shell = JobsG4Tests.Open("EditToolStripMenuItem")
+        answer.Stop()
+        Return CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.enrscr1)().Single()
+    End Function
+
+    Private Shared Function Pane(split As String, second As Boolean) As SplitterPanel
+        Dim sc = CType(Shell().Controls.Find(split, True)(0), SplitContainer)
+        Return If(second, sc.Panel2, sc.Panel1)
+    End Function
+
+    <Fact>
+    Public Sub ReplacementsShowTheReceiptOfTheEnrolmentsReplacements()
+        Dim eno = JobsG4Tests.Student()
+        Exec("INSERT INTO replacements (enrollmentno, sname, rdate, oldinsno, newinsno, newmode, bank, amount, receiptno) VALUES (@p0, 'Asha Nair', CURDATE(), '202020', '737373', 'DD', 'Axis Bank', 5900, 'RR-77')", eno)
+        Dim enr = EditEnrolment(eno)
+        Click(enr, "ReplacementsToolStripMenuItem1")
+        Dim receipt = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.viewrepl)().Single()
+        Dim shown = Find(Of DataGridView)(receipt, "grid").Rows.Cast(Of DataGridViewRow).
+            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+        Assert.Contains(shown, Function(r) r.Contains("202020") AndAlso r.Contains("737373") AndAlso r.Contains("RR-77"))
+    End Sub
+
+    <Fact>
+    Public Sub ElnotorReplacementListsTheBooksInstrumentsAndHandsTheChosenToTheSplit()
+        Dim eno = JobsG4Tests.Student()
+        Dim due = Today.AddDays(30)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
+             "VALUES (@p0, @p2, 'PDC', '414141', @p3, 'HDFC Bank', 2360, 2000, 'HY', 'Elnotor Books', 'Books', 3, 0, 'Pending'), " &
+             "(@p1, @p2, 'PDC', '424242', @p3, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 4, 0, 'Pending')", eno & "/B1", eno & "/C1", eno, due)
+        Dim enr = EditEnrolment(eno)
+        Click(enr, "ReplacementToolStripMenuItem1")
+        Dim mega = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.ReplacementMega)().Single()
+        Dim grid = Find(Of DataGridView)(mega, "dgschol")
+        Assert.Equal(1, grid.RowCount)
+        Assert.Equal("Books", grid.Item(1, 0).Value.ToString())
+        grid.Item(0, 0).Value = True
+        Typed = Function(prompt) "1"
+        Find(Of Button)(mega, "Button5").PerformClick()
+        Typed = Nothing
+        Assert.True(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1).Any(), String.Join(" | ", Messages))
+        Dim split = Query("SELECT amt, mode, insid FROM splits WHERE eno = @p0", eno)
+        Assert.Equal(1, split.Rows.Count)
+        Assert.Equal("2360", split.Rows(0)("amt").ToString())
+        Assert.Equal("3", split.Rows(0)("insid").ToString())
+    End Sub
+
 End Class
