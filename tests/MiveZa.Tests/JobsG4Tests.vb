@@ -749,4 +749,26 @@ Public Class JobsG4Tests
         Assert.Equal(ids(1), Find(Of TextBox)(reg, "txtSchID").Text)
     End Sub
 
+    <Fact>
+    Public Sub EditDetailsLoadsTheStudentAndFindsTheSchool()
+        Dim eno = Student()
+        Dim school = "Cedar Grove " & eno.Substring(eno.Length - 8)
+        Exec("UPDATE registration SET dateofbirth = '2011-07-14', fathername = 'Gopal Nair', candidatemailid = 'asha@example.com', city = 'Kochi' WHERE regno = @p0", "R" & eno)
+        Exec("INSERT INTO schools (schoolname, city, pin, board) VALUES (@p0, 'Kochi', '682001', 'CBSE')", school)
+        Dim id = Scalar("SELECT schoolid FROM schools WHERE schoolname = @p0", school)
+        Dim answer = AnswerInputBox("Enrollment Edit", eno)
+        Dim shell = Open("EditToolStripMenuItem")
+        answer.Stop()
+        Dim enr = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.enrscr1)().Single()
+        Click(enr, "EditDetailsToolStripMenuItem")
+        Dim f = CType(shell.Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.Updatedetails)().Single()
+        Assert.Equal("Asha Nair", Find(Of TextBox)(f, "tcname").Text)
+        Assert.Equal("14072011", Find(Of TextBox)(f, "tdob").Text)
+        Assert.Equal("Gopal Nair", Find(Of TextBox)(f, "tfname").Text)
+        Assert.Equal("Kochi", Find(Of TextBox)(f, "tcity").Text)
+        Find(Of TextBox)(f, "FTSchN").Text = school
+        Find(Of Button)(f, "Button11").PerformClick()
+        Assert.Equal(id, Find(Of Control)(f, "schid").Text)
+    End Sub
+
 End Class
