@@ -15,7 +15,7 @@ Public Class JobsG3bTests
     Private Shared Function BatchWithDues(prefix As String, ByRef eno As String) As String
         eno = JobsG4Tests.Student()
         Dim batch = prefix & eno.Substring(eno.Length - 8)
-        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', 'P101', '2026', @p0)", batch)
+        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', @p1, '2026', @p0)", batch, JobsG4Tests.Programme())
         Exec("UPDATE enrollment SET batchcode = @p0 WHERE eno = @p1", batch, eno)
         Return batch
     End Function

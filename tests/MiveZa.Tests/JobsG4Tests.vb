@@ -25,6 +25,10 @@ Public Class JobsG4Tests
         MiveZa.global1.current_AA = approver
         Dim forms = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
         Home = CType(forms.GetType().GetProperty("Home").GetValue(forms), MiveZa.Home)
+        ' the launcher's arguments stay in login's fields (Home's GetCentre signs in with them again)
+        Dim login = CType(forms.GetType().GetProperty("login").GetValue(forms), MiveZa.login)
+        login.t_username.Text = "10001"
+        login.t_password.Text = "sov@123"
         home.Show()
         Pump()
         Dim mi As ToolStripItem = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
@@ -86,6 +90,12 @@ Public Class JobsG4Tests
         Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, batchcode, feeplancode, enrdate, billdate, status) " &
              "VALUES (@p0, @p1, @p2, 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), NOW(), 'Active')", eno, "R" & eno, centre)
         Return eno
+    End Function
+
+    ''' <summary>A programme of class 09 that the tests' batches are of (the seeded codes may change).</summary>
+    Friend Shared Function Programme() As String
+        Exec("INSERT IGNORE INTO programs (programcode, programname, class, years) VALUES ('J409', 'Jobs Class 9', '09', '2')")
+        Return "J409"
     End Function
 
     Friend Shared Sub Payment(eno As String, insid As String, mode As String, amount As Integer, Optional bank As String = "HDFC Bank",
@@ -450,7 +460,7 @@ Public Class JobsG4Tests
     Public Sub StudentListExportsTheBatchOfTheCentreAndClass()
         Dim eno = Student()
         Dim batch = "HY-L" & eno.Substring(eno.Length - 6)
-        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', 'P101', '2026', @p0)", batch)
+        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', @p1, '2026', @p0)", batch, Programme())
         Exec("UPDATE enrollment SET batchcode = @p0 WHERE eno = @p1", batch, eno)
         Dim f = Open("DetailsToolStripMenuItem1", "BAX")
         Dim centre = Find(Of ComboBox)(f, "cmbcentre")
@@ -769,6 +779,28 @@ Public Class JobsG4Tests
         Find(Of TextBox)(f, "FTSchN").Text = school
         Find(Of Button)(f, "Button11").PerformClick()
         Assert.Equal(id, Find(Of Control)(f, "schid").Text)
+    End Sub
+
+    <Fact>
+    Public Sub TransferOfTheProgrammeOffersTheProgrammesToMoveTo()
+        Dim eno = Student()
+        Dim answer = AnswerInputBox("Enrollment Edit", eno)
+        Dim shell = Open("EditToolStripMenuItem")
+        answer.Stop()
+        Dim enr = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.enrscr1)().Single()
+        Click(enr, "TransferToolStripMenuItem")
+        Dim split2 = CType(shell.Controls.Find("SplitContainer2", True)(0), SplitContainer)
+        Dim kind = split2.Panel1.Controls.OfType(Of MiveZa.transfer2)().Single()
+        Find(Of RadioButton)(kind, "rbprogram").Checked = True
+        ' the shell keeps this pane collapsed to a sliver, where a button takes no PerformClick; the click is raised
+        Raise(Find(Of Button)(kind, "Button2"), "OnClick", EventArgs.Empty)
+        Dim request = split2.Panel2.Controls.OfType(Of MiveZa.transfer3)().Single()
+        Assert.Equal("HY", Find(Of ComboBox)(request, "cmbcentre").Text)
+        Dim programs = Find(Of ComboBox)(request, "cmbprogram")
+        Assert.True(programs.Enabled)
+        Dim first = Scalar("SELECT programcode FROM programs WHERE IFNULL(active, 1) = 1 ORDER BY programcode LIMIT 1")
+        Assert.Contains(programs.Items.Cast(Of Object).Select(Function(o) o.ToString()), Function(i) i.StartsWith(first))
+        Assert.False(Find(Of ComboBox)(request, "cmbcentre").Enabled)
     End Sub
 
 End Class
