@@ -143,6 +143,18 @@ Public Class JobsG4Tests
     End Sub
 
     <Fact>
+    Public Sub EnrollmentExportOnlineWritesTheUsersCentresEnrolmentsCellByCell()
+        Dim eno = Student()
+        Exec("UPDATE registration SET fathername = 'Gopal Nair', city = 'Kochi' WHERE regno = @p0", "R" & eno)
+        Dim f = Open("EnrollmentExportFullToolStripMenuItem", "XAO")
+        Clear("InstrumentAcknowledgement.xlsx")
+        Go(f, "B_proceed")
+        Dim r = Row(Sheet("InstrumentAcknowledgement.xlsx"), "eno", eno)
+        Assert.Equal("Gopal Nair", r("fathername"))
+        Assert.Equal("Kochi", r("city"))
+    End Sub
+
+    <Fact>
     Public Sub AxisBankExportListsTheAxisTransfersOnly()
         Dim eno = Student()
         Payment(eno, eno & "A1", "NEFT", 5000, "Axis Bank")
@@ -432,7 +444,7 @@ Public Class JobsG4Tests
     End Sub
 
     <Fact>
-    Public Sub BatchDetailsInsertsFindsAndEndsTheEnrolmentsBatch()
+    Public Sub BatchDetailsInsertsFindsAndEndsTheEnrolmentThenTheWholeBatch()
         Dim eno = Student()
         Dim batch = "HY-B" & eno.Substring(eno.Length - 6)
         Dim f = Open("DetailsToolStripMenuItem", "BAX")
@@ -454,6 +466,12 @@ Public Class JobsG4Tests
         Find(Of Button)(f, "bend").PerformClick()
         Assert.Contains("Successfully Ended.", Messages)
         Assert.StartsWith("left the batch-10001", Scalar("SELECT reason FROM batchassociation WHERE eno = @p0 AND endedon IS NOT NULL", eno))
+        Dim other = Student()
+        Exec("INSERT INTO batchassociation (eno, batch, cstudy, startedon) VALUES (@p0, @p1, 'HY', NOW())", other, batch)
+        Find(Of TextBox)(f, "treason").Text = "batch closed"
+        Find(Of Button)(f, "Button4").PerformClick()
+        Assert.Equal(2, Messages.Where(Function(m) m = "Successfully Ended.").Count())
+        Assert.StartsWith("batch closed-10001", Scalar("SELECT reason FROM batchassociation WHERE eno = @p0 AND endedon IS NOT NULL", other))
     End Sub
 
     <Fact>
@@ -536,26 +554,35 @@ Public Class JobsG4Tests
 
     ' ---------------------------------------------------------------- test schedules
 
-    <Fact>
-    Public Sub SeatingPlanIsFinalisedReloadedExportedPrintedAndSentBySms()
+    ''' <summary>Two class-09 registrations for a test centre's schedule; Home > Seating Plan with its date and centre
+    ''' chosen, its registered counts loaded and one room laid out. Gives the centre, the date, the registrations and the class-09 count.</summary>
+    Private Shared Function SeatingPlan(ByRef tc As String, ByRef day As Date, ByRef regnos As String(), ByRef class9 As String) As Form
         Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
-        Dim tc = "Z" & stamp.Substring(9, 2)
-        Dim day = Today.AddDays(20 + CInt(stamp.Substring(8, 1)))
+        tc = "Z" & stamp.Substring(9, 2)
+        day = Today.AddDays(20 + CInt(stamp.Substring(7, 2)))
         Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES (@p0, 'Seating Hall', 'HY')", tc)
         Exec("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('P101', @p0, @p1, 'Admission Test')", tc, day)
-        Dim regnos = {"RZ" & stamp & "1", "RZ" & stamp & "2"}
+        regnos = {"RZ" & stamp & "1", "RZ" & stamp & "2"}
         For Each r In regnos
             Exec("INSERT INTO registration (regno, candidatename, candidatemobile, currentclass, regcentre, testcentre, testdate, testname) " &
                  "VALUES (@p0, 'Nila Rao', '9800011122', '09', 'HY', @p1, @p2, 'Admission Test')", r, tc, day)
         Next
-        Dim class9 = Scalar("SELECT COUNT(*) FROM registration WHERE testcentre = @p0 AND testdate = @p1 AND currentclass = '09'", tc, day)
+        class9 = Scalar("SELECT COUNT(*) FROM registration WHERE testcentre = @p0 AND testdate = @p1 AND currentclass = '09'", tc, day)
         Dim f = Open("TestScheduleToolStripMenuItem")
         Find(Of ComboBox)(f, "cmbtdate").SelectedItem = day.ToString("yyyy-MM-dd")
         Pump()
         Find(Of ComboBox)(f, "cmbtest").Text = tc & " - Seating Hall"
+        Find(Of Button)(f, "btnp").PerformClick()
         Find(Of TextBox)(f, "sessions").Text = "1"
         Find(Of TextBox)(f, "availroom").Text = "1"
         Find(Of Button)(f, "Button2").PerformClick()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub SeatingPlanIsFinalisedReloadedExportedPrintedAndSentBySms()
+        Dim tc As String = Nothing, day As Date, regnos As String() = Nothing, class9 As String = Nothing
+        Dim f = SeatingPlan(tc, day, regnos, class9)
         Dim board = Find(Of DataGridView)(f, "board")
         board.Item(1, 0).Value = "40"
         board.Item(2, 0).Value = "Hall A"
@@ -591,6 +618,29 @@ Public Class JobsG4Tests
         Find(Of Button)(sms, "btnp").PerformClick()
         Assert.Contains("SMS sent.", Messages)
         Assert.Contains("room Hall A", Scalar("SELECT message FROM smsqueue WHERE message LIKE @p0", "%" & regnos(0)))
+    End Sub
+
+    <Fact>
+    Public Sub SeatingPlanRefusesAClassOverItsRegistrationsAndSavesOnceCorrected()
+        Dim tc As String = Nothing, day As Date, regnos As String() = Nothing, class9 As String = Nothing
+        Dim f = SeatingPlan(tc, day, regnos, class9)
+        Dim board = Find(Of DataGridView)(f, "board")
+        board.Item(1, 0).Value = "40"
+        board.Item(2, 0).Value = "Hall B"
+        board.CurrentCell = board.Item(7, 0)
+        For Each n In {CInt(class9) + 1, CInt(class9)}
+            board.Item(7, 0).Value = n.ToString()
+            Raise(board, "OnCellEndEdit", New DataGridViewCellEventArgs(7, 0))
+            Assert.Equal(n, CInt(board.Item(12, 0).Value))
+            Assert.Equal(40 - n, CInt(board.Item(13, 0).Value))
+            Find(Of Button)(f, "btnsave").PerformClick()
+        Next
+        Assert.Equal({"Error in count of class 9", "Saved."}, Messages.Where(Function(m) m.StartsWith("Error in count") OrElse m = "Saved.").ToArray())
+        Dim saved = Query("SELECT roomname, class9, allocated, remaining FROM seatingplan WHERE testcentre = @p0 AND testdate = @p1", tc, day.ToString("yyyy-MM-dd"))
+        Assert.Equal(1, saved.Rows.Count)
+        Assert.Equal("Hall B", saved.Rows(0)("roomname").ToString())
+        Assert.Equal(class9, saved.Rows(0)("class9").ToString())
+        Assert.Equal((40 - CInt(class9)).ToString(), saved.Rows(0)("remaining").ToString())
     End Sub
 
     <Fact>
