@@ -29,9 +29,9 @@ Public Class JobsG4Tests
         Dim login = CType(forms.GetType().GetProperty("login").GetValue(forms), MiveZa.login)
         login.t_username.Text = "10001"
         login.t_password.Text = "sov@123"
-        home.Show()
+        Home.Show()
         Pump()
-        Dim mi As ToolStripItem = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
+        Dim mi As ToolStripItem = MenuItem(Home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
         Dim up = mi
         While up IsNot Nothing
             up.Enabled = True
@@ -39,7 +39,7 @@ Public Class JobsG4Tests
         End While
         mi.PerformClick()
         Pump()
-        Return CType(home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+        Return CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
     End Function
 
     ''' <summary>Sets the from/to date boxes and clicks the button.</summary>
