@@ -1,0 +1,267 @@
+Imports System.IO
+
+''' <summary>
+''' Group 3's jobs that had no test, taken from the end of its survey (finance reports, approval, Paytm, bank
+''' master and statements, deposit slips, bank reconciliation), each opened as the program opens it, on rows the
+''' test makes. The Home helpers are JobsG4Tests'.
+''' </summary>
+Public Class JobsG3bTests
+
+    Public Sub New()
+        MiveZa.global1.SetConnections()
+    End Sub
+
+    ''' <summary>A batch of centre HY for class 09 with one enrolment that owes part of its fee.</summary>
+    Private Shared Function BatchWithDues(prefix As String, ByRef eno As String) As String
+        eno = JobsG4Tests.Student()
+        Dim batch = prefix & eno.Substring(eno.Length - 8)
+        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', @p1, '2026', @p0)", batch, JobsG4Tests.Programme())
+        Exec("UPDATE enrollment SET batchcode = @p0 WHERE eno = @p1", batch, eno)
+        Return batch
+    End Function
+
+    ''' <summary>Chooses centre HY and class 09 as the user does (the batches load when the class box is left).</summary>
+    Private Shared Sub ChooseBatch(f As Form, batch As String)
+        Find(Of ComboBox)(f, "cmbcentre").Text = "HY"
+        Dim cls = Find(Of ComboBox)(f, "cmbclass")
+        cls.SelectedItem = "09"
+        JobsG4Tests.Raise(cls, "OnLostFocus", EventArgs.Empty)
+        Dim batches = Find(Of ComboBox)(f, "cmbbatch")
+        Assert.Contains(batch, batches.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        batches.SelectedItem = batch
+    End Sub
+
+    <Fact>
+    Public Sub DemandNoteMegacosmPrintsWhatTheBatchStillOwes()
+        Dim eno As String = Nothing
+        Dim batch = BatchWithDues("HY-D", eno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate) VALUES (@p0, 'TF', 50000, 0, @p1)", eno, Today.AddDays(10))
+        JobsG4Tests.Payment(eno, eno & "D1", "DD", 20000)
+        Dim f = JobsG4Tests.Open("DemandNoteMegacosmToolStripMenuItem")
+        Dim pdf = Path.GetTempPath() & batch & "_DemandNote.pdf"
+        If File.Exists(pdf) Then File.Delete(pdf)
+        ChooseBatch(f, batch)
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+        Assert.Matches(eno & ".*Asha Nair.*50000.*20000.*30000", PdfText(pdf))
+    End Sub
+
+    <Fact>
+    Public Sub TaxDifferenceDemandPrintsTheBatchsDifferences()
+        Dim eno As String = Nothing
+        Dim batch = BatchWithDues("HY-X", eno)
+        JobsG4Tests.Payment(eno, eno & "X1", "DD", 11500, instax:=15)
+        Dim owed = Scalar("SELECT difference FROM strdt1 WHERE enrollmentno = @p0", eno)
+        Dim f = JobsG4Tests.Open("STDifferenceDemandToolStripMenuItem")
+        Dim pdf = Path.GetTempPath() & batch & "_strd.pdf"
+        If File.Exists(pdf) Then File.Delete(pdf)
+        ChooseBatch(f, batch)
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+        Assert.Matches(eno & ".*Asha Nair.* " & CDec(owed).ToString("0"), PdfText(pdf))
+    End Sub
+
+    <Fact>
+    Public Sub ApprovalScreenDeniesTheSheetWithItsReason()
+        Dim regno = "26HY05" & DateTime.Now.ToString("MMddHHmmssfff")
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO registration (regno, candidatename, regcentre) VALUES (@p0, 'Kavya Iyer', 'HY')", regno)
+        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate) " &
+             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', '2027', '10002', NOW(), CURDATE())", regno)
+        ' The seeded user has no approval rights (sp_Egetspls), which Home needs to enable the menu.
+        JobsG4Tests.Open("ManagerToolStripMenuItem", approver:="L1,L2")
+        Dim split = Function(n As String) CType(Shell().Controls.Find(n, True)(0), SplitContainer)
+        Dim list = split("SplitContainer1").Panel1.Controls.OfType(Of MiveZa.enrapp)().Single()
+        Dim grid = Find(Of DataGridView)(list, "dgschol1")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = regno)
+        list.GetType().GetMethod("dgschol1_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {grid, New DataGridViewCellEventArgs(10, row.Index)})
+        Pump()
+        Dim approval = split("SplitContainer2").Panel2.Controls.OfType(Of MiveZa.approvalscreen)().Single()
+        Dim answer = AnswerInputBox("Denial Request", "Scholarship not eligible")
+        Find(Of Button)(approval, "Button2").PerformClick()
+        answer.Stop()
+        Dim sheet = Query("SELECT status, reason FROM feecalcrequest WHERE regno = @p0", regno)
+        Assert.Equal("Denied", sheet.Rows(0)("status").ToString())
+        Assert.Equal("Scholarship not eligible", sheet.Rows(0)("reason").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub PaytmViewsAnOrderAndMergesUnusedOrders()
+        Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
+        Dim first = "ORD" & stamp & "A", second = "ORD" & stamp & "B"
+        Dim shell = JobsG4Tests.Open("PaytmToolStripMenuItem")
+        Exec("INSERT INTO onlinepayments (orderid, kind, amount) VALUES (@p0, 'Paytm', 700), (@p1, 'Paytm', 550)", first, second)
+        Exec("INSERT INTO paytmconfirmation (ORDERID, TXNID, TXNAMOUNT, STATUS, TXNDATE, PAYMENTMODE) VALUES (@p0, 'T9001', '700.00', 'TXN_SUCCESS', '2026-12-01 10:00:00.0', 'UPI')", first)
+        Dim paytm = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.Paytm)().Single()
+        Dim answer = AnswerInputBox("Search Order ID", first)
+        Click(paytm, "ViewToolStripMenuItem")
+        answer.Stop()
+        Dim view = Find(Of Control)(paytm, "vrtb").Text
+        Assert.Contains("Amount 700", view)
+        Assert.Contains("Status TXN_SUCCESS", view)
+        answer = AnswerInputBox("Merge OrderIDs", first & "," & second)
+        Click(paytm, "MergeToolStripMenuItem")
+        answer.Stop()
+        Assert.Contains("Merged and the current balance is 1250", Messages)
+        Assert.Equal("1250", Scalar("SELECT amount FROM onlinepayments WHERE orderid = @p0", first))
+        Assert.Equal("Merged:" & first, Scalar("SELECT usedfor FROM onlinepayments WHERE orderid = @p0", second))
+    End Sub
+
+    <Fact>
+    Public Sub BankStatementCarriesTheClosingBalanceToTheNextDay()
+        Dim ac = "91" & DateTime.Now.ToString("ddHHmmssfff")
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO fbankmaster (acnumber, company, collmode, colltype, bankname, brname) VALUES (@p0, 'FL', 'Cheque', 'Fee', 'Axis Bank', 'MG Road')", ac)
+        Dim f = JobsG4Tests.Mis("BankMasterToolStripMenuItem")
+        Find(Of Button)(f, "Button4").PerformClick()
+        Dim master = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
+        Assert.Contains(master.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("acnumber").Value) = ac AndAlso CStr(r.Cells("bankname").Value) = "Axis Bank")
+        Find(Of Button)(f, "Button5").PerformClick()
+        Find(Of ComboBox)(f, "cmb_acnum").SelectedItem = ac
+        Dim day = Find(Of DateTimePicker)(f, "dtp_valuedt")
+        Dim opening = Find(Of TextBox)(f, "t_opbal")
+        Dim yes = AnswerInputBox("Confirmation of Closing balance", "YES")
+        For Each d In {Today.AddDays(-1), Today}
+            day.Value = d
+            JobsG4Tests.Raise(day, "OnLostFocus", EventArgs.Empty)
+            If d < Today Then opening.Text = "100000"
+            For Each box In {"t_fee", "t_other", "t_bankc", "t_trans"}
+                Find(Of TextBox)(f, box).Text = If(box = "t_fee", "25000", If(box = "t_bankc", "100", "0"))
+            Next
+            Find(Of Button)(f, "Button3").PerformClick()
+        Next
+        yes.Stop()
+        Assert.Equal("124900", opening.Text.Split("."c)(0))
+        Assert.Contains("Statement saved. Closing balance 149800.00", Messages)
+        Find(Of Button)(f, "Button7").PerformClick()
+        Dim latest = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
+        Dim row = latest.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("acnumber").Value) = ac)
+        Assert.Equal(149800D, CDec(row.Cells("closingbal").Value))
+    End Sub
+
+    <Fact>
+    Public Sub DepositSlipPrintsAnEarlierSlipOfTheCentre()
+        Dim slip = "P" & DateTime.Now.ToString("HHmmssfff")
+        Dim day = JobsG4Tests.OddDay()
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO depositslip (slipno, centre, depositdate, createdby) VALUES (@p0, 'HY', @p1, '10001')", slip, day)
+        Dim sno = Scalar("SELECT sno FROM depositslip WHERE slipno = @p0", slip)
+        Exec("INSERT INTO depositslipins (sno, insid, eno, name, mode, insno, insdate, bank, amount) VALUES (@p0, @p1, 'E77', 'Asha Nair', 'DD', '310022', @p2, 'Canara Bank', 6100)", sno, "HY/" & slip, day)
+        Dim f = JobsG4Tests.Open("DepositSlipToolStripMenuItem")
+        Find(Of RadioButton)(f, "RbPrint").Checked = True
+        Dim centres = Find(Of CheckedListBox)(f, "clstudy")
+        centres.SelectedItem = "HY - Hyderabad Centre"
+        Find(Of TextBox)(f, "t_date1").Text = day.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = day.ToString("ddMMyyyy")
+        Dim slips = Find(Of ComboBox)(f, "CmbSlip")
+        JobsG4Tests.Raise(slips, "OnClick", EventArgs.Empty)
+        Assert.Contains(slip, slips.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        slips.SelectedItem = slip
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        Dim viewer = Find(Of Panel)(f, "Panel9").Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer).Single()
+        Dim shown = viewer.Controls.OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).
+            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+        Assert.Contains(shown, Function(r) r.Contains("310022") AndAlso r.Contains("6100"))
+    End Sub
+
+    <Fact>
+    Public Sub BankReconciliationShowsAndDownloadsWhatWasCollectedAndDeposited()
+        Dim stamp = DateTime.Now.ToString("HHmmssfff")
+        Dim centre = "B" & stamp.Substring(5)
+        Dim day = JobsG4Tests.OddDay()
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO payments (insid, eno, mode, amount, paydate, centre) VALUES (@p0, 'E1', 'DD', 5000, @p2, @p3), (@p1, 'E2', 'DD', 4000, @p2, @p3)", "BC" & stamp & "1", "BC" & stamp & "2", day, centre)
+        Exec("INSERT INTO depositslipins (sno, insid, amount) VALUES (0, @p0, 5000)", "BC" & stamp & "1")
+        Dim f = JobsG4Tests.Open("BankCollectionToolStripMenuItem")
+        Find(Of TextBox)(f, "t_date1").Text = day.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = day.ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button2").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Centre").Value) = centre)
+        Assert.Equal(2, CInt(row.Cells("Instruments").Value))
+        Assert.Equal(5000D, CDec(row.Cells("Deposited").Value))
+        Assert.Equal(4000D, CDec(row.Cells("NotDeposited").Value))
+        Dim file = Path.GetTempPath() & "Bconcile.xls"
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim lines = IO.File.ReadAllLines(file)
+        Assert.StartsWith("COLLECTEDON" & vbTab & "CENTRE" & vbTab, lines(0))
+        Assert.Matches(centre & "\tDD\t2\t9000(\.00)?\t5000(\.00)?\t4000(\.00)?\t", lines.Single(Function(l) l.Contains(centre)))
+    End Sub
+
+    <Fact>
+    Public Sub VerifyBankExportsTheBankLinesToTheChosenWorkbook()
+        Dim txn = "AXE" & DateTime.Now.ToString("ddHHmmssfff")
+        MiveZa.global1.SetConnections()
+        Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, ains, match_status) " &
+             "VALUES (@p0, 'HY', CURDATE(), '515151', 4700, '515151', 'Manual')", txn)
+        Dim f = JobsG4Tests.Open("VerifyBankStmtToolStripMenuItem")
+        Find(Of Button)(f, "Button10").PerformClick()
+        Dim file = Path.GetTempPath() & txn & ".xlsx"
+        Dim pick = JobsG4Tests.PickFile(file)
+        Try
+            Dim link = Find(Of LinkLabel)(f, "LinkLabel1")
+            JobsG4Tests.Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+        Finally
+            pick.Stop()
+        End Try
+        Assert.True(IO.File.Exists(file), String.Join(" | ", Messages))
+        Using p As New OfficeOpenXml.ExcelPackage(New FileInfo(file))
+            Dim ws = p.Workbook.Worksheets(1)
+            Dim headers = Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) ws.Cells(1, c).Text).ToList()
+            Dim row = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(r) ws.Cells(r, headers.IndexOf("axisb_txn_id") + 1).Text.Contains(txn))
+            Assert.Contains("4700", ws.Cells(row, headers.IndexOf("credit_amount") + 1).Text)
+        End Using
+    End Sub
+
+    ''' <summary>Home > Enrollment > Edit for the enrolment: the shell with the enrolment screen in its upper left pane.</summary>
+    Private Shared Function EditEnrolment(eno As String) As MiveZa.enrscr1
+        Dim answer = AnswerInputBox("Enrollment Edit", eno)
+        Dim shell = JobsG4Tests.Open("EditToolStripMenuItem")
+        answer.Stop()
+        Return CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.enrscr1)().Single()
+    End Function
+
+    Private Shared Function Pane(split As String, second As Boolean) As SplitterPanel
+        Dim sc = CType(Shell().Controls.Find(split, True)(0), SplitContainer)
+        Return If(second, sc.Panel2, sc.Panel1)
+    End Function
+
+    <Fact>
+    Public Sub ReplacementsShowTheReceiptOfTheEnrolmentsReplacements()
+        Dim eno = JobsG4Tests.Student()
+        Exec("INSERT INTO replacements (enrollmentno, sname, rdate, oldinsno, newinsno, newmode, bank, amount, receiptno) VALUES (@p0, 'Asha Nair', CURDATE(), '202020', '737373', 'DD', 'Axis Bank', 5900, 'RR-77')", eno)
+        Dim enr = EditEnrolment(eno)
+        Click(enr, "ReplacementsToolStripMenuItem1")
+        Dim receipt = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.viewrepl)().Single()
+        Dim shown = Find(Of DataGridView)(receipt, "grid").Rows.Cast(Of DataGridViewRow).
+            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+        Assert.Contains(shown, Function(r) r.Contains("202020") AndAlso r.Contains("737373") AndAlso r.Contains("RR-77"))
+    End Sub
+
+    <Fact>
+    Public Sub ElnotorReplacementListsTheBooksInstrumentsAndHandsTheChosenToTheSplit()
+        Dim eno = JobsG4Tests.Student()
+        Dim due = Today.AddDays(30)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
+             "VALUES (@p0, @p2, 'PDC', '414141', @p3, 'HDFC Bank', 2360, 2000, 'HY', 'Elnotor Books', 'Books', 3, 0, 'Pending'), " &
+             "(@p1, @p2, 'PDC', '424242', @p3, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 4, 0, 'Pending')", eno & "/B1", eno & "/C1", eno, due)
+        Dim enr = EditEnrolment(eno)
+        Click(enr, "ReplacementToolStripMenuItem1")
+        Dim mega = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.ReplacementMega)().Single()
+        Dim grid = Find(Of DataGridView)(mega, "dgschol")
+        Assert.Equal(1, grid.RowCount)
+        Assert.Equal("Books", grid.Item(1, 0).Value.ToString())
+        grid.Item(0, 0).Value = True
+        Typed = Function(prompt) "1"
+        Find(Of Button)(mega, "Button5").PerformClick()
+        Typed = Nothing
+        Assert.True(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1).Any(), String.Join(" | ", Messages))
+        Dim split = Query("SELECT amt, mode, insid FROM splits WHERE eno = @p0", eno)
+        Assert.Equal(1, split.Rows.Count)
+        Assert.Equal("2360", split.Rows(0)("amt").ToString())
+        Assert.Equal("3", split.Rows(0)("insid").ToString())
+    End Sub
+
+End Class
