@@ -264,6 +264,8 @@ GetRegNo:
                         DG1.DataSource = Nothing
                         DG1.Visible = False
                     End If
+                    ' The grid now holds new, unticked rows (Mono ends a loop over rows rebound under it).
+                    Exit For
                 End If
             End If
         Next

@@ -435,12 +435,16 @@ Public Class JobsG4Tests
         Typed = Nothing
         Dim grid = Find(Of DataGridView)(f, "DG1")
         Assert.Equal(3, grid.Rows.Count)
+        grid.Rows(2).Cells(0).Value = True
+        Find(Of Button)(f, "cmdDelete").PerformClick()
+        grid = Find(Of DataGridView)(f, "DG1")
+        Assert.Equal(2, grid.Rows.Count)
         grid.Rows(0).Cells(0).Value = True
         Raise(grid, "OnCellClick", New DataGridViewCellEventArgs(0, 0))
         Find(Of Button)(f, "cmdMerge").PerformClick()
         Assert.False(grid.Visible)
         Assert.Equal("S" & stamp & "0", Scalar("SELECT sid FROM registration WHERE regno = @p0", regnos(1)))
-        Assert.Equal("S" & stamp & "0", Scalar("SELECT sid FROM registration WHERE regno = @p0", regnos(2)))
+        Assert.Equal("S" & stamp & "2", Scalar("SELECT sid FROM registration WHERE regno = @p0", regnos(2)))
     End Sub
 
     <Fact>
