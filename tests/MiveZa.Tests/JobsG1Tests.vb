@@ -67,6 +67,98 @@ Public Class JobsG1Tests
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
     End Function
 
+    ''' <summary>Home's Approval as an approver with L1 and L2 rights of every centre: the approval list of the shell.</summary>
+    Private Shared Function OpenApprovals() As MiveZa.enrapp
+        Ui.SignIn()
+        Exec("INSERT IGNORE INTO users (userid, username, password, actype, centres, approvals) VALUES ('20901', 'Approver', SHA2('x', 256), 'L2', '*', 'L1,L2')")
+        MiveZa.global1.DEFAULTUSER = "20901"
+        Dim home = DefaultForm("Home")
+        home.Show()
+        Ui.Pump()
+        Click(home, "ManagerToolStripMenuItem")
+        Return Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.enrapp)().Last()
+    End Function
+
+    ''' <summary>Clicks the Action button of the list's row of the registration.</summary>
+    Private Shared Sub Act(list As MiveZa.enrapp, regno As String)
+        Dim grid = Find(Of DataGridView)(list, "dgschol1")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = regno)
+        list.GetType().GetMethod("dgschol1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {grid, New DataGridViewCellEventArgs(grid.Columns("Action").Index, row.Index)})
+        Ui.Pump()
+    End Sub
+
+    Private Shared Function Listed(list As MiveZa.enrapp) As List(Of String)
+        Return Find(Of DataGridView)(list, "dgschol1").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value) & " " & CStr(r.Cells(9).Value)).ToList()
+    End Function
+
+    ''' <summary>A3: "Correct Error" on a pending form's schedule error clears it, and the rebuilt list no longer holds it.</summary>
+    <Fact>
+    Public Sub CorrectErrorClearsThePendingFormsErrorFromTheList()
+        Dim regno = NewRegistration()
+        Exec("INSERT INTO pendingenr (regno, centre, program, say, raisedby, createdon, formcollectedon, esmflag) " &
+             "VALUES (@p0, 'HY', 'P101', '2026', '10002', NOW(), CURDATE(), 1)", regno)
+        Dim list = OpenApprovals()
+        Try
+            Assert.Contains(regno & " Eschedule Error", Listed(list))
+            Act(list, regno)
+            Assert.Equal("0 Corrected", Scalar("SELECT CONCAT(esmflag, ' ', status) FROM pendingenr WHERE regno = @p0", regno))
+            Dim rebuilt = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.enrapp)().Last()
+            Assert.NotSame(list, rebuilt)
+            Assert.DoesNotContain(Listed(rebuilt), Function(r) r.StartsWith(regno))
+        Finally
+            DefaultForm("Home").Close()
+        End Try
+    End Sub
+
+    ''' <summary>A4: L1 approval is refused to the sheet's own raiser; for another the exception and approval screens open on it.</summary>
+    <Fact>
+    Public Sub L1ApprovalIsRefusedToTheRaiserAndOpensTheSheetForAnother()
+        Dim regno = NewRegistration()
+        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate, exceptioncode) " &
+             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', '2026', '20901', NOW(), CURDATE(), 'FPX3,')", regno)
+        Dim list = OpenApprovals()
+        Try
+            Act(list, regno)
+            Assert.Contains("ERROR! You can't Approve, the feecalculation sheet creator and Approver can't be the same.", Messages)
+            Assert.Empty(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.App_exception)())
+            Exec("UPDATE feecalcrequest SET raisedby = '10002' WHERE regno = @p0", regno)
+            Act(list, regno)
+            Dim exc = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.App_exception)().Single()
+            Assert.Contains(Find(Of ListBox)(exc, "ListBox1").Items.Cast(Of Object)(), Function(l) l.ToString().Contains("Exceptions: FPX3,"))
+            Dim sheet = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.approvalscreen)().Single()
+            Assert.Equal("HYP101FP1", Find(Of Label)(sheet, "Lfp").Text)
+            Assert.True(Find(Of Button)(sheet, "Button1").Visible)
+        Finally
+            DefaultForm("Home").Close()
+        End Try
+    End Sub
+
+    ''' <summary>B2: Online Sheet opens the approval screen on the registration's numbered sheet and its instruments.</summary>
+    <Fact>
+    Public Sub OnlineSheetOpensTheApprovalScreenOnTheNumberedSheet()
+        Dim regno = NewRegistration()
+        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, say, sheetno, raisedby, raisedon) " &
+             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP2', '2026', 41, '10002', NOW())", regno)
+        Exec("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '610001', CURDATE(), 'Axis Bank', 30000), " &
+             "(@p0, @p0, 'PDC', '610002', CURDATE(), 'Axis Bank', 20000)", regno)
+        OpenApprovals()
+        Try
+            Dim summary = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.enrapp1)().Last()
+            Find(Of TextBox)(summary, "tregno").Text = regno
+            Find(Of TextBox)(summary, "tsheet").Text = "99"
+            Find(Of Button)(summary, "Button2").PerformClick()
+            Assert.Contains("No Feecalculation sheet found.", Messages)
+            Find(Of TextBox)(summary, "tsheet").Text = "41"
+            Find(Of Button)(summary, "Button2").PerformClick()
+            Ui.Pump()
+            Dim sheet = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.approvalscreen)().Single()
+            Assert.Equal("HYP101FP2", Find(Of Label)(sheet, "Lfp").Text)
+            Assert.Equal("Total amount collected is 50000", Find(Of Label)(sheet, "Label2").Text)
+        Finally
+            DefaultForm("Home").Close()
+        End Try
+    End Sub
+
     ''' <summary>E4: Status of > Cancel Dues tells the state of the enrolment's latest request.</summary>
     <Fact>
     Public Sub CancelDuesStatusTellsTheStateOfTheLatestRequest()
