@@ -19,6 +19,7 @@ Public Class JobsG1Tests
 
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
+        MiveZa.global1.SetConnections()
         Dim regno = "26HY04" & Unique()
         Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
              "candidatemailid, address, city, pin, state, regcentre, result, regdate) VALUES (@p0, @p1, 'Latha Reddy', 'Ravi Reddy', " &
@@ -155,6 +156,107 @@ Public Class JobsG1Tests
             Assert.Equal("HYP101FP2", Find(Of Label)(sheet, "Lfp").Text)
             Assert.Equal("Total amount collected is 50000", Find(Of Label)(sheet, "Label2").Text)
         Finally
+            DefaultForm("Home").Close()
+        End Try
+    End Sub
+
+    ''' <summary>The academic year escreen1 selects (next year from September).</summary>
+    Private Shared Function Ay() As String
+        Return CStr(If(DateTime.Today.Month > 8, DateTime.Today.Year + 1, DateTime.Today.Year))
+    End Function
+
+    ''' <summary>Home's Enrollment > New with the registration entered: the input screen in the shell.</summary>
+    Private Shared Function EnterRegistration(regno As String) As MiveZa.escreen1
+        Dim home = OpenHome()
+        Click(home, "NewToolStripMenuItem1")
+        Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+        Find(Of TextBox)(scr, "tregno").Text = regno
+        Ui.Pump()
+        Return scr
+    End Function
+
+    ''' <summary>S7 and S9: the fee plan screen opens on the plan of an acknowledged pending form, and on that of a sheet to redo.</summary>
+    <Fact>
+    Public Sub FeePlanScreenOpensOnThePlanOfTheAcknowledgedFormOrOfTheSheetToRedo()
+        Dim acknowledged = NewRegistration()
+        Exec("INSERT INTO pendingenr (regno, centre, program, feeplan, say, ndds, ddvalue, formcollectedon, createdon) " &
+             "VALUES (@p0, 'HY', 'P101', 'HYP101FP1', @p1, 2, 40000, CURDATE(), NOW())", acknowledged, Ay())
+        Dim redo = NewRegistration()
+        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate) " &
+             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP2', 'HY-P101-26-A', @p1, '10002', NOW(), CURDATE())", redo, Ay())
+        Try
+            Dim scr = EnterRegistration(acknowledged)
+            Find(Of Button)(scr, "Button3").PerformClick()
+            Ui.Pump()
+            Dim fee = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escreen4)().Single()
+            Assert.Equal(acknowledged, Find(Of TextBox)(fee, "tregno").Text)
+            Assert.Equal("HYP101FP1", Find(Of ComboBox)(fee, "cmbfp").Text)
+            Assert.Equal(Ay(), Find(Of ComboBox)(fee, "cmbay").Text)
+            DefaultForm("Home").Close()
+            scr = EnterRegistration(redo)
+            Find(Of Button)(scr, "Button7").PerformClick()
+            Ui.Pump()
+            fee = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escreen4)().Single()
+            Assert.Equal(redo, Find(Of TextBox)(fee, "tregno").Text)
+            Assert.Equal("P101", Find(Of TextBox)(fee, "tprogram").Text)
+            Assert.Equal("HYP101FP2", Find(Of ComboBox)(fee, "cmbfp").Text)
+        Finally
+            DefaultForm("Home").Close()
+        End Try
+    End Sub
+
+    ''' <summary>S11: NEFT Status lists the registration's NEFT credits.</summary>
+    <Fact>
+    Public Sub NeftStatusListsTheRegistrationsNeftCredits()
+        Dim regno = NewRegistration()
+        Exec("INSERT INTO neftdetails (regno, amount, received) VALUES (@p0, 47200, 1), (@p0, 23600, 0)", regno)
+        Try
+            Dim scr = EnterRegistration(regno)
+            Find(Of Button)(scr, "Button6").PerformClick()
+            Ui.Pump()
+            Dim status = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.neftstatus)().Single()
+            Dim rows = Find(Of DataGridView)(status, "dgschol").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow) _
+                .Select(Function(r) r.Cells(2).FormattedValue.ToString() & " " & r.Cells(3).FormattedValue.ToString()).ToList()
+            Assert.Equal({"47200 Received", "23600 Not received"}, rows)
+        Finally
+            DefaultForm("Home").Close()
+        End Try
+    End Sub
+
+    ''' <summary>R3: the pending form's Save / Print records the request with its instruments and prints its acknowledgement.</summary>
+    <Fact>
+    Public Sub PendingFormSaveRecordsTheRequestAndPrintsItsAcknowledgement()
+        Dim regno = NewRegistration()
+        Dim pdf = Path.Combine(Path.GetTempPath(), regno & ".pdf")
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
+        Try
+            Dim scr = EnterRegistration(regno)
+            Find(Of ComboBox)(scr, "cmbprog").Text = "P101"
+            Ui.Pump()
+            Find(Of Button)(scr, "Button2").PerformClick()
+            Ui.Pump()
+            Dim form = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escrren3)().Single()
+            Dim fp = Find(Of ComboBox)(form, "cmbfp")
+            form.GetType().GetMethod("cmbfp_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {fp, EventArgs.Empty})
+            fp.SelectedIndex = fp.Items.Cast(Of Object)().ToList().FindIndex(Function(o) o.ToString().StartsWith("HYP101FP1"))
+            Find(Of TextBox)(form, "treason").Text = "Cheques to follow"
+            Find(Of TextBox)(form, "t_ndds").Text = "2"
+            Find(Of TextBox)(form, "t_vdds").Text = "40000"
+            Find(Of TextBox)(form, "t_npdcs").Text = "1"
+            Find(Of TextBox)(form, "t_vpdcs").Text = "35000"
+            Find(Of ComboBox)(form, "cmbay").Text = Ay()
+            Find(Of Button)(form, "Button1").PerformClick()
+            Ui.Pump()
+            Dim row = Query("SELECT feeplan, ndds, ddvalue, npdcs, pdcvalue FROM pendingenr WHERE regno = @p0", regno).Rows(0)
+            Assert.Equal("HYP101FP1 2 40000 1 35000", String.Join(" ", row.ItemArray))
+            Dim text = PdfText(pdf)
+            Assert.Contains("LATHA REDDY", text.ToUpper())
+            Assert.Contains("75000", text)
+            Assert.StartsWith("Form acknowledgement issued on", Find(Of Button)(scr, "Button3").Text)
+            Assert.True(Find(Of Button)(scr, "Button3").Enabled, Find(Of Button)(scr, "Button3").Text & " | " & String.Join(" | ", Messages))
+        Finally
+            answer.Stop()
             DefaultForm("Home").Close()
         End Try
     End Sub
