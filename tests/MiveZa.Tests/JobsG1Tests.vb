@@ -261,6 +261,26 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
+    ''' <summary>E25: Elnotor > New Collection opens the collection of the dues while nothing of BS is paid, and refuses after.</summary>
+    <Fact>
+    Public Sub ElnotorNewCollectionOpensOnlyWhileNothingOfItIsPaid()
+        Dim home = OpenHome()
+        Dim eno = NewEnrolment(NewRegistration())
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
+             "VALUES (@p0, 'TF', 9000, 18, CURDATE(), 'DD', 'Course Fee', 'BS', 'No', 1, 0, 'Due')", eno)
+        Try
+            Dim enr = EditEnrolment(home, eno)
+            Click(enr, "NewCollectionToolStripMenuItem")
+            Dim collect = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.CollectionNew)().Single()
+            Assert.Equal(1, Find(Of DataGridView)(collect, "dgschol").RowCount)
+            Exec("INSERT INTO payments (eno, mode, insno, dated, amount, favour) VALUES (@p0, 'DD', '420001', CURDATE(), 10620, 'BS')", eno)
+            Click(enr, "NewCollectionToolStripMenuItem")
+            Assert.Contains("No Dues to be collected", Messages)
+        Finally
+            home.Close()
+        End Try
+    End Sub
+
     ''' <summary>E4: Status of > Cancel Dues tells the state of the enrolment's latest request.</summary>
     <Fact>
     Public Sub CancelDuesStatusTellsTheStateOfTheLatestRequest()
