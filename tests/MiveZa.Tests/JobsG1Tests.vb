@@ -7,18 +7,18 @@ Imports System.Reflection
 ''' </summary>
 Public Class JobsG1Tests
 
-    Private Shared Function Unique() As String
+    Friend Shared Function Unique() As String
         Threading.Thread.Sleep(2)
         Return DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "8")
     End Function
 
-    Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
+    Friend Shared Function Pane(name As String, second As Boolean) As SplitterPanel
         Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
         Return If(second, sc.Panel2, sc.Panel1)
     End Function
 
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
-    Private Shared Function NewRegistration() As String
+    Friend Shared Function NewRegistration() As String
         MiveZa.global1.SetConnections()
         Dim regno = "26HY04" & Unique()
         Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
@@ -29,7 +29,7 @@ Public Class JobsG1Tests
     End Function
 
     ''' <summary>An enrolment of the registration; its 13-character number.</summary>
-    Private Shared Function NewEnrolment(regno As String) As String
+    Friend Shared Function NewEnrolment(regno As String) As String
         Dim eno = "HY26" & Unique().Substring(4)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status, say) " &
              "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), '10001', 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
@@ -37,13 +37,13 @@ Public Class JobsG1Tests
     End Function
 
     ''' <summary>The program's default instance of a form (My.Forms), which login shows and the screens write to.</summary>
-    Private Shared Function DefaultForm(name As String) As Form
+    Friend Shared Function DefaultForm(name As String) As Form
         Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
         Return CType(forms.GetType().GetProperty(name).GetValue(forms), Form)
     End Function
 
     ''' <summary>Home as login shows it.</summary>
-    Private Shared Function OpenHome() As Form
+    Friend Shared Function OpenHome() As Form
         Ui.SignIn()
         Dim home = DefaultForm("Home")
         home.Show()
@@ -52,7 +52,7 @@ Public Class JobsG1Tests
     End Function
 
     ''' <summary>Home's Enrollment > Edit on the enrolment: the enrolment home it places in the shell.</summary>
-    Private Shared Function EditEnrolment(home As Form, eno As String) As MiveZa.enrscr1
+    Friend Shared Function EditEnrolment(home As Form, eno As String) As MiveZa.enrscr1
         Dim answer = AnswerInputBox("Enrollment Edit", eno)
         Try
             Click(home, "EditToolStripMenuItem")
@@ -63,13 +63,13 @@ Public Class JobsG1Tests
     End Function
 
     ''' <summary>The rows of a report viewer's grid, each as one line of its cells.</summary>
-    Private Shared Function ViewerRows(f As Control) As List(Of String)
+    Friend Shared Function ViewerRows(f As Control) As List(Of String)
         Dim grid = CType(Member(f, "CrystalReportViewer1"), Control).Controls.OfType(Of DataGridView).First()
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
     End Function
 
     ''' <summary>Home's Approval as an approver with L1 and L2 rights of every centre: the approval list of the shell.</summary>
-    Private Shared Function OpenApprovals() As MiveZa.enrapp
+    Friend Shared Function OpenApprovals() As MiveZa.enrapp
         Ui.SignIn()
         Exec("INSERT IGNORE INTO users (userid, username, password, actype, centres, approvals) VALUES ('20901', 'Approver', SHA2('x', 256), 'L2', '*', 'L1,L2')")
         MiveZa.global1.DEFAULTUSER = "20901"
@@ -81,14 +81,14 @@ Public Class JobsG1Tests
     End Function
 
     ''' <summary>Clicks the Action button of the list's row of the registration.</summary>
-    Private Shared Sub Act(list As MiveZa.enrapp, regno As String)
+    Friend Shared Sub Act(list As MiveZa.enrapp, regno As String)
         Dim grid = Find(Of DataGridView)(list, "dgschol1")
         Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = regno)
         list.GetType().GetMethod("dgschol1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {grid, New DataGridViewCellEventArgs(grid.Columns("Action").Index, row.Index)})
         Ui.Pump()
     End Sub
 
-    Private Shared Function Listed(list As MiveZa.enrapp) As List(Of String)
+    Friend Shared Function Listed(list As MiveZa.enrapp) As List(Of String)
         Return Find(Of DataGridView)(list, "dgschol1").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value) & " " & CStr(r.Cells(9).Value)).ToList()
     End Function
 
