@@ -80,4 +80,73 @@ Public Class JobsG3Tests
         End Try
     End Sub
 
+    ''' <summary>A NEFT credit of 4000 of a registration and a request raised by 10001 to move it (action given); its request ID.</summary>
+    Private Shared Function NeftRequest(action As String) As String
+        MiveZa.global1.SetConnections()
+        Dim regno = "G3N" & G1.Unique()
+        Exec("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 4000, @p0, @p1, @p2, NOW())",
+             regno, "1001" & regno, "U" & regno)
+        Dim slno = Scalar("SELECT slno FROM neftdetails WHERE txnno = @p0", "U" & regno)
+        Dim modid = Scalar("CALL sp_insertneftmodify(@p0, '10001', 'HY')", slno)
+        Exec("CALL sp_insertneftmodifydetails(@p0, 4000, @p1, 'Paid for the wrong student', '1001G3X', '', '', 'NEFT-Modification')", modid, action)
+        Return modid
+    End Function
+
+    Private Shared Sub ClickCell(f As Form, grid As DataGridView, column As Integer, modid As String)
+        Dim row = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = modid).Index
+        f.GetType().GetMethod("dgadmin_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {grid, New DataGridViewCellEventArgs(column, row)})
+        Ui.Pump()
+    End Sub
+
+    ''' <summary>NEFTModificationAdmin J4, J6: Verify lists the request's documents and its credit; more documents are asked for.</summary>
+    <Fact>
+    Public Sub NeftApprovalVerifiesTheDocumentsAndAsksForMore()
+        Dim modid = NeftRequest("Trans. to another student (No change in Category)")
+        Exec("CALL sp_Insert_NEFTModificationUploadedDocuments('HY', '10001', @p0, 'NEFT', 'NEFT Modification Form', @p1)", "uploads/x/" & modid & ".pdf", modid)
+        Dim home = G1.OpenHome()
+        Try
+            Click(home, "NEFTApprovalToolStripMenuItem1")
+            Dim f = CType(Find(Of Panel)(home, "Panel7").Controls(0), Form)
+            Find(Of RadioButton)(f, "optTransfer").Checked = True
+            Find(Of Button)(f, "btnView").PerformClick()
+            ClickCell(f, Find(Of DataGridView)(f, "dgadmin"), 12, modid)
+            Assert.Equal({"NEFT Modification Form/" & Scalar("SELECT SNo FROM NEFTModificationUploadedDocuments WHERE Modid = @p0", modid)},
+                         Find(Of ComboBox)(f, "cmbDocument").Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+            Dim verify = Find(Of DataGridView)(f, "DGVerify").Rows(0)
+            Assert.Equal({"4000", "4000", "1001G3X"}, {CStr(verify.Cells(3).Value), CStr(verify.Cells(6).Value), CStr(verify.Cells(7).Value)})
+            Find(Of TextBox)(f, "txtMoreDocument").Text = "Bank statement of the parent"
+            Find(Of Button)(f, "cmdMoreDocument").PerformClick()
+            Assert.Contains("Successfully Updated.", Messages)
+            Assert.Equal("Bank statement of the parent", Scalar("SELECT moredocuments FROM neftmodify WHERE modid = @p0", modid))
+        Finally
+            home.Close()
+        End Try
+    End Sub
+
+    ''' <summary>NEFTModificationHistory J1-J3: my requests are listed, and a request's upload asks for the documents of its action.</summary>
+    <Fact>
+    Public Sub NeftHistoryListsMyRequestAndOpensItsDocumentUpload()
+        Dim modid = NeftRequest("Trans. to another student (No change in Category)")
+        Dim home = G1.OpenHome()
+        Dim yes = AnswerInputBox("MiveZa", "yes")
+        Try
+            Click(home, "NEFTModificationHistoryToolStripMenuItem1")
+            Dim f = CType(Find(Of Panel)(home, "Panel7").Controls(0), Form)
+            Dim ids = Find(Of ComboBox)(f, "cmbReqID")
+            Assert.Contains(modid, ids.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+            ids.Text = modid
+            Find(Of Button)(f, "cmdProceed").PerformClick()
+            Dim grid = Find(Of DataGridView)(f, "dgadmin")
+            Assert.Equal("Paid for the wrong student", grid.Item(6, 0).Value)
+            Assert.Equal("Upload Document", grid.Item(11, 0).Value)
+            ClickCell(f, grid, 11, modid)
+            Assert.True(Find(Of Panel)(f, "PnlUploadDocument").Visible)
+            Assert.Equal("Trans. to another student (No change in Category)", Find(Of ComboBox)(f, "cmbAction").Text)
+            Assert.True(Find(Of Button)(f, "cmdBrowseNMF").Enabled)
+        Finally
+            yes.Stop()
+            home.Close()
+        End Try
+    End Sub
+
 End Class
