@@ -80,6 +80,41 @@ Public Class JobsG3Tests
         End Try
     End Sub
 
+    ''' <summary>FbankMaster J3, J5: a day's statement opens at the last closing balance, is saved with its closing, and is the latest shown.</summary>
+    <Fact>
+    Public Sub DailyBankStatementOpensAtTheLastClosingAndIsShownAsTheLatest()
+        Dim home = G1.OpenHome()
+        Dim acno = "9" & G1.Unique()
+        Exec("INSERT INTO fbankmaster (acnumber, company, collmode, colltype, bankname, brname) VALUES (@p0, 'FL', 'NEFT', 'Course', 'Axis Bank', 'Ameerpet')", acno)
+        Exec("INSERT INTO fdailybankst (acnumber, valuedate, openingbal, feecredits, othercredits, bankcharges, transfers, closingbal) " &
+             "VALUES (@p0, DATE_SUB(CURDATE(), INTERVAL 1 DAY), 40000, 10000, 0, 0, 0, 50000)", acno)
+        Dim yes = AnswerInputBox("Confirmation of Closing balance", "Yes")
+        Try
+            Click(home, "FinanceToolStripMenuItem2")
+            Click(G1.Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.MISF)().Single(), "BankMasterToolStripMenuItem")
+            Dim f = G1.Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.FbankMaster)().Single()
+            Find(Of Button)(f, "Button5").PerformClick()
+            Dim accounts = Find(Of ComboBox)(f, "cmb_acnum")
+            accounts.SelectedItem = acno
+            Find(Of DateTimePicker)(f, "dtp_valuedt").Value = Today
+            f.GetType().GetMethod("dtp_valuedt_LostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+            Assert.Equal("50000.00", Find(Of TextBox)(f, "t_opbal").Text)
+            For Each t In {"t_fee:12000", "t_other:500", "t_bankc:100", "t_trans:2400"}
+                Find(Of TextBox)(f, t.Split(":"c)(0)).Text = t.Split(":"c)(1)
+            Next
+            Find(Of Button)(f, "Button3").PerformClick()
+            Assert.Contains("Statement saved. Closing balance 60000.00", Messages)
+            Find(Of Button)(f, "Button7").PerformClick()
+            Dim latest = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView)().Single()
+            Dim row = latest.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = acno)
+            Assert.Equal(Today, CDate(row.Cells(3).Value))
+            Assert.Equal(60000D, CDec(row.Cells(9).Value))
+        Finally
+            yes.Stop()
+            home.Close()
+        End Try
+    End Sub
+
     ''' <summary>A NEFT credit of 4000 of a registration and a request raised by 10001 to move it (action given); its request ID.</summary>
     Private Shared Function NeftRequest(action As String) As String
         MiveZa.global1.SetConnections()
