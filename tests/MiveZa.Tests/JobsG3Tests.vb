@@ -115,6 +115,39 @@ Public Class JobsG3Tests
         End Try
     End Sub
 
+    ''' <summary>DepositSlip J5: a slip made earlier is found among the centre's slips of the dates and shown with its instruments.</summary>
+    <Fact>
+    Public Sub EarlierDepositSlipIsFoundAndShown()
+        Dim home = G1.OpenHome()
+        Dim slip = "P" & G1.Unique().Substring(5)
+        Dim insid = "HY/G3P/" & slip
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
+             "VALUES (@p0, 'G3PRN', 'DD', '556677', CURDATE(), 'Canara Bank', 6543, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
+        Dim day = Today.ToString("yyyy-MM-dd")
+        Exec("CALL sp_savefdepositslip1(@p0, 'HY', @p1)", slip, day)
+        Exec("CALL sp_savefdepositslip2(@p0, @p1, @p2)", insid, day, slip)
+        Try
+            Click(home, "DepositSlipToolStripMenuItem")
+            Dim f = CType(Find(Of Panel)(home, "Panel7").Controls(0), Form)
+            Dim centres = Find(Of CheckedListBox)(f, "clstudy")
+            centres.SelectedIndex = centres.Items.IndexOf("HY - Hyderabad Centre")
+            Find(Of RadioButton)(f, "RbPrint").Checked = True
+            Find(Of TextBox)(f, "t_date1").Text = Today.ToString("ddMMyyyy")
+            Find(Of TextBox)(f, "t_date2").Text = Today.ToString("ddMMyyyy")
+            Dim slips = Find(Of ComboBox)(f, "CmbSlip")
+            f.GetType().GetMethod("CmbSlip_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {slips, EventArgs.Empty})
+            slips.SelectedItem = slip
+            Find(Of Button)(f, "B_proceed").PerformClick()
+            Ui.Pump()
+            Dim viewer = Find(Of Panel)(f, "Panel9").Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)().Single()
+            Dim rows = viewer.Controls.OfType(Of DataGridView)().First().Rows.Cast(Of DataGridViewRow)().
+                Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.FormattedValue))).ToList()
+            Assert.Contains(rows, Function(r) r.Contains(insid) And r.Contains("556677") And r.Contains("6543"))
+        Finally
+            home.Close()
+        End Try
+    End Sub
+
     ''' <summary>A NEFT credit of 4000 of a registration and a request raised by 10001 to move it (action given); its request ID.</summary>
     Private Shared Function NeftRequest(action As String) As String
         MiveZa.global1.SetConnections()
