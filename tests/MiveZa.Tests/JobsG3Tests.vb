@@ -148,6 +148,28 @@ Public Class JobsG3Tests
         End Try
     End Sub
 
+    ''' <summary>Bcollect J1: the collections of the dates are summed by day, centre and mode, split into deposited and not.</summary>
+    <Fact>
+    Public Sub BankReconciliationSumsTheCollectionsDepositedAndNot()
+        Dim home = G1.OpenHome()
+        Dim centre = "B" & G1.Unique().Substring(5)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, paydate) VALUES " &
+             "(@p0, 'G3BR', 'DD', '100001', CURDATE(), 'SBI', 7000, @p2, CURDATE()), (@p1, 'G3BR', 'DD', '100002', CURDATE(), 'SBI', 3000, @p2, CURDATE())",
+             centre & "/1", centre & "/2", centre)
+        Exec("INSERT INTO depositslipins (sno, insid, amount) VALUES (0, @p0, 7000)", centre & "/1")
+        Try
+            Click(home, "BankCollectionToolStripMenuItem")
+            Dim f = CType(Find(Of Panel)(home, "Panel7").Controls(0), Form)
+            Find(Of TextBox)(f, "t_date1").Text = Today.ToString("ddMMyyyy")
+            Find(Of TextBox)(f, "t_date2").Text = Today.ToString("ddMMyyyy")
+            Find(Of Button)(f, "Button2").PerformClick()
+            Dim row = Find(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Single(Function(r) Convert.ToString(r.Cells("Centre").Value) = centre)
+            Assert.Equal("DD 2 10000.00 7000.00 3000.00", String.Join(" ", Enumerable.Range(2, 5).Select(Function(c) row.Cells(c).FormattedValue)))
+        Finally
+            home.Close()
+        End Try
+    End Sub
+
     ''' <summary>A NEFT credit of 4000 of a registration and a request raised by 10001 to move it (action given); its request ID.</summary>
     Private Shared Function NeftRequest(action As String) As String
         MiveZa.global1.SetConnections()
