@@ -170,6 +170,33 @@ Public Class JobsG3Tests
         End Try
     End Sub
 
+    ''' <summary>ReplacementMega J1, J2: Elnotor > Replacement lists only the Elnotor instruments, and the one ticked is split for replacing.</summary>
+    <Fact>
+    Public Sub ElnotorReplacementListsItsInstrumentsAndSplitsTheOneTicked()
+        Dim home = G1.OpenHome()
+        Dim eno = G1.NewEnrolment(G1.NewRegistration())
+        Dim due = Today.AddDays(40).ToString("yyyy-MM-dd")
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) VALUES " &
+             "(@p1, @p0, 'PDC', '404001', @p3, 'HDFC Bank', 2360, 2000, 'HY', 'Elnotor Cognitions', 'Books', 3, 0, 'Pending'), " &
+             "(@p2, @p0, 'PDC', '404002', @p3, 'HDFC Bank', 11800, 10000, 'HY', 'FEE FL DBS', 'Course Fee', 4, 0, 'Pending')", eno, eno & "/B3", eno & "/C4", due)
+        Dim splits = AnswerInputBox("Number of splits.", "2")
+        Try
+            Click(G1.EditEnrolment(home, eno), "ReplacementToolStripMenuItem1")
+            Dim f = G1.Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.ReplacementMega)().Single()
+            Dim grid = Find(Of DataGridView)(f, "dgschol")
+            Assert.Equal(1, grid.RowCount)
+            Assert.Equal("Books", grid.Item(1, 0).Value)
+            grid.Item(0, 0).Value = True
+            Find(Of Button)(f, "Button5").PerformClick()
+            Ui.Pump()
+            Assert.Equal(2, Find(Of DataGridView)(G1.Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1)().Single(), "dgschol1").RowCount)
+            Assert.Equal(due & " 2360 PDC 3", String.Join(" ", Query("SELECT dt, amt, mode, insid FROM splits WHERE eno = @p0", eno).Rows(0).ItemArray))
+        Finally
+            splits.Stop()
+            home.Close()
+        End Try
+    End Sub
+
     ''' <summary>A NEFT credit of 4000 of a registration and a request raised by 10001 to move it (action given); its request ID.</summary>
     Private Shared Function NeftRequest(action As String) As String
         MiveZa.global1.SetConnections()
