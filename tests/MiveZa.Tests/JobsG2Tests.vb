@@ -1,25 +1,11 @@
 Imports System.Reflection
+Imports G1 = MiveZa.Tests.JobsG1Tests
 
 ''' <summary>
 ''' Group 2 jobs that had no test: registration (RegNrlT and its look-ups), the registration search,
 ''' the instrument-return follow-up, each opened from Home as login shows it.
 ''' </summary>
 Public Class JobsG2Tests
-
-    Private Shared Function Unique() As String
-        Threading.Thread.Sleep(2)
-        Return DateTime.Now.ToString("ddHHmmssfff")
-    End Function
-
-    ''' <summary>The program's default Home (My.Forms), shown as login shows it.</summary>
-    Private Shared Function OpenHome() As Form
-        Ui.SignIn()
-        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Dim home = CType(forms.GetType().GetProperty("Home").GetValue(forms), Form)
-        home.Show()
-        Ui.Pump()
-        Return home
-    End Function
 
     ''' <summary>The screen Home's menu item places in its Panel7.</summary>
     Private Shared Function Open(home As Form, item As String) As Control
@@ -35,8 +21,8 @@ Public Class JobsG2Tests
     ''' <summary>Registration > Search: the records found for a mobile are browsed one by one, and no further than the last.</summary>
     <Fact>
     Public Sub RegistrationSearchBrowsesTheRecordsFound()
-        Dim home = OpenHome()
-        Dim mobile = "6" & Unique().Substring(2)
+        Dim home = G1.OpenHome()
+        Dim mobile = "6" & G1.Unique().Substring(4)
         Dim regnos As New List(Of String)
         For Each name In {"Anil Kumar", "Sunil Kumar"}
             Dim regno = "0426" & DateTime.Now.ToString("MMddHHmmssfffffff").Substring(0, 15)
@@ -66,10 +52,10 @@ Public Class JobsG2Tests
     ''' <summary>Followups > Instrument Return: a remark is added to the returned instrument shown, then its follow-up is stopped.</summary>
     <Fact>
     Public Sub InstrumentFollowUpTakesARemarkAndIsStopped()
-        Dim home = OpenHome()
-        Dim centre = "R" & Unique().Substring(4)
+        Dim home = G1.OpenHome()
+        Dim centre = "R" & G1.Unique().Substring(4)
         MiveZa.global1.CENTRES = centre
-        Dim eno = "F" & Unique()
+        Dim eno = "F" & G1.Unique()
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, category, status, statusdate, returnreason) " &
              "VALUES (@p0, @p1, 'PDC', '881122', CURDATE(), 'HDFC Bank', 15000, @p2, 'Course Fee', 'Returned', NOW(), 'Signature differs')", "I" & eno, eno, centre)
         Dim remark = AnswerInputBox("Followup Reamrk", "Parent will pay by DD")
@@ -97,10 +83,10 @@ Public Class JobsG2Tests
     ''' <summary>Registration > New, fresh student: the pre-registration OTP gives the preferred contacts, and the school searched for its id.</summary>
     <Fact>
     Public Sub FreshProfileTakesTheContactsOfItsOtpAndTheIdOfTheSchoolFound()
-        Dim home = OpenHome()
-        Dim otp = "O" & Unique()
+        Dim home = G1.OpenHome()
+        Dim otp = "O" & G1.Unique()
         Exec("INSERT INTO preotp (otp, prefmobile, prefmail) VALUES (@p0, '9000011122', 'otp.parent@example.com')", otp)
-        Dim school = "Lakeview High " & Unique()
+        Dim school = "Lakeview High " & G1.Unique()
         Exec("INSERT INTO schools (schoolname, city, pin) VALUES (@p0, 'Warangal', '506001')", school)
         Try
             Dim f = Open(home, "NewToolStripMenuItem")
@@ -122,7 +108,7 @@ Public Class JobsG2Tests
     ''' <summary>Registration > New: the test date is checked against the class of the programme before a RegID can be made.</summary>
     <Fact>
     Public Sub TestDateAllowsARegIdOnlyForTheClassOfItsProgramme()
-        Dim home = OpenHome()
+        Dim home = G1.OpenHome()
         Dim td = DateTime.Today.AddDays(8)
         Exec("INSERT IGNORE INTO programs (programcode, programname, class) VALUES ('9001', 'Foundation Class 10', '10')")
         Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES ('901', 'Hyderabad Test Centre', 'HY')")
@@ -147,9 +133,9 @@ Public Class JobsG2Tests
     ''' <summary>Registration > New by e-mail: the students of the mail are listed, and the one ticked is loaded into the registration.</summary>
     <Fact>
     Public Sub StudentOfAnEmailIsPickedAndLoadedIntoTheRegistration()
-        Dim home = OpenHome()
-        Dim mail = "kavya" & Unique() & "@example.com"
-        Dim sid = "G2M" & Unique()
+        Dim home = G1.OpenHome()
+        Dim mail = "kavya" & G1.Unique() & "@example.com"
+        Dim sid = "G2M" & G1.Unique()
         Exec("INSERT INTO students (sid, firstname, ffirstname, prefmail, prefmobile, dateofbirth) VALUES (@p0, 'Kavya', 'Mohan', @p1, '9000033344', '2011-03-04')", sid, mail)
         Try
             Dim f = Open(home, "NewToolStripMenuItem")
