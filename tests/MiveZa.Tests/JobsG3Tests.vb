@@ -80,7 +80,7 @@ Public Class JobsG3Tests
         End Try
     End Sub
 
-    ''' <summary>FbankMaster J3, J5: a day's statement opens at the last closing balance, is saved with its closing, and is the latest shown.</summary>
+    ''' <summary>FbankMaster J3-J5: a day's statement opens at the last closing balance and is saved with its closing, an adjustment is saved beside it, and it is the latest shown.</summary>
     <Fact>
     Public Sub DailyBankStatementOpensAtTheLastClosingAndIsShownAsTheLatest()
         Dim home = G1.OpenHome()
@@ -104,6 +104,14 @@ Public Class JobsG3Tests
             Next
             Find(Of Button)(f, "Button3").PerformClick()
             Assert.Contains("Statement saved. Closing balance 60000.00", Messages)
+            Find(Of Button)(f, "Button6").PerformClick()
+            Assert.Equal(acno, Find(Of ComboBox)(f, "cmb_acno").Text)
+            Find(Of DateTimePicker)(f, "Dtp_vd").Value = Today.AddDays(-1)
+            Find(Of TextBox)(f, "tfee").Text = "750"
+            Find(Of Button)(f, "Button8").PerformClick()
+            Assert.Contains("Adjustment saved", Messages)
+            Assert.Equal(Today.ToString("yyyy-MM-dd") & " " & Today.AddDays(-1).ToString("yyyy-MM-dd") & " 750.00",
+                         Scalar("SELECT CONCAT(statementdate, ' ', valuedate, ' ', feecredits) FROM fbankadjust WHERE acnumber = @p0", acno))
             Find(Of Button)(f, "Button7").PerformClick()
             Dim latest = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView)().Single()
             Dim row = latest.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = acno)
