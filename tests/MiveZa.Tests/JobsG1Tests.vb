@@ -7,9 +7,16 @@ Imports System.Reflection
 ''' </summary>
 Public Class JobsG1Tests
 
+    Private Shared ReadOnly Used As New HashSet(Of String)
+
+    ''' <summary>13 digits from the clock, none of them 0, each call's its own.</summary>
     Friend Shared Function Unique() As String
-        Threading.Thread.Sleep(2)
-        Return DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "8")
+        Dim u As String
+        Do
+            Threading.Thread.Sleep(2)
+            u = DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "8")
+        Loop Until Used.Add(u)
+        Return u
     End Function
 
     Friend Shared Function Pane(name As String, second As Boolean) As SplitterPanel
@@ -232,14 +239,15 @@ Public Class JobsG1Tests
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try
             Dim scr = EnterRegistration(regno)
-            Find(Of ComboBox)(scr, "cmbprog").Text = "P101"
+            Dim prog = Find(Of ComboBox)(scr, "cmbprog")
+            prog.Text = prog.Items(0).ToString()
             Ui.Pump()
             Find(Of Button)(scr, "Button2").PerformClick()
             Ui.Pump()
             Dim form = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escrren3)().Single()
             Dim fp = Find(Of ComboBox)(form, "cmbfp")
             form.GetType().GetMethod("cmbfp_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {fp, EventArgs.Empty})
-            fp.SelectedIndex = fp.Items.Cast(Of Object)().ToList().FindIndex(Function(o) o.ToString().StartsWith("HYP101FP1"))
+            fp.SelectedIndex = 0
             Find(Of TextBox)(form, "treason").Text = "Cheques to follow"
             Find(Of TextBox)(form, "t_ndds").Text = "2"
             Find(Of TextBox)(form, "t_vdds").Text = "40000"
@@ -249,7 +257,7 @@ Public Class JobsG1Tests
             Find(Of Button)(form, "Button1").PerformClick()
             Ui.Pump()
             Dim row = Query("SELECT feeplan, ndds, ddvalue, npdcs, pdcvalue FROM pendingenr WHERE regno = @p0", regno).Rows(0)
-            Assert.Equal("HYP101FP1 2 40000 1 35000", String.Join(" ", row.ItemArray))
+            Assert.Equal(fp.Text.Split("#"c)(0) & " 2 40000 1 35000", String.Join(" ", row.ItemArray))
             Dim text = PdfText(pdf)
             Assert.Contains("LATHA REDDY", text.ToUpper())
             Assert.Contains("75000", text)

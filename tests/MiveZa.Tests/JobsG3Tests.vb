@@ -156,6 +156,54 @@ Public Class JobsG3Tests
         End Try
     End Sub
 
+    ''' <summary>Answers the file dialog titled <paramref name="title"/> with the path, until stopped.</summary>
+    Private Shared Function AnswerFileDialog(title As String, path As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = title).ToList()
+                                   ' the file name box: the combo box that holds the name offered (not the folder's nor the file types')
+                                   d.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(")).Text = path
+                                   d.AcceptButton.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>DepositSlip J6: Export All writes the instruments due for deposit to the sheet chosen.</summary>
+    <Fact>
+    Public Sub DepositSlipExportWritesTheInstrumentsDueToASheet()
+        Dim home = G1.OpenHome()
+        Dim insid = "HY/G3X/" & G1.Unique()
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
+             "VALUES (@p0, 'G3EXP', 'DD', '667788', CURDATE(), 'Indian Bank', 8765, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
+        Dim sheet = IO.Path.Combine(IO.Path.GetTempPath(), "DueforDeposit" & G1.Unique() & ".xlsx")
+        Dim save = AnswerFileDialog("Save As", sheet)
+        Try
+            Click(home, "DepositSlipToolStripMenuItem")
+            Dim f = CType(Find(Of Panel)(home, "Panel7").Controls(0), Form)
+            Dim centres = Find(Of CheckedListBox)(f, "clstudy")
+            centres.SetItemChecked(centres.Items.IndexOf("HY - Hyderabad Centre"), True)
+            Find(Of RadioButton)(f, "Rbcreate").Checked = True
+            Find(Of TextBox)(f, "t_date1").Text = Today.ToString("ddMMyyyy")
+            Find(Of TextBox)(f, "t_date2").Text = Today.ToString("ddMMyyyy")
+            Find(Of Button)(f, "B_proceed").PerformClick()
+            Find(Of Button)(f, "Bexport").PerformClick()
+            Ui.Pump()
+            Assert.True(IO.File.Exists(sheet), String.Join(" | ", Messages))
+            Using p As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(sheet))
+                Dim ws = p.Workbook.Worksheets(1)
+                Dim r = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(i) Enumerable.Range(1, ws.Dimension.End.Column).Any(Function(c) ws.Cells(i, c).Text = insid))
+                Dim cells = Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) ws.Cells(r, c).Text).ToList()
+                Assert.Contains("667788", cells)
+                Assert.Contains(cells, Function(c) c.StartsWith("8765"))
+            End Using
+        Finally
+            save.Stop()
+            home.Close()
+        End Try
+    End Sub
+
     ''' <summary>Bcollect J1: the collections of the dates are summed by day, centre and mode, split into deposited and not.</summary>
     <Fact>
     Public Sub BankReconciliationSumsTheCollectionsDepositedAndNot()
