@@ -161,8 +161,8 @@ Public Class JobsG3Tests
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = title).ToList()
-                                   ' the file name box: the combo box that holds the name offered (not the folder's nor the file types')
-                                   d.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(")).Text = path
+                                   ' the file name box: of the dialog's two plain combo boxes the upper (the lower one holds the file types)
+                                   d.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = path
                                    d.AcceptButton.PerformClick()
                                Next
                            End Sub
@@ -191,13 +191,45 @@ Public Class JobsG3Tests
             Find(Of Button)(f, "Bexport").PerformClick()
             Ui.Pump()
             Assert.True(IO.File.Exists(sheet), String.Join(" | ", Messages))
-            Using p As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(sheet))
-                Dim ws = p.Workbook.Worksheets(1)
-                Dim r = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(i) Enumerable.Range(1, ws.Dimension.End.Column).Any(Function(c) ws.Cells(i, c).Text = insid))
-                Dim cells = Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) ws.Cells(r, c).Text).ToList()
-                Assert.Contains("667788", cells)
-                Assert.Contains(cells, Function(c) c.StartsWith("8765"))
-            End Using
+            Dim cells = SheetRow(sheet, insid)
+            Assert.Contains("667788", cells)
+            Assert.Contains(cells, Function(c) c.StartsWith("8765"))
+        Finally
+            save.Stop()
+            home.Close()
+        End Try
+    End Sub
+
+    ''' <summary>The row of the first sheet of the workbook that has the text in a cell, as its cells' texts.</summary>
+    Private Shared Function SheetRow(path As String, text As String) As List(Of String)
+        Using p As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(path))
+            Dim ws = p.Workbook.Worksheets(1)
+            Dim cols = Enumerable.Range(1, ws.Dimension.End.Column)
+            Dim r = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(i) cols.Any(Function(c) ws.Cells(i, c).Text = text))
+            Return cols.Select(Function(c) ws.Cells(r, c).Text).ToList()
+        End Using
+    End Function
+
+    ''' <summary>VerifyBank J5: "Export this Data" writes the bank lines shown to the workbook chosen.</summary>
+    <Fact>
+    Public Sub VerifyBankExportWritesTheBankLinesToAWorkbook()
+        Dim home = G1.OpenHome()
+        Dim txn = "AXE" & G1.Unique()
+        Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, ains, match_status) " &
+             "VALUES (@p0, 'HY', CURDATE(), '515151', 4200, '515151', 'Manual')", txn)
+        Dim book = IO.Path.Combine(IO.Path.GetTempPath(), "AxisTransaction" & G1.Unique() & ".xlsx")
+        Dim save = AnswerFileDialog("Save As", book)
+        Try
+            Click(home, "VerifyBankStmtToolStripMenuItem")
+            Dim f = CType(Find(Of Panel)(home, "Panel7").Controls(0), Form)
+            Find(Of Button)(f, "Button10").PerformClick()
+            f.GetType().GetMethod("LinkLabel1_LinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).
+                Invoke(f, {Find(Of LinkLabel)(f, "LinkLabel1"), New LinkLabelLinkClickedEventArgs(Nothing)})
+            Ui.Pump()
+            Assert.True(IO.File.Exists(book), String.Join(" | ", Messages))
+            Dim cells = SheetRow(book, txn)
+            Assert.Contains("515151", cells)
+            Assert.Contains(cells, Function(c) c.StartsWith("4200"))
         Finally
             save.Stop()
             home.Close()
