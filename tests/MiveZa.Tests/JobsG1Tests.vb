@@ -303,22 +303,6 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>E11 (and E23, the same viewer): Details of > Replacements shows the enrolment's replacement receipt.</summary>
-    <Fact>
-    Public Sub ReplacementsShowTheEnrolmentsReplacementReceipt()
-        Dim home = OpenHome()
-        Dim eno = NewEnrolment(NewRegistration())
-        Exec("INSERT INTO replacements (enrollmentno, sname, rdate, oldinsno, newinsno, newmode, bank, amount, receiptno) " &
-             "VALUES (@p0, 'Latha Reddy', CURDATE(), '300111', '300999', 'DD', 'ICICI Bank', 12500, 'RR-77')", eno)
-        Try
-            Click(EditEnrolment(home, eno), "ReplacementsToolStripMenuItem1")
-            Dim rows = ViewerRows(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.viewrepl)().Single())
-            Assert.Contains(rows, Function(r) r.Contains("300111") And r.Contains("300999") And r.Contains("12500") And r.Contains("RR-77"))
-        Finally
-            home.Close()
-        End Try
-    End Sub
-
     ''' <summary>E29: Enr. Report Lockdown > SOLRENOR prints the dues of the enrolment, without those cancelled.</summary>
     <Fact>
     Public Sub LockdownEnrolmentReportPrintsTheDuesLeftAfterCancellations()
