@@ -39,7 +39,7 @@ Public Class JobsG1Tests
     Friend Shared Function NewEnrolment(regno As String) As String
         Dim eno = "HY26" & Unique().Substring(4)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status, say) " &
-             "VALUES (@p0, @p1, @p2, 'HY', 'P101', 'HY-P101-26-A', 'HYP101FP1', NOW(), '10001', 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), '10001', 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
         Return eno
     End Function
 
@@ -104,7 +104,7 @@ Public Class JobsG1Tests
     Public Sub CorrectErrorClearsThePendingFormsErrorFromTheList()
         Dim regno = NewRegistration()
         Exec("INSERT INTO pendingenr (regno, centre, program, say, raisedby, createdon, formcollectedon, esmflag) " &
-             "VALUES (@p0, 'HY', 'P101', '2026', '10002', NOW(), CURDATE(), 1)", regno)
+             "VALUES (@p0, 'HY', '1001', '2026', '10002', NOW(), CURDATE(), 1)", regno)
         Dim list = OpenApprovals()
         Try
             Assert.Contains(regno & " Eschedule Error", Listed(list))
@@ -123,7 +123,7 @@ Public Class JobsG1Tests
     Public Sub L1ApprovalIsRefusedToTheRaiserAndOpensTheSheetForAnother()
         Dim regno = NewRegistration()
         Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate, exceptioncode) " &
-             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', '2026', '20901', NOW(), CURDATE(), 'FPX3,')", regno)
+             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'HY1001FP1', 'HY-1001-26-A', '2026', '20901', NOW(), CURDATE(), 'FPX3,')", regno)
         Dim list = OpenApprovals()
         Try
             Act(list, regno)
@@ -134,7 +134,7 @@ Public Class JobsG1Tests
             Dim exc = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.App_exception)().Single()
             Assert.Contains(Find(Of ListBox)(exc, "ListBox1").Items.Cast(Of Object)(), Function(l) l.ToString().Contains("Exceptions: FPX3,"))
             Dim sheet = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.approvalscreen)().Single()
-            Assert.Equal("HYP101FP1", Find(Of Label)(sheet, "Lfp").Text)
+            Assert.Equal("HY1001FP1", Find(Of Label)(sheet, "Lfp").Text)
             Assert.True(Find(Of Button)(sheet, "Button1").Visible)
         Finally
             DefaultForm("Home").Close()
@@ -146,7 +146,7 @@ Public Class JobsG1Tests
     Public Sub OnlineSheetOpensTheApprovalScreenOnTheNumberedSheet()
         Dim regno = NewRegistration()
         Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, say, sheetno, raisedby, raisedon) " &
-             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP2', '2026', 41, '10002', NOW())", regno)
+             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'HYP101FP2', '2026', 41, '10002', NOW())", regno)
         Exec("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '610001', CURDATE(), 'Axis Bank', 30000), " &
              "(@p0, @p0, 'PDC', '610002', CURDATE(), 'Axis Bank', 20000)", regno)
         OpenApprovals()
@@ -187,17 +187,17 @@ Public Class JobsG1Tests
     Public Sub FeePlanScreenOpensOnThePlanOfTheAcknowledgedFormOrOfTheSheetToRedo()
         Dim acknowledged = NewRegistration()
         Exec("INSERT INTO pendingenr (regno, centre, program, feeplan, say, ndds, ddvalue, formcollectedon, createdon) " &
-             "VALUES (@p0, 'HY', 'P101', 'HYP101FP1', @p1, 2, 40000, CURDATE(), NOW())", acknowledged, Ay())
+             "VALUES (@p0, 'HY', '1001', 'HY1001FP1', @p1, 2, 40000, CURDATE(), NOW())", acknowledged, Ay())
         Dim redo = NewRegistration()
         Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate) " &
-             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP2', 'HY-P101-26-A', @p1, '10002', NOW(), CURDATE())", redo, Ay())
+             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'HYP101FP2', 'HY-1001-26-A', @p1, '10002', NOW(), CURDATE())", redo, Ay())
         Try
             Dim scr = EnterRegistration(acknowledged)
             Find(Of Button)(scr, "Button3").PerformClick()
             Ui.Pump()
             Dim fee = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escreen4)().Single()
             Assert.Equal(acknowledged, Find(Of TextBox)(fee, "tregno").Text)
-            Assert.Equal("HYP101FP1", Find(Of ComboBox)(fee, "cmbfp").Text)
+            Assert.Equal("HY1001FP1", Find(Of ComboBox)(fee, "cmbfp").Text)
             Assert.Equal(Ay(), Find(Of ComboBox)(fee, "cmbay").Text)
             DefaultForm("Home").Close()
             scr = EnterRegistration(redo)
@@ -205,7 +205,7 @@ Public Class JobsG1Tests
             Ui.Pump()
             fee = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escreen4)().Single()
             Assert.Equal(redo, Find(Of TextBox)(fee, "tregno").Text)
-            Assert.Equal("P101", Find(Of TextBox)(fee, "tprogram").Text)
+            Assert.Equal("1001", Find(Of TextBox)(fee, "tprogram").Text)
             Assert.Equal("HYP101FP2", Find(Of ComboBox)(fee, "cmbfp").Text)
         Finally
             DefaultForm("Home").Close()

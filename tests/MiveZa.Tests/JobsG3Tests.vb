@@ -11,7 +11,7 @@ Public Class JobsG3Tests
     Public Sub OnlineSheetIsApprovedForFinalising()
         Dim regno = G1.NewRegistration()
         Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, say, sheetno, raisedby, raisedon) " &
-             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP2', '2026', 42, '10002', NOW())", regno)
+             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'HYP101FP2', '2026', 42, '10002', NOW())", regno)
         Exec("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '620001', CURDATE(), 'Axis Bank', 30000)", regno)
         G1.OpenApprovals()
         Dim answer = AnswerInputBox("Approve Request", "Sheet verified")
