@@ -7,18 +7,12 @@ Imports System.Reflection
 ''' </summary>
 Public Class DesignerTests
 
-    Private Shared Function Pane(second As Boolean) As SplitterPanel
-        Dim sc = CType(Shell().Controls.Find("SplitContainer1", True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
-    End Function
-
     <Fact>
     Public Sub ApprovalMenuListsTheSheetWaitingToBeFinalised()
         Ui.SignIn()
         Dim regno = "26HY04" & DateTime.Now.ToString("MMddHHmmssfff")
         Exec("INSERT INTO registration (regno, candidatename, regcentre) VALUES (@p0, 'Asha Menon', 'HY')", regno)
-        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate) " &
-             "VALUES (@p0, 'Waiting for L1 Finalise', 'HY', '1001', 'HY1001FP1', 'HY-1001-26-A', '2027', '10002', NOW(), CURDATE())", regno)
+        NewFeeSheet(regno, "Waiting for L1 Finalise", "2027")
         Dim home As New MiveZa.Home()
         home.Show()
         Ui.Pump()
@@ -29,7 +23,7 @@ Public Class DesignerTests
             item.Enabled = True
             item.PerformClick()
             Ui.Pump(500)
-            Dim scr = Pane(False).Controls.OfType(Of MiveZa.enrapp)().Single()
+            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.enrapp)().Single()
             Dim grid = Find(Of DataGridView)(scr, "dgschol1")
             Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = regno)
             Assert.Equal("Asha Menon", row.Cells(0).Value)
@@ -63,25 +57,15 @@ Public Class DesignerTests
     <Fact>
     Public Sub CollectDuesHandsTheDuesToTheInstrumentScreen()
         Ui.SignIn()
-        Dim eno = "DSE" & DateTime.Now.ToString("ddHHmmssfff")
-        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
-        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
-        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', NULL, 1, 0, 'Due'), " &
-             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', NULL, 2, 0, 'Due')", eno)
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = eno
-        For Each stale In Pane(True).Controls.OfType(Of Form)().ToList()
-            stale.Dispose()
-        Next
-        Shell().Show()
+        Dim eno = EnrolWithDues("DSE", refundable:=Nothing)
+        EmptyShell()
         Dim dues As New MiveZa.Collectdues
         dues.Show()
         Ui.Pump()
         Try
             Find(Of Button)(dues, "Button2").PerformClick()
             Ui.Pump()
-            Dim scr = Pane(True).Controls.OfType(Of MiveZa.feecalc5)().Single()
+            Dim scr = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Single()
             Dim grid = Find(Of DataGridView)(scr, "dgschol1")
             Assert.Equal(2, grid.RowCount)
             Assert.Equal("PDC", grid.Item(6, 1).Value)

@@ -31,7 +31,7 @@ Public Class ExcelTests
     <Fact>
     Public Sub InstrumentAcknowledgementWritesTheDaysPaymentsCellByCell()
         SignIn()
-        Dim insid = "XL" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim insid = Unique("XL")
         Query("INSERT INTO payments (insid, eno, mode, insno, amount, paydate, centre) VALUES (@p0, 'E1', 'DD', '445566', 7350, '2026-11-03', @p1)", insid, DEFAULTRCCODE)
         Dim path = IO.Path.GetTempPath() & "InstrumentAcknowledgement.xlsx"
         If File.Exists(path) Then File.Delete(path)
@@ -55,7 +55,7 @@ Public Class ExcelTests
     <Fact>
     Public Sub AdminBatchImportLoadsTheSheetIntoAdminBatches()
         SignIn()
-        Dim batch = "T" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim batch = Unique("T")
         Dim path = IO.Path.GetTempPath() & "adminbatch.xlsx"
         If File.Exists(path) Then File.Delete(path)
         Using p As New ExcelPackage()
@@ -117,7 +117,7 @@ Public Class ExcelTests
     <Fact>
     Public Sub HallTicketReprintHoldsTheRegistrationsTestDetails()
         SignIn()
-        Dim regno = "HT0126FL" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim regno = Unique("HT0126FL")
         Query("INSERT IGNORE INTO testcentres (tccode, tcname, address, city) VALUES ('XL1', 'Ticket Test Centre', '1 Hall Road', 'Hyderabad')")
         Query("INSERT INTO registration (regno, candidatename, fathername, dateofbirth, currentclass, regcentre, testcentre, testdate, testname) " &
               "VALUES (@p0, 'Asha Verma', 'Ravi Verma', '2012-05-04', '08', @p1, 'XL1', '2026-12-27', 'Foundation Test')", regno, DEFAULTRCCODE)

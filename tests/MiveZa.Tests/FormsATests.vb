@@ -5,21 +5,8 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class FormsATests
 
-    Private Shared Function OpenHome() As MiveZa.Home
-        Ui.SignIn()
-        Dim home As New MiveZa.Home()
-        home.Show()
-        Ui.Pump()
-        Return home
-    End Function
-
     Private Shared Function Hosted(home As Form) As Control
         Return home.Controls.Find("Panel7", True)(0).Controls(0)
-    End Function
-
-    Private Shared Function SplitPanel(shell As Control, split As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(shell.Controls.Find(split, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
     End Function
 
     <Fact>
@@ -29,8 +16,8 @@ Public Class FormsATests
             Click(home, "NewToolStripMenuItem1")
             Dim shell = Hosted(home)
             Assert.Equal("Eform1", shell.GetType().Name)
-            Assert.Equal("escreen1", SplitPanel(shell, "SplitContainer1", False).Controls(0).GetType().Name)
-            Dim centres = CType(SplitPanel(shell, "SplitContainer1", False).Controls.Find("cmbstudy", True)(0), ComboBox)
+            Assert.Equal("escreen1", Pane(shell, "SplitContainer1", False).Controls(0).GetType().Name)
+            Dim centres = CType(Pane(shell, "SplitContainer1", False).Controls.Find("cmbstudy", True)(0), ComboBox)
             Assert.Contains(MiveZa.global1.DEFAULTRCCODE, centres.Items.Cast(Of Object).Select(Function(o) o.ToString()))
         Finally
             home.Close()
@@ -50,7 +37,7 @@ Public Class FormsATests
         Dim home = OpenHome()
         Try
             Click(home, "ForwardToolStripMenuItem")
-            Dim list = CType(SplitPanel(Hosted(home), "SplitContainer1", False).Controls.Find("dgschol1", True)(0), DataGridView)
+            Dim list = CType(Pane(Hosted(home), "SplitContainer1", False).Controls.Find("dgschol1", True)(0), DataGridView)
             Dim rows = list.Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells("Status").Value) = "Raised").ToList()
             Assert.NotEmpty(rows)
             Dim id = rows.Last().Cells(0).Value.ToString()
@@ -63,7 +50,7 @@ Public Class FormsATests
                 cmd.ExecuteNonQuery()
             End Using
             Click(home, "ApprovalToolStripMenuItem")
-            Dim approvals = CType(SplitPanel(Hosted(home), "SplitContainer1", False).Controls.Find("dgschol1", True)(0), DataGridView)
+            Dim approvals = CType(Pane(Hosted(home), "SplitContainer1", False).Controls.Find("dgschol1", True)(0), DataGridView)
             Assert.Contains(id, approvals.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
         Finally
             home.Close()
@@ -79,7 +66,7 @@ Public Class FormsATests
             Click(home, "ModifyTestScheduleToolStripMenuItem")
             Dim shell = Hosted(home)
             Assert.Equal("Schedule", shell.GetType().Name)
-            Assert.Equal("ShowSched", SplitPanel(shell, "SplitContainer1", False).Controls(0).GetType().Name)
+            Assert.Equal("ShowSched", Pane(shell, "SplitContainer1", False).Controls(0).GetType().Name)
         Finally
             home.Close()
         End Try

@@ -10,24 +10,8 @@ Public Class FormsBTests
     ''' <summary>Shows the shell (its default instance, which the screens use) with enrscr1 in it.</summary>
     Private Shared Function OpenEnrolment(eno As String) As MiveZa.enrscr1
         Ui.SignIn()
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = eno
         MiveZa.global1.current_centre = "HY"
-        MiveZa.global1.current_screen = "EditEno"
-        Dim proj = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject")
-        Dim forms = proj.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        Dim shell = CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
-        shell.Show()
-        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
-        CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.Add(enr)
-        enr.Show()
-        Ui.Pump()
-        Return enr
-    End Function
-
-    Private Shared Function Panel(enr As Form, split As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(enr.Parent.FindForm().Controls.Find(split, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
+        Return Fixtures.OpenEnrolment(eno, eno)
     End Function
 
     <Fact>
@@ -40,7 +24,7 @@ Public Class FormsBTests
         Dim enr = OpenEnrolment(eno)
         Try
             Click(enr, "BankMISVsPaymentsToolStripMenuItem")
-            Dim host = Panel(enr, "SplitContainer2", False)
+            Dim host = Pane(enr.Parent.FindForm(), "SplitContainer2", False)
             Assert.Equal("Insids1", host.Controls(0).GetType().Name)
             Dim grid = CType(host.Controls.Find("dgschol1", True)(0), DataGridView)
             Dim status = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("status").Value)).OrderBy(Function(s) s).ToList()
@@ -56,7 +40,7 @@ Public Class FormsBTests
         Dim enr = OpenEnrolment(eno)
         Try
             Click(enr, "CollectAdditionalToolStripMenuItem")
-            Dim add = Panel(enr, "SplitContainer1", True).Controls(0)
+            Dim add = Pane(enr.Parent.FindForm(), "SplitContainer1", True).Controls(0)
             Assert.Equal("Additional", add.GetType().Name)
             Find(Of ComboBox)(add, "cmbco").SelectedIndex = 0
             Find(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
@@ -84,20 +68,20 @@ Public Class FormsBTests
         Dim enr = OpenEnrolment(eno)
         Try
             Click(enr, "CollectAdditionalToolStripMenuItem")
-            Dim add = Panel(enr, "SplitContainer1", True).Controls(0)
+            Dim add = Pane(enr.Parent.FindForm(), "SplitContainer1", True).Controls(0)
             Find(Of ComboBox)(add, "cmbco").SelectedIndex = 0
             Find(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
             Find(Of TextBox)(add, "tamount").Text = "2000"
             Find(Of ComboBox)(add, "cmbmode").SelectedItem = "NEFT"
             Ui.Pump()
-            Dim neft = Panel(enr, "SplitContainer2", False).Controls(0)
+            Dim neft = Pane(enr.Parent.FindForm(), "SplitContainer2", False).Controls(0)
             Assert.Equal("NEFT", neft.GetType().Name)
             Dim grid = Find(Of DataGridView)(neft, "dgschol")
             Assert.Equal("UTR" & eno, CStr(grid.Item(1, 0).Value))
             grid.Item(2, 0).Value = True
             Find(Of Button)(neft, "Button2").PerformClick()
             Ui.Pump()
-            Assert.Equal(0, Panel(enr, "SplitContainer2", False).Controls.Count)
+            Assert.Equal(0, Pane(enr.Parent.FindForm(), "SplitContainer2", False).Controls.Count)
             Assert.NotEqual("", Find(Of TextBox)(add, "tinsno").Text)
             Find(Of Button)(add, "bend").PerformClick()
             Ui.Pump()

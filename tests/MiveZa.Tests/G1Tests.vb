@@ -8,48 +8,10 @@ Imports System.Reflection
 ''' </summary>
 Public Class G1Tests
 
-    Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
-    End Function
-
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
         Ui.SignIn()
-        Dim regno = "26HY04" & DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "7")
-        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
-             "candidatemailid, address, city, pin, state, regcentre, result, regdate) VALUES (@p0, @p1, 'Kiran Rao', 'Mohan Rao', " &
-             "'2011-05-04', 'M', '09', '9876500011', 'kiran@example.com', '1 Lake Road', 'Hyderabad', '500001', 'Telangana', 'HY', 'SEL', NOW())",
-             regno, "S" & regno.Substring(6))
-        Return regno
-    End Function
-
-    ''' <summary>An enrolment of the registration; its 13-character number.</summary>
-    Private Shared Function NewEnrolment(regno As String) As String
-        Dim eno = "HY26" & DateTime.Now.ToString("HHmmssfff")
-        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
-             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
-        Return eno
-    End Function
-
-    Private Shared Function OpenShell(screen As String) As Form
-        Ui.SignIn()
-        MiveZa.global1.current_screen = screen
-        Dim f = Shell()
-        f.Show()
-        Ui.Pump()
-        Return f
-    End Function
-
-    Private Shared Function OpenEnrolment(eno As String, regno As String) As MiveZa.enrscr1
-        Dim f = OpenShell("EditEno")
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = regno
-        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
-        Pane("SplitContainer1", False).Controls.Add(enr)
-        enr.Show()
-        Ui.Pump()
-        Return enr
+        Return Fixtures.NewRegistration("7", "S", "M")
     End Function
 
     ''' <summary>The academic year escreen1 selects (next year from September).</summary>
@@ -57,18 +19,11 @@ Public Class G1Tests
         Return CStr(If(DateTime.Today.Month > 8, DateTime.Today.Year + 1, DateTime.Today.Year))
     End Function
 
-    ''' <summary>A fee calculation sheet of the registration waiting for the given level.</summary>
-    Private Shared Function NewFeeSheet(regno As String, status As String, exceptions As String) As Integer
-        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate, exceptioncode) " &
-             "VALUES (@p0, @p1, 'HY', '1001', 'HY1001FP1', 'HY-1001-26-A', @p3, '10002', NOW(), CURDATE(), @p2)", regno, status, exceptions, Ay())
-        Return CInt(Scalar("SELECT MAX(slno) FROM feecalcrequest WHERE regno = @p0", regno))
-    End Function
-
     <Fact>
     Public Sub EnrolmentHomeShowsTheStudentOfTheEnrolment()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
-        Dim enr = OpenEnrolment(eno, regno)
+        Dim eno = NewEnrolment(regno, "HY26", "S")
+        Dim enr = OpenEnrolment(eno, regno, fresh:=True)
         Try
             Assert.Equal("Kiran Rao", Find(Of Label)(enr, "Lname").Text)
             Assert.Equal("1001", Find(Of Label)(enr, "Lprogram").Text)
@@ -82,8 +37,8 @@ Public Class G1Tests
     <Fact>
     Public Sub BlacklistMenuBlacklistsTheEnrolmentOnYes()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
-        Dim enr = OpenEnrolment(eno, regno)
+        Dim eno = NewEnrolment(regno, "HY26", "S")
+        Dim enr = OpenEnrolment(eno, regno, fresh:=True)
         Dim answer = AnswerInputBox("Black list Status", "YES")
         Try
             Click(enr, "BlacklistToolStripMenuItem")
@@ -98,9 +53,9 @@ Public Class G1Tests
     <Fact>
     Public Sub TransferStatusTellsTheOpenRequest()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
+        Dim eno = NewEnrolment(regno, "HY26", "S")
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, status, ron) VALUES (@p0, 'HY', 'HY', 'Forwarded', NOW())", eno)
-        Dim enr = OpenEnrolment(eno, regno)
+        Dim enr = OpenEnrolment(eno, regno, fresh:=True)
         Try
             Click(enr, "TransferToolStripMenuItem2")
             Assert.Contains("FORWARDED", Ui.Messages)
@@ -112,10 +67,10 @@ Public Class G1Tests
     <Fact>
     Public Sub FinaliseTransferMovesTheEnrolmentToTheApprovedBatch()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
+        Dim eno = NewEnrolment(regno, "HY26", "S")
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sbatch, dbatch, status, ron, aon) " &
              "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'HY-1001-26-A', 'HY-1001-26-B', 'Approved', NOW(), NOW())", eno)
-        Dim enr = OpenEnrolment(eno, regno)
+        Dim enr = OpenEnrolment(eno, regno, fresh:=True)
         Dim answer = AnswerInputBox("Transfer Fee", "0")
         Try
             Click(enr, "TransferToolStripMenuItem1")
@@ -133,10 +88,10 @@ Public Class G1Tests
         Dim regno = NewRegistration()
         Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1')", regno)
         Exec("CALL sp_VerifyAndUpdatefeecalct(@p0)", regno)
-        Dim eno = NewEnrolment(regno)
+        Dim eno = NewEnrolment(regno, "HY26", "S")
         Dim pdf = Path.Combine(Path.GetTempPath(), regno & ".pdf")
         If File.Exists(pdf) Then File.Delete(pdf)
-        Dim enr = OpenEnrolment(eno, "")
+        Dim enr = OpenEnrolment(eno, "", fresh:=True)
         Try
             Click(enr, "FeeCalculationSheerToolStripMenuItem")
             Assert.Equal(regno, MiveZa.global1.current_regno)
@@ -152,12 +107,12 @@ Public Class G1Tests
     <Fact>
     Public Sub FormAckPrintsTheStudentAndTheInstrumentsOfThePendingForm()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
+        Dim eno = NewEnrolment(regno, "HY26", "S")
         Exec("INSERT INTO pendingenr (regno, centre, program, say, ndds, ddvalue, npdcs, pdcvalue, formcollectedon, createdon) " &
              "VALUES (@p0, 'HY', '1001', '2026', 2, 40000, 1, 35000, CURDATE(), NOW())", regno)
         Dim pdf = Path.Combine(Path.GetTempPath(), regno & ".pdf")
         If File.Exists(pdf) Then File.Delete(pdf)
-        Dim enr = OpenEnrolment(eno, regno)
+        Dim enr = OpenEnrolment(eno, regno, fresh:=True)
         Try
             MiveZa.global1.current_program = "1001"
             MiveZa.global1.current_centre = "HY"
@@ -293,7 +248,7 @@ Public Class G1Tests
     <Fact>
     Public Sub ApproverSeesTheSheetAndApprovingItSendsItToL2ForItsExceptions()
         Dim regno = NewRegistration()
-        Dim slno = NewFeeSheet(regno, "Waiting for L1 Approval", "FPX3,")
+        Dim slno = NewFeeSheet(regno, "Waiting for L1 Approval", Ay(), "FPX3,")
         Dim f = OpenShell("Approval")
         MiveZa.global1.current_AA = "L1,L2"
         MiveZa.global1.current_regno = regno
@@ -323,7 +278,7 @@ Public Class G1Tests
     <Fact>
     Public Sub DeniedSheetIsShownAsDeniedWhenTheRegistrationIsEnteredAgain()
         Dim regno = NewRegistration()
-        Dim slno = NewFeeSheet(regno, "Waiting for L1 Approval", "")
+        Dim slno = NewFeeSheet(regno, "Waiting for L1 Approval", Ay(), "")
         Dim f = OpenShell("Enrollment")
         Try
             Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
@@ -356,7 +311,7 @@ Public Class G1Tests
     <Fact>
     Public Sub DuesVsCollectionListsTheDuesWithTaxAndThePayments()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
+        Dim eno = NewEnrolment(regno, "HY26", "S")
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, status) VALUES (@p0, 'CF', 10000, 18, CURDATE(), 'Due'), (@p0, 'CF', 5000, 0, CURDATE(), 'Due')", eno)
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, receiptno) VALUES (@p0, @p0, 'DD', '123456', CURDATE(), 7000, 'RT1')", eno)
         Dim f = OpenShell("EditEno")

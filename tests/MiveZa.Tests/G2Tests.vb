@@ -7,50 +7,16 @@ Imports System.Reflection
 ''' </summary>
 Public Class G2Tests
 
-    ''' <summary>Program 9001 (class 10) at test centre 901 on a date days from today, fee 650.</summary>
-    Private Shared Function Schedule(days As Integer) As Date
-        Dim td = DateTime.Today.AddDays(days)
-        Query("INSERT IGNORE INTO programs (programcode, programname, class) VALUES ('9001', 'Foundation Class 10', '10')")
-        Query("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES ('901', 'Hyderabad Test Centre', 'HY')")
-        Query("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname, testfee) VALUES ('9001', '901', @p0, 'NSAT', 650)", td)
-        Return td
-    End Function
-
     <Fact>
     Public Sub NewRegistrationGivesSidRegIdRegistrationNumberHallTicketAndMail()
         SignIn()
         Dim td = Schedule(5)
         Dim home As New MiveZa.Home
         home.Show()
-        CType(Member(home, "NewToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        Dim f = CType(Member(home, "Panel7"), Panel).Controls(0)
-        Find(Of RadioButton)(f, "optFresh").Checked = True
-        Find(Of Button)(f, "btnGo").PerformClick()
-        Find(Of RadioButton)(f, "optNoPreOTP").Checked = True
         Dim mobile = "9" & DateTime.Now.ToString("HHmmssfff")
-        Find(Of TextBox)(f, "txtPrefMob").Text = mobile
-        Find(Of ComboBox)(f, "cmbPrefMob").Text = "Candidate"
-        Find(Of TextBox)(f, "txtPrefMail").Text = "asha@example.com"
-        Find(Of ComboBox)(f, "cmbPrefMail").Text = "Candidate"
-        Find(Of TextBox)(f, "txtDOB").Text = "01012011"
-        Find(Of ComboBox)(f, "cmbGender").Text = "Female"
-        Find(Of TextBox)(f, "txtFN").Text = "Asha"
-        Find(Of TextBox)(f, "txtFFN").Text = "Ravi"
-        Find(Of TextBox)(f, "txtMFN").Text = "Lata"
-        Find(Of ComboBox)(f, "cmbCountry").Text = "India"
-        Find(Of ComboBox)(f, "cmbstate").Text = "Telangana::TS"
-        Find(Of TextBox)(f, "txtSchID").Text = "1"
-        Dim aadhaar = "2" & DateTime.Now.ToString("ddHHmmssff")
-        Find(Of TextBox)(f, "txtAadhaar").Text = aadhaar & MiveZa.global1.generateVerhoeff(aadhaar)
-        Find(Of Button)(f, "btnSID").PerformClick()
+        Dim f = NewRegistrationScreen(home, td, mobile, "asha@example.com", "Female", "Asha", "Ravi", "2")
         Dim sid = Find(Of Control)(f, "txtSID").Text
         Assert.True(sid <> "", String.Join(" | ", Messages))
-        Find(Of TextBox)(f, "txtSC").Text = "HY"
-        Find(Of TextBox)(f, "txtCls").Text = "10"
-        Find(Of TextBox)(f, "txtPrg").Text = "9001"
-        Find(Of TextBox)(f, "txtTC").Text = "901"
-        Find(Of TextBox)(f, "txtTD").Text = td.ToString("ddMMyyyy")
-        Find(Of Button)(f, "btnRID").PerformClick()
         Assert.Equal("650", Find(Of TextBox)(f, "txtTF").Text)
         Find(Of RadioButton)(f, "optCash").Checked = True
         Find(Of Button)(f, "btnRNo").PerformClick()
@@ -122,7 +88,7 @@ Public Class G2Tests
     Public Sub PendingOnlineRegistrationsListTheUnpaidRegIds()
         SignIn()
         Dim td = DateTime.Today.AddDays(6)
-        Dim regid = "P" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim regid = Unique("P")
         Query("INSERT INTO regrequests (regid, sid, class, programcode, regcentre, testcentre, testdate, testfee, createdon) VALUES (@p0, 'S1', '10', '9001', 'HY', '901', @p1, 650, NOW())", regid, td)
         Dim f As New MiveZa.regfollow
         f.Show()
@@ -154,7 +120,7 @@ Public Class G2Tests
     Public Sub MRegistrationCashIsRecordedAgainstItsRegistration()
         SignIn()
         Dim regno = Reg("Sita Ram", "8000000004", paymode:="Online")
-        Dim passcode = "M" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim passcode = Unique("M")
         Query("INSERT INTO mreg (passcode, regno, amount) VALUES (@p0, @p1, 600)", passcode, regno)
         Dim f As New MiveZa.mreg
         f.Show()
@@ -173,7 +139,7 @@ Public Class G2Tests
     <Fact>
     Public Sub FeePlanSearchListsThePlansInstalments()
         SignIn()
-        Dim code = "FPG2" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim code = Unique("FPG2")
         Query("INSERT INTO feeplans (feeplancode, centre, program, feeplanname) VALUES (@p0, 'HY', '9001', 'Two year plan')", code)
         Query("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax) VALUES (@p0, 'FEE FL', 'Course Fee', 'On Admission', 'DD', 'TF', 50000, 18), (@p0, 'FEE FL', 'Course Fee', '01-06-2027', 'PDC', 'TF', 40000, 18)", code)
         Dim f As New MiveZa.v_feeplan
@@ -208,7 +174,7 @@ Public Class G2Tests
     <Fact>
     Public Sub TransferFeeIsCollectedAsADueAndItsPayment()
         SignIn()
-        Dim eno = "E" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim eno = Unique("E")
         Query("INSERT INTO enrollment (eno, cstudy, status) VALUES (@p0, 'HY', 'Active')", eno)
         MiveZa.global1.current_eno = eno
         Dim f As New MiveZa.Transferfee
@@ -332,7 +298,7 @@ Public Class G2Tests
     <Fact>
     Public Sub InstrumentReturnListsTheReturnedInstrumentsForFollowUp()
         SignIn()
-        Dim eno = "R" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim eno = Unique("R")
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, category, status, statusdate, returnreason) " &
               "VALUES (@p0, @p1, 'PDC', '778899', CURDATE(), 'HDFC Bank', 25000, 'HY', 'Course Fee', 'Returned', NOW(), 'Funds insufficient')", "I" & eno, eno)
         Dim f As New MiveZa.retfollow
@@ -376,7 +342,7 @@ Public Class G2Tests
     <Fact>
     Public Sub AdditionalFeeOfATransferIsAddedToTheGridAndTheRequest()
         SignIn()
-        Dim eno = "T" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim eno = Unique("T")
         Query("INSERT INTO transferrequest (eno, status) VALUES (@p0, 'Approved')", eno)
         Dim slno = Query("SELECT MAX(slno) FROM transferrequest WHERE eno = @p0", eno).Rows(0)(0).ToString()
         MiveZa.global1.transrequest = slno
@@ -405,31 +371,12 @@ Public Class G2Tests
         MiveZa.global1.current_regno = regno
         ' The fee advice prints the student's details only beside a photo: with none of the student's,
         ' the placeholder photo of the account 'dummy'.
-        Exec("DELETE FROM userpersonaldetails WHERE username = 'dummy'")
-        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES ('dummy', @p0)", Picture(Drawing.Color.Peru, Drawing.Imaging.ImageFormat.Jpeg))
+        PlaceholderPhoto()
         Dim pdf = Path.GetTempPath() & regno & ".pdf"
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Valid till - from today").ToList()
-                                        box.Controls.OfType(Of TextBox).First().Text = "30"
-                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                    Next
-                                End Sub
-        answer.Start()
-        Dim f As New MiveZa.feecalc3
-        f.Show()
-        Pump()
-        Try
-            Find(Of Button)(f, "Button2").PerformClick()
-        Catch ex As Exception
-            Messages.Add("I have Instr.: " & ex.Message)
-        End Try
+        Dim answer = AnswerInputBox("Valid till - from today", "30")
+        Dim f = ConfirmedFeeCalculator()
         Assert.Equal(1, Query("SELECT * FROM duesm WHERE eno = @p0", regno).Rows.Count)
-        Try
-            Find(Of Button)(f, "Button3").PerformClick()
-        Catch ex As ComponentModel.Win32Exception
-            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
-        End Try
+        ClickOpeningPdf(Sub() Find(Of Button)(f, "Button3").PerformClick())
         answer.Stop()
         f.Close()
         Assert.True(File.Exists(pdf), String.Join(" | ", Messages))

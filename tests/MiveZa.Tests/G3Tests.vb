@@ -6,37 +6,10 @@ Imports System.Reflection
 ''' </summary>
 Public Class G3Tests
 
-    ''' <summary>The program's default Eform1, the host its screens open in (shown, as it is when they run).</summary>
-    Private Shared Function Eform1() As Form
-        Dim host = Shell()
-        For Each stale In host.Controls.Find("SplitContainer1", True).Cast(Of SplitContainer).SelectMany(Function(c) c.Panel2.Controls.OfType(Of Form)).ToList()
-            stale.Dispose()
-        Next
-        host.Show()
-        Return host
-    End Function
-
-    Private Shared Function Unique(prefix As String) As String
-        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
-    End Function
-
-    ''' <summary>An enrolment with two unpaid dues (clubs 1 and 2) of a registration.</summary>
-    Private Shared Function Enrol() As String
-        Dim eno = Unique("G3E")
-        Query("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
-        Query("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
-        Query("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-              "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', NULL, 1, 0, 'Due'), " &
-              "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', NULL, 2, 0, 'Due')", eno)
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = eno
-        Return eno
-    End Function
-
     <Fact>
     Public Sub CollectDuesListsTheUnpaidDuesAndSavesTheInstrumentsToCollect()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
         Dim f As New MiveZa.Collectdues
         f.Show()
         Pump()
@@ -44,10 +17,10 @@ Public Class G3Tests
         Assert.Equal(2, grid.RowCount)
         Assert.Equal("11800", grid.Item(10, 0).Value.ToString())
         Dim collect = Find(Of Button)(f, "Button2")
-        Dim host = Eform1()
+        Dim host = EmptyShell()
         collect.PerformClick()
         Pump()
-        Dim fees = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.feecalc5).Single()
+        Dim fees = Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5).Single()
         Assert.Equal(2, Find(Of DataGridView)(fees, "dgschol1").RowCount)
         f.Close()
         host.Hide()
@@ -131,7 +104,7 @@ Public Class G3Tests
     <Fact>
     Public Sub CancelDuesRequestIsCarriedOutByTheAdmin()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, status) VALUES (@p0, @p1, 'PDC', '778899', CURDATE(), 5900, 'HY', 'Pending')",
               eno & "/P1", eno)
         MiveZa.global1.cancelD = "M"
@@ -158,14 +131,7 @@ Public Class G3Tests
         Pump()
         Dim requests = Find(Of DataGridView)(admin, "dgadmin")
         Dim row = requests.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(4).Value) = eno).Index
-        Dim remark As New Timer With {.Interval = 100}
-        AddHandler remark.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("Enter Remark"))).ToList()
-                                        box.Controls.OfType(Of TextBox).First().Text = "ok"
-                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                    Next
-                                End Sub
-        remark.Start()
+        Dim remark = AnswerInputBoxAsking("Enter Remark", "ok")
         GetType(MiveZa.Admin).GetMethod("dgadmin_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
             Invoke(admin, {requests, New DataGridViewCellEventArgs(0, row)})
         remark.Stop()
@@ -217,17 +183,17 @@ Public Class G3Tests
     <Fact>
     Public Sub NewCollectionSavesThePaymentsOfTheDues()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Dim f As New MiveZa.CollectionNew
         f.Show()
         Pump()
         Assert.Equal(2, Find(Of DataGridView)(f, "dgschol").RowCount)
         Dim collect = Find(Of Button)(f, "Button2")
-        Dim host = Eform1()
+        Dim host = EmptyShell()
         collect.PerformClick()
         Pump()
-        Dim x = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.CollectionNewReplacement).Single()
+        Dim x = Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.CollectionNewReplacement).Single()
         Dim grid = Find(Of DataGridView)(x, "dgschol1")
         For r = 0 To 1
             grid.Item(5, r).Value = grid.Item(1, r).Value.ToString()
@@ -310,14 +276,7 @@ Public Class G3Tests
         Dim credits = Find(Of DataGridView)(f, "DataGridView1")
         Assert.Equal(utr, credits.Item(1, 0).Value.ToString())
         credits.Item(0, 0).Value = True
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("involve refund"))).ToList()
-                                        box.Controls.OfType(Of TextBox).First().Text = "NO"
-                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                    Next
-                                End Sub
-        answer.Start()
+        Dim answer = AnswerInputBoxAsking("involve refund", "NO")
         Find(Of Button)(f, "Button3").PerformClick()
         answer.Stop()
         Dim split = Find(Of DataGridView)(f, "dgschol")
@@ -396,7 +355,7 @@ Public Class G3Tests
     <Fact>
     Public Sub TaxDifferenceIsCollectedForTheCompany()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
               "VALUES (@p0, @p1, 'DD', '123123', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T1", eno)
@@ -426,27 +385,20 @@ Public Class G3Tests
     <Fact>
     Public Sub ReplacementReplacesAPdcWithANewInstrument()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
               "VALUES (@p0, @p1, 'PDC', '202020', @p2, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 2, 0, 'Pending')", eno & "/P2", eno, due)
-        Dim host = Eform1()
-        Dim panel = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2
+        Dim host = EmptyShell()
+        Dim panel = Pane(host, "SplitContainer1", True)
         Dim f As New MiveZa.replacement
         f.Show()
         Pump()
         Dim pdcs = Find(Of DataGridView)(f, "dgschol")
         Assert.Equal(1, pdcs.RowCount)
         pdcs.Item(0, 0).Value = True
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("How many splits"))).ToList()
-                                        box.Controls.OfType(Of TextBox).First().Text = "1"
-                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                    Next
-                                End Sub
-        answer.Start()
+        Dim answer = AnswerInputBoxAsking("How many splits", "1")
         Find(Of Button)(f, "Button5").PerformClick()
         answer.Stop()
         Assert.True(panel.Controls.OfType(Of MiveZa.replacement1).Any(), String.Join(" | ", Messages))
@@ -517,14 +469,7 @@ Public Class G3Tests
         Dim grid = Find(Of DataGridView)(f, "DataGridView1")
         Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(73).Value) = txn).Index
         Assert.Equal("Click to Edit", grid.Item(0, row).Value)
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("Instrument ID to update"))).ToList()
-                                        box.Controls.OfType(Of TextBox).First().Text = "HY/G3/404040"
-                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                    Next
-                                End Sub
-        answer.Start()
+        Dim answer = AnswerInputBoxAsking("Instrument ID to update", "HY/G3/404040")
         GetType(MiveZa.VerifyBank).GetMethod("DataGridView1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
             Invoke(f, {grid, New DataGridViewCellEventArgs(0, row)})
         answer.Stop()
@@ -552,14 +497,7 @@ Public Class G3Tests
         For Each box In {"cbay", "cbsc", "cbprg", "cbfp", "cbschol", "cbins", "cbcts", "cbfull", "cbid"}
             Find(Of CheckBox)(f, box).Checked = True
         Next
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("remark for Approval"))).ToList()
-                                        box.Controls.OfType(Of TextBox).First().Text = "Documents verified"
-                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                    Next
-                                End Sub
-        answer.Start()
+        Dim answer = AnswerInputBoxAsking("remark for Approval", "Documents verified")
         Find(Of Button)(f, "Button1").PerformClick()
         answer.Stop()
         Pump()
@@ -572,7 +510,7 @@ Public Class G3Tests
     <Fact>
     Public Sub TaxDifferenceInstrumentwiseCollectsEachInstrumentsBalance()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
               "VALUES (@p0, @p1, 'DD', '121212', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T2", eno)
@@ -613,14 +551,7 @@ Public Class G3Tests
         Dim grid = Find(Of DataGridView)(f, "dgadmin")
         Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = modid).Index
         Assert.Equal("55501234 / UTIB0000001 / R Parent", grid.Item(7, row).Value)
-        Dim reason As New Timer With {.Interval = 100}
-        AddHandler reason.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("Reason for Deny"))).ToList()
-                                        box.Controls.OfType(Of TextBox).First().Text = "Bank statement missing"
-                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                    Next
-                                End Sub
-        reason.Start()
+        Dim reason = AnswerInputBoxAsking("Reason for Deny", "Bank statement missing")
         GetType(MiveZa.NEFTModificationAdmin).GetMethod("dgadmin_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
             Invoke(f, {grid, New DataGridViewCellEventArgs(11, row)})
         reason.Stop()

@@ -9,7 +9,7 @@ Public Class G4Tests
     Private Shared Function SignInC001() As String
         SignIn()
         MiveZa.global1.DEFAULTRCCODE = "C001"
-        Dim regno = "G4" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim regno = Unique("G4")
         Dim testdate = DateTime.Today.AddDays(3).ToString("yyyy-MM-dd")
         Query("INSERT INTO registration (regno, candidatename, currentclass, regcentre, testcentre, testdate, regdate, programcode, testname) " &
               "VALUES (@p0, 'Meera Das', '09', 'C001', '101', @p1, NOW(), '1001', 'Admission Test')", regno, testdate)
@@ -105,7 +105,7 @@ Public Class G4Tests
     <Fact>
     Public Sub CentreTransferRequestIsSavedAsRaised()
         SignInC001()
-        Dim eno = "G4" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim eno = Unique("G4")
         Query("INSERT INTO enrollment (eno, cstudy, cprogram, batchcode, feeplancode) VALUES (@p0, 'C001', '1001', 'B1', 'FP1')", eno)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_centre = "C001"

@@ -45,13 +45,7 @@ Public Class HomeMenuTests
         Dim failures As New List(Of String)
         Dim thrown As Threading.ThreadExceptionEventHandler = Sub(s, e) failures.Add("(event) " & e.Exception.GetType().Name & ": " & e.Exception.Message)
         AddHandler Application.ThreadException, thrown
-        Dim proj = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject")
-        Dim forms = proj.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        ' the launcher's arguments stay in login's fields (Home's GetCentre signs in with them again)
-        Dim login = CType(forms.GetType().GetProperty("login").GetValue(forms), MiveZa.login)
-        login.t_username.Text = "10001"
-        login.t_password.Text = "sov@123"
-        Dim home = CType(forms.GetType().GetProperty("Home").GetValue(forms), MiveZa.Home)
+        Dim home = DefaultHome()
         home.Show()
         Ui.Pump()
         Dim strip = home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First()

@@ -12,26 +12,10 @@ Public Class JobsG1bTests
         Return DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "6")
     End Function
 
-    Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
-    End Function
-
-    ''' <summary>The program's default instance of a form (My.Forms).</summary>
-    Private Shared Function DefaultForm(name As String) As Form
-        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty(name).GetValue(forms), Form)
-    End Function
-
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
         Ui.SignIn()
-        Dim regno = "26HY04" & Unique()
-        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
-             "candidatemailid, address, city, pin, state, regcentre, result, regdate) VALUES (@p0, @p1, 'Meena Devi Iyer', 'Raman Iyer', " &
-             "'2011-05-04', 'F', '09', '9876500033', 'meena@example.com', '3 Lake View', 'Hyderabad', '500001', 'Telangana::TS', 'HY', 'SEL', NOW())",
-             regno, "S" & regno.Substring(6))
-        Return regno
+        Return Fixtures.NewRegistration("6", "S", "F", "Meena Devi Iyer", "Raman Iyer", "9876500033", "meena@example.com", "3 Lake View", "Telangana::TS")
     End Function
 
     ''' <summary>Home's Enrollment > New with the registration entered: the input screen in the shell.</summary>

@@ -5,21 +5,11 @@
 ''' </summary>
 Public Class JobsG2bTests
 
-    Private Shared Function Unique(prefix As String) As String
-        Threading.Thread.Sleep(2)
-        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
-    End Function
-
     ''' <summary>The shell (its default instance, which the screens host themselves in), shown.</summary>
     Private Shared Function Host() As Form
         Dim f = Shell()
         f.Show()
         Return f
-    End Function
-
-    Private Shared Function Pane(f As Form, split As String, second As Boolean) As SplitterPanel
-        Dim sc = Find(Of SplitContainer)(f, split)
-        Return If(second, sc.Panel2, sc.Panel1)
     End Function
 
     ''' <summary>Enrolment > Collect > Transfer of an approved centre transfer, with a fee: the fee screen offers
@@ -128,9 +118,7 @@ Public Class JobsG2bTests
         SignIn()
         Dim eno = Unique("G2C")
         Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
-        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
-             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
+        UnpaidDues(eno)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_regno = eno
         Dim dues As New MiveZa.Collectdues

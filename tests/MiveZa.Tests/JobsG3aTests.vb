@@ -12,38 +12,6 @@ Public Class JobsG3aTests
         MiveZa.global1.SetConnections()
     End Sub
 
-    Private Shared Function Unique(prefix As String) As String
-        Threading.Thread.Sleep(2)
-        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
-    End Function
-
-    ''' <summary>Signs in, opens Home and clicks its menu item; returns the screen Home puts in Panel7.</summary>
-    Private Shared Function Open(item As String) As Form
-        SignIn()
-        Dim home As New MiveZa.Home()
-        home.Show()
-        Pump()
-        Dim mi As ToolStripItem = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
-        Dim up = mi
-        While up IsNot Nothing
-            up.Enabled = True
-            up = up.OwnerItem
-        End While
-        mi.PerformClick()
-        Pump()
-        Return CType(home.Controls.Find("Panel7", True)(0).Controls(0), Form)
-    End Function
-
-    ''' <summary>The program's shell (Eform1), shown and without the screens an earlier test left in its right pane.</summary>
-    Private Shared Function EmptyShell() As Form
-        Dim f = Shell()
-        For Each stale In f.Controls.Find("SplitContainer1", True).Cast(Of SplitContainer).SelectMany(Function(c) c.Panel2.Controls.OfType(Of Form)).ToList()
-            stale.Dispose()
-        Next
-        f.Show()
-        Return f
-    End Function
-
     ''' <summary>Clicks a cell of the screen's grid as the user does (its CellContentClick handler).</summary>
     Private Shared Sub ClickCell(f As Form, grid As String, col As Integer, row As Integer)
         f.GetType().GetMethod(grid & "_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
@@ -66,27 +34,6 @@ Public Class JobsG3aTests
         Return grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(col).Value) = value).Index
     End Function
 
-    ''' <summary>Answers the next Save As dialog with the path.</summary>
-    Private Shared Function SaveAs(path As String) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Save As").ToList()
-                                   Dim all As New List(Of Control)
-                                   Dim walk As Action(Of Control) = Sub(c)
-                                                                        all.Add(c)
-                                                                        For Each k As Control In c.Controls
-                                                                            walk(k)
-                                                                        Next
-                                                                    End Sub
-                                   walk(d)
-                                   all.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                   d.AcceptButton.PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     ''' <summary>The cells of the first sheet of a workbook, row by row.</summary>
     Private Shared Function Sheet(path As String) As List(Of String())
         Dim rows As New List(Of String())
@@ -97,20 +44,6 @@ Public Class JobsG3aTests
             Next
         End Using
         Return rows
-    End Function
-
-    ''' <summary>An enrolment of its own registration with two unpaid dues (10000 now, 5000 in 30 days, tax 18%).</summary>
-    Private Shared Function Enrol() As String
-        Dim eno = Unique("J3E")
-        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
-        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
-        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
-             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = eno
-        MiveZa.global1.current_centre = "HY"
-        Return eno
     End Function
 
     ''' <summary>A NEFT credit of a new registration and a modify request raised on it; returns the request id.</summary>
@@ -129,7 +62,7 @@ Public Class JobsG3aTests
         Dim regno As String = Nothing
         Dim modid = NeftRequest("Recommend for Reverse Transfer", 6100, regno)
         Exec("CALL sp_approveneftmodify(@p0, '10001', 'Recommend for Reverse Transfer')", modid)
-        Dim f = Open("NEFTApprovalToolStripMenuItem")
+        Dim f = OpenItem("NEFTApprovalToolStripMenuItem", newHome:=True)
         Find(Of TextBox)(f, "t_neftdt1").Text = DateTime.Today.ToString("ddMMyyyy")
         Find(Of TextBox)(f, "t_neftdt2").Text = DateTime.Today.ToString("ddMMyyyy")
         Find(Of RadioButton)(f, "rbapprove").Checked = True
@@ -145,7 +78,7 @@ Public Class JobsG3aTests
         Assert.Equal("Executed", Scalar("SELECT status FROM neftmodify WHERE modid = @p0", modid))
 
         Dim file = Path.Combine(Path.GetTempPath(), "RevTransfer" & modid & ".xlsx")
-        Dim answer = SaveAs(file)
+        Dim answer = AnswerFileDialog(file)
         Find(Of Button)(f, "Button3").PerformClick()
         answer.Stop()
         Dim rows = Sheet(file)
@@ -159,7 +92,7 @@ Public Class JobsG3aTests
         Dim modid = NeftRequest("Trans. to another student (No change in Category)", 4200, regno)
         Exec("INSERT INTO NEFTModificationUploadedDocuments (CC, UserID, FilePath, Category, Document, Modid) VALUES ('HY', '10001', @p1, 'Transfer', 'Parent letter', @p0)",
              modid, "x_HY_" & modid)
-        Dim f = Open("NEFTApprovalToolStripMenuItem1")
+        Dim f = OpenItem("NEFTApprovalToolStripMenuItem1", newHome:=True)
         Find(Of RadioButton)(f, "optTransfer").Checked = True
         Find(Of Button)(f, "btnView").PerformClick()
         Dim grid = Find(Of DataGridView)(f, "dgadmin")
@@ -178,7 +111,7 @@ Public Class JobsG3aTests
 
     <Fact>
     Public Sub NeftModificationMarksTheDocumentsTheChosenActionNeeds()
-        Dim f = Open("StatusToolStripMenuItem")
+        Dim f = OpenItem("StatusToolStripMenuItem", newHome:=True)
         Dim action = Find(Of ComboBox)(f, "cmbAction")
         action.Items.Add("Recommend for Reverse Transfer")
         action.SelectedIndex = 0
@@ -192,7 +125,7 @@ Public Class JobsG3aTests
     Public Sub NeftModificationHistoryShowsMyRequestAndOpensItsUpload()
         Dim regno As String = Nothing
         Dim modid = NeftRequest("Trans. to same SID", 3300, regno)
-        Dim f = Open("NEFTModificationHistoryToolStripMenuItem1")
+        Dim f = OpenItem("NEFTModificationHistoryToolStripMenuItem1", newHome:=True)
         Dim ids = Find(Of ComboBox)(f, "cmbReqID")
         Assert.Contains(modid, ids.Items.Cast(Of String))
         ids.Text = modid
@@ -210,7 +143,7 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub CancelDuesTotalsTheTickedDuesAndPayments()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("J3E", centre:="HY")
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, status) VALUES (@p0, @p1, 'PDC', '778800', CURDATE(), 5900, 'HY', 'Pending'), " &
              "(@p2, @p1, 'PDC', '778801', CURDATE(), 2950, 'HY', 'Pending')", eno & "/P1", eno, eno & "/P2")
         MiveZa.global1.cancelD = "M"
@@ -237,7 +170,7 @@ Public Class JobsG3aTests
         Dim insid = Unique("HY/J3/")
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
              "VALUES (@p0, 'J3DEP', 'DD', '464646', CURDATE(), 'State Bank', 7654, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
-        Dim f = Open("DepositSlipToolStripMenuItem")
+        Dim f = OpenItem("DepositSlipToolStripMenuItem", newHome:=True)
         Dim centres = Find(Of CheckedListBox)(f, "clstudy")
         centres.SetItemChecked(centres.Items.IndexOf("HY - Hyderabad Centre"), True)
         Find(Of RadioButton)(f, "Rbcreate").Checked = True
@@ -245,7 +178,7 @@ Public Class JobsG3aTests
         Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
         Find(Of Button)(f, "B_proceed").PerformClick()
         Dim file = Path.Combine(Path.GetTempPath(), "DueforDeposit" & DateTime.Now.ToString("HHmmssfff") & ".xlsx")
-        Dim answer = SaveAs(file)
+        Dim answer = AnswerFileDialog(file)
         Find(Of Button)(f, "Bexport").PerformClick()
         answer.Stop()
         Dim rows = Sheet(file)
@@ -255,9 +188,9 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub ManualDepositNamesTheStudentReadsTheDateAndAddsAndDeletesRows()
         SignIn()
-        Dim eno = Enrol()
-        Dim host = Open("CreateDirectInstToolStripMenuItem")
-        Dim f = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.ManualDeposit).Single()
+        Dim eno = EnrolWithDues("J3E", centre:="HY")
+        Dim host = OpenItem("CreateDirectInstToolStripMenuItem", newHome:=True)
+        Dim f = Pane(host, "SplitContainer1", False).Controls.OfType(Of MiveZa.ManualDeposit).Single()
         Dim grid = Find(Of DataGridView)(f, "dgschol1")
         If grid.RowCount = 0 Then Find(Of Button)(f, "bend").PerformClick()
         For Each cell In {New With {.Col = 1, .Text = eno}, New With {.Col = 3, .Text = "SOLRENOR"}, New With {.Col = 7, .Text = "03022026"}}
@@ -279,7 +212,7 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub BankMasterAdjustmentIsSavedForTheStatementDateAndOverwrittenOnYes()
         Dim acno = Unique("9190")
-        Dim host = Open("FinanceToolStripMenuItem2")
+        Dim host = OpenItem("FinanceToolStripMenuItem2", newHome:=True)
         Exec("CALL spf_insertbankmaster(@p0, 'SOLRENOR Ltd', 'NEFT', 'Fee', 'Axis Bank', 'Ameerpet')", acno)
         Dim split = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer)
         Click(split.Panel1.Controls.OfType(Of MiveZa.MISF).Single(), "BankMasterToolStripMenuItem")
@@ -306,7 +239,7 @@ Public Class JobsG3aTests
         Dim other = Unique("O")
         Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, data_flag, match_status) VALUES " &
              "(@p0, 'HY', '2001-05-06', '515151', 2100, @p0, 'Manual'), (@p1, 'HY', '2001-05-06', '525252', 3200, @p1, 'Manual')", kept, other)
-        Dim f = Open("VerifyBankStmtToolStripMenuItem")
+        Dim f = OpenItem("VerifyBankStmtToolStripMenuItem", newHome:=True)
         Dim pickups = Find(Of CheckedListBox)(f, "clstudy")
         Assert.Equal({"00$DIRECT", "01$HY"}, pickups.Items.Cast(Of String).ToArray())
         pickups.SetItemChecked(1, True)
@@ -324,18 +257,18 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub NeftCancelHandsTheDueBackToTheFeeScreenAsPdc()
         SignIn()
-        Enrol()
+        EnrolWithDues("J3E", centre:="HY")
         Dim host = EmptyShell()
         Dim dues As New MiveZa.Collectdues
         dues.Show()
         Pump()
         Find(Of Button)(dues, "Button2").PerformClick()
-        Dim fees = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.feecalc5).Single()
+        Dim fees = Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5).Single()
         Dim grid = Find(Of DataGridView)(fees, "dgschol1")
         grid.Item(6, 0).Value = "NEFT"
         grid.CurrentCell = grid.Item(6, 0)
         fees.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fees, {grid, New DataGridViewCellEventArgs(6, 0)})
-        Dim neft = CType(host.Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.NEFT).Single()
+        Dim neft = Pane(host, "SplitContainer2", False).Controls.OfType(Of MiveZa.NEFT).Single()
         Assert.False(grid.Enabled)
         Find(Of Button)(neft, "Button1").PerformClick()
         Dim mode = grid.Item(6, 0).Value
@@ -350,13 +283,13 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub NewCollectionChecksEachInstrumentsAmountDateAndNumberAsTyped()
         SignIn()
-        Enrol()
+        EnrolWithDues("J3E", centre:="HY")
         Dim host = EmptyShell()
         Dim dues As New MiveZa.CollectionNew
         dues.Show()
         Pump()
         Find(Of Button)(dues, "Button2").PerformClick()
-        Dim f = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.CollectionNewReplacement).Single()
+        Dim f = Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.CollectionNewReplacement).Single()
         Dim grid = Find(Of DataGridView)(f, "dgschol1")
         Try
             Assert.Equal("", Type(f, "dgschol1", 5, 0, "11805"))
@@ -375,7 +308,7 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub TaxDifferenceInstrumentwiseChecksTheDateAndNumberAsTyped()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("J3E", centre:="HY")
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
              "VALUES (@p0, @p1, 'DD', '131313', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T3", eno)
         Dim f As New MiveZa.CollectTaxDiffInstwise

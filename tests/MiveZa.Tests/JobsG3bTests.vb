@@ -3,7 +3,7 @@ Imports System.IO
 ''' <summary>
 ''' Group 3's jobs that had no test, taken from the end of its survey (finance reports, approval, Paytm, bank
 ''' master and statements, deposit slips, bank reconciliation), each opened as the program opens it, on rows the
-''' test makes. The Home helpers are JobsG4Tests'.
+''' test makes. Its other helpers are JobsG4Tests'.
 ''' </summary>
 Public Class JobsG3bTests
 
@@ -37,7 +37,7 @@ Public Class JobsG3bTests
         Dim batch = BatchWithDues("HY-D", eno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate) VALUES (@p0, 'TF', 50000, 0, @p1)", eno, Today.AddDays(10))
         JobsG4Tests.Payment(eno, eno & "D1", "DD", 20000)
-        Dim f = JobsG4Tests.Open("DemandNoteMegacosmToolStripMenuItem")
+        Dim f = OpenItem("DemandNoteMegacosmToolStripMenuItem")
         Dim pdf = Path.GetTempPath() & batch & "_DemandNote.pdf"
         If File.Exists(pdf) Then File.Delete(pdf)
         ChooseBatch(f, batch)
@@ -52,7 +52,7 @@ Public Class JobsG3bTests
         Dim batch = BatchWithDues("HY-X", eno)
         JobsG4Tests.Payment(eno, eno & "X1", "DD", 11500, instax:=15)
         Dim owed = Scalar("SELECT difference FROM strdt1 WHERE enrollmentno = @p0", eno)
-        Dim f = JobsG4Tests.Open("STDifferenceDemandToolStripMenuItem")
+        Dim f = OpenItem("STDifferenceDemandToolStripMenuItem")
         Dim pdf = Path.GetTempPath() & batch & "_strd.pdf"
         If File.Exists(pdf) Then File.Delete(pdf)
         ChooseBatch(f, batch)
@@ -66,10 +66,9 @@ Public Class JobsG3bTests
         Dim regno = "26HY05" & DateTime.Now.ToString("MMddHHmmssfff")
         MiveZa.global1.SetConnections()
         Exec("INSERT INTO registration (regno, candidatename, regcentre) VALUES (@p0, 'Kavya Iyer', 'HY')", regno)
-        Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate) " &
-             "VALUES (@p0, 'Waiting for L1 Approval', 'HY', 'P101', 'HYP101FP1', 'HY-P101-26-A', '2027', '10002', NOW(), CURDATE())", regno)
+        NewFeeSheet(regno, "Waiting for L1 Approval", "2027", program:="P101")
         ' The seeded user has no approval rights (sp_Egetspls), which Home needs to enable the menu.
-        JobsG4Tests.Open("ManagerToolStripMenuItem", approver:="L1,L2")
+        OpenItem("ManagerToolStripMenuItem", approver:="L1,L2")
         Dim split = Function(n As String) CType(Shell().Controls.Find(n, True)(0), SplitContainer)
         Dim list = split("SplitContainer1").Panel1.Controls.OfType(Of MiveZa.enrapp)().Single()
         Dim grid = Find(Of DataGridView)(list, "dgschol1")
@@ -89,10 +88,10 @@ Public Class JobsG3bTests
     Public Sub PaytmViewsAnOrderAndMergesUnusedOrders()
         Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
         Dim first = "ORD" & stamp & "A", second = "ORD" & stamp & "B"
-        Dim shell = JobsG4Tests.Open("PaytmToolStripMenuItem")
+        Dim shell = OpenItem("PaytmToolStripMenuItem")
         Exec("INSERT INTO onlinepayments (orderid, kind, amount) VALUES (@p0, 'Paytm', 700), (@p1, 'Paytm', 550)", first, second)
         Exec("INSERT INTO paytmconfirmation (ORDERID, TXNID, TXNAMOUNT, STATUS, TXNDATE, PAYMENTMODE) VALUES (@p0, 'T9001', '700.00', 'TXN_SUCCESS', '2026-12-01 10:00:00.0', 'UPI')", first)
-        Dim paytm = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.Paytm)().Single()
+        Dim paytm = Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.Paytm)().Single()
         Dim answer = AnswerInputBox("Search Order ID", first)
         Click(paytm, "ViewToolStripMenuItem")
         answer.Stop()
@@ -109,7 +108,7 @@ Public Class JobsG3bTests
 
     <Fact>
     Public Sub BankStatementCarriesTheClosingBalanceToTheNextDay()
-        Dim ac = "91" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim ac = Unique("91")
         MiveZa.global1.SetConnections()
         Exec("INSERT INTO fbankmaster (acnumber, company, collmode, colltype, bankname, brname) VALUES (@p0, 'FL', 'Cheque', 'Fee', 'Axis Bank', 'MG Road')", ac)
         Dim f = JobsG4Tests.Mis("BankMasterToolStripMenuItem")
@@ -147,7 +146,7 @@ Public Class JobsG3bTests
         Exec("INSERT INTO depositslip (slipno, centre, depositdate, createdby) VALUES (@p0, 'HY', @p1, '10001')", slip, day)
         Dim sno = Scalar("SELECT sno FROM depositslip WHERE slipno = @p0", slip)
         Exec("INSERT INTO depositslipins (sno, insid, eno, name, mode, insno, insdate, bank, amount) VALUES (@p0, @p1, 'E77', 'Asha Nair', 'DD', '310022', @p2, 'Canara Bank', 6100)", sno, "HY/" & slip, day)
-        Dim f = JobsG4Tests.Open("DepositSlipToolStripMenuItem")
+        Dim f = OpenItem("DepositSlipToolStripMenuItem")
         Find(Of RadioButton)(f, "RbPrint").Checked = True
         Dim centres = Find(Of CheckedListBox)(f, "clstudy")
         centres.SelectedItem = "HY - Hyderabad Centre"
@@ -173,7 +172,7 @@ Public Class JobsG3bTests
         MiveZa.global1.SetConnections()
         Exec("INSERT INTO payments (insid, eno, mode, amount, paydate, centre) VALUES (@p0, 'E1', 'DD', 5000, @p2, @p3), (@p1, 'E2', 'DD', 4000, @p2, @p3)", "BC" & stamp & "1", "BC" & stamp & "2", day, centre)
         Exec("INSERT INTO depositslipins (sno, insid, amount) VALUES (0, @p0, 5000)", "BC" & stamp & "1")
-        Dim f = JobsG4Tests.Open("BankCollectionToolStripMenuItem")
+        Dim f = OpenItem("BankCollectionToolStripMenuItem")
         Find(Of TextBox)(f, "t_date1").Text = day.ToString("ddMMyyyy")
         Find(Of TextBox)(f, "t_date2").Text = day.ToString("ddMMyyyy")
         Find(Of Button)(f, "Button2").PerformClick()
@@ -192,14 +191,14 @@ Public Class JobsG3bTests
 
     <Fact>
     Public Sub VerifyBankExportsTheBankLinesToTheChosenWorkbook()
-        Dim txn = "AXE" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim txn = Unique("AXE")
         MiveZa.global1.SetConnections()
         Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, ains, match_status) " &
              "VALUES (@p0, 'HY', CURDATE(), '515151', 4700, '515151', 'Manual')", txn)
-        Dim f = JobsG4Tests.Open("VerifyBankStmtToolStripMenuItem")
+        Dim f = OpenItem("VerifyBankStmtToolStripMenuItem")
         Find(Of Button)(f, "Button10").PerformClick()
         Dim file = Path.GetTempPath() & txn & ".xlsx"
-        Dim pick = JobsG4Tests.PickFile(file)
+        Dim pick = AnswerFileDialog(file)
         Try
             Dim link = Find(Of LinkLabel)(f, "LinkLabel1")
             JobsG4Tests.Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
@@ -218,14 +217,9 @@ Public Class JobsG3bTests
     ''' <summary>Home > Enrollment > Edit for the enrolment: the shell with the enrolment screen in its upper left pane.</summary>
     Private Shared Function EditEnrolment(eno As String) As MiveZa.enrscr1
         Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = JobsG4Tests.Open("EditToolStripMenuItem")
+        Dim shell = OpenItem("EditToolStripMenuItem")
         answer.Stop()
-        Return CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.enrscr1)().Single()
-    End Function
-
-    Private Shared Function Pane(split As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(Shell().Controls.Find(split, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
+        Return Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single()
     End Function
 
     <Fact>

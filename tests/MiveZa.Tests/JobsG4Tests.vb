@@ -15,33 +15,6 @@ Public Class JobsG4Tests
         MiveZa.global1.SetConnections()
     End Sub
 
-    ''' <summary>The program's Home (its default instance, which screens name as Home).</summary>
-    Friend Shared Home As MiveZa.Home
-
-    ''' <summary>Signs in, opens Home and clicks its menu item; returns the screen Home puts in Panel7.</summary>
-    Friend Shared Function Open(item As String, Optional splr As String = "", Optional approver As String = "") As Form
-        SignIn()
-        MiveZa.global1.SPLR = splr
-        MiveZa.global1.current_AA = approver
-        Dim forms = GetType(MiveZa.Home).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Home = CType(forms.GetType().GetProperty("Home").GetValue(forms), MiveZa.Home)
-        ' the launcher's arguments stay in login's fields (Home's GetCentre signs in with them again)
-        Dim login = CType(forms.GetType().GetProperty("login").GetValue(forms), MiveZa.login)
-        login.t_username.Text = "10001"
-        login.t_password.Text = "sov@123"
-        Home.Show()
-        Pump()
-        Dim mi As ToolStripItem = MenuItem(Home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, item)
-        Dim up = mi
-        While up IsNot Nothing
-            up.Enabled = True
-            up = up.OwnerItem
-        End While
-        mi.PerformClick()
-        Pump()
-        Return CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
-    End Function
-
     ''' <summary>Sets the from/to date boxes and clicks the button.</summary>
     Friend Shared Sub Go(f As Form, button As String, Optional from As String = Nothing, Optional upto As String = Nothing)
         Find(Of TextBox)(f, "t_date1").Text = If(from, D1)
@@ -83,8 +56,7 @@ Public Class JobsG4Tests
 
     ''' <summary>A registration and its enrolment at the centre; returns the enrolment number.</summary>
     Friend Shared Function Student(Optional centre As String = "HY", Optional result As String = Nothing) As String
-        Threading.Thread.Sleep(2)
-        Dim eno = "J4" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim eno = Unique("J4")
         Exec("INSERT INTO registration (regno, candidatename, candidatemobile, currentclass, regcentre, testcentre, testdate, regdate, programcode, result) " &
              "VALUES (@p0, 'Asha Nair', '9876512345', '09', @p1, 'T01', @p2, NOW(), 'P101', @p3)", "R" & eno, centre, Today, result)
         Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, batchcode, feeplancode, enrdate, billdate, status) " &
@@ -116,7 +88,7 @@ Public Class JobsG4Tests
     Public Sub FeeduesDataExportsTheCentresDuesWithTheirTax()
         Dim eno = Student()
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour) VALUES (@p0, 'TF', 10000, 18, @p1, 'PDC', 'Course Fee', 'FL')", eno, Today)
-        Dim f = Open("FeeduesToolStripMenuItem", "XID")
+        Dim f = OpenItem("FeeduesToolStripMenuItem", "XID")
         Clear("ExportDues.xlsx")
         Go(f, "B_proceed")
         Assert.Equal("1800", Row(Sheet("ExportDues.xlsx"), "eno", eno)("tax"))
@@ -126,7 +98,7 @@ Public Class JobsG4Tests
     Public Sub ReportOnExitExportsTheEnrolmentsThatTookTheExitOption()
         Dim eno = Student()
         Exec("UPDATE enrollment SET exitoption = 'Exit after Year 1', exitdate = NOW() WHERE eno = @p0", eno)
-        Dim f = Open("ReportOnExitToolStripMenuItem")
+        Dim f = OpenItem("ReportOnExitToolStripMenuItem")
         Clear("ExportDues.xlsx")
         Go(f, "B_proceed", upto:=Today.AddDays(60).ToString("ddMMyyyy"))
         Assert.Equal("Exit after Year 1", Row(Sheet("ExportDues.xlsx"), "eno", eno)("exitoption"))
@@ -135,7 +107,7 @@ Public Class JobsG4Tests
     <Fact>
     Public Sub EnrollmentDataExportsTheEnrolmentsOfTheDates()
         Dim eno = Student()
-        Dim f = Open("EnrollmentDataToolStripMenuItem", "XED")
+        Dim f = OpenItem("EnrollmentDataToolStripMenuItem", "XED")
         Clear("EnrollmentData.xlsx")
         Find(Of RadioButton)(f, "rbenr").Checked = True
         Go(f, "B_proceed")
@@ -146,7 +118,7 @@ Public Class JobsG4Tests
     Public Sub EnrollmentExportOnlineWritesTheUsersCentresEnrolmentsCellByCell()
         Dim eno = Student()
         Exec("UPDATE registration SET fathername = 'Gopal Nair', city = 'Kochi' WHERE regno = @p0", "R" & eno)
-        Dim f = Open("EnrollmentExportFullToolStripMenuItem", "XAO")
+        Dim f = OpenItem("EnrollmentExportFullToolStripMenuItem", "XAO")
         Clear("InstrumentAcknowledgement.xlsx")
         Go(f, "B_proceed")
         Dim r = Row(Sheet("InstrumentAcknowledgement.xlsx"), "eno", eno)
@@ -159,7 +131,7 @@ Public Class JobsG4Tests
         Dim eno = Student()
         Payment(eno, eno & "A1", "NEFT", 5000, "Axis Bank")
         Payment(eno, eno & "A2", "NEFT", 6000, "HDFC Bank")
-        Dim f = Open("ExportAxisBankDataToolStripMenuItem")
+        Dim f = OpenItem("ExportAxisBankDataToolStripMenuItem")
         Clear("CorFinExportAxisBtxn.xlsx")
         Go(f, "Button4")
         Dim rows = Sheet("CorFinExportAxisBtxn.xlsx")
@@ -172,7 +144,7 @@ Public Class JobsG4Tests
         Dim eno = Student()
         Payment(eno, eno & "B1", "PDC", 7000, status:="Bounced")
         Exec("INSERT INTO payments (insid, eno, mode, amount, grem, paydate) VALUES (@p0, @p1, 'DD', 7000, @p2, @p3)", eno & "B2", eno, "against " & (eno & "B1").Substring((eno & "B1").Length - 6), Today)
-        Dim f = Open("BouncingInstrumentsToolStripMenuItem")
+        Dim f = OpenItem("BouncingInstrumentsToolStripMenuItem")
         Clear("ExpBouncedData.xlsx")
         Go(f, "B_proceed")
         Dim bounced = Row(Sheet("ExpBouncedData.xlsx"), "insid", eno & "B1")
@@ -183,7 +155,7 @@ Public Class JobsG4Tests
     Public Sub ConfirmationExportListsTheConfirmedNeftReceipts()
         Dim eno = Student()
         Payment(eno, eno & "C1", "NEFT", 8200)
-        Dim f = Open("ExportConfirmationDataToolStripMenuItem")
+        Dim f = OpenItem("ExportConfirmationDataToolStripMenuItem")
         Clear("CorFinExportConfirmation.xlsx")
         Go(f, "Button4")
         Assert.Equal("R" & eno, Row(Sheet("CorFinExportConfirmation.xlsx"), "insid", eno & "C1")("regno"))
@@ -193,7 +165,7 @@ Public Class JobsG4Tests
     Public Sub ExportFeeduesDataExportsTheDuesOfTheBilledEnrolments()
         Dim eno = Student()
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour) VALUES (@p0, 'TF', 20000, 18, @p1, 'PDC', 'Course Fee', 'FL')", eno, Today.AddDays(90))
-        Dim f = Open("ExportFeeduesDataToolStripMenuItem")
+        Dim f = OpenItem("ExportFeeduesDataToolStripMenuItem")
         Clear("ExportDuesData_Bill*.xlsx")
         Find(Of RadioButton)(f, "optBillDate").Checked = True
         Go(f, "B_proceed")
@@ -206,7 +178,7 @@ Public Class JobsG4Tests
         Exec("INSERT INTO dues (eno, feehead, amount, duedate) VALUES (@p0, 'TF', 30000, @p1), (@p0, 'TF', 20000, @p1)", eno, Today)
         Payment(eno, eno & "E1", "DD", 12000)
         Payment(eno, eno & "E2", "PDC", 9000, status:="Bounced")
-        Dim f = Open("ExportEnrolmentDataToolStripMenuItem")
+        Dim f = OpenItem("ExportEnrolmentDataToolStripMenuItem")
         Clear("CorFinEnrollmentDat.xlsx")
         Find(Of RadioButton)(f, "rbedate").Checked = True
         Go(f, "B_proceed")
@@ -219,7 +191,7 @@ Public Class JobsG4Tests
     Public Sub FeedetailsExportListsTheNeftAdvicesValidInTheDates()
         Dim eno = Student()
         Exec("INSERT INTO neftdetails (regno, category, centre, amount, programcode, validtill, accountno) VALUES (@p0, 'Registration', 'HY', 1500, 'P101', @p1, @p2)", "R" & eno, Today, "AC" & eno)
-        Dim f = Open("ExportFeedetailsToolStripMenuItem1")
+        Dim f = OpenItem("ExportFeedetailsToolStripMenuItem1")
         Clear("Feedetails.xlsx")
         Find(Of RadioButton)(f, "optValidity").Checked = True
         Go(f, "B_proceed")
@@ -232,7 +204,7 @@ Public Class JobsG4Tests
         Exec("INSERT INTO neftmodify (neftslno, raisedby, centre, raisedon, status) VALUES ('77', '10001', 'HY', NOW(), 'Raised')")
         Dim modid = Scalar("SELECT MAX(modid) FROM neftmodify")
         Exec("INSERT INTO neftmodifydetails (modid, regno, oldamount, newamount, category, mode) VALUES (@p0, @p1, 5000, 4500, 'Course Fee', 'NEFT')", modid, "R" & eno)
-        Dim f = Open("ExportNEFTModificationDetailsToolStripMenuItem")
+        Dim f = OpenItem("ExportNEFTModificationDetailsToolStripMenuItem")
         Clear("NEFTModifyDetails_2.xlsx")
         Find(Of RadioButton)(f, "optNMD").Checked = True
         Go(f, "btnDownload")
@@ -243,7 +215,7 @@ Public Class JobsG4Tests
     Public Sub PaymentsExportListsTheInstrumentsDatedInTheDates()
         Dim eno = Student()
         Payment(eno, eno & "P1", "DD", 4400)
-        Dim f = Open("ExportPaymentsDataToolStripMenuItem")
+        Dim f = OpenItem("ExportPaymentsDataToolStripMenuItem")
         Clear("CorFinExportPayments.xlsx")
         Find(Of RadioButton)(f, "RadioButton1").Checked = True
         Go(f, "B_proceed")
@@ -253,7 +225,7 @@ Public Class JobsG4Tests
     <Fact>
     Public Sub RegistrationDataExportsAndCountsTheRegistrationsOfTheTestDates()
         Dim eno = Student()
-        Dim f = Open("ExportRegistrationDataToolStripMenuItem")
+        Dim f = OpenItem("ExportRegistrationDataToolStripMenuItem")
         Clear("CorRegData.xlsx")
         Find(Of RadioButton)(f, "Rbtdate").Checked = True
         Go(f, "B_proceed")
@@ -267,7 +239,7 @@ Public Class JobsG4Tests
     Public Sub ResultExportListsTheTestResultsOfTheDates()
         Dim eno = Student()
         Exec("INSERT INTO TestResultsNew (regno, sname, testname, testdate, subject, marks, maxmarks) VALUES (@p0, 'Asha Nair', 'NSAT', @p1, 'Physics', 47, 60)", "R" & eno, Today)
-        Dim f = Open("ExportResultDataToolStripMenuItem")
+        Dim f = OpenItem("ExportResultDataToolStripMenuItem")
         Clear("ExportResult.xlsx")
         Go(f, "B_proceed")
         Assert.Equal("47", Row(Sheet("ExportResult.xlsx"), "regno", "R" & eno)("marks").Split("."c)(0))
@@ -277,7 +249,7 @@ Public Class JobsG4Tests
     Public Sub ValidationExportListsTheInstrumentsWithTheirStatus()
         Dim eno = Student()
         Payment(eno, eno & "V1", "PDC", 3300, status:="Cleared")
-        Dim f = Open("ExportValidationDataToolStripMenuItem")
+        Dim f = OpenItem("ExportValidationDataToolStripMenuItem")
         Clear("CorFinExportValidation.xlsx")
         Go(f, "B_proceed")
         Assert.Equal("Cleared", Row(Sheet("CorFinExportValidation.xlsx"), "insid", eno & "V1")("status"))
@@ -285,9 +257,9 @@ Public Class JobsG4Tests
 
     <Fact>
     Public Sub RpiMasterDataExportsTheEnrolmentsOfTheNumbersDigits()
-        Dim eno = "9" & DateTime.Now.ToString("ddHHmmssfff") & "1"
+        Dim eno = Unique("9") & "1"
         Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, status) VALUES (@p0, NULL, 'HY', 'P101', 'Active')", eno)
-        Dim f = Open("ExportRPIMasterDataToolStripMenuItem1")
+        Dim f = OpenItem("ExportRPIMasterDataToolStripMenuItem1")
         Clear("RPI_Masterdata_*.xlsx")
         For i = 1 To 9
             Find(Of TextBox)(f, "txtR" & i).Text = eno(i - 1).ToString()
@@ -303,7 +275,7 @@ Public Class JobsG4Tests
     Public Sub PaymentsDataExportsTheCentresInstruments()
         Dim eno = Student()
         Payment(eno, eno & "Q1", "DD", 2100)
-        Dim f = Open("PaymentsToolStripMenuItem", "XID")
+        Dim f = OpenItem("PaymentsToolStripMenuItem", "XID")
         Clear("PaymentDataInstDate.xlsx")
         Find(Of RadioButton)(f, "RadioButton1").Checked = True
         Go(f, "B_proceed")
@@ -313,9 +285,9 @@ Public Class JobsG4Tests
     <Fact>
     Public Sub SelectedNotJoinedExportsTheSelectedWhoDidNotEnrol()
         Dim joined = Student(result:="Selected")
-        Dim regno = "RS" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim regno = Unique("RS")
         Exec("INSERT INTO registration (regno, candidatename, regcentre, testdate, result) VALUES (@p0, 'Vikram Shah', 'HY', @p1, 'Selected')", regno, Today)
-        Dim f = Open("SelectedNotJoinedToolStripMenuItem", "XED")
+        Dim f = OpenItem("SelectedNotJoinedToolStripMenuItem", "XED")
         Clear("ExportSNJ.xlsx")
         Go(f, "B_proceed")
         Dim rows = Sheet("ExportSNJ.xlsx")
@@ -329,7 +301,7 @@ Public Class JobsG4Tests
         Payment(eno, eno & "T1", "DD", 11500, instax:=15)
         Payment(eno, eno & "T2", "DD", 100, category:="Tax Difference")
         Dim owed = Scalar("SELECT difference FROM strdt1 WHERE enrollmentno = @p0", eno)
-        Dim f = Open("STDifferenceDemandToolStripMenuItem1")
+        Dim f = OpenItem("STDifferenceDemandToolStripMenuItem1")
         Clear("CorFinExportTaxDifference.xlsx")
         Find(Of Button)(f, "Button5").PerformClick()
         Pump()
@@ -344,7 +316,7 @@ Public Class JobsG4Tests
     Public Sub StrCollectionExportsTheTaxCollectedAtTheCentres()
         Dim eno = Student()
         Payment(eno, eno & "S1", "DD", 250, category:="Tax Difference")
-        Dim f = Open("STRCollectionToolStripMenuItem1")
+        Dim f = OpenItem("STRCollectionToolStripMenuItem1")
         Clear("Exportpayc2.xlsx")
         Go(f, "B_proceed")
         Assert.Equal(eno, Row(Sheet("Exportpayc2.xlsx"), "insid", eno & "S1")("eno"))
@@ -355,7 +327,7 @@ Public Class JobsG4Tests
         Dim mobile = "98" & DateTime.Now.ToString("ddHHmmssf")
         Dim day = Today.AddDays(-5)
         Exec("INSERT INTO SMSDeliveryStatus (DeliveryDate, Sender, Keyword, MobNo, DeliveryLink, DeliveryMsg) VALUES (@p0, 'SOVRGN', 'REG', @p1, 'http://l.example/1', 'DELIVRD')", day.ToString("yyyy-MM-dd") & " 10:15:00", mobile)
-        Dim f = Open("SMSDeliveryStatusToolStripMenuItem")
+        Dim f = OpenItem("SMSDeliveryStatusToolStripMenuItem")
         Find(Of DateTimePicker)(f, "Date1").Value = day
         Find(Of Button)(f, "cmdDownload").PerformClick()
         Pump()
@@ -375,13 +347,13 @@ Public Class JobsG4Tests
     Public Sub StudyAndTestCentresListTheCentresOfTheFilter()
         Dim tc = "Q" & DateTime.Now.ToString("mmssf")
         Exec("INSERT INTO testcentres (tccode, tcname, city, controlcentre) VALUES (@p0, 'Lakeview Hall', 'Mysuru', 'HY')", tc)
-        Dim f = Open("TestCentresToolStripMenuItem1")
+        Dim f = OpenItem("TestCentresToolStripMenuItem1")
         Find(Of TextBox)(f, "t_search").Text = tc
         Find(Of Button)(f, "B_proceed").PerformClick()
         Dim grid = Find(Of DataGridView)(f, "dgtest")
         Assert.Equal("Lakeview Hall", grid.Rows(0).Cells("Name").Value.ToString())
         Assert.Equal("Displaying 1 rows.", Find(Of Label)(f, "lstat1").Text)
-        f = Open("StudyCentresToolStripMenuItem1")
+        f = OpenItem("StudyCentresToolStripMenuItem1")
         Find(Of TextBox)(f, "t_search").Text = "HY"
         Find(Of Button)(f, "B_proceed").PerformClick()
         grid = Find(Of DataGridView)(f, "dgtest")
@@ -391,9 +363,9 @@ Public Class JobsG4Tests
 
     <Fact>
     Public Sub ViewExistingScholarshipsListsTheValidOrTheExpired()
-        Dim name = "Merit " & DateTime.Now.ToString("ddHHmmssfff")
+        Dim name = Unique("Merit ")
         Exec("INSERT INTO Scholarship (ScholarshipName, ScholType, FeeHeads, SValue, ValidFrom, ValidTill) VALUES (@p0, 'Percent', 'TF', '10', @p1, @p2)", name, Today.AddDays(-30), Today.AddDays(-1))
-        Dim f = Open("ViewExistingToolStripMenuItem")
+        Dim f = OpenItem("ViewExistingToolStripMenuItem")
         Find(Of RadioButton)(f, "optExpired").Checked = True
         Find(Of Button)(f, "btnView").PerformClick()
         Dim grid = Find(Of DataGridView)(f, "dgresult")
@@ -408,7 +380,7 @@ Public Class JobsG4Tests
         Dim eno = Student()
         Dim mobile = "97" & eno.Substring(eno.Length - 8)
         Exec("UPDATE registration SET candidatemobile = @p0, fathername = 'Gopal Nair' WHERE regno = @p1", mobile, "R" & eno)
-        Dim f = Open("SearchToolStripMenuItem1")
+        Dim f = OpenItem("SearchToolStripMenuItem1")
         Find(Of TextBox)(f, "t_search").Text = mobile
         Find(Of Button)(f, "B_proceed").PerformClick()
         Assert.Equal("Found records 1", Find(Of Label)(f, "Ltotal").Text)
@@ -424,7 +396,7 @@ Public Class JobsG4Tests
         For i = 0 To 2
             Exec("INSERT INTO registration (regno, sid, candidatename, dateofbirth, regcentre) VALUES (@p0, @p1, 'Ravi Kumar', '2011-02-03', 'HY')", regnos(i), "S" & stamp & i)
         Next
-        Dim f = Open("MergeSIDToolStripMenuItem")
+        Dim f = OpenItem("MergeSIDToolStripMenuItem")
         MiveZa.global1.DEFAULTUSER = "M" & stamp
         Dim n = 0
         Typed = Function(prompt) regnos(Math.Min(n, 2))
@@ -451,7 +423,7 @@ Public Class JobsG4Tests
     Public Sub BatchDetailsInsertsFindsAndEndsTheEnrolmentThenTheWholeBatch()
         Dim eno = Student()
         Dim batch = "HY-B" & eno.Substring(eno.Length - 6)
-        Dim f = Open("DetailsToolStripMenuItem", "BAX")
+        Dim f = OpenItem("DetailsToolStripMenuItem", "BAX")
         Find(Of TextBox)(f, "tsearch").Text = eno
         Dim yes = AnswerInputBox("Insert Batch", "YES")
         Find(Of Button)(f, "Button3").PerformClick()
@@ -484,7 +456,7 @@ Public Class JobsG4Tests
         Dim batch = "HY-L" & eno.Substring(eno.Length - 6)
         Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', @p1, '2026', @p0)", batch, Programme())
         Exec("UPDATE enrollment SET batchcode = @p0 WHERE eno = @p1", batch, eno)
-        Dim f = Open("DetailsToolStripMenuItem1", "BAX")
+        Dim f = OpenItem("DetailsToolStripMenuItem1", "BAX")
         Dim centre = Find(Of ComboBox)(f, "cmbcentre")
         centre.SelectedItem = "HY"
         Dim cls = Find(Of ComboBox)(f, "cmbclass")
@@ -505,7 +477,7 @@ Public Class JobsG4Tests
 
     ''' <summary>Home > MIS > Finance, then the MIS menu's item: the report screen it puts beside the menu.</summary>
     Friend Shared Function Mis(item As String) As Form
-        Dim shell = Open("FinanceToolStripMenuItem2")
+        Dim shell = OpenItem("FinanceToolStripMenuItem2")
         Dim split = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer)
         Click(CType(split.Panel1.Controls(0), Form), item)
         Return split.Panel2.Controls.OfType(Of Form).Last()
@@ -572,7 +544,7 @@ Public Class JobsG4Tests
                  "VALUES (@p0, 'Nila Rao', '9800011122', '09', 'HY', @p1, @p2, 'Admission Test')", r, tc, day)
         Next
         class9 = Scalar("SELECT COUNT(*) FROM registration WHERE testcentre = @p0 AND testdate = @p1 AND currentclass = '09'", tc, day)
-        Dim f = Open("TestScheduleToolStripMenuItem")
+        Dim f = OpenItem("TestScheduleToolStripMenuItem")
         Find(Of ComboBox)(f, "cmbtdate").SelectedItem = day.ToString("yyyy-MM-dd")
         Pump()
         Find(Of ComboBox)(f, "cmbtest").Text = tc & " - Seating Hall"
@@ -609,16 +581,16 @@ Public Class JobsG4Tests
         Assert.Equal("Hall A", Row(Sheet("ExportRegDataSeatindPlan.xlsx"), "Regno", regnos(1))("Roomname"))
         Find(Of Button)(f, "Button7").PerformClick()
         Pump()
-        Dim report = Find(Of DataGridView)(Home.Controls.Find("Panel7", True)(0), "grid")
+        Dim report = Find(Of DataGridView)(OpenedHome.Controls.Find("Panel7", True)(0), "grid")
         Dim lines = report.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
         Assert.Contains(lines, Function(l) l.Contains(regnos(0)) AndAlso l.Contains("Hall A"))
-        f = CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+        f = CType(OpenedHome.Controls.Find("Panel7", True)(0).Controls(0), Form)
         Find(Of Button)(f, "Button1").PerformClick()
-        f = CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+        f = CType(OpenedHome.Controls.Find("Panel7", True)(0).Controls(0), Form)
         Find(Of ComboBox)(f, "cmbtdate").SelectedItem = day.ToString("yyyy-MM-dd")
         Find(Of ComboBox)(f, "cmbtest").Text = tc & " - Seating Hall"
         Find(Of Button)(f, "Button13").PerformClick()
-        Dim sms = CType(Home.Controls.Find("Panel7", True)(0).Controls(0), Form)
+        Dim sms = CType(OpenedHome.Controls.Find("Panel7", True)(0).Controls(0), Form)
         Find(Of Button)(sms, "btnp").PerformClick()
         Assert.Contains("SMS sent.", Messages)
         Assert.Contains("room Hall A", Scalar("SELECT message FROM smsqueue WHERE message LIKE @p0", "%" & regnos(0)))
@@ -655,7 +627,7 @@ Public Class JobsG4Tests
         Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES (@p0, 'Schedule Hall', 'HY')", tc)
         Exec("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('P101', @p0, @p1, 'Admission Test')", tc, day)
         Exec("UPDATE schedules SET stoponline = 0 WHERE testcentrecode = @p0 AND testdate = @p1", tc, day)
-        Dim shell = Open("ModifyTestScheduleToolStripMenuItem")
+        Dim shell = OpenItem("ModifyTestScheduleToolStripMenuItem")
         Dim split1 = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer)
         Dim search = CType(split1.Panel1.Controls(0), Form)
         Find(Of TextBox)(search, "tprogram").Text = "P101"
@@ -672,21 +644,6 @@ Public Class JobsG4Tests
         Assert.Equal("1", Scalar("SELECT stoponline FROM schedules WHERE testcentrecode = @p0 AND testdate = @p1", tc, day))
     End Sub
 
-    ''' <summary>Answers the file dialogs the screen opens with the file: types its name and clicks Open (or Save).</summary>
-    Friend Shared Function PickFile(path As String) As Timer
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick, Sub()
-                               For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible).ToList()
-                                   Dim all = d.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control))).ToList()
-                                   Dim name = all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                   name.Text = path
-                                   all.OfType(Of Button).First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     <Fact>
     Public Sub UploadTestScheduleAsksForAnUnknownPlanThenSavesTheSchedules()
         Dim stamp = DateTime.Now.ToString("ddHHmmssfff")
@@ -702,16 +659,16 @@ Public Class JobsG4Tests
             Next
             p.SaveAs(New FileInfo(path))
         End Using
-        Dim pick = PickFile(path)
+        Dim pick = AnswerFileDialog(path)
         Try
-            Dim f = Open("UploadTestscheduleToolStripMenuItem")
+            Dim f = OpenItem("UploadTestscheduleToolStripMenuItem")
             Assert.Contains("Please insert Test Plan details", Messages)
             Find(Of TextBox)(f, "tpcode").Text = plan
             Find(Of TextBox)(f, "tpname").Text = "Upload plan"
             Find(Of TextBox)(f, "tdetails").Text = "One session"
             Find(Of Button)(f, "Button3").PerformClick()
             Assert.Equal("Upload plan", Scalar("SELECT tpname FROM testplans WHERE tpcode = @p0", plan))
-            f = Open("UploadTestscheduleToolStripMenuItem")
+            f = OpenItem("UploadTestscheduleToolStripMenuItem")
             Assert.Equal("Upload Test", Scalar("SELECT testname FROM schedules WHERE tpcode = @p0 AND testdate = @p1", plan, day))
         Finally
             pick.Stop()
@@ -735,10 +692,10 @@ Public Class JobsG4Tests
 
     <Fact>
     Public Sub CreateCouponsImportsTheSheetsCoupons()
-        Dim code = "CP" & DateTime.Now.ToString("ddHHmmssfff")
-        Dim pick = PickFile(Workbook("Sheet1", {"CouponCode", "Discount", "ValidTill"}, {code, "500", Today.AddDays(30).ToString("yyyy-MM-dd")}))
+        Dim code = Unique("CP")
+        Dim pick = AnswerFileDialog(Workbook("Sheet1", {"CouponCode", "Discount", "ValidTill"}, {code, "500", Today.AddDays(30).ToString("yyyy-MM-dd")}))
         Try
-            Dim f = Open("CreateCouponsToolStripMenuItem")
+            Dim f = OpenItem("CreateCouponsToolStripMenuItem")
             Dim grid = Find(Of DataGridView)(f, "dgresult")
             Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("CouponCode").Value) = code AndAlso CStr(r.Cells("Result").Value) = "Created")
             Assert.Equal("500.00", Scalar("SELECT Discount FROM RCoupon WHERE CouponCode = @p0", code))
@@ -751,9 +708,9 @@ Public Class JobsG4Tests
     Public Sub BatchImportAssociatesTheSheetsEnrolmentsWithTheirBatches()
         Dim eno = Student()
         Dim batch = "HY-I" & eno.Substring(eno.Length - 6)
-        Dim pick = PickFile(Workbook("Sheet1", {"eno", "batch", "cstudy"}, {eno, batch, "HY"}))
+        Dim pick = AnswerFileDialog(Workbook("Sheet1", {"eno", "batch", "cstudy"}, {eno, batch, "HY"}))
         Try
-            Dim f = Open("DetailsToolStripMenuItem", "BAX")
+            Dim f = OpenItem("DetailsToolStripMenuItem", "BAX")
             Find(Of Button)(f, "Button2").PerformClick()
             Pump()
         Finally
@@ -768,9 +725,9 @@ Public Class JobsG4Tests
         Dim day = OddDay()
         For i = 1 To 3
             Exec("INSERT INTO registration (regno, candidatename, currentclass, regcentre, testcentre, testdate) VALUES (@p0, 'Count Student', @p1, 'HY', 'T01', @p2)",
-                 "RC" & DateTime.Now.ToString("ddHHmmssfff") & i, If(i = 3, "10", "09"), day)
+                 Unique("RC") & i, If(i = 3, "10", "09"), day)
         Next
-        Dim f = Open("RegistrationDataToolStripMenuItem", "XED")
+        Dim f = OpenItem("RegistrationDataToolStripMenuItem", "XED")
         Find(Of TextBox)(f, "t_td").Text = day.ToString("ddMMyyyy")
         Find(Of Button)(f, "Button4").PerformClick()
         Dim grid = Find(Of DataGridView)(f, "dgins")
@@ -781,8 +738,8 @@ Public Class JobsG4Tests
 
     <Fact>
     Public Sub RegistrationAddsSchoolsAndPicksOneOfThoseFound()
-        Dim name = "Lotus Vidya " & DateTime.Now.ToString("ddHHmmssfff")
-        Dim reg = Open("NewToolStripMenuItem")
+        Dim name = Unique("Lotus Vidya ")
+        Dim reg = OpenItem("NewToolStripMenuItem")
         Find(Of RadioButton)(reg, "optFresh").Checked = True
         Find(Of Button)(reg, "btnGo").PerformClick()
         Dim ids As New List(Of String)
@@ -821,11 +778,11 @@ Public Class JobsG4Tests
         Exec("INSERT INTO schools (schoolname, city, pin, board) VALUES (@p0, 'Kochi', '682001', 'CBSE')", school)
         Dim id = Scalar("SELECT schoolid FROM schools WHERE schoolname = @p0", school)
         Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = Open("EditToolStripMenuItem")
+        Dim shell = OpenItem("EditToolStripMenuItem")
         answer.Stop()
-        Dim enr = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.enrscr1)().Single()
+        Dim enr = Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single()
         Click(enr, "EditDetailsToolStripMenuItem")
-        Dim f = CType(shell.Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.Updatedetails)().Single()
+        Dim f = Pane(shell, "SplitContainer2", True).Controls.OfType(Of MiveZa.Updatedetails)().Single()
         Assert.Equal("Asha Nair", Find(Of TextBox)(f, "tcname").Text)
         Assert.Equal("14072011", Find(Of TextBox)(f, "tdob").Text)
         Assert.Equal("Gopal Nair", Find(Of TextBox)(f, "tfname").Text)
@@ -839,9 +796,9 @@ Public Class JobsG4Tests
     Public Sub TransferOfTheProgrammeOffersTheProgrammesToMoveTo()
         Dim eno = Student()
         Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = Open("EditToolStripMenuItem")
+        Dim shell = OpenItem("EditToolStripMenuItem")
         answer.Stop()
-        Dim enr = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.enrscr1)().Single()
+        Dim enr = Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single()
         Click(enr, "TransferToolStripMenuItem")
         Dim split2 = CType(shell.Controls.Find("SplitContainer2", True)(0), SplitContainer)
         Dim kind = split2.Panel1.Controls.OfType(Of MiveZa.transfer2)().Single()

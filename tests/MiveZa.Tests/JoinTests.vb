@@ -6,19 +6,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class JoinTests
 
-    Private Shared Function OpenHome() As MiveZa.Home
-        SignIn()
-        Dim home As New MiveZa.Home()
-        home.Show()
-        Pump()
-        Return home
-    End Function
-
-    Private Shared Function Pane(shell As Control, split As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(shell.Controls.Find(split, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
-    End Function
-
     ''' <summary>The shell, shown with empty panels, as a screen before the one tested leaves it.</summary>
     Private Shared Function OpenShell() As Form
         Dim host = Shell()
@@ -30,10 +17,6 @@ Public Class JoinTests
         host.Show()
         Pump()
         Return host
-    End Function
-
-    Private Shared Function Unique(prefix As String) As String
-        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
     End Function
 
     <Fact>

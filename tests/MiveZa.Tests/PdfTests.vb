@@ -15,14 +15,6 @@ Public Class PdfTests
                     .Where(Function(c) c(2) = "image").Select(Function(c) CInt(c(3))).ToList()
     End Function
 
-    Private Shared Sub Click(button As Control)
-        Try
-            CType(button, Button).PerformClick()
-        Catch ex As ComponentModel.Win32Exception
-            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
-        End Try
-    End Sub
-
     <Fact>
     Public Sub GenerateBarcodeWritesASheetOfCode128Labels()
         Ui.StartWatch()
@@ -32,7 +24,7 @@ Public Class PdfTests
         screen.Show()
         screen.Controls.Find("txtSBC", True)(0).Text = "5001"
         screen.Controls.Find("txtTNBC", True)(0).Text = "16"
-        Click(screen.Controls.Find("cmdBarcode", True)(0))
+        ClickOpeningPdf(Sub() CType(screen.Controls.Find("cmdBarcode", True)(0), Button).PerformClick())
         screen.Close()
         Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
         ' 5001 to 5017, one Code 128 image each; a bar code of four digits is some 60 modules wide.
@@ -49,7 +41,6 @@ Public Class PdfTests
             Exec("DELETE FROM " & t & " WHERE eno = @p0", eno)
         Next
         Exec("DELETE FROM registration WHERE regno = @p0", regno)
-        Exec("DELETE FROM userpersonaldetails WHERE username = 'dummy'")
         Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, candidatemobile, candidatemailid, address, city) " &
              "VALUES (@p0, @p1, 'MEERA NAIR', 'SURESH NAIR', '2010-04-05', 'F', '9876543210', 'meera@example.com', '12 Lake Road', 'Hyderabad')", regno, sid)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
@@ -60,7 +51,7 @@ Public Class PdfTests
         Exec("UPDATE companies SET logo = @p0 WHERE companycode = 'FL'", Picture(Color.SteelBlue, Imaging.ImageFormat.Png))
         ' The report looks the photo up with the enrolment number in current_regno, so it prints the
         ' placeholder photo of the account 'dummy'.
-        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES ('dummy', @p0)", Picture(Color.Peru, Imaging.ImageFormat.Jpeg))
+        PlaceholderPhoto()
         Dim temp = Path.GetTempPath()
         For Each f In Directory.GetFiles(temp, eno & "_Ack_*.pdf").Concat({temp & "FL.png", temp & eno & ".jpg"})
             File.Delete(f)
@@ -71,11 +62,7 @@ Public Class PdfTests
         screen.Show()
         Ui.Pump()
         Dim report = CType(GetType(MiveZa.enrscr1).GetProperty("SOLRENORToolStripMenuItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(screen), ToolStripMenuItem)
-        Try
-            report.PerformClick()
-        Catch ex As ComponentModel.Win32Exception
-            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
-        End Try
+        ClickOpeningPdf(Sub() report.PerformClick())
         screen.Close()
 
         Dim pdf = Directory.GetFiles(temp, eno & "_Ack_*.pdf").Single()

@@ -7,38 +7,9 @@ Imports System.IO
 ''' </summary>
 Public Class ProcedureFitTests
 
-    Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
-    End Function
-
-    Private Shared Function OpenShell(screen As String) As Form
-        SignIn()
-        MiveZa.global1.current_screen = screen
-        Dim f = Shell()
-        f.Show()
-        Pump()
-        Return f
-    End Function
-
     ''' <summary>A registration of centre HY with its student's details; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
-        Dim regno = "26HY04" & DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "6")
-        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
-             "candidatemailid, address, city, pin, state, country, regcentre, regdate) VALUES (@p0, @p1, 'Kiran Rao', 'Mohan Rao', " &
-             "'2011-05-04', 'Male', '09', '9876500011', 'kiran@example.com', '1 Lake Road', 'Hyderabad', '500001', 'Telangana', 'India', 'HY', NOW())",
-             regno, "F" & regno.Substring(6))
-        Threading.Thread.Sleep(2)
-        Return regno
-    End Function
-
-    ''' <summary>An enrolment of the registration; its 13-character number.</summary>
-    Private Shared Function NewEnrolment(regno As String) As String
-        Dim eno = "HY27" & DateTime.Now.ToString("HHmmssfff")
-        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
-             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), 'Active', '2026')", eno, regno, "F" & regno.Substring(6))
-        Threading.Thread.Sleep(2)
-        Return eno
+        Return Fixtures.NewRegistration("6", "F", "Male", country:="India", result:=Nothing)
     End Function
 
     ' Item 1: Edit Details sends the date of birth as yyyy-MM-dd (from the ddMMyyyy box); sp_insertstuddet stores it.
@@ -46,15 +17,9 @@ Public Class ProcedureFitTests
     Public Sub EditDetailsSavesTheDateOfBirthAndTheName()
         SignIn()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
-        Dim f = OpenShell("EditEno")
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = regno
+        Dim eno = NewEnrolment(regno, "HY27", "F")
+        Dim enr = OpenEnrolment(eno, regno, fresh:=True)
         Try
-            Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
-            Pane("SplitContainer1", False).Controls.Add(enr)
-            enr.Show()
-            Pump()
             Click(enr, "EditDetailsToolStripMenuItem")
             Dim ed = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.Updatedetails)().Single()
             Assert.Equal("04052011", Find(Of TextBox)(ed, "tdob").Text)
@@ -70,7 +35,7 @@ Public Class ProcedureFitTests
             Assert.Equal(New Date(2010, 8, 15), CDate(row(0)))
             Assert.Equal("Kiran K Rao", row(1).ToString())
         Finally
-            f.Close()
+            Shell().Close()
         End Try
     End Sub
 
@@ -131,7 +96,7 @@ Public Class ProcedureFitTests
     Public Sub PreviousDetailsFillDirectEnrolmentWithTheDateOfBirth()
         SignIn()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
+        Dim eno = NewEnrolment(regno, "HY27", "F")
         Dim f = OpenDirect()
         Dim answer As Timer = Nothing
         Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
@@ -168,10 +133,8 @@ Public Class ProcedureFitTests
     ''' <summary>An enrolment with two unpaid dues (clubs 1 and 2), the first never split (split id 0, as the dues'
     ''' procedures store it), the second of the split id given.</summary>
     Private Shared Function DuesOf(split As Integer) As String
-        Dim eno = NewEnrolment(NewRegistration())
-        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
-             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 2, @p1, 'Due')", eno, split)
+        Dim eno = NewEnrolment(NewRegistration(), "HY27", "F")
+        UnpaidDues(eno, secondMode:="DD", secondSplit:=split)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_regno = eno
         Return eno
@@ -218,20 +181,14 @@ Public Class ProcedureFitTests
     Public Sub FinalisedFeePlanTransferListsThePlannedDuesAndMergesThem()
         SignIn()
         Dim regno = NewRegistration()
-        Dim eno = NewEnrolment(regno)
+        Dim eno = NewEnrolment(regno, "HY27", "F")
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sbatch, dbatch, sfeeplan, dfeeplan, status, ron, aon) " &
              "VALUES (@p0, 'HY', 'HY', '1001', '1002', 'HY-1001-26-A', 'HY-1002-26-A', 'HY1001FP1', 'HY1002FP1', 'Approved', NOW(), NOW())", eno)
         Exec("INSERT INTO pfdues (eno, scholtype, feehead, amount, strate, insdate, mode, feecategory, favour, refundable, tobe, stage) VALUES " &
              "(@p0, 'Fee', 'TF', 40000, 18, '25-12-2026 00:00:00', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 'New', 'P'), " &
              "(@p0, 'Fee', 'TF', 20000, 18, '2027-01-25', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 'New', 'P')", eno)
-        Dim f = OpenShell("EditEno")
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = regno
+        Dim enr = OpenEnrolment(eno, regno, fresh:=True)
         Try
-            Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
-            Pane("SplitContainer1", False).Controls.Add(enr)
-            enr.Show()
-            Pump()
             Click(enr, "TransferToolStripMenuItem1")
             Dim t8 = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
             Dim grid = Find(Of DataGridView)(t8, "dgschol")
@@ -249,7 +206,7 @@ Public Class ProcedureFitTests
             Assert.True(grid.RowCount = 1, String.Join(" | ", Messages))
             Assert.Equal("70800", grid.Item(10, 0).Value.ToString())
         Finally
-            f.Close()
+            Shell().Close()
         End Try
     End Sub
 
@@ -262,18 +219,10 @@ Public Class ProcedureFitTests
              "(@p0, 'TF', 60000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due'), " &
              "(@p0, 'TF', 10000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
         MiveZa.global1.current_regno = regno
-        Exec("DELETE FROM userpersonaldetails WHERE username = 'dummy'")
-        Exec("INSERT INTO userpersonaldetails (username, photo) VALUES ('dummy', @p0)", Picture(Drawing.Color.Peru, Drawing.Imaging.ImageFormat.Jpeg))
+        PlaceholderPhoto()
         Dim pdf = Path.GetTempPath() & regno & ".pdf"
         Dim answer = AnswerInputBox("Valid till - from today", "30")
-        Dim f As New MiveZa.feecalc3
-        f.Show()
-        Pump()
-        Try
-            Find(Of Button)(f, "Button2").PerformClick()
-        Catch ex As Exception
-            Messages.Add("I have Instr.: " & ex.Message)
-        End Try
+        Dim f = ConfirmedFeeCalculator()
         Try
             Find(Of Button)(f, "Button3").PerformClick()
         Catch ex As ComponentModel.Win32Exception
@@ -301,11 +250,7 @@ Public Class ProcedureFitTests
              "(@p0, 'TF', 10000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
         Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1')", regno)
         MiveZa.global1.current_regno = regno
-        Dim host = Shell()
-        For Each stale In Pane("SplitContainer1", True).Controls.OfType(Of Form)().ToList()
-            stale.Dispose()
-        Next
-        host.Show()
+        Dim host = EmptyShell()
         Dim f3 As New MiveZa.feecalc3
         f3.Show()
         Pump()
@@ -334,11 +279,7 @@ Public Class ProcedureFitTests
             Assert.Equal(2, paid.Count)
             Assert.Equal(DateTime.Today, CDate(paid(0)(0)))
             Assert.Equal(DateTime.Today, CDate(paid(1)(0)))
-            Try
-                Find(Of Button)(f5, "Button1").PerformClick()
-            Catch ex As ComponentModel.Win32Exception
-                ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
-            End Try
+            ClickOpeningPdf(Sub() Find(Of Button)(f5, "Button1").PerformClick())
             Dim lines = Query("SELECT amount, tax, total FROM feecalct WHERE regno = @p0 ORDER BY installment", regno).Rows
             Assert.Equal(2, lines.Count)
             Assert.Equal({60000D, 10800D, 70800D}, {CDec(lines(0)(0)), CDec(lines(0)(1)), CDec(lines(0)(2))})
@@ -348,42 +289,6 @@ Public Class ProcedureFitTests
             host.Hide()
         End Try
     End Sub
-
-    ''' <summary>Registration > New filled for a fresh student up to the RegID (test fee 650); the screen.</summary>
-    Private Shared Function NewRegistrationScreen(home As MiveZa.Home) As Control
-        Dim td = DateTime.Today.AddDays(6)
-        Exec("INSERT IGNORE INTO programs (programcode, programname, class) VALUES ('9001', 'Foundation Class 10', '10')")
-        Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES ('901', 'Hyderabad Test Centre', 'HY')")
-        Exec("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname, testfee) VALUES ('9001', '901', @p0, 'NSAT', 650)", td)
-        CType(Member(home, "NewToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        Dim f = CType(Member(home, "Panel7"), Panel).Controls(0)
-        Find(Of RadioButton)(f, "optFresh").Checked = True
-        Find(Of Button)(f, "btnGo").PerformClick()
-        Find(Of RadioButton)(f, "optNoPreOTP").Checked = True
-        Find(Of TextBox)(f, "txtPrefMob").Text = "8" & DateTime.Now.ToString("HHmmssfff")
-        Find(Of ComboBox)(f, "cmbPrefMob").Text = "Candidate"
-        Find(Of TextBox)(f, "txtPrefMail").Text = "meena@example.com"
-        Find(Of ComboBox)(f, "cmbPrefMail").Text = "Candidate"
-        Find(Of TextBox)(f, "txtDOB").Text = "01012011"
-        Find(Of ComboBox)(f, "cmbGender").Text = "Female"
-        Find(Of TextBox)(f, "txtFN").Text = "Meena"
-        Find(Of TextBox)(f, "txtFFN").Text = "Ravi"
-        Find(Of TextBox)(f, "txtMFN").Text = "Lata"
-        Find(Of ComboBox)(f, "cmbCountry").Text = "India"
-        Find(Of ComboBox)(f, "cmbstate").Text = "Telangana::TS"
-        Find(Of TextBox)(f, "txtSchID").Text = "1"
-        Dim aadhaar = "4" & DateTime.Now.ToString("ddHHmmssff")
-        Find(Of TextBox)(f, "txtAadhaar").Text = aadhaar & MiveZa.global1.generateVerhoeff(aadhaar)
-        Find(Of Button)(f, "btnSID").PerformClick()
-        Find(Of TextBox)(f, "txtSC").Text = "HY"
-        Find(Of TextBox)(f, "txtCls").Text = "10"
-        Find(Of TextBox)(f, "txtPrg").Text = "9001"
-        Find(Of TextBox)(f, "txtTC").Text = "901"
-        Find(Of TextBox)(f, "txtTD").Text = td.ToString("ddMMyyyy")
-        Find(Of Button)(f, "btnRID").PerformClick()
-        Assert.True(Find(Of TextBox)(f, "txtTF").Text = "650", String.Join(" | ", Messages))
-        Return f
-    End Function
 
     Private Shared Function NewWallet(balance As Integer) As String
         Exec("INSERT INTO wallet (who, mode, amount, balance, centre) VALUES ('Meena Ravi', 'DD', @p0, @p0, 'HY')", balance)
@@ -401,7 +306,8 @@ Public Class ProcedureFitTests
         home.Show()
         Dim answer = AnswerInputBox("Wallet code", poor)
         Try
-            Dim f = NewRegistrationScreen(home)
+            Dim f = NewRegistrationScreen(home, Schedule(6), "8" & DateTime.Now.ToString("HHmmssfff"), "meena@example.com", "Female", "Meena", "Ravi", "4")
+            Assert.True(Find(Of TextBox)(f, "txtTF").Text = "650", String.Join(" | ", Messages))
             Find(Of RadioButton)(f, "optWallet").PerformClick()
             Pump()
             Assert.Contains("Wallet is has no enough funds", Messages)
@@ -434,9 +340,7 @@ Public Class ProcedureFitTests
         Dim regnos As New List(Of String)
         For Each exceptions In {"ESX,FPX3,", "", ""}
             Dim regno = NewRegistration()
-            Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, batch, say, raisedby, raisedon, formdate, exceptioncode) " &
-                 "VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'HY1001FP1', 'HY-1001-26-A', '2026', '10002', NOW(), CURDATE(), @p1)", regno, exceptions)
-            sheets.Add(CInt(Scalar("SELECT MAX(slno) FROM feecalcrequest WHERE regno = @p0", regno)))
+            sheets.Add(NewFeeSheet(regno, "Waiting for L1 Approval", "2026", exceptions))
             regnos.Add(regno)
             If regnos.Count < 3 Then
                 Exec("INSERT INTO paymentsn (eno, mode, insno, dated, bank, amount, centre) VALUES (@p0, 'DD', '112233', CURDATE(), 'SBI', 70800, 'HY')", regno)

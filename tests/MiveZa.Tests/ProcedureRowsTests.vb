@@ -7,15 +7,6 @@ Imports OfficeOpenXml
 ''' </summary>
 Public Class ProcedureRowsTests
 
-    Private Shared Function Unique(prefix As String) As String
-        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
-    End Function
-
-    Private Shared Function Pane(name As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
-    End Function
-
     ''' <summary>An enrolled student (registration and enrolment numbers differ) with the screens' globals set.</summary>
     Private Shared Function Enrol(regno As String, eno As String) As String
         Exec("INSERT INTO registration (regno, candidatename, fathername, regcentre) VALUES (@p0, 'Kiran Rao', 'Mohan Rao', 'HY')", regno)
@@ -25,18 +16,6 @@ Public Class ProcedureRowsTests
         MiveZa.global1.current_centre = "HY"
         MiveZa.global1.current_feeplan = "HY1001FP1"
         Return eno
-    End Function
-
-    ''' <summary>Enrolment home (enrscr1) in the shell, as the enrolment search opens it.</summary>
-    Private Shared Function OpenEnrolment() As MiveZa.enrscr1
-        MiveZa.global1.current_screen = "EditEno"
-        Shell().Show()
-        Pump()
-        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
-        Pane("SplitContainer1", False).Controls.Add(enr)
-        enr.Show()
-        Pump()
-        Return enr
     End Function
 
     ' ------------------------------------------------------------------ 7: registration numbers of the seeded schedule
@@ -186,9 +165,7 @@ Public Class ProcedureRowsTests
         SignIn()
         Dim regno = Unique("RD10")
         Dim eno = Enrol(regno, Unique("HY10"))
-        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-             "(@p0, 'TF', 10000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', NULL, 1, 0, 'Due'), " &
-             "(@p0, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'PDC', 'Course Fee', 'FEE FL DBS', NULL, 2, 0, 'Due')", eno)
+        UnpaidDues(eno, refundable:=Nothing)
         Dim enr = OpenEnrolment()
         Click(enr, "CollectDuesToolStripMenuItem")
         Dim f = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues).Single()
@@ -293,30 +270,10 @@ Public Class ProcedureRowsTests
     End Sub
 
     ' ------------------------------------------------------------------ 12: the seating plan's test date
-    ''' <summary>Answers the open-file dialog with the path until stopped.</summary>
-    Private Shared Function AnswerOpenFile(path As String) As Timer
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Text = "Open").ToList()
-                                   Dim all = Flatten(box).ToList()
-                                   Dim label = all.OfType(Of Label).First(Function(l) l.Text = "File name:")
-                                   all.OfType(Of ComboBox).OrderBy(Function(c) Math.Abs(c.Top - label.Top)).First().Text = path
-                                   all.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    Private Shared Function Flatten(c As Control) As IEnumerable(Of Control)
-        Return {c}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) Flatten(x)))
-    End Function
-
     <Fact>
     Public Sub SeatingPlanImportSeatsTheRegistrationsOnTheirTestDate()
         SignIn()
         Dim regnos = {Unique("SP1"), Unique("SP2")}
-        Threading.Thread.Sleep(2)
         Dim missing = Unique("SPX")
         For Each r In regnos
             Exec("INSERT INTO registration (regno, candidatename, regcentre) VALUES (@p0, 'Meera Das', 'HY')", r)
@@ -342,7 +299,7 @@ Public Class ProcedureRowsTests
         f.Show()
         Pump()
         For Each rows In New String()() {New String() {regnos(0), missing}, regnos}
-            Dim answer = AnswerOpenFile(sheet(rows))
+            Dim answer = AnswerFileDialog(sheet(rows))
             Try
                 Find(Of Button)(f, "Button5").PerformClick()
                 Pump()

@@ -39,27 +39,12 @@ Public Class ProcedureTests
              eno & "-" & insno, eno, insno, amount, favour, If(instax, DBNull.Value))
     End Sub
 
-    ''' <summary>enrscr1 of the enrolment in the shell's upper left pane.</summary>
-    Private Shared Function OpenEnrolment(eno As String) As MiveZa.enrscr1
-        MiveZa.global1.current_screen = "EditEno"
-        Dim f = Shell()
-        f.Show()
-        Ui.Pump()
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = eno
-        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
-        CType(f.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1.Controls.Add(enr)
-        enr.Show()
-        Ui.Pump()
-        Return enr
-    End Function
-
     ''' <summary>Clicks the enrolment screen's menu item and returns the text of the one PDF it wrote (name pattern in temp).</summary>
     Private Shared Function Document(eno As String, item As String, pattern As String) As String
         For Each old In Directory.GetFiles(Temp, pattern)
             File.Delete(old)
         Next
-        Dim enr = OpenEnrolment(eno)
+        Dim enr = OpenEnrolment(eno, eno)
         Try
             Click(enr, item)
             Dim pdf = Directory.GetFiles(Temp, pattern).Single()
@@ -75,7 +60,7 @@ Public Class ProcedureTests
         Dim eno = NewEnrolment("")
         Due(eno, "TF", "Tuition Fee", 40000, "2026-06-01", "FL")
         Due(eno, "TF", "Tuition Fee", 30000, "2026-10-01", "FL")
-        Dim enr = OpenEnrolment(eno)
+        Dim enr = OpenEnrolment(eno, eno)
         Try
             Click(enr, "DuesAndPaymentsToolStripMenuItem")
             Dim pane = CType(Shell().Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel1
@@ -119,7 +104,7 @@ Public Class ProcedureTests
         Dim eno = NewEnrolment("")
         Due(eno, "BK", "Books", 5000, "2026-06-01", "BS")
         Due(eno, "TF", "Tuition Fee", 40000, "2026-06-01", "FL")
-        Dim enr = OpenEnrolment(eno)
+        Dim enr = OpenEnrolment(eno, eno)
         Try
             Click(enr, "DemandNoteToolStripMenuItem")
             Dim pane = CType(Shell().Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel2

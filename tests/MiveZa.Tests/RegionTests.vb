@@ -7,36 +7,19 @@ Imports System.Reflection
 ''' </summary>
 Public Class RegionTests
 
-    Private Shared Function Unique(prefix As String) As String
-        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
-    End Function
-
-    ''' <summary>An enrolment with two unpaid DD dues, 25-01-2026 and 25-02-2026 (clubs 1 and 2).</summary>
-    Private Shared Function Enrol() As String
-        Dim eno = Unique("RGE")
-        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Kiran Rao', 'Mohan Rao')", eno)
-        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
-        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
-             "(@p0, 'TF', 10000, 18, '2026-01-25', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 1, 0, 'Due'), " &
-             "(@p0, 'TF', 5000, 18, '2026-02-25', 'DD', 'Course Fee', 'FEE FL DBS', 'No', 2, 0, 'Due')", eno)
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = eno
-        Return eno
-    End Function
-
     ''' <summary>Collect Dues' Collect: the instrument screen (feecalc5) the dues are handed to, in the shown shell.</summary>
     Private Shared Function Collect(dues As MiveZa.Collectdues) As MiveZa.feecalc5
         Dim host = Shell()
         host.Show()
         Find(Of Button)(dues, "Button2").PerformClick()
         Pump()
-        Return CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel2.Controls.OfType(Of MiveZa.feecalc5).Last()
+        Return Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5).Last()
     End Function
 
     <Fact>
     Public Sub InstrumentScreenKeepsTheDueDatesOfTheDues()
         SignIn()
-        Enrol()
+        EnrolWithDues("RGE", firstDue:="2026-01-25", secondDue:="2026-02-25", secondMode:="DD")
         Dim dues As New MiveZa.Collectdues
         dues.Show()
         Pump()
@@ -56,7 +39,7 @@ Public Class RegionTests
     <Fact>
     Public Sub WalletOkPutsTheWalletsInstrumentOnTheRow()
         SignIn()
-        Enrol()
+        EnrolWithDues("RGE", firstDue:="2026-01-25", secondDue:="2026-02-25", secondMode:="DD")
         Dim refno = Unique("RGW")
         Exec("INSERT INTO wallet (who, mode, insno, insdate, drawn, amount, balance, validtill, centre, category, refno, splfee) " &
              "VALUES ('Kiran Rao', 'DD', '818181', '2026-01-20', 'State Bank', 50000, 50000, '2026-12-31', 'HY', 'Course Fee', @p0, 0)", refno)
@@ -72,7 +55,7 @@ Public Class RegionTests
         GetType(MiveZa.feecalc5).GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).
             Invoke(fees, {grid, New DataGridViewCellEventArgs(6, 0)})
         answer.Stop()
-        Dim wallet = CType(Shell().Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel1.Controls.OfType(Of MiveZa.showwallet).Last()
+        Dim wallet = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.showwallet).Last()
         wallet.OK_Button.PerformClick()
         dues.Close()
         Assert.Equal("2026-01-20", grid.Item(7, 0).Value)
@@ -83,7 +66,7 @@ Public Class RegionTests
     <Fact>
     Public Sub MergeKeepsTheEarliestDueDateAndAddsTheFees()
         SignIn()
-        Dim eno = Enrol()
+        Dim eno = EnrolWithDues("RGE", firstDue:="2026-01-25", secondDue:="2026-02-25", secondMode:="DD")
         Dim dues As New MiveZa.Collectdues
         dues.Show()
         Pump()
@@ -153,17 +136,7 @@ Public Class RegionTests
         Dim home As New MiveZa.Home()
         home.Show() : Pump()
         home.LogoUploadToolStripMenuItem.Enabled = True
-        ' the file dialog: the picked file's path typed into its name box, then Open
-        Dim pick As New Timer With {.Interval = 200}
-        AddHandler pick.Tick, Sub()
-                                  For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm").ToList()
-                                      Dim dialog = d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
-                                      Dim field = Function(n As String) dialog.GetType().BaseType.GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
-                                      CType(field("fileNameComboBox"), ComboBox).Text = picked
-                                      CType(field("openSaveButton"), Button).PerformClick()
-                                  Next
-                              End Sub
-        pick.Start()
+        Dim pick = AnswerFileDialog(picked)
         home.LogoUploadToolStripMenuItem.PerformClick()
         pick.Stop()
         home.Close()
@@ -186,11 +159,7 @@ Public Class RegionTests
         Dim screen As New MiveZa.enrscr1()
         screen.Show() : Pump()
         Dim report = CType(Member(screen, "TransferToolStripMenuItem3"), ToolStripMenuItem)
-        Try
-            report.PerformClick()
-        Catch ex As ComponentModel.Win32Exception
-            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
-        End Try
+        ClickOpeningPdf(Sub() report.PerformClick())
         screen.Close()
         Dim text = PdfText(Path.Combine(Path.GetTempPath(), eno & "_upgAck.pdf"))
         Assert.Contains("RAVI VERMA", text)

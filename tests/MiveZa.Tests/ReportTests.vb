@@ -16,21 +16,9 @@ Public Class ReportTests
         Exec("INSERT INTO TestResultsNew (regno, sname, testname, subject, marks, maxmarks) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", regno, "ASHA RAO", "NSAT", "Chemistry", 51, 60)
         Dim pdf = Path.GetTempPath() & "TestResult.pdf"
         If File.Exists(pdf) Then File.Delete(pdf)
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains("Registration Number"))).ToList()
-                                        box.Controls.OfType(Of TextBox).First().Text = regno
-                                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                    Next
-                                End Sub
-        answer.Start()
+        Dim answer = AnswerInputBoxAsking("Registration Number", regno)
         Dim home As New MiveZa.Home
-        Try
-            CType(Member(home, "TestResultToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        Catch ex As ComponentModel.Win32Exception
-            ' Mono 6.8 throws "Access denied" when it hands a document to xdg-open (the opening of
-            ' the written PDF, after the export).
-        End Try
+        ClickOpeningPdf(Sub() CType(Member(home, "TestResultToolStripMenuItem"), ToolStripMenuItem).PerformClick())
         answer.Stop()
         Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
         Dim text = PdfText(pdf)

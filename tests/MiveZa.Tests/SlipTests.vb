@@ -23,11 +23,6 @@ Public Class SlipTests
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
     End Function
 
-    Private Shared Function Unique(prefix As String) As String
-        Threading.Thread.Sleep(2)
-        Return prefix & DateTime.Now.ToString("ddHHmmssfff")
-    End Function
-
     <Fact>
     Public Sub MisCashDrillDownListsTheClickedCentresCashPayments()
         SignIn()
@@ -85,41 +80,13 @@ Public Class SlipTests
     <Fact>
     Public Sub NewRegistrationPaidByTheFoundPaytmOrderGetsItsNumber()
         SignIn()
-        Dim td = DateTime.Today.AddDays(5)
-        Exec("INSERT IGNORE INTO programs (programcode, programname, class) VALUES ('9001', 'Foundation Class 10', '10')")
-        Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES ('901', 'Hyderabad Test Centre', 'HY')")
-        Exec("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname, testfee) VALUES ('9001', '901', @p0, 'NSAT', 650)", td)
+        Dim td = Schedule(5)
         Dim mobile = "7" & DateTime.Now.ToString("HHmmssfff")
         Dim order = Unique("PTM")
         Exec("INSERT INTO onlinepayments (orderid, kind, mobile, amount) VALUES (@p0, 'Paytm', @p1, 650)", order, mobile)
         Dim home As New MiveZa.Home
         home.Show()
-        CType(Member(home, "NewToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        Dim f = CType(Member(home, "Panel7"), Panel).Controls(0)
-        Find(Of RadioButton)(f, "optFresh").Checked = True
-        Find(Of Button)(f, "btnGo").PerformClick()
-        Find(Of RadioButton)(f, "optNoPreOTP").Checked = True
-        Find(Of TextBox)(f, "txtPrefMob").Text = mobile
-        Find(Of ComboBox)(f, "cmbPrefMob").Text = "Candidate"
-        Find(Of TextBox)(f, "txtPrefMail").Text = "ravi@example.com"
-        Find(Of ComboBox)(f, "cmbPrefMail").Text = "Candidate"
-        Find(Of TextBox)(f, "txtDOB").Text = "01012011"
-        Find(Of ComboBox)(f, "cmbGender").Text = "Male"
-        Find(Of TextBox)(f, "txtFN").Text = "Ravi"
-        Find(Of TextBox)(f, "txtFFN").Text = "Mohan"
-        Find(Of TextBox)(f, "txtMFN").Text = "Lata"
-        Find(Of ComboBox)(f, "cmbCountry").Text = "India"
-        Find(Of ComboBox)(f, "cmbstate").Text = "Telangana::TS"
-        Find(Of TextBox)(f, "txtSchID").Text = "1"
-        Dim aadhaar = "3" & DateTime.Now.ToString("ddHHmmssff")
-        Find(Of TextBox)(f, "txtAadhaar").Text = aadhaar & MiveZa.global1.generateVerhoeff(aadhaar)
-        Find(Of Button)(f, "btnSID").PerformClick()
-        Find(Of TextBox)(f, "txtSC").Text = "HY"
-        Find(Of TextBox)(f, "txtCls").Text = "10"
-        Find(Of TextBox)(f, "txtPrg").Text = "9001"
-        Find(Of TextBox)(f, "txtTC").Text = "901"
-        Find(Of TextBox)(f, "txtTD").Text = td.ToString("ddMMyyyy")
-        Find(Of Button)(f, "btnRID").PerformClick()
+        Dim f = NewRegistrationScreen(home, td, mobile, "ravi@example.com", "Male", "Ravi", "Mohan", "3")
         Find(Of RadioButton)(f, "optPayTM").Checked = True
         Assert.Equal(order, Find(Of TextBox)(f, "txtInsNo").Text)
         Find(Of Button)(f, "btnRNo").PerformClick()

@@ -108,18 +108,11 @@ Public Class SqlServerTests
     Public Sub CollectAdditionalSaveAfterAFailedSaveWritesOneReceiptAndNoError()
         Dim eno = "TE" & DateTime.Now.ToString("HHmmssfff")
         Ui.SignIn()
-        MiveZa.global1.current_eno = eno : MiveZa.global1.current_regno = eno
-        MiveZa.global1.current_centre = "HY" : MiveZa.global1.current_screen = "EditEno"
-        Dim shell = Ui.Shell()
-        shell.Show()
-        Dim split = CType(shell.Controls.Find("SplitContainer1", True)(0), SplitContainer)
-        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
-        split.Panel1.Controls.Add(enr)
-        enr.Show()
-        Ui.Pump()
+        MiveZa.global1.current_centre = "HY"
+        Dim enr = OpenEnrolment(eno, eno)
         Try
             Click(enr, "CollectAdditionalToolStripMenuItem")
-            Dim add = split.Panel2.Controls(0)
+            Dim add = Pane("SplitContainer1", True).Controls(0)
             Find(Of ComboBox)(add, "cmbco").SelectedIndex = 0
             Find(Of ComboBox)(add, "cmbcat").SelectedIndex = 0
             Find(Of ComboBox)(add, "cmbmode").SelectedItem = "CASH"
@@ -138,14 +131,14 @@ Public Class SqlServerTests
             Assert.False(Find(Of Button)(add, "bend").Enabled)
             Assert.Equal("1", Scalar("SELECT COUNT(*) FROM payments WHERE eno = @p0", eno))
         Finally
-            shell.Close()
+            Ui.Shell().Close()
         End Try
     End Sub
 
     <Fact>
     Public Sub AdminBatchImportOfAnExistingBatchSaysItCannotBeDuplicated()
         Ui.SignIn()
-        Dim batch = "D" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim batch = Unique("D")
         Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName, Capacity) VALUES ('HY', '1001', '2026', @p0, '40')", batch)
         Dim path = Sheet("adminbatchdup", {"CentreCode", "ProgramCode", "Years", "BatchName", "StartDate", "EndDate", "Capacity"},
                          {"HY", "1001", "2026", batch, "01-04-2026", "31-03-2028", "60"})
@@ -162,22 +155,15 @@ Public Class SqlServerTests
     <Fact>
     Public Sub CancelRegOfASheetNamingARegistrationTwiceFindsTheDuplicate()
         Ui.SignIn()
-        Dim regno = "CR" & DateTime.Now.ToString("ddHHmmssfff")
+        Dim regno = Unique("CR")
         Exec("INSERT INTO registration (regno, candidatename, status) VALUES (@p0, 'Ravi Kumar', 'Valid')", regno)
         Dim path = Sheet("cancelregdup", {"regno", "reason", "requestedby"}, {regno, "Duplicate", "10001"}, {regno, "Again", "10001"})
         ' Admin's Registration Cancel asks for the sheet in an open dialog: its file name is typed and Open clicked.
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Open").ToList()
-                                        Descendants(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
-                                        Descendants(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                                    Next
-                                End Sub
         Dim home As New MiveZa.Home()
         home.Show()
         Ui.Pump()
+        Dim answer = AnswerFileDialog(path)
         Try
-            answer.Start()
             Click(home, "CancelRegToolStripMenuItem")
             answer.Stop()
             Ui.Pump()
@@ -189,9 +175,5 @@ Public Class SqlServerTests
         Assert.Equal("Valid", Scalar("SELECT status FROM registration WHERE regno = @p0", regno))
         Assert.Equal("0", Scalar("SELECT COUNT(*) FROM cancelreg WHERE regno = @p0", regno))
     End Sub
-
-    Private Shared Function Descendants(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Descendants(x)))
-    End Function
 
 End Class

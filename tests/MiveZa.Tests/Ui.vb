@@ -154,15 +154,23 @@ Public Module Ui
 
     ''' <summary>The shell's default instance (My.Forms.Eform1), which the screens host themselves in.</summary>
     Public Function Shell() As Form
-        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty("Eform1").GetValue(forms), Form)
+        Return DefaultForm("Eform1")
     End Function
 
     ''' <summary>Answers the VB input box titled <paramref name="title"/> with <paramref name="text"/> until stopped.</summary>
     Public Function AnswerInputBox(title As String, text As String) As Timer
+        Return AnswerInputBoxes(Function(x) x.Text = title, text)
+    End Function
+
+    ''' <summary>Answers the VB input box whose prompt contains <paramref name="prompt"/> with <paramref name="text"/> until stopped.</summary>
+    Public Function AnswerInputBoxAsking(prompt As String, text As String) As Timer
+        Return AnswerInputBoxes(Function(x) x.Controls.OfType(Of Label).Any(Function(l) l.Text.Contains(prompt)), text)
+    End Function
+
+    Private Function AnswerInputBoxes(asked As Func(Of Form, Boolean), text As String) As Timer
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = title).ToList()
+                               For Each box In Application.OpenForms.Cast(Of Form).Where(asked).ToList()
                                    box.Controls.OfType(Of TextBox).First().Text = text
                                    box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                                Next
