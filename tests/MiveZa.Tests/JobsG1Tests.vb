@@ -19,11 +19,6 @@ Public Class JobsG1Tests
         Return u
     End Function
 
-    Friend Shared Function Pane(name As String, second As Boolean) As SplitterPanel
-        Dim sc = CType(Shell().Controls.Find(name, True)(0), SplitContainer)
-        Return If(second, sc.Panel2, sc.Panel1)
-    End Function
-
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Friend Shared Function NewRegistration() As String
         MiveZa.global1.SetConnections()
@@ -43,16 +38,10 @@ Public Class JobsG1Tests
         Return eno
     End Function
 
-    ''' <summary>The program's default instance of a form (My.Forms), which login shows and the screens write to.</summary>
-    Friend Shared Function DefaultForm(name As String) As Form
-        Dim forms = GetType(MiveZa.global1).Assembly.GetType("MiveZa.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty(name).GetValue(forms), Form)
-    End Function
-
     ''' <summary>Home as login shows it.</summary>
     Friend Shared Function OpenHome() As Form
         Ui.SignIn()
-        Dim home = DefaultForm("Home")
+        Dim home = DefaultHome()
         home.Show()
         Ui.Pump()
         Return home
@@ -80,7 +69,7 @@ Public Class JobsG1Tests
         Ui.SignIn()
         Exec("INSERT IGNORE INTO users (userid, username, password, actype, centres, approvals) VALUES ('20901', 'Approver', SHA2('x', 256), 'L2', '*', 'L1,L2')")
         MiveZa.global1.DEFAULTUSER = "20901"
-        Dim home = DefaultForm("Home")
+        Dim home = DefaultHome()
         home.Show()
         Ui.Pump()
         Click(home, "ManagerToolStripMenuItem")

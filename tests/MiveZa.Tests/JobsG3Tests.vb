@@ -16,12 +16,12 @@ Public Class JobsG3Tests
         G1.OpenApprovals()
         Dim answer = AnswerInputBox("Approve Request", "Sheet verified")
         Try
-            Dim summary = G1.Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.enrapp1)().Last()
+            Dim summary = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.enrapp1)().Last()
             Find(Of TextBox)(summary, "tregno").Text = regno
             Find(Of TextBox)(summary, "tsheet").Text = "42"
             Find(Of Button)(summary, "Button2").PerformClick()
             Ui.Pump()
-            Dim sheet = G1.Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.approvalscreen)().Single()
+            Dim sheet = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.approvalscreen)().Single()
             Find(Of Button)(sheet, "Button1").PerformClick()
             Assert.Contains("Please check all the informations to proceed.", Messages)
             For Each box In {"cbay", "cbsc", "cbprg", "cbfp", "cbschol", "cbins", "cbcts", "cbfull", "cbid"}
@@ -33,7 +33,7 @@ Public Class JobsG3Tests
             Assert.Equal("Waiting for L1 Finalise 20901", Scalar("SELECT CONCAT(status, ' ', actionby) FROM feecalcrequest WHERE regno = @p0", regno))
         Finally
             answer.Stop()
-            G1.DefaultForm("Home").Close()
+            DefaultForm("Home").Close()
         End Try
     End Sub
 
@@ -46,7 +46,7 @@ Public Class JobsG3Tests
              "(@p0, 'PDC', '700001', '2026-08-01', 'SBI', 11200, 12, 'FEE FL DBS'), (@p0, 'PDC', '700002', '2026-07-01', 'SBI', 22400, 12, 'FEE FL DBS')", eno)
         Try
             Click(G1.EditEnrolment(home, eno), "STCollectionToolStripMenuItem")
-            Dim f = G1.Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.strcollection)().Single()
+            Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.strcollection)().Single()
             Dim grid = Find(Of DataGridView)(f, "dgschol")
             Dim rows = Function() grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join(" ", Enumerable.Range(1, 4).Select(Function(c) r.Cells(c).Value))).ToList()
             Assert.Equal({"2026-07-01 1200 12.00 FEE FL DBS", "2026-08-01 600 12.00 FEE FL DBS"}, rows())
