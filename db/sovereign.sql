@@ -1559,50 +1559,58 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Lockdown $$
 CREATE PROCEDURE sp_getduesreport1_Lockdown(IN eno VARCHAR(25))
 BEGIN
-    WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
-               LEFT JOIN companies cp ON cp.companycode = du.favour
-               LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
-               WHERE du.eno = eno AND IFNULL(du.status, '') <> 'Cancelled')
-    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
-           FORMAT(d.amount, 2) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
-    FROM d
-    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2), d.cn, '2' FROM d GROUP BY d.cn
-    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2), d.cn, '3' FROM d GROUP BY d.cn
-    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2), d.cn, '4' FROM d GROUP BY d.cn;
+    CALL g1_duesreport(eno, 1);
 END $$
 
 -- Zaldedor (company MP) pages: the enrolment's payments and dues in favour of MP, as the SOLRENOR report's.
 DROP PROCEDURE IF EXISTS sp_getpayreport_Zaldedor $$
 CREATE PROCEDURE sp_getpayreport_Zaldedor(IN eno VARCHAR(25))
 BEGIN
-    IF NOT EXISTS (SELECT 1 FROM payments p WHERE p.eno = eno AND p.favour = 'MP') THEN
-        SELECT '100' AS `S.No`, '' AS Mode, '' AS Dated, '' AS `DD/Chq. No`, '' AS Bank, '' AS Amount, '' AS Ref, 'MP' AS cn;
-    ELSE
-        SELECT x.sno AS `S.No`, x.mode AS Mode, x.dated AS Dated, x.insno AS `DD/Chq. No`, x.bank AS Bank, x.amount AS Amount,
-               x.ref AS Ref, 'MP' AS cn
-        FROM (SELECT CAST(ROW_NUMBER() OVER (ORDER BY p.dated, p.insno) AS CHAR) AS sno, p.mode, DATE_FORMAT(p.dated, '%d-%m-%Y') AS dated,
-                     p.insno, p.bank, FORMAT(p.amount, 2) AS amount, IFNULL(p.receiptno, '') AS ref, 0 AS k, p.dated AS d
-              FROM payments p WHERE p.eno = eno AND p.favour = 'MP'
-              UNION ALL SELECT '', '', '', '', 'Total', FORMAT(SUM(p.amount), 2), '', 1, NULL FROM payments p WHERE p.eno = eno AND p.favour = 'MP') x
-        ORDER BY x.k, x.d, x.sno;
-    END IF;
+    CALL g1_companypays(eno, 'MP');
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Zaldedor_Lockdown $$
 CREATE PROCEDURE sp_getduesreport1_Zaldedor_Lockdown(IN eno VARCHAR(25))
 BEGIN
-    WITH d AS (SELECT * FROM dues x WHERE x.eno = eno AND x.favour = 'MP' AND IFNULL(x.status, '') <> 'Cancelled')
-    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
-           FORMAT(d.amount, 2) AS amount, 'MP' AS cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
-    FROM d
-    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2), 'MP', '2' FROM d HAVING COUNT(*) > 0
-    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2), 'MP', '3' FROM d HAVING COUNT(*) > 0
-    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2), 'MP', '4' FROM d HAVING COUNT(*) > 0;
+    CALL g1_companydues(eno, 'MP', 1);
 END $$
 
 -- Zaldedor / Elnotor pages of the enrolment report: the dues and payments in favour of the company the page
 -- names (MP; the Elnotor rows are in favour of BS, its logo is company MC's), as sp_getduesreport1 and
 -- sp_getpayreport_Zaldedor give them.
+
+-- The payments in favour of company c (a numbered list and their total; one row S.No 100 when there are none).
+DROP PROCEDURE IF EXISTS g1_companypays $$
+CREATE PROCEDURE g1_companypays(IN eno VARCHAR(25), IN c VARCHAR(10))
+BEGIN
+    IF NOT EXISTS (SELECT 1 FROM payments p WHERE p.eno = eno AND p.favour = c) THEN
+        SELECT '100' AS `S.No`, '' AS Mode, '' AS Dated, '' AS `DD/Chq. No`, '' AS Bank, '' AS Amount, '' AS Ref, c AS cn;
+    ELSE
+        SELECT x.sno AS `S.No`, x.mode AS Mode, x.dated AS Dated, x.insno AS `DD/Chq. No`, x.bank AS Bank, x.amount AS Amount,
+               x.ref AS Ref, c AS cn
+        FROM (SELECT CAST(ROW_NUMBER() OVER (ORDER BY p.dated, p.insno) AS CHAR) AS sno, p.mode, DATE_FORMAT(p.dated, '%d-%m-%Y') AS dated,
+                     p.insno, p.bank, FORMAT(p.amount, 0) AS amount, IFNULL(p.receiptno, '') AS ref, 0 AS k, p.dated AS d
+              FROM payments p WHERE p.eno = eno AND p.favour = c
+              UNION ALL SELECT '', '', '', '', 'Total', FORMAT(SUM(p.amount), 0), '', 1, NULL FROM payments p WHERE p.eno = eno AND p.favour = c) x
+        ORDER BY x.k, x.d, x.sno;
+    END IF;
+END $$
+
+-- The dues per company of the enrolment report (sp_getduesreport1), without those cancelled when lockdown is 1.
+DROP PROCEDURE IF EXISTS g1_duesreport $$
+CREATE PROCEDURE g1_duesreport(IN eno VARCHAR(25), IN lockdown INT)
+BEGIN
+    WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
+               LEFT JOIN companies cp ON cp.companycode = du.favour
+               LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
+               WHERE du.eno = eno AND (lockdown = 0 OR IFNULL(du.status, '') <> 'Cancelled'))
+    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
+           FORMAT(d.amount, 0) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
+    FROM d
+    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 0), d.cn, '2' FROM d GROUP BY d.cn
+    UNION ALL SELECT CONCAT('GST @ ', TRIM(TRAILING '.' FROM TRIM(TRAILING '0' FROM MAX(IFNULL(d.strate, 0)))), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 0), d.cn, '3' FROM d GROUP BY d.cn
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 0), d.cn, '4' FROM d GROUP BY d.cn;
+END $$
 
 -- The dues in favour of company c (particulars, amount, cn, feehead1), without those cancelled when lockdown is 1.
 DROP PROCEDURE IF EXISTS g1_companydues $$
@@ -1638,17 +1646,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getpayreport_Megacosm $$
 CREATE PROCEDURE sp_getpayreport_Megacosm(IN eno VARCHAR(25))
 BEGIN
-    IF NOT EXISTS (SELECT 1 FROM payments p WHERE p.eno = eno AND p.favour = 'BS') THEN
-        SELECT '100' AS `S.No`, '' AS Mode, '' AS Dated, '' AS `DD/Chq. No`, '' AS Bank, '' AS Amount, '' AS Ref, 'BS' AS cn;
-    ELSE
-        SELECT x.sno AS `S.No`, x.mode AS Mode, x.dated AS Dated, x.insno AS `DD/Chq. No`, x.bank AS Bank, x.amount AS Amount,
-               x.ref AS Ref, 'BS' AS cn
-        FROM (SELECT CAST(ROW_NUMBER() OVER (ORDER BY p.dated, p.insno) AS CHAR) AS sno, p.mode, DATE_FORMAT(p.dated, '%d-%m-%Y') AS dated,
-                     p.insno, p.bank, FORMAT(p.amount, 0) AS amount, IFNULL(p.receiptno, '') AS ref, 0 AS k, p.dated AS d
-              FROM payments p WHERE p.eno = eno AND p.favour = 'BS'
-              UNION ALL SELECT '', '', '', '', 'Total', FORMAT(SUM(p.amount), 0), '', 1, NULL FROM payments p WHERE p.eno = eno AND p.favour = 'BS') x
-        ORDER BY x.k, x.d, x.sno;
-    END IF;
+    CALL g1_companypays(eno, 'BS');
 END $$
 
 -- Details of > Dues and Payments (Insids1) and the E Contract (enrapp.createEcontract): the enrolment's dues
@@ -7885,16 +7883,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport1 $$
 CREATE PROCEDURE sp_getduesreport1(IN eno VARCHAR(25))
 BEGIN
-    WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
-               LEFT JOIN companies cp ON cp.companycode = du.favour
-               LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
-               WHERE du.eno = eno)
-    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
-           FORMAT(d.amount, 0) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
-    FROM d
-    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 0), d.cn, '2' FROM d GROUP BY d.cn
-    UNION ALL SELECT CONCAT('GST @ ', TRIM(TRAILING '.' FROM TRIM(TRAILING '0' FROM MAX(IFNULL(d.strate, 0)))), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 0), d.cn, '3' FROM d GROUP BY d.cn
-    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 0), d.cn, '4' FROM d GROUP BY d.cn;
+    CALL g1_duesreport(eno, 0);
 END $$
 
 -- The enrolment's details by position: 0 eno, 1 regno, 2 student id, 3 fee plan, 4 enrolment date,
