@@ -9,6 +9,9 @@ export MONO_IOMAP=all
 export LANG=en_IN.UTF-8 LC_ALL=en_IN.UTF-8
 # the tests' desktop: a document the program opens is recorded, not shown
 export PATH="$PWD/tests/desktop:$PATH"
+# the user's Desktop folder, as a Windows user has one: Mono's file dialogs fall back to it when the folder they
+# last used is gone
+mkdir -p "$HOME/Desktop"
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 OUT=tests/MiveZa.Tests/bin/Release/net48
 rm -f /tmp/miveza-tests.xml

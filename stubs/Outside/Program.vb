@@ -32,16 +32,16 @@ Module Program
             Try
                 status.Start()
                 Console.WriteLine("outside: status page on http://localhost:" & args(1) & "/api.xml")
-                Threading.Tasks.Task.Run(Sub()
-                                             While True
-                                                 Dim c = status.GetContext()
-                                                 Threading.Tasks.Task.Run(Sub() Serve(c))
-                                             End While
-                                         End Sub)
+                Threading.Tasks.Task.Run(Sub() Listen(status))
             Catch ex As Exception
                 Console.WriteLine("outside: no status page on port " & args(1) & ": " & ex.Message)
             End Try
         End If
+        Listen(listener)
+    End Sub
+
+    ' Serves each request of the listener on a task of its own.
+    Private Sub Listen(listener As HttpListener)
         While True
             Dim ctx = listener.GetContext()
             Threading.Tasks.Task.Run(Sub() Serve(ctx))

@@ -37,7 +37,7 @@ Public Module PreResult
             w.Write(data.Length) ' packed size
             w.Write(data.Length) ' unpacked size
             w.Write(CByte(2)) ' host: Windows
-            w.Write(Crc32(data))
+            w.Write(Hashing.Crc32.HashToUInt32(data))
             w.Write((t.Year - 1980) << 25 Or t.Month << 21 Or t.Day << 16 Or t.Hour << 11 Or t.Minute << 5 Or t.Second \ 2)
             w.Write(CByte(20)) ' version to extract: 2.0
             w.Write(CByte(&H30)) ' method: store
@@ -58,19 +58,8 @@ Public Module PreResult
     Private Sub Block(out As Stream, type As Byte, flags As Integer, fields As Byte())
         Dim head As New List(Of Byte) From {type, CByte(flags And &HFF), CByte(flags >> 8), CByte((fields.Length + 7) And &HFF), CByte((fields.Length + 7) >> 8)}
         head.AddRange(fields)
-        Dim crc = Crc32(head.ToArray())
+        Dim crc = Hashing.Crc32.HashToUInt32(head.ToArray())
         out.Write({CByte(crc And &HFF), CByte((crc >> 8) And &HFF)})
         out.Write(head.ToArray())
     End Sub
-
-    Private Function Crc32(b As Byte()) As UInteger
-        Dim c = &HFFFFFFFFUI
-        For Each x In b
-            c = c Xor x
-            For k = 1 To 8
-                c = If((c And 1UI) <> 0, (c >> 1) Xor &HEDB88320UI, c >> 1)
-            Next
-        Next
-        Return Not c
-    End Function
 End Module
