@@ -60,6 +60,8 @@ Public Module Ui
         MiveZa.global1.clearvarirables()
         MiveZa.global1.EnrollmentExport = False : MiveZa.global1.BankMIS_Vs_Payment = False
         MiveZa.global1.current_screen = "" : MiveZa.global1.REPORTNUMBER = 0
+        ' the approval list's own sheet (enrapp1 marks an online one, as a click on the list clears it)
+        MiveZa.enrapp1.feeon = 0
         Answer = "OK"
         Typed = Nothing
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
