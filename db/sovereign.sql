@@ -1077,12 +1077,13 @@ BEGIN
 END $$
 
 -- global1.checkpreviouspendingentry1: the open pending form: 0 id, 1 form date (dd-MMM-yyyy ...), 2 regno,
--- 3 centre, 4 program, 5 academic year, 6 admin, 7 etm, 8 efm, 9 esm error flags ("1" = to correct), 10 fee plan.
+-- 3 centre, 4 program, 5 academic year, 6 admin, then the three error flags escrren3 reads ("1" = to correct):
+-- 7 registration or result (admin, etm), 8 efm, 9 esm; 10 fee plan.
 DROP PROCEDURE IF EXISTS sp_currentpendingstatus $$
 CREATE PROCEDURE sp_currentpendingstatus(IN regno VARCHAR(25))
 BEGIN
     SELECT p.id, DATE_FORMAT(IFNULL(p.formcollectedon, p.createdon), '%d-%b-%Y') AS formdate, p.regno, p.centre, p.program,
-           p.say, CAST(p.adminflag AS CHAR) AS admin, CAST(p.etmflag AS CHAR) AS etm, CAST(p.efmflag AS CHAR) AS efm,
+           p.say, CAST(p.adminflag AS CHAR) AS admin, CAST(p.adminflag | p.etmflag AS CHAR) AS etm, CAST(p.efmflag AS CHAR) AS efm,
            CAST(p.esmflag AS CHAR) AS esm, IFNULL(p.feeplan, '') AS feeplan
     FROM pendingenr p WHERE p.regno = regno AND p.status IN ('Active', 'Corrected') ORDER BY p.id DESC LIMIT 1;
 END $$
@@ -4809,8 +4810,8 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getnames $$
 CREATE PROCEDURE sp_getnames()
 BEGIN
-    SELECT n.id, n.centre, n.regno, n.oname1, n.nname1, n.oname2, n.nname2, n.oname3, n.nname3,
-           CONCAT(IFNULL(n.ruser, ''), ' ', DATE_FORMAT(n.ron, '%d-%m-%Y')) AS requested
+    SELECT n.centre, n.ruser, n.regno, n.oname1, n.nname1, n.oname2, n.nname2, n.oname3, n.nname3,
+           DATE_FORMAT(n.ron, '%d-%m-%Y') AS requested
     FROM namechange n WHERE n.status = 'PENDING' ORDER BY n.id;
 END $$
 
@@ -6303,7 +6304,7 @@ DELIMITER ;
 DELIMITER $$
 
 -- SMS "Proceed": called first with the filters (comma separated lists; NULL = any) to pick the mobile numbers
--- (count in col 0), then with the message and the schedule time to queue the message to the numbers picked.
+-- (count in col 0; no row when none), then with the message and the schedule time to queue the message to the numbers picked.
 DROP PROCEDURE IF EXISTS sp_getmobilesforxml $$
 CREATE PROCEDURE sp_getmobilesforxml(IN class VARCHAR(500), IN centre VARCHAR(500), IN category VARCHAR(500),
     IN program VARCHAR(500), IN enrolled BIT, IN td1 VARCHAR(10), IN td2 VARCHAR(10), IN testcentre VARCHAR(900),
@@ -6329,7 +6330,7 @@ BEGIN
               AND (td1 IS NULL OR r.testdate >= g4_date(td1, '1900-01-01'))
               AND (td2 IS NULL OR r.testdate <= g4_date(td2, '2999-12-31'))
               AND (IFNULL(enrolled, 0) = 0 OR EXISTS (SELECT 1 FROM enrollment e WHERE e.regno = r.regno));
-        SELECT COUNT(*) AS mobiles FROM smsselection;
+        SELECT COUNT(*) AS mobiles FROM smsselection HAVING COUNT(*) > 0;
     END IF;
 END $$
 

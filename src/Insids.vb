@@ -24,6 +24,8 @@ Public Class Insids
             MsgBox(dt.Rows(0)(0).ToString)
             Exit Sub
         End If
+        ' A first cell of "100" is the procedure's row for no payment, as the reports read it.
+        If dt.Rows.Count > 0 AndAlso dt.Rows(0)(0).ToString = "100" Then dt.Rows.Clear()
         dgschol1.DataSource = dt
         dgschol1.ReadOnly = True
         lstat1.Text = "Total rows " & dt.Rows.Count
