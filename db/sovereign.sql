@@ -1753,7 +1753,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getpayreportold $$
 CREATE PROCEDURE sp_getpayreportold(IN eno VARCHAR(25), IN `date` VARCHAR(10))
 BEGIN
-    CALL g1_payreport(eno, '1900-01-01', IFNULL(g3_date(`date`), '2999-12-31'));
+    CALL g1_payreport(eno, '1900-01-01', IF(`date` = '', '1900-01-01', IFNULL(g3_date(`date`), '2999-12-31')));
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getpayreport3 $$
@@ -4434,23 +4434,24 @@ BEGIN
     GROUP BY x.centre, x.eno, x.requser ORDER BY MAX(x.reqon);
 END $$
 
--- Admin approves: the requested dues and payments are cancelled.
+-- Admin approves: the requested dues and payments are cancelled; a "Denied-" remark denies the request, leaving them.
 DROP PROCEDURE IF EXISTS delduepay_t $$
 CREATE PROCEDURE delduepay_t(IN eno VARCHAR(25), IN user VARCHAR(25), IN rem VARCHAR(50))
 BEGIN
     DECLARE nd, np INT;
+    DECLARE st VARCHAR(10) DEFAULT IF(rem LIKE 'Denied-%', 'Denied', 'Approved');
     UPDATE dues d JOIN cancelduesreq r ON r.eno = d.eno AND r.status = 'Requested' AND r.feecategory <=> d.feecategory
         AND r.amount <=> d.amount AND r.duedate = DATE_FORMAT(d.duedate, '%Y-%m-%d')
-    SET d.status = 'Cancelled' WHERE d.eno = eno;
+    SET d.status = 'Cancelled' WHERE d.eno = eno AND st = 'Approved';
     SET nd = ROW_COUNT();
     UPDATE payments p JOIN cancelpayreq r ON r.insid = p.insid AND r.status = 'Requested'
-    SET p.status = 'Cancelled', p.statusdate = NOW() WHERE r.eno = eno;
+    SET p.status = 'Cancelled', p.statusdate = NOW() WHERE r.eno = eno AND st = 'Approved';
     SET np = ROW_COUNT();
-    UPDATE cancelduesreq r SET r.status = 'Approved', r.reqremark = CONCAT(IFNULL(r.reqremark, ''), ' / ', rem)
+    UPDATE cancelduesreq r SET r.status = st, r.reqremark = CONCAT(IFNULL(r.reqremark, ''), ' / ', rem)
     WHERE r.eno = eno AND r.status = 'Requested';
-    UPDATE cancelpayreq r SET r.status = 'Approved', r.reqremark = CONCAT(IFNULL(r.reqremark, ''), ' / ', rem)
+    UPDATE cancelpayreq r SET r.status = st, r.reqremark = CONCAT(IFNULL(r.reqremark, ''), ' / ', rem)
     WHERE r.eno = eno AND r.status = 'Requested';
-    SELECT CONCAT(nd, ' dues and ', np, ' payments cancelled for ', eno) AS result;
+    SELECT IF(st = 'Denied', CONCAT('Cancel dues request denied for ', eno), CONCAT(nd, ' dues and ', np, ' payments cancelled for ', eno)) AS result;
 END $$
 
 -- ---------------------------------------------------------------- tax difference (CollectTaxDiffInstwise, strcoll, strcollection2)
@@ -4706,7 +4707,7 @@ BEGIN
     ELSE
         INSERT INTO wallet (createdby, who, mode, insno, insdate, drawn, amount, validtill, usedfor, centre, category, splfee, refno,
             balance, createdon)
-        VALUES (user, who, mode, insno, g3_date(insdate), drawn, amt,
+        VALUES (user, who, mode, insno, IF(insdate = '', '1900-01-01', g3_date(insdate)), drawn, amt,
             g3_date(vtill), usedfor, centre, acc, splfee, refno, amt, NOW());
         SELECT LAST_INSERT_ID() AS id;
     END IF;

@@ -349,7 +349,8 @@ Public Class Admin
                     Exit Sub
                 End If
                 strAppdeny = "Denied-" & strAppdeny
-
+                Dim DT2 As DataTable = enrcheck("delduepay_t", {New SqlParameter("@eno", dgadmin.Item(4, e.RowIndex).Value.ToString), New SqlParameter("@user", DEFAULTUSER.Split("-")(0)), New SqlParameter("@rem", SqlDbType.VarChar, 50) With {.Value = strAppdeny}})
+                If DT2.Rows.Count > 0 Then MsgBox(DT2.Rows(0)(0).ToString)
             ElseIf e.ColumnIndex = 2 Then
                 SplitContainer1.Panel2.Controls.Clear()
                 SplitContainer1.Panel1.Controls.Clear()

@@ -153,6 +153,7 @@ Public Class RegionTests
              "VALUES (@p0, @p0, @p1, 'HY', '1001', 'HY-1001-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, sid)
         Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF1', 'Tuition Fee', 40000, 18, '2025-06-02')", eno)
         Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, receiptno) VALUES (@p0, 'DD', '771205', '2025-06-02', 'HDFC BANK', 47200, 'R-9002')", eno)
+        Exec("INSERT INTO transferrequest (eno, status, aon) VALUES (@p0, 'Approved', '2025-07-01')", eno)
         Exec("INSERT INTO usermaster (username, sid) VALUES (@p0, @p1)", "u" & sid, sid)
         Exec("INSERT INTO userpersonaldetails (username, photo) VALUES (@p0, @p1)", "u" & sid, Picture(Drawing.Color.Olive, Drawing.Imaging.ImageFormat.Jpeg))
         MiveZa.global1.current_eno = eno
