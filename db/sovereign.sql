@@ -7307,7 +7307,7 @@ BEGIN
             INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
                 tobe, status, createdon)
             SELECT p.eno, p.scholtype, p.feehead, p.amount, p.strate,
-                   IFNULL(g3_date(p.insdate), CURDATE()),
+                   IFNULL(g3_date(p.insdate), g1_insdate(p.insdate)),
                    p.mode, p.feecategory, CAST(NULLIF(p.scholper, '') AS DECIMAL(10,2)), p.favour, p.refundable, p.tobe, 'Due', NOW()
             FROM pfdues p WHERE p.eno = eno
               AND p.stage = IF(EXISTS (SELECT 1 FROM pfdues q WHERE q.eno = eno AND q.stage = 'C'), 'C', 'P');
@@ -7467,7 +7467,7 @@ BEGIN
     ELSE
         SELECT p.eno, p.favour, p.feecategory AS category, p.amount AS fee, p.insdate, p.mode, p.feehead, p.strate AS stax,
                p.refundable, p.scholtype, p.scholper, p.tobe
-        FROM pfdues p WHERE p.eno = eno AND (flag <> 3 OR p.tobe = 'Upgrade') ORDER BY p.id;
+        FROM pfdues p WHERE p.eno = eno AND IF(flag = 3, p.tobe = 'Upgrade', p.stage = 'P') ORDER BY p.id;
     END IF;
 END $$
 
