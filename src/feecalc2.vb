@@ -343,29 +343,29 @@ Public Class feecalc2
                                 If k = 5 Then 'apply schol
                                     schol_val = 0
                                     If schol_type = "P" Then
-                                        ' Column 9 holds the source row's net after earlier
+                                        ' The source row's Tag holds its net after earlier
                                         ' percentage concessions, so a second percentage
                                         ' compounds. For example, 1000 at 10% leaves 900, then 5%
                                         ' takes 45 and leaves 855.
-                                        If dg.Item(9, i).Value <> Nothing Then
-                                            If dg.Item(9, i).Value > 0 Then 'since value set to neg sign
+                                        If dg.Rows(i).Tag <> Nothing Then
+                                            If dg.Rows(i).Tag > 0 Then 'since value set to neg sign
                                                 ' schol_val is an Integer, so fractions round half
                                                 ' to even: 1005 at 10% gives -100.5, stored as -100.
-                                                schol_val = -1 * (dg.Item(9, i).Value * (myvalues(j) / 100))
+                                                schol_val = -1 * (dg.Rows(i).Tag * (myvalues(j) / 100))
 
-                                                dg.Item(9, i).Value = dg.Item(9, i).Value + schol_val
+                                                dg.Rows(i).Tag = dg.Rows(i).Tag + schol_val
                                             End If
                                         Else
 
                                             If dg.Item(k, i).Value > 0 Then
                                                 schol_val = -1 * (dg.Item(k, i).Value * (myvalues(j) / 100))
-                                                dg.Item(9, i).Value = dg.Item(k, i).Value + schol_val
+                                                dg.Rows(i).Tag = dg.Item(k, i).Value + schol_val
                                             End If
                                         End If
 
                                     ElseIf schol_type = "N" Then
 
-                                        ' A fixed amount is deducted as given, and column 9 is not
+                                        ' A fixed amount is deducted as given, and the Tag is not
                                         ' updated.
                                         schol_val = -1 * myvalues(j)
                                     End If
@@ -375,15 +375,15 @@ Public Class feecalc2
                                         dg.Item(k, lastrow).Value = schol_val
 
 
-                                        ' Column 10 carries type and name, plus the sibling number
-                                        ' when one was verified. Column 11 gets the raw configured
-                                        ' value.
+                                        ' Column 9 (scholtype) carries type and name, plus the
+                                        ' sibling number when one was verified. Column 10
+                                        ' (scholper) gets the raw configured value.
                                         If Not String.IsNullOrEmpty(SiblingENo) And SiblingENo <> "" Then
-                                            dg.Item(10, lastrow).Value = " - " + ComboBox2.Text + " : " + ComboBox1.Text + " (" + SiblingENo + ")"
+                                            dg.Item(9, lastrow).Value = " - " + ComboBox2.Text + " : " + ComboBox1.Text + " (" + SiblingENo + ")"
                                         Else
-                                            dg.Item(10, lastrow).Value = " - " + ComboBox2.Text + " : " + ComboBox1.Text
+                                            dg.Item(9, lastrow).Value = " - " + ComboBox2.Text + " : " + ComboBox1.Text
                                         End If
-                                        dg.Item(11, lastrow).Value = myvalues(j)
+                                        dg.Item(10, lastrow).Value = myvalues(j)
                                         ntot = ntot + 1
                                     ElseIf schol_val = 0 Then
                                         'don' t copy if already zero

@@ -130,7 +130,7 @@ Public Class transfer4
         ' The shared dg and total labels are pointed at this screen's before the next screen is
         ' created.
         dg = dgnewfp
-        lsc = lstat1 : lfp = lstat2
+        lsc = lstat1 : lfp = lstat2 : ls1 = lstat1 : ls2 = lstat2
         Dim newForm As New feecalc2
         ' A Form must have TopLevel set to False before it can be added to another control's
         ' Controls collection.
