@@ -124,7 +124,7 @@ Public Class JoinTests
         SignIn()
         Dim eno = Unique("A16")
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, treason, tmode, rby, ron, status) VALUES (@p0, 'HY', 'HY', '1001', '1001', 'upgrade', 'Fee', '10001', NOW(), 'Forwarded')", eno)
-        Exec("INSERT INTO pfdues (eno, feehead, amount, strate, insdate, mode, feecategory, favour, tobe, stage) VALUES (@p0, 'TF', 40000, 18, '01-06-2027', 'PDC', 'Course Fee', 'FEE FL', 'Upgrade', 'C')", eno)
+        Exec("INSERT INTO pfdues (eno, feehead, amount, strate, insdate, mode, feecategory, favour, tobe, stage) VALUES (@p0, 'TF', 40000, 18, '01-06-2027', 'PDC', 'Course Fee', 'FEE FL', 'New', 'P')", eno)
         Dim slno = Scalar("SELECT slno FROM transferrequest WHERE eno = @p0", eno)
         Dim home = OpenHome()
         Try
