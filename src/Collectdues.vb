@@ -255,9 +255,8 @@ Public Class Collectdues
             dgschol.Item(5, m).Value = dgschol.Item(5, prow).Value
             dgschol.Item(6, m).Value = s
             dgschol.Item(7, m).Value = dgschol.Item(7, prow).Value
-            ' When the grid has no clubid yet, the merged row shows 101 and max_clubid becomes 1
-            ' before deleteselected reads it as @newclubid.
-            dgschol.Item(8, m).Value = 100 + max_clubid + 1
+            ' The merged row shows the clubid that deleteselected then sends as @newclubid.
+            dgschol.Item(8, m).Value = max_clubid + 1
             max_clubid = max_clubid + 1
             dgschol.Item(9, m).Value = dgschol.Item(9, prow).Value
             ' Tax is worked out on the summed fee with the kept row's stax. This can differ from
