@@ -3170,7 +3170,8 @@ BEGIN
     WHERE q.regno = regno AND q.slno = (SELECT MAX(x.slno) FROM (SELECT * FROM feecalcrequest) x WHERE x.regno = regno);
 END $$
 
--- Collect dues: the entered instruments go into payments (and their dues are paid).
+-- Collect dues: the entered instruments go into payments (and their dues are paid; when they hold the parts of a split,
+-- so is the due split, whose date, Fee+Tax and mode splits keeps).
 DROP PROCEDURE IF EXISTS sp_copypaymentsCD $$
 CREATE PROCEDURE sp_copypaymentsCD(IN regno VARCHAR(50))
 BEGIN
@@ -3181,6 +3182,14 @@ BEGIN
     FROM paymentsn p WHERE p.eno = regno;
     UPDATE dues d JOIN duesm m ON m.eno = d.eno AND m.clubid = d.clubid SET d.status = 'Paid'
     WHERE d.eno = regno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
+    UPDATE dues d JOIN (SELECT x.clubid, MIN(x.duedate) AS dt, MIN(x.mode) AS mode,
+                               SUM(x.amount) + ROUND(SUM(x.amount) * MAX(IFNULL(x.strate, 0)) / 100) AS amt
+                        FROM dues x WHERE x.eno = regno AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY x.clubid) c
+        ON c.clubid <=> d.clubid
+    JOIN splits s ON s.eno = d.eno AND g3_date(s.dt) = c.dt AND s.mode = c.mode AND ABS(s.amt - c.amt) <= 1
+    SET d.status = 'Paid'
+    WHERE d.eno = regno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
+      AND EXISTS (SELECT 1 FROM duesm m WHERE m.eno = regno AND IFNULL(m.splitid, 0) > 0);
     DELETE FROM paymentsn WHERE paymentsn.eno = regno;
     DELETE FROM duesm WHERE duesm.eno = regno;
 END $$

@@ -55,4 +55,28 @@ Public Class CollectTests
         Assert.Equal(0, Listed(enr))
     End Sub
 
+    <Fact>
+    Public Sub SplitDueEndsPaidWhenItsPartsAreCollected()
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim dues = OpenCollectDues(eno, enr)
+        Find(Of DataGridView)(dues, "dgschol").Item(0, 1).Value = True
+        Typed = Function(prompt) "2"
+        Find(Of Button)(dues, "Button5").PerformClick()
+        Pump()
+        Typed = Nothing
+        Dim split = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.collectdues1)().Single()
+        Dim parts = Find(Of DataGridView)(split, "dgschol")
+        For i = 0 To 1
+            parts.Item(0, i).Value = "DD"
+            parts.Item(1, i).Value = CType(parts.Columns(1), DataGridViewComboBoxColumn).Items(0)
+            parts.Item(2, i).Value = {"2900", "3000"}(i)
+        Next
+        Find(Of Button)(split, "Button6").PerformClick()
+        Assert.Equal(3, Find(Of DataGridView)(dues, "dgschol").RowCount)
+        Assert.Equal("Due", Scalar("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno))
+        Collect(dues)
+        Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
+        Assert.Equal(0, Listed(enr))
+    End Sub
+
 End Class
