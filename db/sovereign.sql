@@ -684,9 +684,10 @@ CREATE TABLE IF NOT EXISTS pendingenr (
     raiserremark VARCHAR(500) NULL, adminflag TINYINT NOT NULL DEFAULT 0, etmflag TINYINT NOT NULL DEFAULT 0,
     efmflag TINYINT NOT NULL DEFAULT 0, esmflag TINYINT NOT NULL DEFAULT 0,
     status VARCHAR(20) NOT NULL DEFAULT 'Active', createdon DATETIME NULL, closedon DATETIME NULL);
--- Fee plan chosen for a registration before its fee sheet (escreen4 "Proceed").
+-- Fee plan and batch chosen for a registration before its fee sheet (escreen4 "Proceed").
 CREATE TABLE IF NOT EXISTS feeplanregmap (regno VARCHAR(25) NOT NULL PRIMARY KEY, feeplancode VARCHAR(250) NULL,
     mappedon DATETIME NULL);
+ALTER TABLE feeplanregmap ADD COLUMN IF NOT EXISTS batch VARCHAR(200) NULL;
 CREATE TABLE IF NOT EXISTS blacklist (eno VARCHAR(25) NOT NULL PRIMARY KEY, blacklistedby VARCHAR(50) NULL,
     blacklistedon DATETIME NULL);
 -- Online e-applications (eApplication): the web user, programme, test centre and date, its schedule and a flag
@@ -971,10 +972,16 @@ BEGIN
 END $$
 
 DROP PROCEDURE IF EXISTS sp_CheckFeePlanCodeRegNoMap $$
-CREATE PROCEDURE sp_CheckFeePlanCodeRegNoMap(IN RegNo VARCHAR(500), IN FeeplanCode VARCHAR(500))
+CREATE PROCEDURE sp_CheckFeePlanCodeRegNoMap(IN RegNo VARCHAR(500), IN FeeplanCode VARCHAR(500), IN Batch VARCHAR(500))
 BEGIN
-    INSERT INTO feeplanregmap (regno, feeplancode, mappedon) VALUES (RegNo, FeeplanCode, NOW())
-    ON DUPLICATE KEY UPDATE feeplancode = VALUES(feeplancode), mappedon = NOW();
+    INSERT INTO feeplanregmap (regno, feeplancode, batch, mappedon) VALUES (RegNo, FeeplanCode, Batch, NOW())
+    ON DUPLICATE KEY UPDATE feeplancode = VALUES(feeplancode), batch = VALUES(batch), mappedon = NOW();
+    -- the plan's instalments become the registration's dues, which the fee calculator (feecalc3) lists
+    INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, scholtype, scholper,
+        status, createdon)
+    SELECT RegNo, x.feehead, x.fee, x.stax, g1_insdate(x.insdate), x.mode, x.category, x.favour, x.refundable, x.scholtype,
+           x.scholper, 'Due', NOW()
+    FROM feeplandetails x WHERE x.feeplancode = FeeplanCode AND NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = RegNo);
     SELECT 'OK' AS result;
 END $$
 
@@ -1277,7 +1284,7 @@ BEGIN
 END $$
 
 -- The enrolment number (centre, academic year, serial: 13 characters) for the approved sheet; the enrolment is
--- made and the sheet's dues (kept under the registration number in dues or duesm, else the fee plan's instalments)
+-- made (in the sheet's batch) and the sheet's dues (kept under the registration number in dues or duesm, else the fee plan's instalments)
 -- move to it.
 -- "0" when there is no approved sheet.
 DROP PROCEDURE IF EXISTS sp_generateeno $$
@@ -1296,6 +1303,8 @@ BEGIN
             INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, billdate, status, enrby, say)
             SELECT e, f.regno, r.sid, f.centre, f.program, f.batch, f.feeplan, NOW(), NOW(), 'Active', f.raisedby, f.say
             FROM feecalcrequest f LEFT JOIN registration r ON r.regno = f.regno WHERE f.slno = t;
+            INSERT INTO batchassociation (eno, batch, cstudy, startedon)
+            SELECT e, f.batch, f.centre, NOW() FROM feecalcrequest f WHERE f.slno = t AND IFNULL(f.batch, '') <> '';
             UPDATE dues d SET d.eno = e WHERE d.eno = regno;
             IF NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = e) THEN
                 INSERT INTO dues (eno, amount, strate, duedate, mode, feecategory, favour, clubid, splitid, status, createdon)
@@ -1930,22 +1939,23 @@ DROP PROCEDURE IF EXISTS sp_VerifyAndUpdatefeecalct $$
 CREATE PROCEDURE sp_VerifyAndUpdatefeecalct(IN RegNo VARCHAR(25))
 BEGIN
     DECLARE fp VARCHAR(250);
+    DECLARE b VARCHAR(200);
     DECLARE t BIGINT;
-    SELECT m.feeplancode INTO fp FROM feeplanregmap m WHERE m.regno = RegNo;
+    SELECT m.feeplancode, m.batch INTO fp, b FROM feeplanregmap m WHERE m.regno = RegNo;
     IF fp IS NULL THEN
         SELECT CONCAT('Error: no fee plan chosen for ', IFNULL(RegNo, '')) AS result;
     ELSE
         DELETE FROM feecalct WHERE feecalct.regno = RegNo AND feecalct.eno IS NULL;
         IF EXISTS (SELECT 1 FROM duesm m WHERE m.eno = RegNo) THEN
-            INSERT INTO feecalct (regno, sname, course, installment, feehead, amount, tax, total, duedate, status)
-            SELECT RegNo, r.candidatename, f.program, ROW_NUMBER() OVER (ORDER BY g1_insdate(m.dt), m.id), m.feecat,
+            INSERT INTO feecalct (regno, sname, course, batchcode, installment, feehead, amount, tax, total, duedate, status)
+            SELECT RegNo, r.candidatename, f.program, b, ROW_NUMBER() OVER (ORDER BY g1_insdate(m.dt), m.id), m.feecat,
                    ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100), 2), m.amt - ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100), 2), m.amt,
                    g1_insdate(m.dt),
                    'Waiting for L1 Approval'
             FROM duesm m JOIN feeplans f ON f.feeplancode = fp LEFT JOIN registration r ON r.regno = RegNo WHERE m.eno = RegNo;
         ELSE
-            INSERT INTO feecalct (regno, sname, course, installment, feehead, amount, tax, total, duedate, status)
-            SELECT RegNo, r.candidatename, f.program, ROW_NUMBER() OVER (ORDER BY g1_insdate(x.insdate), x.id),
+            INSERT INTO feecalct (regno, sname, course, batchcode, installment, feehead, amount, tax, total, duedate, status)
+            SELECT RegNo, r.candidatename, f.program, b, ROW_NUMBER() OVER (ORDER BY g1_insdate(x.insdate), x.id),
                    CONCAT_WS(' - ', x.feehead, x.category), x.fee, ROUND(x.fee * IFNULL(x.stax, 0) / 100, 2),
                    ROUND(x.fee * (1 + IFNULL(x.stax, 0) / 100), 2), g1_insdate(x.insdate), 'Waiting for L1 Approval'
             FROM feeplandetails x JOIN feeplans f ON f.feeplancode = x.feeplancode LEFT JOIN registration r ON r.regno = RegNo
@@ -1958,7 +1968,7 @@ BEGIN
             SET t = LAST_INSERT_ID();
         END IF;
         UPDATE feecalcrequest q JOIN feeplans f ON f.feeplancode = fp
-        SET q.status = 'Waiting for L1 Approval', q.centre = f.centre, q.program = f.program, q.feeplan = fp,
+        SET q.status = 'Waiting for L1 Approval', q.centre = f.centre, q.program = f.program, q.feeplan = fp, q.batch = b,
             q.say = COALESCE((SELECT p.say FROM pendingenr p WHERE p.regno = RegNo ORDER BY p.id DESC LIMIT 1),
                              CAST(IF(MONTH(CURDATE()) > 8, YEAR(CURDATE()) + 1, YEAR(CURDATE())) AS CHAR)),
             q.raisedby = COALESCE((SELECT n.enteredby FROM paymentsn n WHERE n.eno = RegNo ORDER BY n.enteredon DESC LIMIT 1), q.raisedby),

@@ -36,7 +36,7 @@ Public Class App_exception1
                 MsgBox("Error in getting data.")
                 Exit Sub
             End If
-            dgschol.AlternatingRowsDefaultCellStyle = Nothing
+            dgschol.AlternatingRowsDefaultCellStyle = New DataGridViewCellStyle
             dgschol.ReadOnly = True
 
 

@@ -205,7 +205,7 @@ Public Class approvalscreen
                 ' A result with only one column is treated as an error message rather than payment
                 ' rows.
                 If dtbl1.Columns.Count <= 1 Then MsgBox("Error in getting data.") : Exit Sub
-                dgschol.AlternatingRowsDefaultCellStyle = Nothing
+                dgschol.AlternatingRowsDefaultCellStyle = New DataGridViewCellStyle
                 dgschol.ReadOnly = True
                 dgschol.DataSource = dtbl1
                 dgschol.Refresh()

@@ -90,8 +90,8 @@ Public Class escreen4
             If InStr(current_regno, "30000") > 0 Or InStr(current_regno, "30009") > 0 Then
                 e_exception = e_exception & "ED" & ","
             End If
-            ' This records current_feeplan against the registration shown in tregno before the fee
-            ' calculation screen opens.
+            ' This records current_feeplan and current_batch against the registration shown in tregno
+            ' before the fee calculation screen opens.
             SaveFeePlanCode()
             Dim frm As New feecalc3()
             ' Set the Child Form as TopLevel False so it can be inserted in a panel.
@@ -112,13 +112,16 @@ Public Class escreen4
         End If
     End Sub
     Private Sub SaveFeePlanCode()
-        Dim val1(1) As SqlParameter
+        Dim val1(2) As SqlParameter
         val1(0) = New SqlParameter("@RegNo", SqlDbType.VarChar, 500)
         val1(0).Direction = ParameterDirection.Input
         val1(0).Value = tregno.Text.ToString()
         val1(1) = New SqlParameter("@FeeplanCode", SqlDbType.VarChar, 500)
         val1(1).Direction = ParameterDirection.Input
         val1(1).Value = current_feeplan
+        val1(2) = New SqlParameter("@Batch", SqlDbType.VarChar, 500)
+        val1(2).Direction = ParameterDirection.Input
+        val1(2).Value = current_batch
         Dim ds11 As New DataTable
         ds11 = enrcheck("sp_CheckFeePlanCodeRegNoMap", val1)
 

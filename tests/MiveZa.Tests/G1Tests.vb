@@ -86,7 +86,7 @@ Public Class G1Tests
     <Fact>
     Public Sub FeeCalculationSheetPrintsTheSheetLinesOfTheRegistration()
         Dim regno = NewRegistration()
-        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1')", regno)
+        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1', NULL)", regno)
         Exec("CALL sp_VerifyAndUpdatefeecalct(@p0)", regno)
         Dim eno = NewEnrolment(regno, "HY26", "S")
         Dim pdf = Path.Combine(Path.GetTempPath(), regno & ".pdf")

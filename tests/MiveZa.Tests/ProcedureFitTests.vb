@@ -248,7 +248,7 @@ Public Class ProcedureFitTests
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES " &
              "(@p0, 'TF', 60000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due'), " &
              "(@p0, 'TF', 10000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
-        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1')", regno)
+        Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1', NULL)", regno)
         MiveZa.global1.current_regno = regno
         Dim host = EmptyShell()
         Dim f3 As New MiveZa.feecalc3
