@@ -1336,7 +1336,7 @@ BEGIN
     SELECT p.eno, 'Error: no receipt id' AS descr FROM paymentsn p WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '';
 END $$
 
--- The sheet's instruments become the enrolment's payments.
+-- The sheet's instruments become the enrolment's payments, and the sheet's dues are paid (g1_paydues).
 DROP PROCEDURE IF EXISTS sp_copypayments $$
 CREATE PROCEDURE sp_copypayments(IN regno VARCHAR(25), IN eno VARCHAR(25))
 BEGIN
@@ -1350,6 +1350,7 @@ BEGIN
         SELECT p.insid, eno, p.mode, p.insno, p.dated, p.bank, p.amount, p.insdue, p.instax, p.category, p.grem, p.enteredby,
                p.centre, p.paydate, p.enteredon, p.payid, p.splitid, p.favour, p.receiptno, p.status
         FROM paymentsn p WHERE p.eno = regno;
+        CALL g1_paydues(eno, regno);
         DELETE FROM paymentsn WHERE paymentsn.eno = regno;
         SELECT CONCAT(n, ' instruments copied') AS result;
     END IF;
@@ -3181,8 +3182,24 @@ BEGIN
     WHERE q.regno = regno AND q.slno = (SELECT MAX(x.slno) FROM (SELECT * FROM feecalcrequest) x WHERE x.regno = regno);
 END $$
 
--- Collect dues: the entered instruments go into payments (and their dues are paid; when they hold the parts of a split,
--- so is the due split, whose date, Fee+Tax and mode splits keeps).
+-- A collection's dues are paid: those of the clubs its instruments (duesm, kept under src) were entered for, and,
+-- when they hold the parts of a split, the due split (its date, Fee+Tax and mode splits keeps under src).
+DROP PROCEDURE IF EXISTS g1_paydues $$
+CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
+BEGIN
+    UPDATE dues d JOIN duesm m ON m.eno = src AND m.clubid = d.clubid SET d.status = 'Paid'
+    WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
+    UPDATE dues d JOIN (SELECT x.clubid, MIN(x.duedate) AS dt, MIN(x.mode) AS mode,
+                               SUM(x.amount) + ROUND(SUM(x.amount) * MAX(IFNULL(x.strate, 0)) / 100) AS amt
+                        FROM dues x WHERE x.eno = eno AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY x.clubid) c
+        ON c.clubid <=> d.clubid
+    JOIN splits s ON s.eno = src AND g3_date(s.dt) = c.dt AND s.mode = c.mode AND ABS(s.amt - c.amt) <= 1
+    SET d.status = 'Paid'
+    WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
+      AND EXISTS (SELECT 1 FROM duesm m WHERE m.eno = src AND IFNULL(m.splitid, 0) > 0);
+END $$
+
+-- Collect dues: the entered instruments go into payments, and their dues are paid (g1_paydues).
 DROP PROCEDURE IF EXISTS sp_copypaymentsCD $$
 CREATE PROCEDURE sp_copypaymentsCD(IN regno VARCHAR(50))
 BEGIN
@@ -3191,16 +3208,7 @@ BEGIN
     SELECT p.insid, p.eno, p.mode, p.insno, p.dated, p.bank, p.amount, p.insdue, p.instax, p.category, p.grem, p.enteredby,
            p.centre, IFNULL(p.paydate, CURDATE()), p.enteredon, p.payid, p.splitid, p.favour, p.receiptno, p.status
     FROM paymentsn p WHERE p.eno = regno;
-    UPDATE dues d JOIN duesm m ON m.eno = d.eno AND m.clubid = d.clubid SET d.status = 'Paid'
-    WHERE d.eno = regno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
-    UPDATE dues d JOIN (SELECT x.clubid, MIN(x.duedate) AS dt, MIN(x.mode) AS mode,
-                               SUM(x.amount) + ROUND(SUM(x.amount) * MAX(IFNULL(x.strate, 0)) / 100) AS amt
-                        FROM dues x WHERE x.eno = regno AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY x.clubid) c
-        ON c.clubid <=> d.clubid
-    JOIN splits s ON s.eno = d.eno AND g3_date(s.dt) = c.dt AND s.mode = c.mode AND ABS(s.amt - c.amt) <= 1
-    SET d.status = 'Paid'
-    WHERE d.eno = regno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-      AND EXISTS (SELECT 1 FROM duesm m WHERE m.eno = regno AND IFNULL(m.splitid, 0) > 0);
+    CALL g1_paydues(regno, regno);
     DELETE FROM paymentsn WHERE paymentsn.eno = regno;
     DELETE FROM duesm WHERE duesm.eno = regno;
 END $$
