@@ -6370,7 +6370,7 @@ BEGIN
     SELECT CONCAT(ROW_COUNT(), ' messages deleted') AS result;
 END $$
 
--- SMS2: mobile numbers of the registrations of a result category (count in col 0).
+-- SMS2: mobile numbers of the registrations of a result category (count in col 0; no row when none).
 DROP PROCEDURE IF EXISTS sp_getmobilesforxml1 $$
 CREATE PROCEDURE sp_getmobilesforxml1(IN td1 VARCHAR(10), IN td2 VARCHAR(10), IN centre VARCHAR(500),
     IN class VARCHAR(500), IN category VARCHAR(50))
@@ -6390,7 +6390,7 @@ BEGIN
                      AND NOT EXISTS (SELECT 1 FROM enrollment e WHERE e.regno = r.regno)
                 WHEN 'Not Selected' THEN r.result = 'Not Selected'
                 ELSE 1 END;
-    SELECT COUNT(*) AS mobiles FROM smsselection;
+    SELECT COUNT(*) AS mobiles FROM smsselection HAVING COUNT(*) > 0;
 END $$
 
 -- scheduleSMS "Send Now": queues to each seated student the seat message of the test date and centre.
