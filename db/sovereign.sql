@@ -7460,6 +7460,7 @@ BEGIN
         SELECT p.insid, p.eno, p.mode, p.insno, p.dated, p.bank, p.amount, p.insdue, p.instax, p.category, p.grem, p.enteredby,
                p.centre, p.paydate, p.enteredon, p.payid, p.splitid, p.favour, p.receiptno, p.status
         FROM paymentsn p WHERE p.eno = regno;
+        CALL g1_paydues(regno, regno);
         DELETE FROM paymentsn WHERE paymentsn.eno = regno;
         DELETE FROM duesm WHERE duesm.eno = regno;
         SELECT CONCAT(n, ' instruments saved') AS result;

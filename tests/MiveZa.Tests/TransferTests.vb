@@ -93,17 +93,33 @@ Public Class TransferTests
     End Sub
 
     ''' <summary>Finalise > Transfer of the approved fee-plan transfer: the new dues fall on the plan's days from today
-    ''' (day 0 today, day 90 in 90 days), as transfer8 lists them.</summary>
+    ''' (day 0 today, day 90 in 90 days), as transfer8 lists them, and end Paid when transfer9 collects them.</summary>
     <Fact>
-    Public Sub FinalisedFeePlanTransferDatesTheDuesByThePlansDays()
+    Public Sub FinalisedFeePlanTransferDatesTheDuesByThePlansDaysAndCollectsThem()
         Dim eno As String = Nothing
         Dim shell = EditEnrolment(eno)
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sfeeplan, dfeeplan, status, ron, aon) " &
              "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'FP1', 'HY1001FP1', 'Approved', NOW(), NOW())", eno)
         PlannedDues(eno)
         Click(Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single(), "TransferToolStripMenuItem1")
-        Dim grid = Find(Of DataGridView)(Pane(shell, "SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single(), "dgschol")
+        Dim t8 = Pane(shell, "SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
+        Dim grid = Find(Of DataGridView)(t8, "dgschol")
         Assert.Equal({Today.ToString("yyyy-MM-dd"), Today.AddDays(90).ToString("yyyy-MM-dd")}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)))
+        Find(Of Button)(t8, "Button2").PerformClick()
+        Pump()
+        Dim t9 = Pane(shell, "SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
+        Dim g = Find(Of DataGridView)(t9, "dgschol1")
+        For i = 0 To 1
+            g.Item(5, i).Value = g.Item(1, i).Value
+            g.Item(6, i).Value = {"DD", "PDC"}(i)
+            g.Item(7, i).Value = Today.AddDays(90 * i).ToString("dd-MM-yyyy")
+            g.Item(8, i).Value = "55010" & i
+            g.Item(9, i).Value = CType(g.Columns(9), DataGridViewComboBoxColumn).Items(0)
+            g.Item(10, i).Value = "Local"
+        Next
+        Find(Of Button)(t9, "Button2").PerformClick()
+        Pump()
+        Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
     End Sub
 
 End Class
