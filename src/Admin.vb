@@ -316,14 +316,23 @@ Public Class Admin
             End If
         ElseIf Label1.Text = "Cancel Dues" Then
             Dim strAppdeny As String
-            If e.ColumnIndex = 0 Then
-                strAppdeny = InputBox("Enter Remark", "Approval Remark")
-                If Trim(strAppdeny) = "" Then
-                    MsgBox("Please enter Approval remark.")
-                    Exit Sub
+            If e.ColumnIndex = 0 Or e.ColumnIndex = 1 Then
+                If e.ColumnIndex = 0 Then
+                    strAppdeny = InputBox("Enter Remark", "Approval Remark")
+                    If Trim(strAppdeny) = "" Then
+                        MsgBox("Please enter Approval remark.")
+                        Exit Sub
+                    End If
+                    ' The prefix takes 9 of the 50 characters of @rem, leaving 41 for the remark.
+                    strAppdeny = "APPROVED-" & strAppdeny
+                Else
+                    strAppdeny = InputBox("Enter Remark", "Denial Remark")
+                    If Trim(strAppdeny) = "" Then
+                        MsgBox("Please enter Denial remark.")
+                        Exit Sub
+                    End If
+                    strAppdeny = "Denied-" & strAppdeny
                 End If
-                ' The prefix takes 9 of the 50 characters of @rem, leaving 41 for the remark.
-                strAppdeny = "APPROVED-" & strAppdeny
                 Dim param(2) As SqlParameter
                 param(0) = New SqlParameter("@eno", SqlDbType.VarChar, 25)
                 param(0).Direction = ParameterDirection.Input
@@ -342,15 +351,6 @@ Public Class Admin
                 If DT2.Rows.Count > 0 Then
                     MsgBox(DT2.Rows(0)(0).ToString)
                 End If
-            ElseIf e.ColumnIndex = 1 Then
-                strAppdeny = InputBox("Enter Remark", "Denial Remark")
-                If Trim(strAppdeny) = "" Then
-                    MsgBox("Please enter Denial remark.")
-                    Exit Sub
-                End If
-                strAppdeny = "Denied-" & strAppdeny
-                Dim DT2 As DataTable = enrcheck("delduepay_t", {New SqlParameter("@eno", dgadmin.Item(4, e.RowIndex).Value.ToString), New SqlParameter("@user", DEFAULTUSER.Split("-")(0)), New SqlParameter("@rem", SqlDbType.VarChar, 50) With {.Value = strAppdeny}})
-                If DT2.Rows.Count > 0 Then MsgBox(DT2.Rows(0)(0).ToString)
             ElseIf e.ColumnIndex = 2 Then
                 SplitContainer1.Panel2.Controls.Clear()
                 SplitContainer1.Panel1.Controls.Clear()
