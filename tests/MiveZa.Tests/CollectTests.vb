@@ -10,10 +10,7 @@ Public Class CollectTests
         SignIn()
         eno = NewEnrolment(NewRegistration("8", "C", "M"), "HY28", "C")
         UnpaidDues(eno, secondMode:="DD")
-        Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = OpenItem("EditToolStripMenuItem")
-        answer.Stop()
-        enr = Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single()
+        enr = EditEnrolment(eno)
         Click(enr, "CollectDuesToolStripMenuItem")
         Return Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
     End Function
@@ -23,15 +20,7 @@ Public Class CollectTests
         Find(Of Button)(dues, "Button2").PerformClick()
         Pump()
         Dim fees = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Last()
-        Dim g = Find(Of DataGridView)(fees, "dgschol1")
-        For i = 0 To g.RowCount - 1
-            g.Item(5, i).Value = g.Item(1, i).Value
-            g.Item(6, i).Value = "DD"
-            g.Item(7, i).Value = DateTime.Today.ToString("dd-MM-yyyy")
-            g.Item(8, i).Value = "61010" & i
-            g.Item(9, i).Value = CType(g.Columns(9), DataGridViewComboBoxColumn).Items(0)
-            g.Item(10, i).Value = "Local"
-        Next
+        FillInstruments(Find(Of DataGridView)(fees, "dgschol1"), "61010")
         Find(Of Button)(fees, "Button2").PerformClick()
         Pump()
         Assert.True(Messages.Contains("Successfully submitted."), String.Join(" | ", Messages))
@@ -59,19 +48,7 @@ Public Class CollectTests
     Public Sub SplitDueEndsPaidWhenItsPartsAreCollected()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = OpenCollectDues(eno, enr)
-        Find(Of DataGridView)(dues, "dgschol").Item(0, 1).Value = True
-        Typed = Function(prompt) "2"
-        Find(Of Button)(dues, "Button5").PerformClick()
-        Pump()
-        Typed = Nothing
-        Dim split = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.collectdues1)().Single()
-        Dim parts = Find(Of DataGridView)(split, "dgschol")
-        For i = 0 To 1
-            parts.Item(0, i).Value = "DD"
-            parts.Item(1, i).Value = CType(parts.Columns(1), DataGridViewComboBoxColumn).Items(0)
-            parts.Item(2, i).Value = {"2900", "3000"}(i)
-        Next
-        Find(Of Button)(split, "Button6").PerformClick()
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "2900", "3000")
         Assert.Equal(3, Find(Of DataGridView)(dues, "dgschol").RowCount)
         Assert.Equal("Due", Scalar("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno))
         Collect(dues)

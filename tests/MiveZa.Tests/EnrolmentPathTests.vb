@@ -30,13 +30,9 @@ Public Class EnrolmentPathTests
     ''' when split, an instrument a row, the sheet submitted, L1-approved by another user and finalised; the enrolment.</summary>
     Private Shared Function Enrol(ByRef chosen As String, split As Boolean) As String
         Dim regno = G1.NewRegistration()
-        Dim home = OpenHome()
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try
-            Click(home, "NewToolStripMenuItem1")
-            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-            Find(Of TextBox)(scr, "tregno").Text = regno
-            Pump()
+            Dim scr = EnterRegistration(regno)
             Find(Of ComboBox)(scr, "cmbprog").Text = "1001"
             Pump()
             Find(Of Button)(scr, "Button1").PerformClick()
@@ -54,40 +50,17 @@ Public Class EnrolmentPathTests
             Dim calc = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.feecalc3)().Single()
             Dim plan = Find(Of DataGridView)(calc, "dgschol").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(4).Value & " " & r.Cells(10).Value)
             Assert.Equal({"DD 47200", "PDC 41300"}, plan)
-            If split Then
-                Find(Of DataGridView)(calc, "dgschol").Item(0, 1).Value = True
-                Typed = Function(prompt) "2"
-                Find(Of Button)(calc, "Button5").PerformClick()
-                Pump()
-                Typed = Nothing
-                Dim parts = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc4)().Single()
-                Dim pg = Find(Of DataGridView)(parts, "dgschol")
-                For i = 0 To 1
-                    pg.Item(0, i).Value = "PDC"
-                    pg.Item(1, i).Value = CType(pg.Columns(1), DataGridViewComboBoxColumn).Items(0)
-                    pg.Item(2, i).Value = {"20000", "21300"}(i)
-                Next
-                Find(Of Button)(parts, "Button6").PerformClick()
-                Pump()
-            End If
+            If split Then SplitSecondDue(Of MiveZa.feecalc4)(calc, "PDC", "20000", "21300")
             Find(Of Button)(calc, "Button2").PerformClick()
             Pump()
             Dim f5 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Single()
-            Dim g = Find(Of DataGridView)(f5, "dgschol1")
-            For i = 0 To g.RowCount - 1
-                g.Item(5, i).Value = g.Item(1, i).Value
-                g.Item(6, i).Value = If(i = 0, "DD", "PDC")
-                g.Item(7, i).Value = DateTime.Today.AddDays(If(i = 0, 0, 90)).ToString("dd-MM-yyyy")
-                g.Item(8, i).Value = "77010" & i
-                g.Item(9, i).Value = CType(g.Columns(9), DataGridViewComboBoxColumn).Items(0)
-                g.Item(10, i).Value = "Local"
-            Next
+            FillInstruments(Find(Of DataGridView)(f5, "dgschol1"), "77010", "PDC", 90)
             Find(Of Button)(f5, "Button2").PerformClick()
             ClickOpeningPdf(Sub() Find(Of Button)(f5, "Button1").PerformClick())
             Assert.Contains("Successfully submitted.", Messages)
         Finally
             answer.Stop()
-            home.Close()
+            DefaultForm("Home").Close()
         End Try
         Dim approvals = G1.OpenApprovals()
         Dim remark = AnswerInputBox("Approve Request", "Sheet verified")

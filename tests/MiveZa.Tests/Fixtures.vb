@@ -262,4 +262,56 @@ Public Module Fixtures
         Return f
     End Function
 
+    ''' <summary>Home's Enrollment > New (<see cref="OpenItem"/>) with the registration entered: the input screen in the
+    ''' shell.</summary>
+    Public Function EnterRegistration(regno As String) As MiveZa.escreen1
+        OpenItem("NewToolStripMenuItem1")
+        Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
+        Find(Of TextBox)(scr, "tregno").Text = regno
+        Pump()
+        Return scr
+    End Function
+
+    ''' <summary>Home > Enrollment > Edit for the enrolment (<see cref="OpenItem"/>): the enrolment screen in the shell's
+    ''' upper left pane.</summary>
+    Public Function EditEnrolment(eno As String) As MiveZa.enrscr1
+        Dim answer = AnswerInputBox("Enrollment Edit", eno)
+        OpenItem("EditToolStripMenuItem")
+        answer.Stop()
+        Return Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single()
+    End Function
+
+    ''' <summary>Fills an instrument grid (feecalc5's or transfer9's dgschol1) an instrument a row: the row's amount, a DD
+    ''' of today in the first row and a <paramref name="mode"/> dated <paramref name="days"/> from today in the others,
+    ''' numbered the prefix and the row, of the first bank, Local.</summary>
+    Public Sub FillInstruments(g As DataGridView, prefix As String, Optional mode As String = "DD", Optional days As Integer = 0)
+        For i = 0 To g.RowCount - 1
+            g.Item(5, i).Value = g.Item(1, i).Value
+            g.Item(6, i).Value = If(i = 0, "DD", mode)
+            g.Item(7, i).Value = DateTime.Today.AddDays(If(i = 0, 0, days)).ToString("dd-MM-yyyy")
+            g.Item(8, i).Value = prefix & i
+            g.Item(9, i).Value = CType(g.Columns(9), DataGridViewComboBoxColumn).Items(0)
+            g.Item(10, i).Value = "Local"
+        Next
+    End Sub
+
+    ''' <summary>Splits the due in the second row of the screen's dgschol in two (Button5, 2 typed): the split screen beside
+    ''' it (<typeparamref name="T"/>) takes a part a row, in the mode, of the first bank and of that amount, and is done (Button6).</summary>
+    Public Sub SplitSecondDue(Of T As Form)(screen As Form, mode As String, first As String, second As String)
+        Find(Of DataGridView)(screen, "dgschol").Item(0, 1).Value = True
+        Typed = Function(prompt) "2"
+        Find(Of Button)(screen, "Button5").PerformClick()
+        Pump()
+        Typed = Nothing
+        Dim split = Pane("SplitContainer1", True).Controls.OfType(Of T)().Single()
+        Dim parts = Find(Of DataGridView)(split, "dgschol")
+        For i = 0 To 1
+            parts.Item(0, i).Value = mode
+            parts.Item(1, i).Value = CType(parts.Columns(1), DataGridViewComboBoxColumn).Items(0)
+            parts.Item(2, i).Value = {first, second}(i)
+        Next
+        Find(Of Button)(split, "Button6").PerformClick()
+        Pump()
+    End Sub
+
 End Module

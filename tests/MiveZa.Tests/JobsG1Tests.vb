@@ -22,12 +22,7 @@ Public Class JobsG1Tests
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Friend Shared Function NewRegistration() As String
         MiveZa.global1.SetConnections()
-        Dim regno = "26HY04" & Unique()
-        Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
-             "candidatemailid, address, city, pin, state, regcentre, result, regdate) VALUES (@p0, @p1, 'Latha Reddy', 'Ravi Reddy', " &
-             "'2011-05-04', 'F', '09', '9876500022', 'latha@example.com', '2 Hill Road', 'Hyderabad', '500001', 'Telangana::TS', 'HY', 'SEL', NOW())",
-             regno, "S" & regno.Substring(6))
-        Return regno
+        Return Fixtures.NewRegistration("8", "S", "F", "Latha Reddy", "Ravi Reddy", "9876500022", "latha@example.com", "2 Hill Road", "Telangana::TS")
     End Function
 
     ''' <summary>An enrolment of the registration; its 13-character number.</summary>
@@ -159,16 +154,6 @@ Public Class JobsG1Tests
     ''' <summary>The academic year escreen1 selects (next year from September).</summary>
     Private Shared Function Ay() As String
         Return CStr(If(DateTime.Today.Month > 8, DateTime.Today.Year + 1, DateTime.Today.Year))
-    End Function
-
-    ''' <summary>Home's Enrollment > New with the registration entered: the input screen in the shell.</summary>
-    Private Shared Function EnterRegistration(regno As String) As MiveZa.escreen1
-        Dim home = OpenHome()
-        Click(home, "NewToolStripMenuItem1")
-        Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-        Find(Of TextBox)(scr, "tregno").Text = regno
-        Ui.Pump()
-        Return scr
     End Function
 
     ''' <summary>S7 and S9: the fee plan screen opens on the plan of an acknowledged pending form, and on that of a sheet to redo.</summary>

@@ -7,27 +7,10 @@ Imports System.Reflection
 ''' </summary>
 Public Class JobsG1bTests
 
-    Private Shared Function Unique() As String
-        Threading.Thread.Sleep(2)
-        Return DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "6")
-    End Function
-
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
         Ui.SignIn()
         Return Fixtures.NewRegistration("6", "S", "F", "Meena Devi Iyer", "Raman Iyer", "9876500033", "meena@example.com", "3 Lake View", "Telangana::TS")
-    End Function
-
-    ''' <summary>Home's Enrollment > New with the registration entered: the input screen in the shell.</summary>
-    Private Shared Function EnterRegistration(regno As String) As MiveZa.escreen1
-        Dim home = DefaultForm("Home")
-        home.Show()
-        Ui.Pump()
-        Click(home, "NewToolStripMenuItem1")
-        Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-        Find(Of TextBox)(scr, "tregno").Text = regno
-        Ui.Pump()
-        Return scr
     End Function
 
     ''' <summary>S2: an enrolled registration is refused with its enrolment number; while a payment of it has no
@@ -35,9 +18,7 @@ Public Class JobsG1bTests
     <Fact>
     Public Sub EnrolledRegistrationIsRefusedOrOpensItsPaymentsWhileAReceiptIsMissing()
         Dim regno = NewRegistration()
-        Dim eno = "HY26" & Unique().Substring(4)
-        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
-             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
+        Dim eno = NewEnrolment(regno, "HY26", "S")
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, receiptno) VALUES (@p0, @p0, 'DD', '730001', CURDATE(), 23600, 'RT-73')", eno)
         Exec("INSERT INTO dues (eno, feehead, feecategory, favour, amount, strate, duedate, mode, status) " &
              "VALUES (@p0, 'CF', 'Course Fee', 'FL', 20000, 18, CURDATE(), 'DD', 'Due')", eno)
@@ -111,7 +92,7 @@ Public Class JobsG1bTests
     <Fact>
     Public Sub EApplicationListsTheBanksAndCloses()
         Ui.SignIn()
-        Dim answer = AnswerInputBox("e Registration ID", "EA" & Unique())
+        Dim answer = AnswerInputBox("e Registration ID", Unique("EA"))
         Dim f As New MiveZa.eApplication
         Try
             f.Show()

@@ -109,10 +109,7 @@ Public Class JobsG2Tests
     <Fact>
     Public Sub TestDateAllowsARegIdOnlyForTheClassOfItsProgramme()
         Dim home = G1.OpenHome()
-        Dim td = DateTime.Today.AddDays(8)
-        Exec("INSERT IGNORE INTO programs (programcode, programname, class) VALUES ('9001', 'Foundation Class 10', '10')")
-        Exec("INSERT IGNORE INTO testcentres (tccode, tcname, controlcentre) VALUES ('901', 'Hyderabad Test Centre', 'HY')")
-        Exec("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname, testfee) VALUES ('9001', '901', @p0, 'NSAT', 650)", td)
+        Dim td = Schedule(8)
         Try
             Dim f = Open(home, "NewToolStripMenuItem")
             Find(Of TextBox)(f, "txtPrg").Text = "9001"

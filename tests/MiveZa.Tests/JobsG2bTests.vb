@@ -20,11 +20,8 @@ Public Class JobsG2bTests
         Dim eno = Unique("G2T")
         Exec("INSERT INTO enrollment (eno, regno, cstudy, enrdate) VALUES (@p0, @p0, 'HY', NOW())", eno)
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, status) VALUES (@p0, 'HY', 'SC', 'Approved')", eno)
-        MiveZa.global1.current_eno = eno
-        Dim shell = Host()
-        Dim enr As New MiveZa.enrscr1 With {.TopLevel = False}
-        Pane(shell, "SplitContainer1", False).Controls.Add(enr)
-        enr.Show()
+        Dim enr = OpenEnrolment(eno, eno)
+        Dim shell = Ui.Shell()
         Typed = Function(prompt) "1180"
         Click(enr, "TransferToolStripMenuItem1")
         Typed = Nothing
@@ -116,11 +113,7 @@ Public Class JobsG2bTests
     <Fact>
     Public Sub InstrumentScreenTotalsTheAmountsEntered()
         SignIn()
-        Dim eno = Unique("G2C")
-        Exec("INSERT INTO enrollment (eno, regno, cstudy, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', 'FP1', NOW())", eno)
-        UnpaidDues(eno)
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = eno
+        EnrolWithDues("G2C")
         Dim dues As New MiveZa.Collectdues
         dues.Show()
         Pump()

@@ -194,9 +194,7 @@ Public Class JobsG3aTests
         Dim grid = Find(Of DataGridView)(f, "dgschol1")
         If grid.RowCount = 0 Then Find(Of Button)(f, "bend").PerformClick()
         For Each cell In {New With {.Col = 1, .Text = eno}, New With {.Col = 3, .Text = "SOLRENOR"}, New With {.Col = 7, .Text = "03022026"}}
-            grid.Item(cell.Col, 0).Value = cell.Text
-            grid.CurrentCell = grid.Item(cell.Col, 0)
-            f.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {grid, New DataGridViewCellEventArgs(cell.Col, 0)})
+            Type(f, "dgschol1", cell.Col, 0, cell.Text)
         Next
         Assert.Equal({"Kiran Rao", "2026-02-03"}, {grid.Item(2, 0).Value, grid.Item(7, 0).Value})
         Find(Of Button)(f, "bend").PerformClick()
@@ -212,11 +210,8 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub BankMasterAdjustmentIsSavedForTheStatementDateAndOverwrittenOnYes()
         Dim acno = Unique("9190")
-        Dim host = OpenItem("FinanceToolStripMenuItem2", newHome:=True)
         Exec("CALL spf_insertbankmaster(@p0, 'SOLRENOR Ltd', 'NEFT', 'Fee', 'Axis Bank', 'Ameerpet')", acno)
-        Dim split = CType(host.Controls.Find("SplitContainer1", True)(0), SplitContainer)
-        Click(split.Panel1.Controls.OfType(Of MiveZa.MISF).Single(), "BankMasterToolStripMenuItem")
-        Dim f = split.Panel2.Controls.OfType(Of MiveZa.FbankMaster).Single()
+        Dim f = JobsG4Tests.Mis("BankMasterToolStripMenuItem")
         Find(Of Button)(f, "Button5").PerformClick()
         Find(Of ComboBox)(f, "cmb_acnum").SelectedItem = acno
         Find(Of DateTimePicker)(f, "dtp_valuedt").Value = New Date(2020, 1, 11)
@@ -265,9 +260,7 @@ Public Class JobsG3aTests
         Find(Of Button)(dues, "Button2").PerformClick()
         Dim fees = Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5).Single()
         Dim grid = Find(Of DataGridView)(fees, "dgschol1")
-        grid.Item(6, 0).Value = "NEFT"
-        grid.CurrentCell = grid.Item(6, 0)
-        fees.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fees, {grid, New DataGridViewCellEventArgs(6, 0)})
+        Type(fees, "dgschol1", 6, 0, "NEFT")
         Dim neft = Pane(host, "SplitContainer2", False).Controls.OfType(Of MiveZa.NEFT).Single()
         Assert.False(grid.Enabled)
         Find(Of Button)(neft, "Button1").PerformClick()

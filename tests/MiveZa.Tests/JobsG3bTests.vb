@@ -11,54 +11,34 @@ Public Class JobsG3bTests
         MiveZa.global1.SetConnections()
     End Sub
 
-    ''' <summary>A batch of centre HY for class 09 with one enrolment that owes part of its fee.</summary>
-    Private Shared Function BatchWithDues(prefix As String, ByRef eno As String) As String
-        eno = JobsG4Tests.Student()
-        Dim batch = prefix & eno.Substring(eno.Length - 8)
-        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', @p1, '2026', @p0)", batch, JobsG4Tests.Programme())
-        Exec("UPDATE enrollment SET batchcode = @p0 WHERE eno = @p1", batch, eno)
-        Return batch
+    ''' <summary>The menu item's screen prints the batch chosen in it (Button3): the text of the PDF it writes (the batch
+    ''' and the name's end).</summary>
+    Private Shared Function PrintBatch(item As String, batch As String, name As String) As String
+        Dim f = OpenItem(item)
+        Dim pdf = Path.GetTempPath() & batch & name
+        If File.Exists(pdf) Then File.Delete(pdf)
+        JobsG4Tests.ChooseBatch(f, batch)
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+        Return PdfText(pdf)
     End Function
-
-    ''' <summary>Chooses centre HY and class 09 as the user does (the batches load when the class box is left).</summary>
-    Private Shared Sub ChooseBatch(f As Form, batch As String)
-        Find(Of ComboBox)(f, "cmbcentre").Text = "HY"
-        Dim cls = Find(Of ComboBox)(f, "cmbclass")
-        cls.SelectedItem = "09"
-        JobsG4Tests.Raise(cls, "OnLostFocus", EventArgs.Empty)
-        Dim batches = Find(Of ComboBox)(f, "cmbbatch")
-        Assert.Contains(batch, batches.Items.Cast(Of Object).Select(Function(o) o.ToString()))
-        batches.SelectedItem = batch
-    End Sub
 
     <Fact>
     Public Sub DemandNoteMegacosmPrintsWhatTheBatchStillOwes()
         Dim eno As String = Nothing
-        Dim batch = BatchWithDues("HY-D", eno)
+        Dim batch = JobsG4Tests.BatchOf("HY-D", eno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate) VALUES (@p0, 'TF', 50000, 0, @p1)", eno, Today.AddDays(10))
         JobsG4Tests.Payment(eno, eno & "D1", "DD", 20000)
-        Dim f = OpenItem("DemandNoteMegacosmToolStripMenuItem")
-        Dim pdf = Path.GetTempPath() & batch & "_DemandNote.pdf"
-        If File.Exists(pdf) Then File.Delete(pdf)
-        ChooseBatch(f, batch)
-        Find(Of Button)(f, "Button3").PerformClick()
-        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
-        Assert.Matches(eno & ".*Asha Nair.*50000.*20000.*30000", PdfText(pdf))
+        Assert.Matches(eno & ".*Asha Nair.*50000.*20000.*30000", PrintBatch("DemandNoteMegacosmToolStripMenuItem", batch, "_DemandNote.pdf"))
     End Sub
 
     <Fact>
     Public Sub TaxDifferenceDemandPrintsTheBatchsDifferences()
         Dim eno As String = Nothing
-        Dim batch = BatchWithDues("HY-X", eno)
+        Dim batch = JobsG4Tests.BatchOf("HY-X", eno)
         JobsG4Tests.Payment(eno, eno & "X1", "DD", 11500, instax:=15)
         Dim owed = Scalar("SELECT difference FROM strdt1 WHERE enrollmentno = @p0", eno)
-        Dim f = OpenItem("STDifferenceDemandToolStripMenuItem")
-        Dim pdf = Path.GetTempPath() & batch & "_strd.pdf"
-        If File.Exists(pdf) Then File.Delete(pdf)
-        ChooseBatch(f, batch)
-        Find(Of Button)(f, "Button3").PerformClick()
-        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
-        Assert.Matches(eno & ".*Asha Nair.* " & CDec(owed).ToString("0"), PdfText(pdf))
+        Assert.Matches(eno & ".*Asha Nair.* " & CDec(owed).ToString("0"), PrintBatch("STDifferenceDemandToolStripMenuItem", batch, "_strd.pdf"))
     End Sub
 
     <Fact>
@@ -205,22 +185,8 @@ Public Class JobsG3bTests
         Finally
             pick.Stop()
         End Try
-        Assert.True(IO.File.Exists(file), String.Join(" | ", Messages))
-        Using p As New OfficeOpenXml.ExcelPackage(New FileInfo(file))
-            Dim ws = p.Workbook.Worksheets(1)
-            Dim headers = Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) ws.Cells(1, c).Text).ToList()
-            Dim row = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(r) ws.Cells(r, headers.IndexOf("axisb_txn_id") + 1).Text.Contains(txn))
-            Assert.Contains("4700", ws.Cells(row, headers.IndexOf("credit_amount") + 1).Text)
-        End Using
+        Assert.Contains("4700", JobsG4Tests.Row(JobsG4Tests.Sheet(txn & ".xlsx"), "axisb_txn_id", txn)("credit_amount"))
     End Sub
-
-    ''' <summary>Home > Enrollment > Edit for the enrolment: the shell with the enrolment screen in its upper left pane.</summary>
-    Private Shared Function EditEnrolment(eno As String) As MiveZa.enrscr1
-        Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = OpenItem("EditToolStripMenuItem")
-        answer.Stop()
-        Return Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single()
-    End Function
 
     <Fact>
     Public Sub ReplacementsShowTheReceiptOfTheEnrolmentsReplacements()

@@ -77,6 +77,27 @@ Public Class JobsG4Tests
              insid, eno, mode, insid.Substring(insid.Length - 6), Today, bank, amount, category, status, If(instax, DBNull.Value))
     End Sub
 
+    ''' <summary>A batch of centre HY for the class 09 programme, named the prefix and the tail of a new enrolment
+    ''' (<see cref="Student"/>) that it holds; its name.</summary>
+    Friend Shared Function BatchOf(prefix As String, ByRef eno As String) As String
+        eno = Student()
+        Dim batch = prefix & eno.Substring(eno.Length - 8)
+        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', @p1, '2026', @p0)", batch, Programme())
+        Exec("UPDATE enrollment SET batchcode = @p0 WHERE eno = @p1", batch, eno)
+        Return batch
+    End Function
+
+    ''' <summary>Chooses centre HY and class 09 as the user does (the batches load when the class box is left), then the batch.</summary>
+    Friend Shared Sub ChooseBatch(f As Form, batch As String)
+        Find(Of ComboBox)(f, "cmbcentre").Text = "HY"
+        Dim cls = Find(Of ComboBox)(f, "cmbclass")
+        cls.SelectedItem = "09"
+        Raise(cls, "OnLostFocus", EventArgs.Empty)
+        Dim batches = Find(Of ComboBox)(f, "cmbbatch")
+        Assert.Contains(batch, batches.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        batches.SelectedItem = batch
+    End Sub
+
     ''' <summary>Raises a protected event method of a control (OnLostFocus, OnCellClick …) as the user's action does.</summary>
     Friend Shared Sub Raise(c As Control, method As String, e As EventArgs)
         c.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
@@ -452,19 +473,10 @@ Public Class JobsG4Tests
 
     <Fact>
     Public Sub StudentListExportsTheBatchOfTheCentreAndClass()
-        Dim eno = Student()
-        Dim batch = "HY-L" & eno.Substring(eno.Length - 6)
-        Exec("INSERT INTO AdminBatches (CentreCode, ProgramCode, Years, BatchName) VALUES ('HY', @p1, '2026', @p0)", batch, Programme())
-        Exec("UPDATE enrollment SET batchcode = @p0 WHERE eno = @p1", batch, eno)
+        Dim eno As String = Nothing
+        Dim batch = BatchOf("HY-L", eno)
         Dim f = OpenItem("DetailsToolStripMenuItem1", "BAX")
-        Dim centre = Find(Of ComboBox)(f, "cmbcentre")
-        centre.SelectedItem = "HY"
-        Dim cls = Find(Of ComboBox)(f, "cmbclass")
-        cls.SelectedItem = "09"
-        Raise(cls, "OnLostFocus", EventArgs.Empty)
-        Dim batches = Find(Of ComboBox)(f, "cmbbatch")
-        Assert.Contains(batch, batches.Items.Cast(Of Object).Select(Function(o) o.ToString()))
-        batches.SelectedItem = batch
+        ChooseBatch(f, batch)
         Clear("ExportClassBatch.xlsx")
         Find(Of Button)(f, "Button3").PerformClick()
         Pump()
@@ -777,12 +789,8 @@ Public Class JobsG4Tests
         Exec("UPDATE registration SET dateofbirth = '2011-07-14', fathername = 'Gopal Nair', candidatemailid = 'asha@example.com', city = 'Kochi' WHERE regno = @p0", "R" & eno)
         Exec("INSERT INTO schools (schoolname, city, pin, board) VALUES (@p0, 'Kochi', '682001', 'CBSE')", school)
         Dim id = Scalar("SELECT schoolid FROM schools WHERE schoolname = @p0", school)
-        Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = OpenItem("EditToolStripMenuItem")
-        answer.Stop()
-        Dim enr = Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single()
-        Click(enr, "EditDetailsToolStripMenuItem")
-        Dim f = Pane(shell, "SplitContainer2", True).Controls.OfType(Of MiveZa.Updatedetails)().Single()
+        Click(EditEnrolment(eno), "EditDetailsToolStripMenuItem")
+        Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.Updatedetails)().Single()
         Assert.Equal("Asha Nair", Find(Of TextBox)(f, "tcname").Text)
         Assert.Equal("14072011", Find(Of TextBox)(f, "tdob").Text)
         Assert.Equal("Gopal Nair", Find(Of TextBox)(f, "tfname").Text)
@@ -795,17 +803,12 @@ Public Class JobsG4Tests
     <Fact>
     Public Sub TransferOfTheProgrammeOffersTheProgrammesToMoveTo()
         Dim eno = Student()
-        Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = OpenItem("EditToolStripMenuItem")
-        answer.Stop()
-        Dim enr = Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single()
-        Click(enr, "TransferToolStripMenuItem")
-        Dim split2 = CType(shell.Controls.Find("SplitContainer2", True)(0), SplitContainer)
-        Dim kind = split2.Panel1.Controls.OfType(Of MiveZa.transfer2)().Single()
+        Click(EditEnrolment(eno), "TransferToolStripMenuItem")
+        Dim kind = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.transfer2)().Single()
         Find(Of RadioButton)(kind, "rbprogram").Checked = True
         ' the shell keeps this pane collapsed to a sliver, where a button takes no PerformClick; the click is raised
         Raise(Find(Of Button)(kind, "Button2"), "OnClick", EventArgs.Empty)
-        Dim request = split2.Panel2.Controls.OfType(Of MiveZa.transfer3)().Single()
+        Dim request = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer3)().Single()
         Assert.Equal("HY", Find(Of ComboBox)(request, "cmbcentre").Text)
         Dim programs = Find(Of ComboBox)(request, "cmbprogram")
         Assert.True(programs.Enabled)

@@ -11,13 +11,7 @@ Public Class ReadbackTests
         Dim regno = NewRegistration("7", "S", "F", "Nisha Rao")
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try
-            Dim home = DefaultHome()
-            home.Show()
-            Ui.Pump()
-            Click(home, "NewToolStripMenuItem1")
-            Dim scr = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.escreen1)().Single()
-            Find(Of TextBox)(scr, "tregno").Text = regno
-            Ui.Pump()
+            Dim scr = EnterRegistration(regno)
             Find(Of ComboBox)(scr, "cmbprog").Text = "1001"
             Ui.Pump()
             Find(Of Button)(scr, "Button2").PerformClick()
@@ -89,12 +83,9 @@ Public Class ReadbackTests
     Public Sub PaymentsPaneOfAnEnrolmentWithoutPaymentsListsNone()
         Ui.SignIn()
         Dim eno = EnrolWithDues("RB")
-        Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = OpenItem("EditToolStripMenuItem")
-        answer.Stop()
         Try
-            Click(Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single(), "DuesAndPaymentsToolStripMenuItem")
-            Dim pays = Pane(shell, "SplitContainer2", True).Controls.OfType(Of MiveZa.Insids)().Single()
+            Click(EditEnrolment(eno), "DuesAndPaymentsToolStripMenuItem")
+            Dim pays = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.Insids)().Single()
             Assert.Empty(Find(Of DataGridView)(pays, "dgschol1").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow))
             Assert.Equal("Total rows 0", Find(Of Label)(pays, "lstat1").Text)
         Finally

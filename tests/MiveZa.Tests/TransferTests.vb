@@ -4,15 +4,12 @@
 ''' </summary>
 Public Class TransferTests
 
-    ''' <summary>Home > Enrollment > Edit of a new enrolment (fee plan FP1); the shell.</summary>
-    Private Shared Function EditEnrolment(ByRef eno As String) As Form
+    ''' <summary>Home > Enrollment > Edit of a new enrolment (fee plan FP1); the enrolment screen.</summary>
+    Private Shared Function EditEnrolment(ByRef eno As String) As MiveZa.enrscr1
         SignIn()
         eno = NewEnrolment(NewRegistration("7", "T", "Male"), "HY22", "T")
         Exec("UPDATE enrollment SET feeplancode = 'FP1' WHERE eno = @p0", eno)
-        Dim answer = AnswerInputBox("Enrollment Edit", eno)
-        Dim shell = OpenItem("EditToolStripMenuItem")
-        answer.Stop()
-        Return shell
+        Return Fixtures.EditEnrolment(eno)
     End Function
 
     ''' <summary>The planned dues of the new plan, as transfer4 saves them.</summary>
@@ -26,23 +23,23 @@ Public Class TransferTests
     <Fact>
     Public Sub FeePlanTransferTakesTheTypedAndTheConfiguredScholarship()
         Dim eno As String = Nothing
-        Dim shell = EditEnrolment(eno)
+        Dim enr = EditEnrolment(eno)
         Dim name = Unique("Merit T")
         Exec("INSERT INTO Scholarship (ScholarshipName, ScholType, FeeHeads, SValue, ValueType, Programs, Centres) VALUES (@p0, 'Scholarship', 'CF', '10', 'PER', '*', '*')", name)
-        Click(Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single(), "TransferToolStripMenuItem")
-        Dim kind = Pane(shell, "SplitContainer2", False).Controls.OfType(Of MiveZa.transfer2)().Single()
+        Click(enr, "TransferToolStripMenuItem")
+        Dim kind = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.transfer2)().Single()
         Find(Of RadioButton)(kind, "rbfee1").Checked = True
         JobsG4Tests.Raise(Find(Of Button)(kind, "Button2"), "OnClick", EventArgs.Empty)
-        Dim request = Pane(shell, "SplitContainer2", True).Controls.OfType(Of MiveZa.transfer3)().Single()
+        Dim request = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer3)().Single()
         Find(Of ComboBox)(request, "cmbfeeplan").SelectedItem = "HY1001FP1"
         Find(Of ComboBox)(request, "cmbmode").SelectedIndex = 0
         Find(Of TextBox)(request, "treason").Text = "two instalments"
         Find(Of Button)(request, "Button3").PerformClick()
         Pump()
-        Dim plan = Pane(shell, "SplitContainer1", True).Controls.OfType(Of MiveZa.transfer4)().Single()
+        Dim plan = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer4)().Single()
         Dim schol = Function()
                         JobsG4Tests.Raise(Find(Of Button)(plan, "Button5"), "OnClick", EventArgs.Empty)
-                        Return Pane(shell, "SplitContainer2", False).Controls.OfType(Of MiveZa.feecalc2)().Single()
+                        Return Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.feecalc2)().Single()
                     End Function
         Dim typed = schol()
         Find(Of TextBox)(typed, "tscholname").Text = "Merit"
@@ -97,26 +94,18 @@ Public Class TransferTests
     <Fact>
     Public Sub FinalisedFeePlanTransferDatesTheDuesByThePlansDaysAndCollectsThem()
         Dim eno As String = Nothing
-        Dim shell = EditEnrolment(eno)
+        Dim enr = EditEnrolment(eno)
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sfeeplan, dfeeplan, status, ron, aon) " &
              "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'FP1', 'HY1001FP1', 'Approved', NOW(), NOW())", eno)
         PlannedDues(eno)
-        Click(Pane(shell, "SplitContainer1", False).Controls.OfType(Of MiveZa.enrscr1)().Single(), "TransferToolStripMenuItem1")
-        Dim t8 = Pane(shell, "SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
+        Click(enr, "TransferToolStripMenuItem1")
+        Dim t8 = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
         Dim grid = Find(Of DataGridView)(t8, "dgschol")
         Assert.Equal({Today.ToString("yyyy-MM-dd"), Today.AddDays(90).ToString("yyyy-MM-dd")}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)))
         Find(Of Button)(t8, "Button2").PerformClick()
         Pump()
-        Dim t9 = Pane(shell, "SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
-        Dim g = Find(Of DataGridView)(t9, "dgschol1")
-        For i = 0 To 1
-            g.Item(5, i).Value = g.Item(1, i).Value
-            g.Item(6, i).Value = {"DD", "PDC"}(i)
-            g.Item(7, i).Value = Today.AddDays(90 * i).ToString("dd-MM-yyyy")
-            g.Item(8, i).Value = "55010" & i
-            g.Item(9, i).Value = CType(g.Columns(9), DataGridViewComboBoxColumn).Items(0)
-            g.Item(10, i).Value = "Local"
-        Next
+        Dim t9 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
+        FillInstruments(Find(Of DataGridView)(t9, "dgschol1"), "55010", "PDC", 90)
         Find(Of Button)(t9, "Button2").PerformClick()
         Pump()
         Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
