@@ -1570,7 +1570,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Lockdown $$
 CREATE PROCEDURE sp_getduesreport1_Lockdown(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_duesreport(eno, 1);
+    CALL g1_duesreport(eno, NULL, 1);
 END $$
 
 -- Zaldedor (company MP) pages: the enrolment's payments and dues in favour of MP, as the SOLRENOR report's.
@@ -1583,7 +1583,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Zaldedor_Lockdown $$
 CREATE PROCEDURE sp_getduesreport1_Zaldedor_Lockdown(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_companydues(eno, 'MP', 1);
+    CALL g1_duesreport(eno, 'MP', 1);
 END $$
 
 -- Zaldedor / Elnotor pages of the enrolment report: the dues and payments in favour of the company the page
@@ -1607,14 +1607,15 @@ BEGIN
     END IF;
 END $$
 
--- The dues per company of the enrolment report (sp_getduesreport1), without those cancelled when lockdown is 1.
+-- The dues per company of the enrolment report (sp_getduesreport1), or those in favour of company c only (particulars,
+-- amount, cn, feehead1), without those cancelled when lockdown is 1.
 DROP PROCEDURE IF EXISTS g1_duesreport $$
-CREATE PROCEDURE g1_duesreport(IN eno VARCHAR(25), IN lockdown INT)
+CREATE PROCEDURE g1_duesreport(IN eno VARCHAR(25), IN c VARCHAR(10), IN lockdown INT)
 BEGIN
-    WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
+    WITH d AS (SELECT du.*, IFNULL(c, COALESCE(cp.companycode, ce.companycode)) AS cn FROM dues du
                LEFT JOIN companies cp ON cp.companycode = du.favour
                LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
-               WHERE du.eno = eno AND (lockdown = 0 OR IFNULL(du.status, '') <> 'Cancelled'))
+               WHERE du.eno = eno AND (c IS NULL OR du.favour = c) AND (lockdown = 0 OR IFNULL(du.status, '') <> 'Cancelled'))
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 0) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
     FROM d
@@ -1623,35 +1624,22 @@ BEGIN
     UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 0), d.cn, '4' FROM d GROUP BY d.cn;
 END $$
 
--- The dues in favour of company c (particulars, amount, cn, feehead1), without those cancelled when lockdown is 1.
-DROP PROCEDURE IF EXISTS g1_companydues $$
-CREATE PROCEDURE g1_companydues(IN eno VARCHAR(25), IN c VARCHAR(10), IN lockdown INT)
-BEGIN
-    WITH d AS (SELECT * FROM dues x WHERE x.eno = eno AND x.favour = c AND (lockdown = 0 OR IFNULL(x.status, '') <> 'Cancelled'))
-    SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
-           FORMAT(d.amount, 0) AS amount, c AS cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
-    FROM d
-    UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 0), c, '2' FROM d HAVING COUNT(*) > 0
-    UNION ALL SELECT CONCAT('GST @ ', TRIM(TRAILING '.' FROM TRIM(TRAILING '0' FROM MAX(IFNULL(d.strate, 0)))), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 0), c, '3' FROM d HAVING COUNT(*) > 0
-    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 0), c, '4' FROM d HAVING COUNT(*) > 0;
-END $$
-
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Zaldedor $$
 CREATE PROCEDURE sp_getduesreport1_Zaldedor(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_companydues(eno, 'MP', 0);
+    CALL g1_duesreport(eno, 'MP', 0);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Mega $$
 CREATE PROCEDURE sp_getduesreport1_Mega(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_companydues(eno, 'BS', 0);
+    CALL g1_duesreport(eno, 'BS', 0);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Mega_Lockdown $$
 CREATE PROCEDURE sp_getduesreport1_Mega_Lockdown(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_companydues(eno, 'BS', 1);
+    CALL g1_duesreport(eno, 'BS', 1);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getpayreport_Megacosm $$
@@ -1720,19 +1708,12 @@ BEGIN
     ORDER BY r.ins, r.k, r.feehead;
 END $$
 
--- A due's refundable date as the program writes it (yyyy-MM-dd, or dd-MM-yyyy / dd/MM/yyyy); NULL when it is none.
-DROP FUNCTION IF EXISTS g1_refunddate $$
-CREATE FUNCTION g1_refunddate(v VARCHAR(50)) RETURNS DATE DETERMINISTIC
-    RETURN CASE WHEN v REGEXP '^[0-9]{4}-[0-9]{2}-[0-9]{2}' THEN STR_TO_DATE(LEFT(v, 10), '%Y-%m-%d')
-                WHEN v REGEXP '^[0-9]{1,2}[-/][0-9]{1,2}[-/][0-9]{4}' THEN STR_TO_DATE(REPLACE(SUBSTRING_INDEX(v, ' ', 1), '/', '-'), '%d-%m-%Y')
-                ELSE NULL END $$
-
 -- The date by which an exit must be told (the exit clause): the earliest refund date of the enrolment's dues.
 DROP PROCEDURE IF EXISTS sp_getrefunddate $$
 CREATE PROCEDURE sp_getrefunddate(IN eno VARCHAR(25))
 BEGIN
-    SELECT MIN(g1_refunddate(d.refundable)) AS refunddate FROM dues d
-    WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND g1_refunddate(d.refundable) IS NOT NULL
+    SELECT MIN(g3_date(d.refundable)) AS refunddate FROM dues d
+    WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND g3_date(d.refundable) IS NOT NULL
     HAVING COUNT(*) > 0;
 END $$
 
@@ -4500,7 +4481,7 @@ CREATE FUNCTION g3_taxdiff(amount DECIMAL(12,2), rate DECIMAL(10,2)) RETURNS BIG
 -- A fee line's Refundable is the date it is refundable to, as the screens read it (empty when it is not refundable).
 DROP FUNCTION IF EXISTS g3_isrefundable $$
 CREATE FUNCTION g3_isrefundable(refundable VARCHAR(50)) RETURNS INT DETERMINISTIC
-    RETURN IFNULL(refundable, '') REGEXP '^[0-9]{1,4}[-/.][0-9]{1,2}[-/.][0-9]{1,4}' $$
+    RETURN g3_date(refundable) IS NOT NULL $$
 
 DROP FUNCTION IF EXISTS g3_refundable $$
 CREATE FUNCTION g3_refundable(e VARCHAR(25), category VARCHAR(200)) RETURNS INT READS SQL DATA
@@ -7360,17 +7341,12 @@ BEGIN
     SELECT 'OK' AS result;
 END $$
 
--- The dues to collect, one row a club: Category, Favour, Insdate, Mode, stax, Fee, Refundable, clubid, splitid
--- (of its enrolment when given a registration number: escreen1 opens feecalc3 on an enrolled one).
+-- The dues to collect, one row a club, as sp_collectdues lists them (of its enrolment when given a registration
+-- number: escreen1 opens feecalc3 on an enrolled one).
 DROP PROCEDURE IF EXISTS sp_collection1 $$
 CREATE PROCEDURE sp_collection1(IN eno VARCHAR(1000))
 BEGIN
-    SET eno = g3_eno(eno);
-    SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
-           MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
-           d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
-    FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-    GROUP BY d.clubid ORDER BY MIN(d.duedate);
+    CALL sp_collectdues(g3_eno(eno));
 END $$
 
 DROP PROCEDURE IF EXISTS sp_updateclubid $$
@@ -7913,7 +7889,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport1 $$
 CREATE PROCEDURE sp_getduesreport1(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_duesreport(eno, 0);
+    CALL g1_duesreport(eno, NULL, 0);
 END $$
 
 -- The enrolment's details by position: 0 eno, 1 regno, 2 student id, 3 fee plan, 4 enrolment date,
