@@ -47,8 +47,7 @@ Public Class DesignerTests
             Assert.Equal("Finalised", Scalar("SELECT status FROM feecalcrequest WHERE regno = @p0", regno))
             Dim eno = Scalar("SELECT eno FROM enrollment WHERE regno = @p0", regno)
             Assert.Equal(eno, MiveZa.global1.current_eno)
-            Dim sc2 = CType(Shell().Controls.Find("SplitContainer2", True)(0), SplitContainer)
-            Assert.IsType(Of MiveZa.enrscr1)(sc2.Panel1.Controls(0))
+            Assert.IsType(Of MiveZa.enrscr1)(Pane("SplitContainer2", False).Controls(0))
         Finally
             home.Close()
         End Try

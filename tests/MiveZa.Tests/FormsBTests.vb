@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Reflection
 
 ''' <summary>
 ''' enrscr1's menus open the screens issue 7 (part B) adds: Bank MIS Vs Payments (Insids1) and

@@ -28,14 +28,13 @@ Public Class HomeMenuTests
         MiveZa.global1.DEFAULTUSER = "14044"
         MiveZa.global1.SPLR = "UPI,ENM,SMSD,MIS,BAX,FUP,XAO,XED,XID"
         Dim stamp = DateTime.Now
+        ' the test result's date is read from the registration number (its characters 10 to 15, ddMMyy)
         Dim regno = "26HY041" & stamp.ToString("HHddMMyymmss")
-        Dim eno = "HY26" & stamp.ToString("HHmmssfff")
         Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
              "candidatemailid, address, city, pin, state, regcentre, result, regdate) VALUES (@p0, @p1, 'Kiran Rao', 'Mohan Rao', " &
              "'2011-05-04', 'M', '09', '9876500011', 'kiran@example.com', '1 Lake Road', 'Hyderabad', '500001', 'Telangana', 'HY', 'SEL', NOW())",
              regno, "S" & regno.Substring(6))
-        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, status, say) " &
-             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
+        Dim eno = NewEnrolment(regno, "HY26", "S")
         Ui.Typed = Function(prompt)
                        If prompt.ToLower().Contains("enrollment") Then Return eno
                        If prompt.Contains("Date") Then Return stamp.ToString("ddMMyyyy")

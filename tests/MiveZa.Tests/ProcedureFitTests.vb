@@ -130,24 +130,24 @@ Public Class ProcedureFitTests
         End Try
     End Sub
 
-    ''' <summary>An enrolment with two unpaid dues (clubs 1 and 2), the first never split (split id 0, as the dues'
-    ''' procedures store it), the second of the split id given.</summary>
-    Private Shared Function DuesOf(split As Integer) As String
+    ''' <summary>Collect Dues (shown, after signing in) of an enrolment with two unpaid dues (clubs 1 and 2), the first
+    ''' never split (split id 0, as the dues' procedures store it), the second of the split id given.</summary>
+    Private Shared Function DuesOf(split As Integer) As MiveZa.Collectdues
+        SignIn()
         Dim eno = NewEnrolment(NewRegistration(), "HY27", "F")
         UnpaidDues(eno, secondMode:="DD", secondSplit:=split)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_regno = eno
-        Return eno
+        Dim f As New MiveZa.Collectdues
+        f.Show()
+        Pump()
+        Return f
     End Function
 
     ' Item 3: Collect dues merges two clubs never split; a club already split is refused.
     <Fact>
     Public Sub CollectDuesMergesUnsplitDuesAndRefusesASplitOne()
-        SignIn()
-        DuesOf(0)
-        Dim f As New MiveZa.Collectdues
-        f.Show()
-        Pump()
+        Dim f = DuesOf(0)
         Dim grid = Find(Of DataGridView)(f, "dgschol")
         Assert.Equal(2, grid.RowCount)
         grid.Item(0, 0).Value = True
@@ -159,11 +159,7 @@ Public Class ProcedureFitTests
         Assert.Equal("17700", grid.Item(10, 0).Value.ToString())
         f.Close()
 
-        SignIn()
-        DuesOf(1)
-        f = New MiveZa.Collectdues
-        f.Show()
-        Pump()
+        f = DuesOf(1)
         grid = Find(Of DataGridView)(f, "dgschol")
         Assert.Equal({"", "1"}, {grid.Item(9, 0).Value.ToString(), grid.Item(9, 1).Value.ToString()})
         For i = 0 To grid.RowCount - 1
@@ -210,23 +206,27 @@ Public Class ProcedureFitTests
         End Try
     End Sub
 
-    ' Item 4: the fee advice of feecalc3 gives each instrument its fee with the tax once (duesm holds Fee+Tax).
-    <Fact>
-    Public Sub FeeAdviceGivesTheInstrumentsTheirTaxOnce()
-        SignIn()
+    ''' <summary>A registration (the current one) with two dues of its own by DD: 60000 today, 10000 in 30 days.</summary>
+    Private Shared Function RegistrationDues() As String
         Dim regno = NewRegistration()
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES " &
              "(@p0, 'TF', 60000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due'), " &
              "(@p0, 'TF', 10000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
         MiveZa.global1.current_regno = regno
+        Return regno
+    End Function
+
+    ' Item 4: the fee advice of feecalc3 gives each instrument its fee with the tax once (duesm holds Fee+Tax).
+    <Fact>
+    Public Sub FeeAdviceGivesTheInstrumentsTheirTaxOnce()
+        SignIn()
+        Dim regno = RegistrationDues()
         PlaceholderPhoto()
         Dim pdf = Path.GetTempPath() & regno & ".pdf"
         Dim answer = AnswerInputBox("Valid till - from today", "30")
         Dim f = ConfirmedFeeCalculator()
         Try
-            Find(Of Button)(f, "Button3").PerformClick()
-        Catch ex As ComponentModel.Win32Exception
-            ' Mono 6.8 throws "Access denied" when it hands the written PDF to xdg-open.
+            ClickOpeningPdf(Sub() Find(Of Button)(f, "Button3").PerformClick())
         Finally
             answer.Stop()
             f.Close()
@@ -244,12 +244,8 @@ Public Class ProcedureFitTests
     <Fact>
     Public Sub FeeCalculatorSubmitsTheInstrumentsAndTheSheetCountsTheTaxOnce()
         SignIn()
-        Dim regno = NewRegistration()
-        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES " &
-             "(@p0, 'TF', 60000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due'), " &
-             "(@p0, 'TF', 10000, 18, DATE_ADD(CURDATE(), INTERVAL 30 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
+        Dim regno = RegistrationDues()
         Exec("CALL sp_CheckFeePlanCodeRegNoMap(@p0, 'HY1001FP1', NULL)", regno)
-        MiveZa.global1.current_regno = regno
         Dim host = EmptyShell()
         Dim f3 As New MiveZa.feecalc3
         f3.Show()

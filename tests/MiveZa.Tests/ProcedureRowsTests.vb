@@ -18,6 +18,17 @@ Public Class ProcedureRowsTests
         Return eno
     End Function
 
+    ''' <summary>Clicks the button while the input box of that title is answered with the text.</summary>
+    Private Shared Sub ClickAnswering(button As Button, title As String, text As String)
+        Dim answer = AnswerInputBox(title, text)
+        Try
+            button.PerformClick()
+            Pump()
+        Finally
+            answer.Stop()
+        End Try
+    End Sub
+
     ' ------------------------------------------------------------------ 7: registration numbers of the seeded schedule
     <Fact>
     Public Sub EApplicationMailsTheHallTicketsOfTheSeededSchedule()
@@ -80,13 +91,7 @@ Public Class ProcedureRowsTests
         Dim pdcs = Find(Of DataGridView)(f, "dgschol")
         Assert.Equal(1, pdcs.RowCount)
         pdcs.Item(0, 0).Value = True
-        Dim answer = AnswerInputBox("Number of splits.", "2")
-        Try
-            Find(Of Button)(f, "Button5").PerformClick()
-            Pump()
-        Finally
-            answer.Stop()
-        End Try
+        ClickAnswering(Find(Of Button)(f, "Button5"), "Number of splits.", "2")
         Dim splitter = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1).Single()
         Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
         parts.Item(0, 0).Value = "DD" : parts.Item(1, 0).Value = due : parts.Item(2, 0).Value = "3540"
@@ -175,13 +180,7 @@ Public Class ProcedureRowsTests
         Find(Of Button)(f, "Button3").PerformClick()
         Assert.Contains("Please select single instrument in which excess payment is made.", Messages)
         grid(0, 1).Value = False
-        Dim answer = AnswerInputBox("Excess Payment", "1180")
-        Try
-            Find(Of Button)(f, "Button3").PerformClick()
-            Pump()
-        Finally
-            answer.Stop()
-        End Try
+        ClickAnswering(Find(Of Button)(f, "Button3"), "Excess Payment", "1180")
         Assert.Equal(3, grid.RowCount)
         Dim dues = Query("SELECT scholtype, amount FROM dues WHERE eno = @p0 ORDER BY amount", eno)
         Assert.Equal({"Excess 1000", " 5000", " 10000"}, dues.Rows.Cast(Of DataRow).Select(Function(r) r("scholtype").ToString() & " " & CLng(r("amount"))).ToArray())
@@ -219,13 +218,7 @@ Public Class ProcedureRowsTests
                          For i = 0 To grid.RowCount - 1
                              grid(0, i).Value = (i = row)
                          Next
-                         Dim answer = AnswerInputBox("Excess Payment", amount)
-                         Try
-                             Find(Of Button)(f, "Button1").PerformClick()
-                             Pump()
-                         Finally
-                             answer.Stop()
-                         End Try
+                         ClickAnswering(Find(Of Button)(f, "Button1"), "Excess Payment", amount)
                      End Sub
         excess(0, "-5")
         Assert.Contains("Value can not be less than a rupee.", Messages)
@@ -325,14 +318,8 @@ Public Class ProcedureRowsTests
              "(@p0, 'Asha', 'HY', 'Cash', 500, @p4), (@p1, 'Ravi', 'HY', 'Cash', 700, @p4), " &
              "(@p2, 'Meera', 'HY', 'Card', 900, @p4), (@p3, 'Kiran', 'C001', 'Cash', 300, @p4)", regnos(0), regnos(1), regnos(2), regnos(3), day)
         Exec("INSERT INTO payments (insid, eno, mode, dated, paydate, amount, centre) VALUES (@p0, @p1, 'CASH', @p2, @p2, 4000, 'HY')", Unique("OCP"), Unique("OCE"), day)
-        Dim home As New MiveZa.Home()
-        home.Show()
-        Pump()
+        OpenItem("FinanceToolStripMenuItem2", newHome:=True)
         Try
-            Dim item = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, "FinanceToolStripMenuItem2")
-            item.Enabled = True
-            item.PerformClick()
-            Pump()
             Dim mis = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.MISF).Single()
             Click(mis, "CashToolStripMenuItem")
             Dim f = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.MISF1).Single()
@@ -352,7 +339,7 @@ Public Class ProcedureRowsTests
             Dim rows = CType(Find(Of DataGridView)(detail, "grid").DataSource, DataTable)
             Assert.Equal({regnos(0) & " 500", regnos(1) & " 700"}, rows.Rows.Cast(Of DataRow).Select(Function(r) r("regno") & " " & CLng(r("amount"))).ToArray())
         Finally
-            home.Close()
+            OpenedHome.Close()
         End Try
     End Sub
 

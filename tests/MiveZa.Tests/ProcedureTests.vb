@@ -55,23 +55,27 @@ Public Class ProcedureTests
         End Try
     End Function
 
+    ''' <summary>Clicks the enrolment screen's menu item and returns the rows (label=amount) of the grid it shows in a
+    ''' pane of SplitContainer2.</summary>
+    Private Shared Function PaneRows(eno As String, item As String, second As Boolean, grid As String) As List(Of String)
+        Dim enr = OpenEnrolment(eno, eno)
+        Try
+            Click(enr, item)
+            Return Find(Of DataGridView)(Pane("SplitContainer2", second), grid).Rows.Cast(Of DataGridViewRow).
+                Select(Function(r) r.Cells(0).Value.ToString() & "=" & r.Cells(1).Value.ToString()).ToList()
+        Finally
+            Shell().Close()
+        End Try
+    End Function
+
     <Fact>
     Public Sub DuesPaneListsTheDuesOfEachCompanyWithTheirTotals()
         Dim eno = NewEnrolment("")
         Due(eno, "TF", "Tuition Fee", 40000, "2026-06-01", "FL")
         Due(eno, "TF", "Tuition Fee", 30000, "2026-10-01", "FL")
-        Dim enr = OpenEnrolment(eno, eno)
-        Try
-            Click(enr, "DuesAndPaymentsToolStripMenuItem")
-            Dim pane = CType(Shell().Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel1
-            Dim grid = Find(Of DataGridView)(pane, "dgschol1")
-            Dim rows = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString() & "=" & r.Cells(1).Value.ToString()).ToList()
-            Assert.Equal({"Tuition Fee (due 01-06-2026)=40,000", "Tuition Fee (due 01-10-2026)=30,000", "Total=70,000",
-                          "GST @ 18%=12,600", "Grand Total=82,600"}, rows)
-            Assert.Empty(Messages)
-        Finally
-            Shell().Close()
-        End Try
+        Assert.Equal({"Tuition Fee (due 01-06-2026)=40,000", "Tuition Fee (due 01-10-2026)=30,000", "Total=70,000",
+                      "GST @ 18%=12,600", "Grand Total=82,600"}, PaneRows(eno, "DuesAndPaymentsToolStripMenuItem", False, "dgschol1"))
+        Assert.Empty(Messages)
     End Sub
 
     <Fact>
@@ -104,16 +108,8 @@ Public Class ProcedureTests
         Dim eno = NewEnrolment("")
         Due(eno, "BK", "Books", 5000, "2026-06-01", "BS")
         Due(eno, "TF", "Tuition Fee", 40000, "2026-06-01", "FL")
-        Dim enr = OpenEnrolment(eno, eno)
-        Try
-            Click(enr, "DemandNoteToolStripMenuItem")
-            Dim pane = CType(Shell().Controls.Find("SplitContainer2", True)(0), SplitContainer).Panel2
-            Dim grid = Find(Of DataGridView)(pane, "grid")
-            Dim rows = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString() & "=" & r.Cells(1).Value.ToString()).ToList()
-            Assert.Equal({"Books (due 01-06-2026)=5,000", "Total=5,000", "GST @ 18%=900", "Grand Total=5,900"}, rows)
-        Finally
-            Shell().Close()
-        End Try
+        Assert.Equal({"Books (due 01-06-2026)=5,000", "Total=5,000", "GST @ 18%=900", "Grand Total=5,900"},
+                     PaneRows(eno, "DemandNoteToolStripMenuItem", True, "grid"))
     End Sub
 
     <Fact>

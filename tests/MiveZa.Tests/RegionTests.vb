@@ -81,26 +81,20 @@ Public Class RegionTests
         Assert.Equal("3", Scalar("SELECT GROUP_CONCAT(DISTINCT clubid) FROM dues WHERE eno = @p0", eno))
     End Sub
 
-    ''' <summary>A document of this machine (a "/" path) to upload, and the FTP folder the NEFT request's uploads go to.</summary>
-    Private Shared Function Document(modid As String, ByRef folder As String) As String
+    ''' <summary>On the NEFT request screen given (shown here): a document of this machine (a "/" path) picked for the
+    ''' request's action and uploaded; it is stored under its name in the FTP folder the request's uploads go to.</summary>
+    Private Shared Sub UploadsAPickedDocument(f As Form)
+        Dim modid = (DateTime.Now.Ticks Mod 100000000).ToString()
         Dim doc = Path.Combine(Path.GetTempPath(), "letter" & modid & ".pdf")
         File.WriteAllBytes(doc, Enumerable.Range(0, 2000).Select(Function(i) CByte(i Mod 251)).ToArray())
-        folder = Path.Combine("/tmp/outside/ftp/uploads", DateTime.Now.ToString("ddMMyyyy") & "_HY_" & modid)
-        Return doc
-    End Function
-
-    <Fact>
-    Public Sub NeftRequestUploadsAPickedDocumentUnderItsName()
-        SignIn()
-        Dim modid = (DateTime.Now.Ticks Mod 100000000).ToString(), folder = ""
-        Dim doc = Document(modid, folder)
-        Dim f As New MiveZa.NEFTModification()
+        Dim folder = Path.Combine("/tmp/outside/ftp/uploads", DateTime.Now.ToString("ddMMyyyy") & "_HY_" & modid)
         f.Show() : Pump()
         f.GetType().GetField("modid", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, modid)
-        f.PnlUploadDocument.Visible = True
-        f.cmbAction.Items.Add("Refund") : f.cmbAction.SelectedIndex = 0
-        f.txtOthers.Text = doc
-        f.cmdUpload.PerformClick()
+        Find(Of Panel)(f, "PnlUploadDocument").Visible = True
+        Dim action = Find(Of ComboBox)(f, "cmbAction")
+        action.Items.Add("Refund") : action.SelectedIndex = 0
+        Find(Of TextBox)(f, "txtOthers").Text = doc
+        Find(Of Button)(f, "cmdUpload").PerformClick()
         Pump()
         f.Close()
         Assert.Contains("You have successfully uploaded the file : " & Path.GetFileName(doc), Messages)
@@ -108,21 +102,15 @@ Public Class RegionTests
     End Sub
 
     <Fact>
+    Public Sub NeftRequestUploadsAPickedDocumentUnderItsName()
+        SignIn()
+        UploadsAPickedDocument(New MiveZa.NEFTModification())
+    End Sub
+
+    <Fact>
     Public Sub NeftHistoryUploadsAPickedDocumentUnderItsName()
         SignIn()
-        Dim modid = (DateTime.Now.Ticks Mod 100000000).ToString(), folder = ""
-        Dim doc = Document(modid, folder)
-        Dim f As New MiveZa.NEFTModificationHistory()
-        f.Show() : Pump()
-        f.GetType().GetField("modid", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, modid)
-        f.PnlUploadDocument.Visible = True
-        f.cmbAction.Items.Add("Refund") : f.cmbAction.SelectedIndex = 0
-        f.txtOthers.Text = doc
-        f.cmdUpload.PerformClick()
-        Pump()
-        f.Close()
-        Assert.Contains("You have successfully uploaded the file : " & Path.GetFileName(doc), Messages)
-        Assert.Equal(File.ReadAllBytes(doc), File.ReadAllBytes(Path.Combine(folder, Path.GetFileName(doc))))
+        UploadsAPickedDocument(New MiveZa.NEFTModificationHistory())
     End Sub
 
     <Fact>

@@ -38,14 +38,14 @@ Public Class SlipTests
         Dim m As New MiveZa.MISF
         m.Show()
         CType(Member(m, "CashToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        Dim f = Find(Of SplitContainer)(host, "SplitContainer1").Panel2.Controls.OfType(Of MiveZa.MISF1).Last()
+        Dim f = Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.MISF1).Last()
         Find(Of TextBox)(f, "t_date1").Text = "07102026"
         Find(Of TextBox)(f, "t_date2").Text = "07102026"
         Find(Of Button)(f, "Button1").PerformClick()
         Pump()
         Dim centres = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
         ClickCell(centres, 0, centres.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = DEFAULTRCCODE).Index)
-        Dim report = Find(Of SplitContainer)(host, "SplitContainer2").Panel2.Controls.OfType(Of MiveZa.MISFr).Last()
+        Dim report = Pane(host, "SplitContainer2", True).Controls.OfType(Of MiveZa.MISFr).Last()
         Dim shown = Rows(CType(Member(report, "CrystalReportViewer1"), Control).Controls.OfType(Of DataGridView).First())
         m.Close() : host.Hide()
         Assert.True(shown.Any(Function(r) r.Contains(receipt) And r.Contains("4321")), String.Join(" | ", shown.Concat(Messages)))
@@ -65,7 +65,7 @@ Public Class SlipTests
         Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
         Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
         Find(Of Button)(f, "B_proceed").PerformClick()
-        Dim follow = Find(Of SplitContainer)(Shell(), "SplitContainer1").Panel2.Controls.OfType(Of MiveZa.retfollow1).Last()
+        Dim follow = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.retfollow1).Last()
         If Find(Of TextBox)(follow, "teno").Text <> eno Then Find(Of Button)(follow, "B_last").PerformClick()
         Assert.Equal(eno, Find(Of TextBox)(follow, "teno").Text)
         Typed = Function(prompt) "yes"
@@ -115,6 +115,25 @@ Public Class SlipTests
         Assert.Equal("3", Scalar("SELECT COUNT(*) FROM SMSDeliveryStatus WHERE MobNo IN (@p0, @p1, @p2) AND DeliveryMsg = 'Delivered'", mobiles(0), mobiles(1), mobiles(2)))
     End Sub
 
+    ''' <summary>Home's menu item clicked after the one of the menu before it (which sets its mode), the screen it
+    ''' opens run from and to the dates (ddMMyyyy); the Excel file of that name it wrote in temp.</summary>
+    Private Shared Function Exported(file As String, before As String, item As String, since As String, till As String) As String
+        Dim path = IO.Path.GetTempPath() & file
+        If IO.File.Exists(path) Then IO.File.Delete(path)
+        Dim home As New MiveZa.Home
+        home.Show()
+        CType(Member(home, before), ToolStripMenuItem).PerformClick()
+        CType(Member(home, item), ToolStripMenuItem).PerformClick()
+        Dim f = CType(Member(home, "Panel7"), Panel).Controls(0)
+        Find(Of TextBox)(f, "t_date1").Text = since
+        Find(Of TextBox)(f, "t_date2").Text = till
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        home.Close()
+        Assert.True(IO.File.Exists(path), String.Join(" | ", Messages))
+        Return path
+    End Function
+
     <Fact>
     Public Sub FeeduesAfterReportOnExitExportsTheDues()
         SignIn()
@@ -122,20 +141,7 @@ Public Class SlipTests
         Dim eno = Unique("FD")
         Exec("INSERT INTO enrollment (eno, regno, cstudy, enrdate) VALUES (@p0, @p0, @p1, NOW())", eno, DEFAULTRCCODE)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, status) VALUES (@p0, 'TF', 12000, 18, '2026-09-15', 'PDC', 'Course Fee', 'Due')", eno)
-        Dim path = IO.Path.GetTempPath() & "ExportDues.xlsx"
-        If File.Exists(path) Then File.Delete(path)
-        Dim home As New MiveZa.Home
-        home.Show()
-        CType(Member(home, "ReportOnExitToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        CType(Member(home, "FeeduesToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        Dim f = CType(Member(home, "Panel7"), Panel).Controls(0)
-        Find(Of TextBox)(f, "t_date1").Text = "01092026"
-        Find(Of TextBox)(f, "t_date2").Text = "30092026"
-        Find(Of Button)(f, "B_proceed").PerformClick()
-        Pump()
-        home.Close()
-        Assert.True(File.Exists(path), String.Join(" | ", Messages))
-        Using p As New ExcelPackage(New FileInfo(path))
+        Using p As New ExcelPackage(New FileInfo(Exported("ExportDues.xlsx", "ReportOnExitToolStripMenuItem", "FeeduesToolStripMenuItem", "01092026", "30092026")))
             Dim ws = p.Workbook.Worksheets(1)
             Dim r = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(i) ws.Cells(i, 1).Text = eno)
             Assert.Equal("feehead", ws.Cells(1, 8).Text)
@@ -149,20 +155,7 @@ Public Class SlipTests
         MiveZa.global1.SPLR = "XAO"
         Dim insid = Unique("IA")
         Exec("INSERT INTO payments (insid, eno, mode, insno, amount, paydate, centre) VALUES (@p0, 'E1', 'DD', '445566', 7350, '2026-11-04', @p1)", insid, DEFAULTRCCODE)
-        Dim path = IO.Path.GetTempPath() & "InstrumentAcknowledgement.xlsx"
-        If File.Exists(path) Then File.Delete(path)
-        Dim home As New MiveZa.Home
-        home.Show()
-        CType(Member(home, "EnrollmentExportFullToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        CType(Member(home, "IASReportToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-        Dim f = CType(Member(home, "Panel7"), Panel).Controls(0)
-        Find(Of TextBox)(f, "t_date1").Text = "04112026"
-        Find(Of TextBox)(f, "t_date2").Text = "04112026"
-        Find(Of Button)(f, "B_proceed").PerformClick()
-        Pump()
-        home.Close()
-        Assert.True(File.Exists(path), String.Join(" | ", Messages))
-        Using p As New ExcelPackage(New FileInfo(path))
+        Using p As New ExcelPackage(New FileInfo(Exported("InstrumentAcknowledgement.xlsx", "EnrollmentExportFullToolStripMenuItem", "IASReportToolStripMenuItem", "04112026", "04112026")))
             Dim ws = p.Workbook.Worksheets("Sheet1")
             Assert.Equal("insid", ws.Cells(1, 1).Text)
             Assert.Contains(Enumerable.Range(2, ws.Dimension.End.Row - 1), Function(i) ws.Cells(i, 1).Text = insid AndAlso ws.Cells(i, 8).Text = "445566")
