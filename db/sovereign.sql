@@ -1362,6 +1362,7 @@ CREATE PROCEDURE sp_updateeflags(IN regno VARCHAR(25))
 BEGIN
     UPDATE feecalcrequest f SET f.status = 'Finalised', f.actionon = NOW()
     WHERE f.regno = regno AND f.status = 'Waiting for L1 Finalise' AND f.eno IS NOT NULL;
+    UPDATE feecalct c JOIN feecalcrequest f ON f.eno = c.eno SET c.status = f.status WHERE c.regno = regno;
     UPDATE pendingenr p SET p.status = 'Closed', p.closedon = NOW() WHERE p.regno = regno AND p.status <> 'Closed';
     SELECT 'OK' AS result;
 END $$
@@ -1417,6 +1418,7 @@ BEGIN
     IF ROW_COUNT() = 0 THEN
         SELECT 'Error' AS result;
     ELSE
+        UPDATE feecalct c JOIN feecalcrequest f ON f.regno = c.regno AND f.slno = slno SET c.status = f.status WHERE c.eno IS NULL;
         SELECT f.status AS result FROM feecalcrequest f WHERE f.slno = slno;
     END IF;
 END $$
@@ -1754,28 +1756,28 @@ BEGIN
     CALL g1_payreport(eno, IFNULL(g3_date(`date`), '1900-01-01'), '2999-12-31');
 END $$
 
--- Dues paid or made before the transfer (particulars, amount).
+-- Dues made before the transfer (sp_gettransdate's; particulars, amount).
 DROP PROCEDURE IF EXISTS sp_getduesold $$
 CREATE PROCEDURE sp_getduesold(IN eno VARCHAR(25))
 BEGIN
     DECLARE td DATETIME;
-    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.slno DESC LIMIT 1;
+    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 2) AS amount
-    FROM dues d WHERE d.eno = eno AND (d.status = 'Paid' OR td IS NULL OR IFNULL(d.createdon, '1900-01-01') < td)
+    FROM dues d WHERE d.eno = eno AND (td IS NULL OR IFNULL(d.createdon, '1900-01-01') < td)
     ORDER BY d.duedate;
 END $$
 
--- Dues after the transfer, per company, as sp_getduesreport1.
+-- Dues the transfer made (from its time on, paid or not), per company, as sp_getduesreport1.
 DROP PROCEDURE IF EXISTS sp_getduesreport3 $$
 CREATE PROCEDURE sp_getduesreport3(IN eno VARCHAR(25))
 BEGIN
     DECLARE td DATETIME;
-    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.slno DESC LIMIT 1;
+    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
     WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
                LEFT JOIN companies cp ON cp.companycode = du.favour
                LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
-               WHERE du.eno = eno AND IFNULL(du.status, '') NOT IN ('Paid', 'Cancelled') AND (td IS NULL OR IFNULL(du.createdon, td) >= td))
+               WHERE du.eno = eno AND IFNULL(du.status, '') <> 'Cancelled' AND (td IS NULL OR IFNULL(du.createdon, '1900-01-01') >= td))
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 2) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
     FROM d
@@ -4794,6 +4796,7 @@ BEGIN
     IF ROW_COUNT() = 0 THEN
         SELECT 'Error' AS result;
     ELSE
+        UPDATE feecalct c JOIN feecalcrequest f ON f.regno = c.regno AND f.slno = slno SET c.status = f.status WHERE c.eno IS NULL;
         SELECT f.status AS result FROM feecalcrequest f WHERE f.slno = slno;
     END IF;
 END $$
@@ -4805,6 +4808,8 @@ BEGIN
     UPDATE feecalcrequest f SET f.status = 'Denied', f.reason = reason, f.actionon = NOW()
     WHERE f.slno = slno AND IFNULL(f.status, '') NOT IN ('Finalised', 'Denied');
     SELECT IF(ROW_COUNT() > 0, 'Denied', 'Error') AS result;
+    UPDATE feecalct c JOIN feecalcrequest f ON f.regno = c.regno AND f.slno = slno SET c.status = f.status, c.reason = reason
+    WHERE c.eno IS NULL AND f.status = 'Denied';
 END $$
 
 DROP PROCEDURE IF EXISTS sp_onlineapprove $$
@@ -4813,6 +4818,8 @@ BEGIN
     UPDATE feecalcrequest f SET f.status = 'Waiting for L1 Finalise', f.reason = remark, f.actionby = user, f.actionon = NOW()
     WHERE f.regno = regno AND (sheetno IS NULL OR f.sheetno = sheetno) AND IFNULL(f.status, '') NOT IN ('Finalised', 'Denied');
     SELECT IF(ROW_COUNT() > 0, 'Success', 'Error: no open sheet found') AS result;
+    UPDATE feecalct c JOIN feecalcrequest f ON f.regno = c.regno SET c.status = f.status
+    WHERE c.regno = regno AND c.eno IS NULL AND f.status = 'Waiting for L1 Finalise';
 END $$
 
 -- ---------------------------------------------------------------- Admin: name changes, registration cancellation

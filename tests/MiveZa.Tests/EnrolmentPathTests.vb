@@ -28,7 +28,7 @@ Public Class EnrolmentPathTests
 
     ''' <summary>Enrollment > New of a fresh registration with HY1001FP1 and the first batch (chosen), its PDC split in two
     ''' when split, an instrument a row, the sheet submitted, L1-approved by another user and finalised; the enrolment.</summary>
-    Private Shared Function Enrol(ByRef chosen As String, split As Boolean) As String
+    Friend Shared Function Enrol(ByRef chosen As String, split As Boolean) As String
         Dim regno = G1.NewRegistration()
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try

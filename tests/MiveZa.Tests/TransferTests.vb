@@ -5,7 +5,7 @@
 Public Class TransferTests
 
     ''' <summary>Home > Enrollment > Edit of a new enrolment (fee plan FP1); the enrolment screen.</summary>
-    Private Shared Function EditEnrolment(ByRef eno As String) As MiveZa.enrscr1
+    Friend Shared Function EditEnrolment(ByRef eno As String) As MiveZa.enrscr1
         SignIn()
         eno = NewEnrolment(NewRegistration("7", "T", "Male"), "HY22", "T")
         Exec("UPDATE enrollment SET feeplancode = 'FP1' WHERE eno = @p0", eno)
@@ -13,7 +13,7 @@ Public Class TransferTests
     End Function
 
     ''' <summary>The planned dues of the new plan, as transfer4 saves them.</summary>
-    Private Shared Sub PlannedDues(eno As String)
+    Friend Shared Sub PlannedDues(eno As String)
         Exec("INSERT INTO pfdues (eno, feehead, amount, strate, insdate, mode, feecategory, favour, tobe, stage) VALUES " &
              "(@p0, 'CF', 40000, 18, '0', 'DD', 'Course Fee', 'FL', 'New', 'P'), (@p0, 'CF', 35000, 18, '90', 'PDC', 'Course Fee', 'FL', 'New', 'P')", eno)
     End Sub

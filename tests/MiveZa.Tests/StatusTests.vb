@@ -1,0 +1,59 @@
+Imports System.IO
+
+''' <summary>
+''' Enrollment > Edit's reports after the sheet or the transfer moved on (issue 26, parts 3 and 4): the fee calculation
+''' sheet's status and the transfer report's old and upgrade dues.
+''' </summary>
+Public Class StatusTests
+
+    ''' <summary>Part 3: Fee Calculation Sheet of an enrolment made, L1-approved and finalised from Home prints the
+    ''' sheet Finalised.</summary>
+    <Fact>
+    Public Sub FeeCalculationSheetOfAFinalisedEnrolmentPrintsItFinalised()
+        Dim eno = EnrolmentPathTests.Enrol("", False)
+        Dim pdf = Path.Combine(Path.GetTempPath(), Scalar("SELECT regno FROM enrollment WHERE eno = @p0", eno) & ".pdf")
+        Try
+            Click(EditEnrolment(eno), "FeeCalculationSheerToolStripMenuItem")
+        Finally
+            OpenedHome.Close()
+        End Try
+        Dim text = PdfText(pdf)
+        Assert.Contains("Finalised", text)
+        Assert.DoesNotContain("Waiting", text)
+    End Sub
+
+    ''' <summary>Part 4: Details of > Transfer after a fee-plan transfer collected through transfer9 lists the new plan's
+    ''' dues (paid) under Upgrade Dues and the old plan's paid due under Old Dues.</summary>
+    <Fact>
+    Public Sub TransferReportListsTheNewPlansPaidDuesAsUpgradeDues()
+        Dim eno As String = Nothing
+        Dim enr = TransferTests.EditEnrolment(eno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status, createdon) " &
+             "VALUES (@p0, 'TF', 10000, 18, CURDATE() - INTERVAL 9 DAY, 'DD', 'Course Fee', 'FL', 'Paid', NOW() - INTERVAL 9 DAY)", eno)
+        Exec("INSERT INTO payments (eno, mode, insno, dated, paydate, bank, amount, receiptno) " &
+             "VALUES (@p0, 'DD', '551201', CURDATE() - INTERVAL 9 DAY, CURDATE() - INTERVAL 9 DAY, 'HDFC BANK', 11800, 'R-5512')", eno)
+        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sfeeplan, dfeeplan, status, ron, aon) " &
+             "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'FP1', 'HY1001FP1', 'Approved', NOW(), NOW())", eno)
+        TransferTests.PlannedDues(eno)
+        Click(enr, "TransferToolStripMenuItem1")
+        Find(Of Button)(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single(), "Button2").PerformClick()
+        Pump()
+        Dim t9 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
+        FillInstruments(Find(Of DataGridView)(t9, "dgschol1"), "55020", "PDC", 90)
+        Find(Of Button)(t9, "Button2").PerformClick()
+        Pump()
+        Try
+            ClickOpeningPdf(Sub() Click(enr, "TransferToolStripMenuItem3"))
+        Finally
+            OpenedHome.Close()
+        End Try
+        Dim text = PdfText(Path.Combine(Path.GetTempPath(), eno & "_upgAck.pdf"))
+        Dim upgrade = text.Substring(0, Math.Max(text.IndexOf("Old Dues"), 0)), old = text.Substring(upgrade.Length)
+        Assert.Contains("Upgrade Dues", upgrade)
+        Assert.Contains("40,000.00", upgrade)
+        Assert.Contains("35,000.00", upgrade)
+        Assert.Contains("10,000.00", old)
+        Assert.DoesNotContain("40,000.00", old)
+    End Sub
+
+End Class
