@@ -974,6 +974,8 @@ END $$
 DROP PROCEDURE IF EXISTS sp_CheckFeePlanCodeRegNoMap $$
 CREATE PROCEDURE sp_CheckFeePlanCodeRegNoMap(IN RegNo VARCHAR(500), IN FeeplanCode VARCHAR(500), IN Batch VARCHAR(500))
 BEGIN
+    -- another plan chosen now (a sheet redone): the dues copied from the plan chosen before go
+    DELETE FROM dues WHERE dues.eno = RegNo AND EXISTS (SELECT 1 FROM feeplanregmap m WHERE m.regno = RegNo AND m.feeplancode <> FeeplanCode);
     INSERT INTO feeplanregmap (regno, feeplancode, batch, mappedon) VALUES (RegNo, FeeplanCode, Batch, NOW())
     ON DUPLICATE KEY UPDATE feeplancode = VALUES(feeplancode), batch = VALUES(batch), mappedon = NOW();
     -- the plan's instalments become the registration's dues, which the fee calculator (feecalc3) lists
@@ -1952,7 +1954,8 @@ BEGIN
         END IF;
         UPDATE feecalcrequest q JOIN feeplans f ON f.feeplancode = fp
         SET q.status = 'Waiting for L1 Approval', q.centre = f.centre, q.program = f.program, q.feeplan = fp, q.batch = b,
-            q.say = COALESCE((SELECT p.say FROM pendingenr p WHERE p.regno = RegNo ORDER BY p.id DESC LIMIT 1),
+            q.say = COALESCE((SELECT CONCAT('20', RIGHT(a.Years, 2)) FROM AdminBatches a WHERE a.BatchName = b LIMIT 1),
+                             (SELECT p.say FROM pendingenr p WHERE p.regno = RegNo ORDER BY p.id DESC LIMIT 1),
                              CAST(IF(MONTH(CURDATE()) > 8, YEAR(CURDATE()) + 1, YEAR(CURDATE())) AS CHAR)),
             q.raisedby = COALESCE((SELECT n.enteredby FROM paymentsn n WHERE n.eno = RegNo ORDER BY n.enteredon DESC LIMIT 1), q.raisedby),
             q.raisedon = NOW(), q.reason = NULL,

@@ -26,38 +26,18 @@ Public Class EnrolmentPathTests
         Assert.Equal("47200.00 20000.00 21300.00", Scalar("SELECT GROUP_CONCAT(amount ORDER BY dated, amount SEPARATOR ' ') FROM payments WHERE eno = @p0", eno))
     End Sub
 
-    ''' <summary>Enrollment > New of a fresh registration with HY1001FP1 and the first batch (chosen), its PDC split in two
-    ''' when split, an instrument a row, the sheet submitted, L1-approved by another user and finalised; the enrolment.</summary>
-    Private Shared Function Enrol(ByRef chosen As String, split As Boolean) As String
+    ''' <summary>Enrollment > New of a fresh registration with HY1001FP1 and the first batch (chosen) of the year (the default
+    ''' unless given), its PDC split in two when split, an instrument a row, the sheet submitted, L1-approved by another user
+    ''' and finalised; the enrolment.</summary>
+    Friend Shared Function Enrol(ByRef chosen As String, split As Boolean, Optional ay As String = Nothing) As String
         Dim regno = G1.NewRegistration()
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try
-            Dim scr = EnterRegistration(regno)
-            Find(Of ComboBox)(scr, "cmbprog").Text = "1001"
-            Pump()
-            Find(Of Button)(scr, "Button1").PerformClick()
-            Pump()
-            Dim fee = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escreen4)().Single()
-            For Each list In {"cmbfp", "cmbbatch"}
-                fee.GetType().GetMethod(list & "_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fee, {Find(Of ComboBox)(fee, list), EventArgs.Empty})
-            Next
-            Find(Of ComboBox)(fee, "cmbfp").Text = "HY1001FP1"
-            Dim batch = Find(Of ComboBox)(fee, "cmbbatch")
-            batch.SelectedIndex = 0
-            chosen = batch.Text
-            Find(Of Button)(fee, "Button1").PerformClick()
-            Pump()
-            Dim calc = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.feecalc3)().Single()
+            Dim calc = Calculator(regno, "HY1001FP1", chosen, ay)
             Dim plan = Find(Of DataGridView)(calc, "dgschol").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(4).Value & " " & r.Cells(10).Value)
             Assert.Equal({"DD 47200", "PDC 41300"}, plan)
             If split Then SplitSecondDue(Of MiveZa.feecalc4)(calc, "PDC", "20000", "21300")
-            Find(Of Button)(calc, "Button2").PerformClick()
-            Pump()
-            Dim f5 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Single()
-            FillInstruments(Find(Of DataGridView)(f5, "dgschol1"), "77010", "PDC", 90)
-            Find(Of Button)(f5, "Button2").PerformClick()
-            ClickOpeningPdf(Sub() Find(Of Button)(f5, "Button1").PerformClick())
-            Assert.Contains("Successfully submitted.", Messages)
+            Submit(calc)
         Finally
             answer.Stop()
             DefaultForm("Home").Close()
@@ -80,5 +60,39 @@ Public Class EnrolmentPathTests
         End Try
         Return Scalar("SELECT eno FROM enrollment WHERE regno = @p0", regno)
     End Function
+
+    ''' <summary>Enrollment > New of the registration (in the academic year when given; "Confirm Academic Year" answered by
+    ''' the caller), programme 1001, the fee plan and the first batch (chosen) on escreen4: the fee calculator it opens.</summary>
+    Friend Shared Function Calculator(regno As String, plan As String, ByRef chosen As String, Optional ay As String = Nothing) As MiveZa.feecalc3
+        Dim scr = EnterRegistration(regno)
+        If ay IsNot Nothing Then Find(Of ComboBox)(scr, "cmbay").Text = ay : Find(Of TextBox)(scr, "tregno").Text = regno : Pump()
+        Find(Of ComboBox)(scr, "cmbprog").Text = "1001"
+        Pump()
+        Find(Of Button)(scr, "Button1").PerformClick()
+        Pump()
+        Dim fee = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.escreen4)().Single()
+        For Each list In {"cmbfp", "cmbbatch"}
+            fee.GetType().GetMethod(list & "_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fee, {Find(Of ComboBox)(fee, list), EventArgs.Empty})
+        Next
+        Find(Of ComboBox)(fee, "cmbfp").Text = plan
+        Dim batch = Find(Of ComboBox)(fee, "cmbbatch")
+        batch.SelectedIndex = 0
+        chosen = batch.Text
+        Find(Of Button)(fee, "Button1").PerformClick()
+        Pump()
+        Return Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.feecalc3)().Single()
+    End Function
+
+    ''' <summary>The calculator's instruments confirmed and the sheet submitted on feecalc5 (an instrument a row, the later
+    ''' ones PDCs in 90 days).</summary>
+    Friend Shared Sub Submit(calc As MiveZa.feecalc3)
+        Find(Of Button)(calc, "Button2").PerformClick()
+        Pump()
+        Dim f5 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Single()
+        FillInstruments(Find(Of DataGridView)(f5, "dgschol1"), "77010", "PDC", 90)
+        Find(Of Button)(f5, "Button2").PerformClick()
+        ClickOpeningPdf(Sub() Find(Of Button)(f5, "Button1").PerformClick())
+        Assert.Contains("Successfully submitted.", Messages)
+    End Sub
 
 End Class
