@@ -3163,21 +3163,39 @@ BEGIN
     WHERE q.regno = regno AND q.slno = (SELECT MAX(x.slno) FROM (SELECT * FROM feecalcrequest) x WHERE x.regno = regno);
 END $$
 
--- A collection's dues are paid: those of the clubs its instruments (duesm, kept under src) were entered for, and,
--- when they hold the parts of a split, the due split (its date, Fee+Tax and mode splits keeps under src).
+-- A collection's dues are paid: those of the clubs its instruments (paymentsn, kept under src) were entered for (payid;
+-- the admin fee's club is NULL), and, with what the parts of splits brought (instruments whose club is no due), the dues
+-- split, which are not on the sheet (duesm): the last split's (splits) first, then by date; one partly covered keeps
+-- the rest Due and the part collected as a Paid row.
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
-    UPDATE dues d JOIN duesm m ON m.eno = src AND m.clubid = d.clubid SET d.status = 'Paid'
-    WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
-    UPDATE dues d JOIN (SELECT x.clubid, MIN(x.duedate) AS dt, MIN(x.mode) AS mode,
-                               SUM(x.amount) + ROUND(SUM(x.amount) * MAX(IFNULL(x.strate, 0)) / 100) AS amt
-                        FROM dues x WHERE x.eno = eno AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY x.clubid) c
-        ON c.clubid <=> d.clubid
-    JOIN splits s ON s.eno = src AND g3_date(s.dt) = c.dt AND s.mode = c.mode AND ABS(s.amt - c.amt) <= 1
-    SET d.status = 'Paid'
-    WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-      AND EXISTS (SELECT 1 FROM duesm m WHERE m.eno = src AND IFNULL(m.splitid, 0) > 0);
+    DECLARE c, f BIGINT;
+    DECLARE k, done INT DEFAULT 0;
+    DECLARE o CURSOR FOR SELECT d.clubid, SUM(d.amount) + ROUND(SUM(d.amount) * MAX(IFNULL(d.strate, 0)) / 100) FROM dues d
+        WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
+          AND NOT EXISTS (SELECT 1 FROM duesm m WHERE m.eno = src AND m.clubid <=> d.clubid)
+        GROUP BY d.clubid ORDER BY (MIN(d.duedate), MIN(d.mode)) IN (SELECT g3_date(s.dt), s.mode FROM splits s WHERE s.eno = src) DESC,
+                 MIN(d.duedate), d.clubid;
+    DECLARE CONTINUE HANDLER FOR NOT FOUND SET done = 1;
+    SELECT IFNULL(SUM(p.amount), 0) INTO c FROM paymentsn p WHERE p.eno = src AND IFNULL(p.splitid, 0) > 0
+      AND NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = eno AND d.clubid <=> p.payid AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled'));
+    UPDATE dues d SET d.status = 'Paid' WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
+      AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid);
+    OPEN o;
+    FETCH o INTO k, f;
+    WHILE c > 10 AND done = 0 DO
+        INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
+            clubid, splitid, status, createdon)
+        SELECT d.eno, d.scholtype, d.feehead, d.amount - ROUND(d.amount * (f - c) / f), d.strate, d.duedate, d.mode, d.feecategory,
+               d.scholper, d.favour, d.refundable, d.clubid, d.splitid, 'Paid', NOW()
+        FROM dues d WHERE c + 10 < f AND d.eno = eno AND d.clubid <=> k AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
+        UPDATE dues d SET d.amount = IF(c + 10 < f, ROUND(d.amount * (f - c) / f), d.amount), d.status = IF(c + 10 < f, d.status, 'Paid')
+        WHERE d.eno = eno AND d.clubid <=> k AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
+        SET c = c - f;
+        FETCH o INTO k, f;
+    END WHILE;
+    CLOSE o;
 END $$
 
 -- Collect dues: the entered instruments go into payments, and their dues are paid (g1_paydues).
