@@ -3034,7 +3034,7 @@ ALTER TABLE feecalcrequest ADD COLUMN IF NOT EXISTS regno VARCHAR(25) NULL, ADD 
 CREATE TABLE IF NOT EXISTS feeplans (feeplancode VARCHAR(250) NOT NULL PRIMARY KEY);
 ALTER TABLE feeplans ADD COLUMN IF NOT EXISTS centre VARCHAR(10) NULL, ADD COLUMN IF NOT EXISTS program VARCHAR(20) NULL,
     ADD COLUMN IF NOT EXISTS feeplanname VARCHAR(250) NULL, ADD COLUMN IF NOT EXISTS validfrom DATE NULL,
-    ADD COLUMN IF NOT EXISTS validtill DATE NULL;
+    ADD COLUMN IF NOT EXISTS validto DATE NULL;
 CREATE TABLE IF NOT EXISTS feeplandetails (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY, feeplancode VARCHAR(250) NOT NULL);
 ALTER TABLE feeplandetails ADD COLUMN IF NOT EXISTS favour VARCHAR(1000) NULL, ADD COLUMN IF NOT EXISTS category VARCHAR(500) NULL,
     ADD COLUMN IF NOT EXISTS insdate VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(15) NULL,
@@ -3225,7 +3225,7 @@ CREATE PROCEDURE sp_getfeedetails(IN centres VARCHAR(200), IN testdate VARCHAR(1
     IN validity VARCHAR(10), IN programcode VARCHAR(500))
 BEGIN
     SELECT f.feeplancode AS FeePlanCode, f.feeplanname AS FeePlanName, f.centre AS Centre, f.program AS Program,
-           DATE_FORMAT(f.validfrom, '%d-%m-%Y') AS ValidFrom, DATE_FORMAT(f.validtill, '%d-%m-%Y') AS ValidTill,
+           DATE_FORMAT(f.validfrom, '%d-%m-%Y') AS ValidFrom, DATE_FORMAT(f.validto, '%d-%m-%Y') AS ValidTill,
            d.category AS Category, d.favour AS Favour, d.insdate AS InsDate, d.mode AS Mode, d.feehead AS FeeHead,
            d.fee AS Fee, d.stax AS STax, ROUND(d.fee * (1 + IFNULL(d.stax, 0) / 100)) AS Total, d.refundable AS Refundable
     FROM feeplans f LEFT JOIN feeplandetails d ON d.feeplancode = f.feeplancode
@@ -3233,8 +3233,8 @@ BEGIN
       AND (IFNULL(feeplancode, '') = '' OR f.feeplancode LIKE CONCAT('%', feeplancode, '%'))
       AND (IFNULL(programcode, '') = '' OR f.program = programcode)
       AND (IFNULL(testdate, '') = '' OR ((f.validfrom IS NULL OR f.validfrom <= CAST(testdate AS DATE))
-                                        AND (f.validtill IS NULL OR f.validtill >= CAST(testdate AS DATE))))
-      AND (IFNULL(validity, '') = '' OR f.validtill IS NULL OR f.validtill >= CAST(validity AS DATE))
+                                        AND (f.validto IS NULL OR f.validto >= CAST(testdate AS DATE))))
+      AND (IFNULL(validity, '') = '' OR f.validto IS NULL OR f.validto >= CAST(validity AS DATE))
     ORDER BY f.feeplancode, IFNULL(d.insdate, '') <> 'On Admission',
              COALESCE(STR_TO_DATE(d.insdate, '%d-%m-%Y'), STR_TO_DATE(d.insdate, '%Y-%m-%d')), d.id;
 END $$
@@ -5812,7 +5812,7 @@ CREATE PROCEDURE sp_exportenrcor1(IN tdate1 VARCHAR(10), IN tdate2 VARCHAR(10), 
 BEGIN
     SELECT e.eno, e.regno, e.sid, r.candidatename, r.fathername, r.currentclass, r.candidatemobile, r.candidatemailid,
            r.regcentre, e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate, e.status,
-           (SELECT IFNULL(SUM(d.amount), 0) FROM dues d WHERE d.eno = e.eno) AS totalfee,
+           (SELECT IFNULL(SUM(ROUND(d.amount * (1 + IFNULL(d.strate, 0) / 100))), 0) FROM dues d WHERE d.eno = e.eno) AS totalfee,
            (SELECT IFNULL(SUM(p.amount), 0) FROM payments p WHERE p.eno = e.eno AND IFNULL(p.status, '') <> 'Bounced') AS paid
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
     WHERE DATE(IF(param = 'B', e.billdate, e.enrdate)) BETWEEN g4_date(tdate1, '1900-01-01') AND g4_date(tdate2, '2999-12-31')
@@ -6263,7 +6263,7 @@ DROP PROCEDURE IF EXISTS spf_enrreport $$
 CREATE PROCEDURE spf_enrreport(IN startdate VARCHAR(10), IN enddate VARCHAR(10), IN flag VARCHAR(10))
 BEGIN
     SELECT e.eno, e.regno, r.candidatename, e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate,
-           (SELECT IFNULL(SUM(d.amount), 0) FROM dues d WHERE d.eno = e.eno) AS totalfee,
+           (SELECT IFNULL(SUM(ROUND(d.amount * (1 + IFNULL(d.strate, 0) / 100))), 0) FROM dues d WHERE d.eno = e.eno) AS totalfee,
            (SELECT IFNULL(SUM(p.amount), 0) FROM payments p WHERE p.eno = e.eno AND IFNULL(p.status, '') <> 'Bounced') AS paid,
            e.status
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno

@@ -12,6 +12,20 @@ Public Module Fixtures
         Return prefix & DateTime.Now.ToString("ddHHmmssfff")
     End Function
 
+    Private LastMoment As Long
+
+    ''' <summary>13 digits, none of them 0, unique to each call of this and of later runs: the milliseconds since 2000
+    ''' (one more than the last call's when the clock has not moved on) in base 9, written with the digits 1 to 9.</summary>
+    Public Function UniqueDigits() As String
+        LastMoment = Math.Max(LastMoment + 1, CLng((DateTime.Now - New DateTime(2000, 1, 1)).TotalMilliseconds))
+        Dim n = LastMoment, digits = ""
+        For i = 1 To 13
+            digits = CStr(n Mod 9 + 1) & digits
+            n \= 9
+        Next
+        Return digits
+    End Function
+
     ''' <summary>A pane of the shell's split container of that name.</summary>
     Public Function Pane(split As String, second As Boolean) As SplitterPanel
         Return Pane(Shell(), split, second)
@@ -139,14 +153,13 @@ Public Module Fixtures
     End Sub
 
     ''' <summary>A registration of class 09 at HY (Kiran Rao unless told, result SEL unless told), its number 26HY04
-    ''' and the moment with each 0 as <paramref name="zero"/>, its SID the prefix and the number's tail.</summary>
+    ''' and <see cref="UniqueDigits"/> (<paramref name="zero"/> no longer shapes it), its SID the prefix and the number's tail.</summary>
     Public Function NewRegistration(zero As String, sidPrefix As String, sex As String, Optional name As String = "Kiran Rao",
                                     Optional father As String = "Mohan Rao", Optional mobile As String = "9876500011",
                                     Optional mail As String = "kiran@example.com", Optional address As String = "1 Lake Road",
                                     Optional state As String = "Telangana", Optional country As String = Nothing,
                                     Optional result As String = "SEL") As String
-        Threading.Thread.Sleep(2)
-        Dim regno = "26HY04" & DateTime.Now.ToString("MMddHHmmssfff").Replace("0", zero)
+        Dim regno = "26HY04" & UniqueDigits()
         Exec("INSERT INTO registration (regno, sid, candidatename, fathername, dateofbirth, sex, currentclass, candidatemobile, " &
              "candidatemailid, address, city, pin, state, country, regcentre, result, regdate) VALUES (@p0, @p1, @p2, @p3, " &
              "'2011-05-04', @p4, '09', @p5, @p6, @p7, 'Hyderabad', '500001', @p8, @p9, 'HY', @p10, NOW())",

@@ -7,16 +7,9 @@ Imports System.Reflection
 ''' </summary>
 Public Class JobsG1Tests
 
-    Private Shared ReadOnly Used As New HashSet(Of String)
-
-    ''' <summary>13 digits from the clock, none of them 0, each call's its own.</summary>
+    ''' <summary>13 digits from the clock, none of them 0, each call's its own (<see cref="UniqueDigits"/>).</summary>
     Friend Shared Function Unique() As String
-        Dim u As String
-        Do
-            Threading.Thread.Sleep(2)
-            u = DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "8")
-        Loop Until Used.Add(u)
-        Return u
+        Return UniqueDigits()
     End Function
 
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>

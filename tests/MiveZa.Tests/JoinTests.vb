@@ -38,7 +38,7 @@ Public Class JoinTests
     <Fact>
     Public Sub FeeCalculatorFromHomeSplitsAndConfirmsTheRegistrationsInstruments()
         SignIn()
-        Dim regno = "26HY16" & DateTime.Now.ToString("MMddHHmmssfff").Replace("0", "7")
+        Dim regno = "26HY16" & UniqueDigits()
         Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Meera Iyer', 'Ravi Iyer')", regno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 20000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
         Dim home = OpenHome()
