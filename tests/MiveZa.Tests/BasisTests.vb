@@ -6,7 +6,7 @@ Public Class BasisTests
     <Fact>
     Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid()
         SignIn()
-        Dim eno = NewEnrolment(NewRegistration("5", "B", "M"), "HYBS", "B")
+        Dim eno = NewEnrolment(NewRegistration("B", "M"), "HYBS", "B")
         UnpaidDues(eno)
         Exec("INSERT INTO payments (insid, eno, mode, dated, paydate, amount, centre) VALUES (@p0, @p1, 'DD', CURDATE(), CURDATE(), 17700, 'HY')", Unique("BP"), eno)
         Dim export = OpenItem("ExportEnrolmentDataToolStripMenuItem")

@@ -8,7 +8,7 @@ Public Class CollectTests
     ''' <paramref name="prepare"/> does to the enrolment), then Collect Dues; the enrolment screen and the dues screen.</summary>
     Friend Shared Function OpenCollectDues(ByRef eno As String, ByRef enr As MiveZa.enrscr1, Optional prepare As Action(Of String) = Nothing) As MiveZa.Collectdues
         SignIn()
-        eno = NewEnrolment(NewRegistration("8", "C", "M"), "HY28", "C")
+        eno = NewEnrolment(NewRegistration("C", "M"), "HY28", "C")
         UnpaidDues(eno, secondMode:="DD")
         prepare?.Invoke(eno)
         enr = EditEnrolment(eno)

@@ -153,8 +153,8 @@ Public Module Fixtures
     End Sub
 
     ''' <summary>A registration of class 09 at HY (Kiran Rao unless told, result SEL unless told), its number 26HY04
-    ''' and <see cref="UniqueDigits"/> (<paramref name="zero"/> no longer shapes it), its SID the prefix and the number's tail.</summary>
-    Public Function NewRegistration(zero As String, sidPrefix As String, sex As String, Optional name As String = "Kiran Rao",
+    ''' and <see cref="UniqueDigits"/>, its SID the prefix and the number's tail.</summary>
+    Public Function NewRegistration(sidPrefix As String, sex As String, Optional name As String = "Kiran Rao",
                                     Optional father As String = "Mohan Rao", Optional mobile As String = "9876500011",
                                     Optional mail As String = "kiran@example.com", Optional address As String = "1 Lake Road",
                                     Optional state As String = "Telangana", Optional country As String = Nothing,

@@ -11,7 +11,7 @@ Public Class G1Tests
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
         Ui.SignIn()
-        Return Fixtures.NewRegistration("7", "S", "M")
+        Return Fixtures.NewRegistration("S", "M")
     End Function
 
     ''' <summary>The academic year escreen1 selects (next year from September).</summary>

@@ -15,7 +15,7 @@ Public Class JobsG1Tests
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Friend Shared Function NewRegistration() As String
         MiveZa.global1.SetConnections()
-        Return Fixtures.NewRegistration("8", "S", "F", "Latha Reddy", "Ravi Reddy", "9876500022", "latha@example.com", "2 Hill Road", "Telangana::TS")
+        Return Fixtures.NewRegistration("S", "F", "Latha Reddy", "Ravi Reddy", "9876500022", "latha@example.com", "2 Hill Road", "Telangana::TS")
     End Function
 
     ''' <summary>An enrolment of the registration; its 13-character number.</summary>

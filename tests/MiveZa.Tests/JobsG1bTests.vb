@@ -10,7 +10,7 @@ Public Class JobsG1bTests
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
         Ui.SignIn()
-        Return Fixtures.NewRegistration("6", "S", "F", "Meena Devi Iyer", "Raman Iyer", "9876500033", "meena@example.com", "3 Lake View", "Telangana::TS")
+        Return Fixtures.NewRegistration("S", "F", "Meena Devi Iyer", "Raman Iyer", "9876500033", "meena@example.com", "3 Lake View", "Telangana::TS")
     End Function
 
     ''' <summary>S2: an enrolled registration is refused with its enrolment number; while a payment of it has no

@@ -9,7 +9,7 @@ Public Class ProcedureFitTests
 
     ''' <summary>A registration of centre HY with its student's details; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
-        Return Fixtures.NewRegistration("6", "F", "Male", country:="India", result:=Nothing)
+        Return Fixtures.NewRegistration("F", "Male", country:="India", result:=Nothing)
     End Function
 
     ' Item 1: Edit Details sends the date of birth as yyyy-MM-dd (from the ddMMyyyy box); sp_insertstuddet stores it.

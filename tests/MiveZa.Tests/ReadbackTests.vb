@@ -8,7 +8,7 @@ Public Class ReadbackTests
     <Fact>
     Public Sub FormPendingForItsRegistrationDetailsWaitsForTheCorrection()
         Ui.SignIn()
-        Dim regno = NewRegistration("7", "S", "F", "Nisha Rao")
+        Dim regno = NewRegistration("S", "F", "Nisha Rao")
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try
             Dim scr = EnterRegistration(regno)

@@ -7,7 +7,7 @@ Public Class TransferTests
     ''' <summary>Home > Enrollment > Edit of a new enrolment (fee plan FP1); the enrolment screen.</summary>
     Friend Shared Function EditEnrolment(ByRef eno As String) As MiveZa.enrscr1
         SignIn()
-        eno = NewEnrolment(NewRegistration("7", "T", "Male"), "HY22", "T")
+        eno = NewEnrolment(NewRegistration("T", "Male"), "HY22", "T")
         Exec("UPDATE enrollment SET feeplancode = 'FP1' WHERE eno = @p0", eno)
         Return Fixtures.EditEnrolment(eno)
     End Function
