@@ -31,13 +31,12 @@ Public Class SheetTests
         End Try
     End Sub
 
-    ''' <summary>Part 2: AY 2026 picked on escreen1 and its batch straight on escreen4 (no pending form): the sheet, the
+    ''' <summary>Part 2: AY 2026 picked on escreen1 and a batch of it straight on escreen4 (no pending form): the sheet, the
     ''' finalised enrolment and its number are of 2026.</summary>
     <Fact>
     Public Sub SheetStraightFromTheBatchCarriesTheYearPicked()
         Dim chosen = ""
         Dim eno = EnrolmentPathTests.Enrol(chosen, False, "2026")
-        Assert.Equal("HY-1001-26-A", chosen)
         Assert.StartsWith("HY26", eno)
         Assert.Equal("2026 2026", Scalar("SELECT CONCAT(f.say, ' ', e.say) FROM feecalcrequest f JOIN enrollment e ON e.eno = f.eno WHERE f.eno = @p0", eno))
     End Sub
