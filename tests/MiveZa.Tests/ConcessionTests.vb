@@ -11,20 +11,13 @@ Public Class ConcessionTests
     Public Sub TransferCollectsEachInstalmentNetOfItsConcession()
         Dim eno As String = Nothing
         Dim enr = TransferTests.EditEnrolment(eno)
-        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sfeeplan, dfeeplan, status, ron, aon) " &
-             "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'FP1', 'HY1001FP1', 'Approved', NOW(), NOW())", eno)
-        TransferTests.PlannedDues(eno)
+        TransferTests.ApprovedTransfer(eno)
         Exec("INSERT INTO pfdues (eno, scholtype, feehead, amount, strate, insdate, mode, feecategory, scholper, favour, tobe, stage) VALUES " &
              "(@p0, ' - Merit', 'CF', -4000, 18, '0', 'DD', 'Course Fee', '10', 'FL', 'New', 'P'), (@p0, ' - Merit', 'CF', -3500, 18, '90', 'PDC', 'Course Fee', '10', 'FL', 'New', 'P')", eno)
         Click(enr, "TransferToolStripMenuItem1")
         Dim t8 = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
         Assert.Equal({"42480", "37170"}, Find(Of DataGridView)(t8, "dgschol").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(10).Value)))
-        Find(Of Button)(t8, "Button2").PerformClick()
-        Pump()
-        Dim t9 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
-        FillInstruments(Find(Of DataGridView)(t9, "dgschol1"), "55020", "PDC", 90)
-        Find(Of Button)(t9, "Button2").PerformClick()
-        Pump()
+        TransferTests.CollectTransfer(t8, "55020")
         Assert.Equal({"DD 42480.00", "PDC 37170.00"}, Query("SELECT CONCAT(mode, ' ', amount) FROM payments WHERE eno = @p0 ORDER BY mode", eno).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
         Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
     End Sub

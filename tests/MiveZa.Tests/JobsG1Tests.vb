@@ -7,11 +7,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class JobsG1Tests
 
-    ''' <summary>13 digits from the clock, none of them 0, each call's its own (<see cref="UniqueDigits"/>).</summary>
-    Friend Shared Function Unique() As String
-        Return UniqueDigits()
-    End Function
-
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Friend Shared Function NewRegistration() As String
         MiveZa.global1.SetConnections()
@@ -20,7 +15,7 @@ Public Class JobsG1Tests
 
     ''' <summary>An enrolment of the registration; its 13-character number.</summary>
     Friend Shared Function NewEnrolment(regno As String) As String
-        Dim eno = "HY26" & Unique().Substring(4)
+        Dim eno = "HY26" & UniqueDigits().Substring(4)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status, say) " &
              "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-26-A', 'HY1001FP1', NOW(), '10001', 'Active', '2026')", eno, regno, "S" & regno.Substring(6))
         Return eno

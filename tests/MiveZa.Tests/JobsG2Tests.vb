@@ -22,7 +22,7 @@ Public Class JobsG2Tests
     <Fact>
     Public Sub RegistrationSearchBrowsesTheRecordsFound()
         Dim home = G1.OpenHome()
-        Dim mobile = "6" & G1.Unique().Substring(4)
+        Dim mobile = "6" & UniqueDigits().Substring(4)
         Dim regnos As New List(Of String)
         For Each name In {"Anil Kumar", "Sunil Kumar"}
             Dim regno = "0426" & DateTime.Now.ToString("MMddHHmmssfffffff").Substring(0, 15)
@@ -53,9 +53,9 @@ Public Class JobsG2Tests
     <Fact>
     Public Sub InstrumentFollowUpTakesARemarkAndIsStopped()
         Dim home = G1.OpenHome()
-        Dim centre = "R" & G1.Unique().Substring(4)
+        Dim centre = "R" & UniqueDigits().Substring(4)
         MiveZa.global1.CENTRES = centre
-        Dim eno = "F" & G1.Unique()
+        Dim eno = "F" & UniqueDigits()
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, category, status, statusdate, returnreason) " &
              "VALUES (@p0, @p1, 'PDC', '881122', CURDATE(), 'HDFC Bank', 15000, @p2, 'Course Fee', 'Returned', NOW(), 'Signature differs')", "I" & eno, eno, centre)
         Dim remark = AnswerInputBox("Followup Reamrk", "Parent will pay by DD")
@@ -84,9 +84,9 @@ Public Class JobsG2Tests
     <Fact>
     Public Sub FreshProfileTakesTheContactsOfItsOtpAndTheIdOfTheSchoolFound()
         Dim home = G1.OpenHome()
-        Dim otp = "O" & G1.Unique()
+        Dim otp = "O" & UniqueDigits()
         Exec("INSERT INTO preotp (otp, prefmobile, prefmail) VALUES (@p0, '9000011122', 'otp.parent@example.com')", otp)
-        Dim school = "Lakeview High " & G1.Unique()
+        Dim school = "Lakeview High " & UniqueDigits()
         Exec("INSERT INTO schools (schoolname, city, pin) VALUES (@p0, 'Warangal', '506001')", school)
         Try
             Dim f = Open(home, "NewToolStripMenuItem")
@@ -131,8 +131,8 @@ Public Class JobsG2Tests
     <Fact>
     Public Sub StudentOfAnEmailIsPickedAndLoadedIntoTheRegistration()
         Dim home = G1.OpenHome()
-        Dim mail = "kavya" & G1.Unique() & "@example.com"
-        Dim sid = "G2M" & G1.Unique()
+        Dim mail = "kavya" & UniqueDigits() & "@example.com"
+        Dim sid = "G2M" & UniqueDigits()
         Exec("INSERT INTO students (sid, firstname, ffirstname, prefmail, prefmobile, dateofbirth) VALUES (@p0, 'Kavya', 'Mohan', @p1, '9000033344', '2011-03-04')", sid, mail)
         Try
             Dim f = Open(home, "NewToolStripMenuItem")

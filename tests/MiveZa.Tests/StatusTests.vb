@@ -32,16 +32,9 @@ Public Class StatusTests
              "VALUES (@p0, 'TF', 10000, 18, CURDATE() - INTERVAL 9 DAY, 'DD', 'Course Fee', 'FL', 'Paid', NOW() - INTERVAL 9 DAY)", eno)
         Exec("INSERT INTO payments (eno, mode, insno, dated, paydate, bank, amount, receiptno) " &
              "VALUES (@p0, 'DD', '551201', CURDATE() - INTERVAL 9 DAY, CURDATE() - INTERVAL 9 DAY, 'HDFC BANK', 11800, 'R-5512')", eno)
-        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sfeeplan, dfeeplan, status, ron, aon) " &
-             "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'FP1', 'HY1001FP1', 'Approved', NOW(), NOW())", eno)
-        TransferTests.PlannedDues(eno)
+        TransferTests.ApprovedTransfer(eno)
         Click(enr, "TransferToolStripMenuItem1")
-        Find(Of Button)(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single(), "Button2").PerformClick()
-        Pump()
-        Dim t9 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
-        FillInstruments(Find(Of DataGridView)(t9, "dgschol1"), "55020", "PDC", 90)
-        Find(Of Button)(t9, "Button2").PerformClick()
-        Pump()
+        TransferTests.CollectTransfer(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single(), "55020")
         Try
             ClickOpeningPdf(Sub() Click(enr, "TransferToolStripMenuItem3"))
         Finally

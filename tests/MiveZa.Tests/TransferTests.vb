@@ -18,6 +18,24 @@ Public Class TransferTests
              "(@p0, 'CF', 40000, 18, '0', 'DD', 'Course Fee', 'FL', 'New', 'P'), (@p0, 'CF', 35000, 18, '90', 'PDC', 'Course Fee', 'FL', 'New', 'P')", eno)
     End Sub
 
+    ''' <summary>An approved transfer of the enrolment to HY1001FP1, with its planned dues.</summary>
+    Friend Shared Sub ApprovedTransfer(eno As String)
+        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sfeeplan, dfeeplan, status, ron, aon) " &
+             "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'FP1', 'HY1001FP1', 'Approved', NOW(), NOW())", eno)
+        PlannedDues(eno)
+    End Sub
+
+    ''' <summary>transfer8's instruments (Button2), then transfer9's filled (an instrument a row, the later ones PDCs in 90
+    ''' days) and collected.</summary>
+    Friend Shared Sub CollectTransfer(t8 As MiveZa.transfer8, insno As String)
+        Find(Of Button)(t8, "Button2").PerformClick()
+        Pump()
+        Dim t9 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
+        FillInstruments(Find(Of DataGridView)(t9, "dgschol1"), insno, "PDC", 90)
+        Find(Of Button)(t9, "Button2").PerformClick()
+        Pump()
+    End Sub
+
     ''' <summary>Action > Transfer, fee plan: Apply (typed, 5%) and the configured scholarship's Apply (10%) each add
     ''' their rows, named and valued in scholtype and scholper, and the plan is saved so.</summary>
     <Fact>
@@ -95,19 +113,12 @@ Public Class TransferTests
     Public Sub FinalisedFeePlanTransferDatesTheDuesByThePlansDaysAndCollectsThem()
         Dim eno As String = Nothing
         Dim enr = EditEnrolment(eno)
-        Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, sfeeplan, dfeeplan, status, ron, aon) " &
-             "VALUES (@p0, 'HY', 'HY', '1001', '1001', 'FP1', 'HY1001FP1', 'Approved', NOW(), NOW())", eno)
-        PlannedDues(eno)
+        ApprovedTransfer(eno)
         Click(enr, "TransferToolStripMenuItem1")
         Dim t8 = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
         Dim grid = Find(Of DataGridView)(t8, "dgschol")
         Assert.Equal({Today.ToString("yyyy-MM-dd"), Today.AddDays(90).ToString("yyyy-MM-dd")}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)))
-        Find(Of Button)(t8, "Button2").PerformClick()
-        Pump()
-        Dim t9 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
-        FillInstruments(Find(Of DataGridView)(t9, "dgschol1"), "55010", "PDC", 90)
-        Find(Of Button)(t9, "Button2").PerformClick()
-        Pump()
+        CollectTransfer(t8, "55010")
         Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
     End Sub
 
