@@ -16,7 +16,17 @@ RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 OUT=tests/MiveZa.Tests/bin/Release/net48
 rm -f /tmp/miveza-tests.xml
 set +e
-xvfb-run -a -s "-screen 0 1600x1000x24" mono "$RUNNER" "$OUT/MiveZa.Tests.exe" -noshadow -parallel none -xml /tmp/miveza-tests.xml "$@"
+# the tests run in the runner's own domain: Mono could abort freeing an unloaded domain's fonts (libgdiplus) and then
+# hang in its crash report, so the run also stops 30 s after the report is written, or after an hour
+setsid xvfb-run -a -s "-screen 0 1600x1000x24" mono "$RUNNER" "$OUT/MiveZa.Tests.exe" -noshadow -noappdomain -parallel none -xml /tmp/miveza-tests.xml "$@" &
+RUN=$!
+for i in $(seq 720); do
+    kill -0 $RUN 2>/dev/null || break
+    [ -s /tmp/miveza-tests.xml ] && { sleep 30; break; }
+    sleep 5
+done
+kill -9 -- -$RUN 2>/dev/null
+wait $RUN
 set -e
 python3 - <<'PY'
 import sys, xml.etree.ElementTree as ET
