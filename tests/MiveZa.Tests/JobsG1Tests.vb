@@ -74,9 +74,10 @@ Public Class JobsG1Tests
     ''' <summary>A3: "Correct Error" on a pending form's schedule error clears it, and the rebuilt list no longer holds it.</summary>
     <Fact>
     Public Sub CorrectErrorClearsThePendingFormsErrorFromTheList()
-        Dim regno = NewRegistration()
+        ' another pending form, so the rebuilt list has a case to show (with none it closes)
+        Dim regno = NewRegistration(), other = NewRegistration()
         Exec("INSERT INTO pendingenr (regno, centre, program, say, raisedby, createdon, formcollectedon, esmflag) " &
-             "VALUES (@p0, 'HY', '1001', '2026', '10002', NOW(), CURDATE(), 1)", regno)
+             "VALUES (@p0, 'HY', '1001', '2026', '10002', NOW(), CURDATE(), 1), (@p1, 'HY', '1001', '2026', '10002', NOW(), CURDATE(), 1)", regno, other)
         Dim list = OpenApprovals()
         Try
             Assert.Contains(regno & " Eschedule Error", Listed(list))
@@ -85,6 +86,7 @@ Public Class JobsG1Tests
             Dim rebuilt = Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.enrapp)().Last()
             Assert.NotSame(list, rebuilt)
             Assert.DoesNotContain(Listed(rebuilt), Function(r) r.StartsWith(regno))
+            Assert.Contains(other & " Eschedule Error", Listed(rebuilt))
         Finally
             DefaultForm("Home").Close()
         End Try
