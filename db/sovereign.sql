@@ -7347,8 +7347,8 @@ BEGIN
     END IF;
 END $$
 
--- Dues without a club get one each (by due date), a concession that of its instalment (same date and mode); a
--- registration number means its enrolment's.
+-- Dues without a club get one each (by due date), a concession that of its instalment (same date, mode and head, of the
+-- same plan); a registration number means its enrolment's.
 DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
 BEGIN
@@ -7359,6 +7359,7 @@ BEGIN
     UPDATE dues d SET d.clubid = (@g4_club := @g4_club + 1)
     WHERE d.eno = eno AND d.clubid IS NULL ORDER BY d.duedate;
     UPDATE dues d JOIN dues i ON i.eno = d.eno AND i.duedate = d.duedate AND i.mode = d.mode AND i.amount > 0 AND i.clubid > m
+        AND i.feehead = d.feehead AND i.tobe <=> d.tobe
     SET d.clubid = i.clubid WHERE d.eno = eno AND d.amount < 0 AND d.clubid > m;
     SELECT 'OK' AS result;
 END $$

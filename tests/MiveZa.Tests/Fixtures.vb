@@ -295,13 +295,14 @@ Public Module Fixtures
     End Function
 
     ''' <summary>Fills an instrument grid (feecalc5's or transfer9's dgschol1) an instrument a row: the row's amount, a DD
-    ''' of today in the first row and a <paramref name="mode"/> dated <paramref name="days"/> from today in the others,
-    ''' numbered the prefix and the row, of the first bank, Local.</summary>
+    ''' of today in the first row and a DD due's, a <paramref name="mode"/> dated <paramref name="days"/> from today in the
+    ''' others, numbered the prefix and the row, of the first bank, Local.</summary>
     Public Sub FillInstruments(g As DataGridView, prefix As String, Optional mode As String = "DD", Optional days As Integer = 0)
         For i = 0 To g.RowCount - 1
+            Dim dd = i = 0 OrElse CStr(g.Item(2, i).Value) = "DD"
             g.Item(5, i).Value = g.Item(1, i).Value
-            g.Item(6, i).Value = If(i = 0, "DD", mode)
-            g.Item(7, i).Value = DateTime.Today.AddDays(If(i = 0, 0, days)).ToString("dd-MM-yyyy")
+            g.Item(6, i).Value = If(dd, "DD", mode)
+            g.Item(7, i).Value = DateTime.Today.AddDays(If(dd, 0, days)).ToString("dd-MM-yyyy")
             g.Item(8, i).Value = prefix & i
             g.Item(9, i).Value = CType(g.Columns(9), DataGridViewComboBoxColumn).Items(0)
             g.Item(10, i).Value = "Local"
