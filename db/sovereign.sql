@@ -1729,14 +1729,18 @@ BEGIN
     WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
 END $$
 
--- Payments before / from the transfer date (S.No, Mode, Dated, DD/Chq. No, Bank, Amount, Ref, cn).
+-- Payments entered before / from the transfer date (S.No, Mode, Dated, DD/Chq. No, Bank, Amount, Ref, cn); the
+-- transfer's day (sp_gettransdate's) splits at its time, as sp_getduesold.
 DROP PROCEDURE IF EXISTS g1_payreport $$
 CREATE PROCEDURE g1_payreport(IN eno VARCHAR(25), IN d1 DATE, IN d2 DATE)
 BEGIN
+    DECLARE td DATETIME;
+    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
     WITH q AS (SELECT p.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM payments p
                LEFT JOIN companies cp ON cp.companycode = p.favour
                LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
-               WHERE p.eno = eno AND IFNULL(p.paydate, p.dated) >= d1 AND IFNULL(p.paydate, p.dated) < d2)
+               WHERE p.eno = eno AND COALESCE(p.enteredon, p.paydate, p.dated) >= IF(d1 = DATE(td), td, d1)
+                 AND COALESCE(p.enteredon, p.paydate, p.dated) < IF(d2 = DATE(td), td, d2))
     SELECT x.sno AS `S.No`, x.mode AS Mode, x.dated AS Dated, x.insno AS `DD/Chq. No`, x.bank AS Bank, x.amount AS Amount,
            x.ref AS Ref, x.cn
     FROM (SELECT CAST(ROW_NUMBER() OVER (PARTITION BY q.cn ORDER BY q.dated, q.insno) AS CHAR) AS sno, q.mode,

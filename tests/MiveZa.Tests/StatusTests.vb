@@ -23,15 +23,16 @@ Public Class StatusTests
     End Sub
 
     ''' <summary>Part 4: Details of > Transfer after a fee-plan transfer collected through transfer9 lists the new plan's
-    ''' dues (paid) under Upgrade Dues and the old plan's paid due under Old Dues.</summary>
+    ''' dues (paid) under Upgrade Dues and the old plan's paid due under Old Dues; the old plan's payment, made earlier on
+    ''' the transfer's day, under Previous Payments (issue 31, part 5).</summary>
     <Fact>
     Public Sub TransferReportListsTheNewPlansPaidDuesAsUpgradeDues()
         Dim eno As String = Nothing
         Dim enr = TransferTests.EditEnrolment(eno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status, createdon) " &
              "VALUES (@p0, 'TF', 10000, 18, CURDATE() - INTERVAL 9 DAY, 'DD', 'Course Fee', 'FL', 'Paid', NOW() - INTERVAL 9 DAY)", eno)
-        Exec("INSERT INTO payments (eno, mode, insno, dated, paydate, bank, amount, receiptno) " &
-             "VALUES (@p0, 'DD', '551201', CURDATE() - INTERVAL 9 DAY, CURDATE() - INTERVAL 9 DAY, 'HDFC BANK', 11800, 'R-5512')", eno)
+        Exec("INSERT INTO payments (eno, mode, insno, dated, paydate, bank, amount, receiptno, enteredon) " &
+             "VALUES (@p0, 'DD', '551201', CURDATE(), CURDATE(), 'HDFC BANK', 11800, 'R-5512', NOW() - INTERVAL 1 SECOND)", eno)
         TransferTests.ApprovedTransfer(eno)
         Click(enr, "TransferToolStripMenuItem1")
         TransferTests.CollectTransfer(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single(), "55020")
@@ -47,6 +48,9 @@ Public Class StatusTests
         Assert.Contains("35,000.00", upgrade)
         Assert.Contains("10,000.00", old)
         Assert.DoesNotContain("40,000.00", old)
+        Dim previous = text.Substring(text.IndexOf("Previous Payments"))
+        Assert.Contains("551201", previous)
+        Assert.DoesNotContain("55020", previous)
     End Sub
 
 End Class
