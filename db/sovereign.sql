@@ -5825,15 +5825,13 @@ BEGIN
     ORDER BY d.duedate, e.eno;
 END $$
 
--- ExportEnrCor: corporate enrolment export by enrolment date (param E) or bill date (B).
+-- ExportEnrCor: corporate enrolment export by enrolment date (param E) or bill date (B); fee and paid as enosearch counts them.
 DROP PROCEDURE IF EXISTS sp_exportenrcor1 $$
 CREATE PROCEDURE sp_exportenrcor1(IN tdate1 VARCHAR(10), IN tdate2 VARCHAR(10), IN param VARCHAR(10))
 BEGIN
     SELECT e.eno, e.regno, e.sid, r.candidatename, r.fathername, r.currentclass, r.candidatemobile, r.candidatemailid,
-           r.regcentre, e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate, e.status,
-           (SELECT IFNULL(SUM(ROUND(d.amount * (1 + IFNULL(d.strate, 0) / 100))), 0) FROM dues d WHERE d.eno = e.eno) AS totalfee,
-           (SELECT IFNULL(SUM(p.amount), 0) FROM payments p WHERE p.eno = e.eno AND IFNULL(p.status, '') <> 'Bounced') AS paid
-    FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
+           r.regcentre, e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate, e.status, s.totalfee, s.paid
+    FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno JOIN enosearch s ON s.enrollmentno = e.eno
     WHERE DATE(IF(param = 'B', e.billdate, e.enrdate)) BETWEEN g4_date(tdate1, '1900-01-01') AND g4_date(tdate2, '2999-12-31')
     ORDER BY e.cstudy, e.eno;
 END $$
@@ -6282,10 +6280,8 @@ DROP PROCEDURE IF EXISTS spf_enrreport $$
 CREATE PROCEDURE spf_enrreport(IN startdate VARCHAR(10), IN enddate VARCHAR(10), IN flag VARCHAR(10))
 BEGIN
     SELECT e.eno, e.regno, r.candidatename, e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate,
-           (SELECT IFNULL(SUM(ROUND(d.amount * (1 + IFNULL(d.strate, 0) / 100))), 0) FROM dues d WHERE d.eno = e.eno) AS totalfee,
-           (SELECT IFNULL(SUM(p.amount), 0) FROM payments p WHERE p.eno = e.eno AND IFNULL(p.status, '') <> 'Bounced') AS paid,
-           e.status
-    FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
+           s.totalfee, s.paid, e.status
+    FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno JOIN enosearch s ON s.enrollmentno = e.eno
     WHERE DATE(e.enrdate) BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
     ORDER BY e.cstudy, e.eno;
 END $$
@@ -7979,8 +7975,9 @@ ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS eno VARCHAR(25), ADD COLUMN IF NOT
   ADD COLUMN IF NOT EXISTS total DECIMAL(12,2), ADD COLUMN IF NOT EXISTS duedate DATE;
 
 -- enosearch (the cancel due request and acknowledgement, the batch demand note): one row an enrolment, its
--- dues (totalfee, without those cancelled), paid, still due and the next due date, and its latest cancel
--- dues request (canceldate, the amount asked to be cancelled, cancelstatus) from part g3's cancelduesreq.
+-- dues (totalfee, without those cancelled, each with its tax rounded half to even as the screens' Math.Round does),
+-- paid, still due and the next due date, and its latest cancel dues request (canceldate, the amount asked to be
+-- cancelled, cancelstatus) from part g3's cancelduesreq.
 DROP TABLE IF EXISTS enosearch;
 CREATE OR REPLACE VIEW enosearch AS
 SELECT e.eno AS enrollmentno, e.regno, r.candidatename AS sname, e.cstudy AS studycentre, e.batchcode,
@@ -7990,7 +7987,7 @@ SELECT e.eno AS enrollmentno, e.regno, r.candidatename AS sname, e.cstudy AS stu
 FROM enrollment e
 LEFT JOIN registration r ON r.regno = e.regno
 LEFT JOIN programs p ON p.programcode = e.cprogram
-LEFT JOIN (SELECT x.eno, SUM(ROUND(x.amount * (1 + IFNULL(x.strate, 0) / 100))) AS totalfee,
+LEFT JOIN (SELECT x.eno, SUM(x.amount + ROUND(x.amount * IFNULL(x.strate, 0) / 100) - (MOD(x.amount * IFNULL(x.strate, 0), 200) = 50)) AS totalfee,
                   MIN(IF(IFNULL(x.status, '') IN ('Paid', 'Cancelled'), NULL, x.duedate)) AS duedate
            FROM dues x WHERE IFNULL(x.status, '') <> 'Cancelled' GROUP BY x.eno) d ON d.eno = e.eno
 LEFT JOIN (SELECT x.eno, SUM(x.amount) AS paid FROM payments x

@@ -1,14 +1,34 @@
 ''' <summary>
-''' Issue 27: the enrolment exports' fee and paid on one basis (with tax), and Fee Plans' end date.
+''' Issues 27 and 32: the enrolment exports' fee and paid on enosearch's basis (with tax, as the screens round it; no
+''' cancelled dues, no replaced or cancelled instruments), and Fee Plans' end date.
 ''' </summary>
 Public Class BasisTests
 
+    ''' <summary>Collect Dues of 10050 at 5 % (10552 with tax, half a rupee rounded to even) and 5000 at 18 %, the 5900
+    ''' replaced by a DD, then that due and DD cancelled (Admin > Cancel Dues approves): export, MIS and enosearch agree.</summary>
     <Fact>
     Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid()
-        SignIn()
-        Dim eno = NewEnrolment(NewRegistration("B", "M"), "HYBS", "B")
-        UnpaidDues(eno)
-        Exec("INSERT INTO payments (insid, eno, mode, dated, paydate, amount, centre) VALUES (@p0, @p1, 'DD', CURDATE(), CURDATE(), 17700, 'HY')", Unique("BP"), eno)
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET amount = 10050, strate = 5 WHERE eno = @p0 AND clubid = 1", e)))
+        Click(enr, "ReplacementToolStripMenuItem")
+        G3Tests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"))
+        Click(enr, "ManualToolStripMenuItem")
+        Dim tick = Sub(f As Form, column As Integer, value As String) Find(Of DataGridView)(f, "dgschol1").Rows.Cast(Of DataGridViewRow).
+                       Single(Function(r) CStr(r.Cells(column).Value) = value).Cells(0).Value = True
+        Dim pays = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.canceldues1).Single()
+        tick(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.canceldues).Single(), 4, "5000")
+        tick(pays, 4, "303030")
+        Find(Of ComboBox)(pays, "cmbreason").SelectedIndex = 1
+        Answer = "Yes"
+        Find(Of Button)(pays, "Button2").PerformClick()
+        Answer = "OK"
+        Dim requests = Find(Of DataGridView)(OpenItem("CancelDuesToolStripMenuItem"), "dgadmin")
+        Dim remark = AnswerInputBoxAsking("Enter Remark", "ok")
+        Dim row = requests.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(4).Value) = eno).Index
+        GetType(MiveZa.Admin).GetMethod("dgadmin_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(requests.FindForm(), {requests, New DataGridViewCellEventArgs(0, row)})
+        remark.Stop()
+        Assert.Contains("1 dues and 1 payments cancelled for " & eno, Messages)
         Dim export = OpenItem("ExportEnrolmentDataToolStripMenuItem")
         Find(Of RadioButton)(export, "rbedate").Checked = True
         JobsG4Tests.Clear("CorFinEnrollmentDat.xlsx")
@@ -23,8 +43,9 @@ Public Class BasisTests
             OpenedHome.Close()
         End Try
         Dim mis = JobsG4Tests.Row(JobsG4Tests.Sheet("EnrData.xlsx"), "eno", eno)
-        For Each r In {exported, mis}
-            Assert.Equal({17700D, 17700D}, {CDec(r("totalfee")), CDec(r("paid"))})
+        Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
+        For Each r As Object In New Object() {exported, mis, basis}
+            Assert.Equal({10552D, 10552D}, {CDec(r("totalfee")), CDec(r("paid"))})
         Next
     End Sub
 

@@ -382,34 +382,23 @@ Public Class G3Tests
         Assert.Equal("0", Query("CALL spn_strdetail2n(@p0, 'SOLRENOR')", eno).Rows(0)(0).ToString())
     End Sub
 
-    <Fact>
-    Public Sub ReplacementReplacesAPdcWithANewInstrument()
-        SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
-        MiveZa.global1.current_centre = "HY"
-        Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
-        Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
-              "VALUES (@p0, @p1, 'PDC', '202020', @p2, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 2, 0, 'Pending')", eno & "/P2", eno, due)
-        Dim host = EmptyShell()
-        Dim panel = Pane(host, "SplitContainer1", True)
-        Dim f As New MiveZa.replacement
-        f.Show()
-        Pump()
-        Dim pdcs = Find(Of DataGridView)(f, "dgschol")
-        Assert.Equal(1, pdcs.RowCount)
-        pdcs.Item(0, 0).Value = True
+    ''' <summary>The replacement screen's instrument of 5900 (Fee+Tax) replaced, in one split dated <paramref name="due"/>,
+    ''' by a DD 303030 of Axis Bank of today for 5900 (the split and entry screens in the shell's right pane).</summary>
+    Friend Shared Sub ReplaceWithDd(f As Form, due As String)
+        Dim panel = Pane("SplitContainer1", True)
+        Find(Of DataGridView)(f, "dgschol").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(10).Value) = "5900").Cells(0).Value = True
         Dim answer = AnswerInputBoxAsking("How many splits", "1")
         Find(Of Button)(f, "Button5").PerformClick()
         answer.Stop()
         Assert.True(panel.Controls.OfType(Of MiveZa.replacement1).Any(), String.Join(" | ", Messages))
-        Dim splitter = panel.Controls.OfType(Of MiveZa.replacement1).Single()
+        Dim splitter = panel.Controls.OfType(Of MiveZa.replacement1).Last()
         Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
         parts.Item(0, 0).Value = "DD"
         parts.Item(1, 0).Value = due
         parts.Item(2, 0).Value = "5900"
         Find(Of Button)(splitter, "Button6").PerformClick()
         Pump()
-        Dim entry = panel.Controls.OfType(Of MiveZa.replacement2).Single()
+        Dim entry = panel.Controls.OfType(Of MiveZa.replacement2).Last()
         Dim grid = Find(Of DataGridView)(entry, "dgschol1")
         Assert.True(grid.RowCount = 1, String.Join(" | ", Messages))
         grid.Item(5, 0).Value = grid.Item(1, 0).Value.ToString()
@@ -419,9 +408,25 @@ Public Class G3Tests
         grid.Item(9, 0).Value = "Axis Bank"
         Find(Of Button)(entry, "Button2").PerformClick()
         Pump()
+        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Replaced!")), String.Join(" | ", Messages))
+    End Sub
+
+    <Fact>
+    Public Sub ReplacementReplacesAPdcWithANewInstrument()
+        SignIn()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        MiveZa.global1.current_centre = "HY"
+        Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
+              "VALUES (@p0, @p1, 'PDC', '202020', @p2, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 2, 0, 'Pending')", eno & "/P2", eno, due)
+        Dim host = EmptyShell()
+        Dim f As New MiveZa.replacement
+        f.Show()
+        Pump()
+        Assert.Equal(1, Find(Of DataGridView)(f, "dgschol").RowCount)
+        ReplaceWithDd(f, due)
         f.Close()
         host.Hide()
-        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Replaced!")), String.Join(" | ", Messages))
         Assert.Equal("Replaced", Query("SELECT status FROM payments WHERE insid = @p0", eno & "/P2").Rows(0)(0).ToString())
         Dim now = Query("SELECT mode, amount FROM payments WHERE eno = @p0 AND insno = '303030'", eno)
         Assert.Equal("DD", now.Rows(0)("mode").ToString())
