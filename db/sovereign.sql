@@ -3159,37 +3159,58 @@ BEGIN
     WHERE q.regno = regno AND q.slno = (SELECT MAX(x.slno) FROM (SELECT * FROM feecalcrequest) x WHERE x.regno = regno);
 END $$
 
--- A collection's dues are paid: those of the clubs its instruments (paymentsn, kept under src) were entered for (payid;
--- the admin fee's club is NULL), and, with what the parts of splits brought (instruments whose club is no due), the dues
--- split, which are not on the sheet (duesm): the last split's (splits) first, then by date; one partly covered keeps
--- the rest Due and the part collected as a Paid row.
+-- A collection's dues are paid as far as what was collected for them covers them (one partly covered keeps the rest
+-- Due and the part collected as a Paid row): a club's instruments (paymentsn, kept under src; payid, the admin fee's
+-- club is NULL) its dues, one equal to an instrument first, concessions with them; the parts of a split (instruments
+-- whose club is no due), a split group (splitid) at a time, the due split, which is not on the sheet (duesm), of the
+-- parts' favour and category: the one whose Fee+Tax is their sum first, then the last split's (splits), then by date.
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
-    DECLARE c, f BIGINT;
+    DECLARE c, f, a, m BIGINT;
     DECLARE k, done INT DEFAULT 0;
-    DECLARE o CURSOR FOR SELECT d.clubid, SUM(d.amount) + ROUND(SUM(d.amount) * MAX(IFNULL(d.strate, 0)) / 100) FROM dues d
+    DECLARE q, q0 VARCHAR(20) DEFAULT '';
+    DECLARE t DECIMAL(15,2);
+    DECLARE s VARCHAR(500);
+    DECLARE dt DATE;
+    DECLARE o CURSOR FOR SELECT x.q, x.m, d.clubid, d.amount, d.strate, d.scholtype, d.duedate FROM dues d
+        JOIN (SELECT CONCAT('c', IFNULL(p.payid, '')) AS q, 0 AS sp, p.payid AS k, SUM(p.amount) AS m, NULL AS fav, NULL AS cat
+              FROM paymentsn p WHERE p.eno = src AND EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND x.clubid <=> p.payid
+                AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled')) GROUP BY p.payid
+              UNION ALL
+              SELECT CONCAT('s', p.splitid), 1, NULL, SUM(p.amount), MIN(p.favour), MIN(p.category) FROM paymentsn p
+              WHERE p.eno = src AND p.splitid > 0 AND NOT EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND x.clubid <=> p.payid
+                AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled')) GROUP BY p.splitid) x
+          ON IF(x.sp = 0, d.clubid <=> x.k, d.favour <=> x.fav AND d.feecategory <=> x.cat
+                AND NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
+                AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid))
+        JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
+                     MIN(u.mode) AS mode FROM dues u WHERE u.eno = eno AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid) u
+          ON u.clubid <=> d.clubid
         WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-          AND NOT EXISTS (SELECT 1 FROM duesm m WHERE m.eno = src AND m.clubid <=> d.clubid)
-        GROUP BY d.clubid ORDER BY (MIN(d.duedate), MIN(d.mode)) IN (SELECT g3_date(s.dt), s.mode FROM splits s WHERE s.eno = src) DESC,
-                 MIN(d.duedate), d.clubid;
+        ORDER BY x.q, ABS(u.f - x.m) <= 10 DESC,
+                 EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = u.dt AND s.mode = u.mode AND ABS(s.amt - u.f) <= 1) DESC,
+                 u.dt, d.clubid, d.amount < 0 DESC, EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
+                   AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1) DESC, d.duedate;
     DECLARE CONTINUE HANDLER FOR NOT FOUND SET done = 1;
-    SELECT IFNULL(SUM(p.amount), 0) INTO c FROM paymentsn p WHERE p.eno = src AND IFNULL(p.splitid, 0) > 0
-      AND NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = eno AND d.clubid <=> p.payid AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled'));
-    UPDATE dues d SET d.status = 'Paid' WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-      AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid);
     OPEN o;
-    FETCH o INTO k, f;
-    WHILE c > 10 AND done = 0 DO
-        INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
-            clubid, splitid, status, createdon)
-        SELECT d.eno, d.scholtype, d.feehead, d.amount - ROUND(d.amount * (f - c) / f), d.strate, d.duedate, d.mode, d.feecategory,
-               d.scholper, d.favour, d.refundable, d.clubid, d.splitid, 'Paid', NOW()
-        FROM dues d WHERE c + 10 < f AND d.eno = eno AND d.clubid <=> k AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
-        UPDATE dues d SET d.amount = IF(c + 10 < f, ROUND(d.amount * (f - c) / f), d.amount), d.status = IF(c + 10 < f, d.status, 'Paid')
-        WHERE d.eno = eno AND d.clubid <=> k AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
-        SET c = c - f;
-        FETCH o INTO k, f;
+    FETCH o INTO q, m, k, a, t, s, dt;
+    WHILE done = 0 DO
+        IF q <> q0 THEN SET c = m, q0 = q; END IF;
+        SET f = a + ROUND(a * IFNULL(t, 0) / 100);
+        IF c > 10 THEN
+            INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
+                clubid, splitid, status, createdon)
+            SELECT d.eno, d.scholtype, d.feehead, d.amount - ROUND(d.amount * (f - c) / f), d.strate, d.duedate, d.mode, d.feecategory,
+                   d.scholper, d.favour, d.refundable, d.clubid, d.splitid, 'Paid', NOW()
+            FROM dues d WHERE c + 10 < f AND d.eno = eno AND d.clubid <=> k AND d.amount = a AND d.scholtype <=> s AND d.duedate <=> dt
+              AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled') LIMIT 1;
+            UPDATE dues d SET d.amount = IF(c + 10 < f, ROUND(d.amount * (f - c) / f), d.amount), d.status = IF(c + 10 < f, d.status, 'Paid')
+            WHERE d.eno = eno AND d.clubid <=> k AND d.amount = a AND d.scholtype <=> s AND d.duedate <=> dt
+              AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled') LIMIT 1;
+            IF ROW_COUNT() > 0 THEN SET c = c - f; END IF;
+        END IF;
+        FETCH o INTO q, m, k, a, t, s, dt;
     END WHILE;
     CLOSE o;
 END $$
@@ -4678,7 +4699,8 @@ BEGIN
 END $$
 
 -- The replacement: the replaced instruments (same payid, not yet cleared) are marked Replaced; the new ones get ids and a
--- receipt and go into payments (a prepaid instrument is taken over); each pair is recorded for the acknowledgement.
+-- receipt and go into payments (a prepaid instrument is taken over); each pair is recorded for the acknowledgement. An excess
+-- added on a replaced instrument ("Excess :" its club) is Paid when the new instruments bring it over the replaced ones.
 DROP PROCEDURE IF EXISTS sp_insertpaymentsnr2 $$
 CREATE PROCEDURE sp_insertpaymentsnr2(IN eno VARCHAR(25))
 BEGIN
@@ -4697,6 +4719,11 @@ BEGIN
                n1.insno, n1.mode, n1.bank, n1.amount, rc
         FROM paymentsn n1 LEFT JOIN enrollment e ON e.eno = n1.eno LEFT JOIN registration r ON r.regno = IFNULL(e.regno, n1.eno)
         WHERE n1.eno = eno;
+        UPDATE dues d SET d.status = 'Paid' WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
+          AND (SELECT SUM(x.amount) FROM paymentsn x WHERE x.eno = eno AND d.scholtype = CONCAT('Excess :', x.payid))
+            - (SELECT IFNULL(SUM(o.amount), 0) FROM payments o WHERE o.eno = eno AND d.scholtype = CONCAT('Excess :', o.payid)
+                 AND o.mode IN ('PDC', 'CDC', 'DD') AND IFNULL(o.status, '') IN ('', 'Pending', 'Bounced'))
+            + 10 >= d.amount + ROUND(d.amount * IFNULL(d.strate, 0) / 100);
         UPDATE payments o JOIN (SELECT DISTINCT x.payid FROM paymentsn x WHERE x.eno = eno) k ON k.payid = o.payid
         SET o.status = 'Replaced', o.statusdate = NOW()
         WHERE o.eno = eno AND o.mode IN ('PDC', 'CDC', 'DD') AND IFNULL(o.status, '') IN ('', 'Pending', 'Bounced');

@@ -308,10 +308,11 @@ Public Module Fixtures
         Next
     End Sub
 
-    ''' <summary>Splits the due in the second row of the screen's dgschol in two (Button5, 2 typed): the split screen beside
-    ''' it (<typeparamref name="T"/>) takes a part a row, in the mode, of the first bank and of that amount, and is done (Button6).</summary>
-    Public Sub SplitSecondDue(Of T As Form)(screen As Form, mode As String, first As String, second As String)
-        Find(Of DataGridView)(screen, "dgschol").Item(0, 1).Value = True
+    ''' <summary>Splits the due in the second row (or <paramref name="row"/>) of the screen's dgschol in two (Button5, 2 typed): the
+    ''' split screen beside it (<typeparamref name="T"/>) takes a part a row, in the mode, of the first bank and of that amount,
+    ''' and is done (Button6).</summary>
+    Public Sub SplitSecondDue(Of T As Form)(screen As Form, mode As String, first As String, second As String, Optional row As Integer = 1)
+        Find(Of DataGridView)(screen, "dgschol").Item(0, row).Value = True
         Typed = Function(prompt) "2"
         Find(Of Button)(screen, "Button5").PerformClick()
         Pump()

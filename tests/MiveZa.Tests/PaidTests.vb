@@ -19,36 +19,75 @@ Public Class PaidTests
         Assert.Equal({"5900"}, CollectTests.Listed(enr))
     End Sub
 
-    ''' <summary>The second due split in two (2900 + 3000), then a Split of the first begun and left (0 parts): all collected,
-    ''' the split due is Paid too.</summary>
+    ''' <summary>At centre 50, with yesterday's Course due of 3000 and a Books due of 2100 beside the two: the first (11800)
+    ''' split in two (6000 + 5800), then a Split of the Books due begun and left (0 parts), only the parts ticked and
+    ''' collected: the split due is Paid, yesterday's and the Books due stay owed.</summary>
     <Fact>
     Public Sub SplitDueIsPaidAfterASecondSplitIsBegun()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        Dim dues = CollectTests.OpenCollectDues(eno, enr)
-        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "2900", "3000")
-        Find(Of DataGridView)(dues, "dgschol").Item(0, 0).Value = True
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+                                                            "(@p0, 'TF', 3000, 0, DATE_SUB(CURDATE(), INTERVAL 1 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 'No', 3, 0, 'Due'), " &
+                                                            "(@p0, 'BS', 2100, 0, DATE_ADD(CURDATE(), INTERVAL 10 DAY), 'DD', 'Books', 'FEE FL DBS', 'No', 4, 0, 'Due')", e))
+        MiveZa.global1.DEFAULTRCCODE = "50"
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "6000", "5800")
+        Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "Books").Cells(0).Value = True
         Typed = Function(prompt) "0"
         Find(Of Button)(dues, "Button5").PerformClick()
         Typed = Nothing
+        For Each r As DataGridViewRow In grid.Rows
+            r.Cells(0).Value = {"6000", "5800"}.Contains(CStr(r.Cells(10).Value))
+        Next
         CollectTests.Collect(dues)
-        Assert.Empty(CollectTests.Listed(enr))
+        Assert.Equal({"2100", "3000", "5900"}, CollectTests.Listed(enr))
     End Sub
 
-    ''' <summary>At centre 50 with a third due equal to the second (5900, same date and mode): the second split in two, and
-    ''' only the first due and the 2900 part ticked and collected. 3000 of the split due and the equal due stay owed.</summary>
+    ''' <summary>At centre 50 with a due equal to the second (5900, same date and mode) but in favour of HDFC and of the lower
+    ''' club: the second split in two, and only the first due and the 2900 part ticked and collected. 3000 of the split due
+    ''' and the HDFC due stay owed, nothing of the HDFC due Paid.</summary>
     <Fact>
     Public Sub SplitDuePartlyCollectedKeepsTheRestOwed()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
-                                                            "SELECT eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, 3, 0, status FROM dues WHERE eno = @p0 AND clubid = 2", e))
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
+                                                     Exec("UPDATE dues SET clubid = 3 WHERE eno = @p0 AND clubid = 2", e)
+                                                     Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
+                                                          "SELECT eno, feehead, amount, strate, duedate, mode, feecategory, 'FEE FL HDFC', refundable, 2, 0, status FROM dues WHERE eno = @p0 AND clubid = 3", e)
+                                                 End Sub)
         MiveZa.global1.DEFAULTRCCODE = "50"
-        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "2900", "3000")
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "2900", "3000", grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(8).Value) = "3").Index)
         For Each r As DataGridViewRow In grid.Rows
             r.Cells(0).Value = {"11800", "2900"}.Contains(CStr(r.Cells(10).Value))
         Next
         CollectTests.Collect(dues)
         Assert.Equal({"3000", "5900"}, CollectTests.Listed(enr))
+        Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND favour = 'FEE FL HDFC'", eno))
+    End Sub
+
+    ''' <summary>At centre 50 (no refundable date) an excess of 590 added on the first due (11800) and only the due ticked and
+    ''' collected: the excess stays owed; then 1180 added on the second (5900) and only the excess collected: the second due
+    ''' stays owed.</summary>
+    <Fact>
+    Public Sub ExcessIsPaidOnlyWhenCollected()
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
+        MiveZa.global1.DEFAULTRCCODE = "50"
+        Dim collect = Sub(row As Integer, excess As String, ticked As String)
+                          Dim grid = Find(Of DataGridView)(dues, "dgschol")
+                          grid.Item(0, row).Value = True
+                          Typed = Function(prompt) excess
+                          Find(Of Button)(dues, "Button3").PerformClick()
+                          Typed = Nothing
+                          For Each r As DataGridViewRow In grid.Rows
+                              r.Cells(0).Value = CStr(r.Cells(10).Value) = ticked
+                          Next
+                          CollectTests.Collect(dues)
+                      End Sub
+        collect(0, "590", "11800")
+        Assert.Equal({"590", "5900"}, CollectTests.Listed(enr))
+        dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        collect(1, "1180", "1180")
+        Assert.Equal({"590", "5900"}, CollectTests.Listed(enr))
     End Sub
 
     ''' <summary>With every due paid, Add excess takes an admin fee of 1180 (1392 with tax, no club): collected, it is Paid.</summary>
@@ -61,6 +100,36 @@ Public Class PaidTests
         Typed = Nothing
         Assert.Equal("1392", CStr(Find(Of DataGridView)(dues, "dgschol").Item(10, 0).Value))
         CollectTests.Collect(dues)
+        Assert.Empty(CollectTests.Listed(enr))
+    End Sub
+
+    ''' <summary>Both dues collected, then Replacement: Add excess 1180 on the second's instrument (5900), and the two rows
+    ''' replaced by one DD of 7080: the excess is Paid, nothing is owed.</summary>
+    <Fact>
+    Public Sub ExcessCollectedByAReplacementIsPaid()
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr))
+        Click(enr, "ReplacementToolStripMenuItem")
+        Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single()
+        Find(Of DataGridView)(f, "dgschol").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(10).Value) = "5900").Cells(0).Value = True
+        Typed = Function(prompt) "1180"
+        Find(Of Button)(f, "Button1").PerformClick()
+        Typed = Function(prompt) "1"
+        Find(Of Button)(f, "Button5").PerformClick()
+        Pump()
+        Typed = Nothing
+        Dim splitter = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1).Single()
+        Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
+        parts.Item(0, 0).Value = "DD" : parts.Item(1, 0).Value = DateTime.Today.ToString("yyyy-MM-dd") : parts.Item(2, 0).Value = "7080"
+        Find(Of Button)(splitter, "Button6").PerformClick()
+        Pump()
+        Dim entry = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2).Single()
+        Dim grid = Find(Of DataGridView)(entry, "dgschol1")
+        grid.Item(5, 0).Value = "7080" : grid.Item(6, 0).Value = "DD" : grid.Item(7, 0).Value = DateTime.Today.ToString("yyyy-MM-dd")
+        grid.Item(8, 0).Value = "303030" : grid.Item(9, 0).Value = "Axis Bank"
+        Find(Of Button)(entry, "Button2").PerformClick()
+        Pump()
+        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Replaced!")), String.Join(" | ", Messages))
         Assert.Empty(CollectTests.Listed(enr))
     End Sub
 
