@@ -76,6 +76,7 @@ Public Class HomeMenuTests
                     f.Close()
                 Next
                 Ui.Pump(100)
+                Ui.FreeGarbage()
             Next
         Finally
             Ui.Typed = Nothing

@@ -67,7 +67,16 @@ Public Module Ui
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             f.Close()
         Next
+        FreeGarbage()
         StartWatch()
+    End Sub
+
+    ''' <summary>Frees now, while this thread waits, what the screens closed so far left to the GC (their fonts, images,
+    ''' regions): libgdiplus is not safe for the finalizer thread freeing GDI+ objects while this thread makes or paints
+    ''' others (a double free or a corrupted heap in GdipDeleteFont or GdipCombineRegionRect).</summary>
+    Public Sub FreeGarbage()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 
     ''' <summary>Lets queued window messages and timers run.</summary>
