@@ -1729,13 +1729,18 @@ BEGIN
     WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
 END $$
 
+-- The time of the enrolment's latest finalised (else approved) transfer, at which the transfer report splits.
+DROP FUNCTION IF EXISTS g1_transtime $$
+CREATE FUNCTION g1_transtime(eno VARCHAR(25)) RETURNS DATETIME READS SQL DATA
+    RETURN (SELECT IFNULL(t.aon, t.ron) FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved'
+            ORDER BY t.finalised DESC, t.slno DESC LIMIT 1) $$
+
 -- Payments entered before / from the transfer date (S.No, Mode, Dated, DD/Chq. No, Bank, Amount, Ref, cn); the
 -- transfer's day (sp_gettransdate's) splits at its time, as sp_getduesold.
 DROP PROCEDURE IF EXISTS g1_payreport $$
 CREATE PROCEDURE g1_payreport(IN eno VARCHAR(25), IN d1 DATE, IN d2 DATE)
 BEGIN
-    DECLARE td DATETIME;
-    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
+    DECLARE td DATETIME DEFAULT g1_transtime(eno);
     WITH q AS (SELECT p.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM payments p
                LEFT JOIN companies cp ON cp.companycode = p.favour
                LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
@@ -1766,8 +1771,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesold $$
 CREATE PROCEDURE sp_getduesold(IN eno VARCHAR(25))
 BEGIN
-    DECLARE td DATETIME;
-    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
+    DECLARE td DATETIME DEFAULT g1_transtime(eno);
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 2) AS amount
     FROM dues d WHERE d.eno = eno AND (td IS NULL OR IFNULL(d.createdon, '1900-01-01') < td)
@@ -1778,8 +1782,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport3 $$
 CREATE PROCEDURE sp_getduesreport3(IN eno VARCHAR(25))
 BEGIN
-    DECLARE td DATETIME;
-    SELECT IFNULL(t.aon, t.ron) INTO td FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved' ORDER BY t.finalised DESC, t.slno DESC LIMIT 1;
+    DECLARE td DATETIME DEFAULT g1_transtime(eno);
     WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
                LEFT JOIN companies cp ON cp.companycode = du.favour
                LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy

@@ -6,8 +6,8 @@ Public Class ConcessionTests
 
     ''' <summary>Finalise > Transfer of the approved transfer to HY1001FP1 with Merit 10 % on Course Fee, as transfer4 saves
     ''' it (Books first on day 0) and as transfer7 consolidates it beside the old plan's Course Fee (stage C): transfer8 lists
-    ''' each instalment net of its concession (in any order of a day's), transfer9's collection stores those amounts and no negative payment, and the
-    ''' instalments and concessions all end Paid.</summary>
+    ''' each instalment net of its concession (in any order of a day's), transfer9's collection stores those amounts and no
+    ''' negative payment, and the instalments and concessions all end Paid.</summary>
     <Theory>
     <InlineData("(@p0, NULL, 'BK', 2000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'CF', -4000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'CF', -3500, '90', 'PDC', 'New', 'P')", "2360 37170 42480")>
     <InlineData("(@p0, NULL, 'CF', 40000, '0', 'DD', 'Old', 'C'), (@p0, NULL, 'BK', 2000, '0', 'DD', 'Upgrade', 'C'), (@p0, NULL, 'CF', 30000, '0', 'DD', 'Upgrade', 'C'), (@p0, ' - Merit', 'CF', -3000, '0', 'DD', 'Upgrade', 'C')", "2360 31860 47200")>

@@ -383,8 +383,9 @@ Public Class G3Tests
     End Sub
 
     ''' <summary>The replacement screen's instrument of 5900 (Fee+Tax) replaced, in one split dated <paramref name="due"/>,
-    ''' by a DD 303030 of Axis Bank of today for 5900 (the split and entry screens in the shell's right pane).</summary>
-    Friend Shared Sub ReplaceWithDd(f As Form, due As String)
+    ''' by a DD 303030 of Axis Bank of today for <paramref name="amount"/> (the split and entry screens in the shell's right
+    ''' pane).</summary>
+    Friend Shared Sub ReplaceWithDd(f As Form, due As String, Optional amount As String = "5900")
         Dim panel = Pane("SplitContainer1", True)
         Find(Of DataGridView)(f, "dgschol").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(10).Value) = "5900").Cells(0).Value = True
         Dim answer = AnswerInputBoxAsking("How many splits", "1")
@@ -395,7 +396,7 @@ Public Class G3Tests
         Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
         parts.Item(0, 0).Value = "DD"
         parts.Item(1, 0).Value = due
-        parts.Item(2, 0).Value = "5900"
+        parts.Item(2, 0).Value = amount
         Find(Of Button)(splitter, "Button6").PerformClick()
         Pump()
         Dim entry = panel.Controls.OfType(Of MiveZa.replacement2).Last()

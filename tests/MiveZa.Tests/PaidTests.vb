@@ -114,22 +114,8 @@ Public Class PaidTests
         Find(Of DataGridView)(f, "dgschol").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(10).Value) = "5900").Cells(0).Value = True
         Typed = Function(prompt) "1180"
         Find(Of Button)(f, "Button1").PerformClick()
-        Typed = Function(prompt) "1"
-        Find(Of Button)(f, "Button5").PerformClick()
-        Pump()
         Typed = Nothing
-        Dim splitter = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1).Single()
-        Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
-        parts.Item(0, 0).Value = "DD" : parts.Item(1, 0).Value = DateTime.Today.ToString("yyyy-MM-dd") : parts.Item(2, 0).Value = "7080"
-        Find(Of Button)(splitter, "Button6").PerformClick()
-        Pump()
-        Dim entry = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2).Single()
-        Dim grid = Find(Of DataGridView)(entry, "dgschol1")
-        grid.Item(5, 0).Value = "7080" : grid.Item(6, 0).Value = "DD" : grid.Item(7, 0).Value = DateTime.Today.ToString("yyyy-MM-dd")
-        grid.Item(8, 0).Value = "303030" : grid.Item(9, 0).Value = "Axis Bank"
-        Find(Of Button)(entry, "Button2").PerformClick()
-        Pump()
-        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Replaced!")), String.Join(" | ", Messages))
+        G3Tests.ReplaceWithDd(f, DateTime.Today.ToString("yyyy-MM-dd"), "7080")
         Assert.Empty(CollectTests.Listed(enr))
     End Sub
 
