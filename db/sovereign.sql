@@ -8010,9 +8010,9 @@ ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS eno VARCHAR(25), ADD COLUMN IF NOT
   ADD COLUMN IF NOT EXISTS total DECIMAL(12,2), ADD COLUMN IF NOT EXISTS duedate DATE;
 
 -- enosearch (the cancel due request and acknowledgement, the batch demand note): one row an enrolment, its
--- dues (totalfee, without those cancelled, each with its tax rounded half to even as the screens' Math.Round does),
--- paid, still due and the next due date, and its latest cancel dues request (canceldate, the amount asked to be
--- cancelled, cancelstatus) from part g3's cancelduesreq.
+-- dues (totalfee, without those cancelled, a club at a time: its summed fee with the tax rounded once, half to even,
+-- as the screens' Math.Round does), paid, still due and the next due date, and its latest cancel dues request
+-- (canceldate, the amount asked to be cancelled, cancelstatus) from part g3's cancelduesreq.
 DROP TABLE IF EXISTS enosearch;
 CREATE OR REPLACE VIEW enosearch AS
 SELECT e.eno AS enrollmentno, e.regno, r.candidatename AS sname, e.cstudy AS studycentre, e.batchcode,
@@ -8022,9 +8022,11 @@ SELECT e.eno AS enrollmentno, e.regno, r.candidatename AS sname, e.cstudy AS stu
 FROM enrollment e
 LEFT JOIN registration r ON r.regno = e.regno
 LEFT JOIN programs p ON p.programcode = e.cprogram
-LEFT JOIN (SELECT x.eno, SUM(x.amount + ROUND(x.amount * IFNULL(x.strate, 0) / 100) - (MOD(x.amount * IFNULL(x.strate, 0), 200) = 50)) AS totalfee,
-                  MIN(IF(IFNULL(x.status, '') IN ('Paid', 'Cancelled'), NULL, x.duedate)) AS duedate
-           FROM dues x WHERE IFNULL(x.status, '') <> 'Cancelled' GROUP BY x.eno) d ON d.eno = e.eno
+LEFT JOIN (SELECT x.eno, SUM(x.amount + ROUND(x.amount * x.strate / 100) - (MOD(x.amount * x.strate, 200) = 50)) AS totalfee,
+                  MIN(x.duedate) AS duedate
+           FROM (SELECT eno, SUM(amount) AS amount, MAX(IFNULL(strate, 0)) AS strate,
+                        MIN(IF(IFNULL(status, '') IN ('Paid', 'Cancelled'), NULL, duedate)) AS duedate
+                 FROM dues WHERE IFNULL(status, '') <> 'Cancelled' GROUP BY eno, clubid) x GROUP BY x.eno) d ON d.eno = e.eno
 LEFT JOIN (SELECT x.eno, SUM(x.amount) AS paid FROM payments x
            WHERE IFNULL(x.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') GROUP BY x.eno) y ON y.eno = e.eno
 LEFT JOIN (SELECT q.eno, q.reqon, q.status,

@@ -4,12 +4,18 @@
 ''' </summary>
 Public Class BasisTests
 
-    ''' <summary>Collect Dues of 10050 at 5 % (10552 with tax, half a rupee rounded to even) and 5000 at 18 %, the 5900
-    ''' replaced by a DD, then that due and DD cancelled (Admin > Cancel Dues approves): export, MIS and enosearch agree.</summary>
+    ''' <summary>Collect Dues of a club of 10015 and 10035 at 5 % (as merged: 21052 with tax, its half rupee rounded once, to
+    ''' even) and 5000 at 18 %, the 5900 replaced by a DD, then that due and DD cancelled (Admin > Cancel Dues approves):
+    ''' export, MIS and enosearch agree.</summary>
     <Fact>
     Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET amount = 10050, strate = 5 WHERE eno = @p0 AND clubid = 1", e)))
+        Dim merged = Sub(e As String)
+                         Exec("UPDATE dues SET amount = 10015, strate = 5 WHERE eno = @p0 AND clubid = 1", e)
+                         Exec("INSERT INTO dues (eno, amount, strate, duedate, mode, clubid, status) " &
+                              "SELECT eno, 10035, 5, duedate, mode, 1, 'Due' FROM dues WHERE eno = @p0 AND clubid = 1", e)
+                     End Sub
+        CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr, merged))
         Click(enr, "ReplacementToolStripMenuItem")
         G3Tests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"))
         Click(enr, "ManualToolStripMenuItem")
@@ -45,7 +51,7 @@ Public Class BasisTests
         Dim mis = JobsG4Tests.Row(JobsG4Tests.Sheet("EnrData.xlsx"), "eno", eno)
         Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
         For Each r As Object In New Object() {exported, mis, basis}
-            Assert.Equal({10552D, 10552D}, {CDec(r("totalfee")), CDec(r("paid"))})
+            Assert.Equal({21052D, 21052D}, {CDec(r("totalfee")), CDec(r("paid"))})
         Next
     End Sub
 
