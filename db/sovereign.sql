@@ -7378,7 +7378,7 @@ BEGIN
 END $$
 
 -- Dues without a club get one each (by due date), a concession that of its instalment (same date, mode and head, of the
--- same plan); a registration number means its enrolment's.
+-- same plan: the line its rate was taken of, else the largest); a registration number means its enrolment's.
 DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
 BEGIN
@@ -7388,9 +7388,10 @@ BEGIN
     SET @g4_club = m;
     UPDATE dues d SET d.clubid = (@g4_club := @g4_club + 1)
     WHERE d.eno = eno AND d.clubid IS NULL ORDER BY d.duedate;
-    UPDATE dues d JOIN dues i ON i.eno = d.eno AND i.duedate = d.duedate AND i.mode = d.mode AND i.amount > 0 AND i.clubid > m
-        AND i.feehead = d.feehead AND i.tobe <=> d.tobe
-    SET d.clubid = i.clubid WHERE d.eno = eno AND d.amount < 0 AND d.clubid > m;
+    UPDATE dues d SET d.clubid = IFNULL((SELECT i.clubid FROM dues i WHERE i.eno = d.eno AND i.duedate = d.duedate
+        AND i.mode = d.mode AND i.amount > 0 AND i.clubid > m AND i.feehead = d.feehead AND i.tobe <=> d.tobe
+        ORDER BY ABS(i.amount * d.scholper / 100 + d.amount) < 1 DESC, i.amount DESC LIMIT 1), d.clubid)
+    WHERE d.eno = eno AND d.amount < 0 AND d.clubid > m;
     SELECT 'OK' AS result;
 END $$
 

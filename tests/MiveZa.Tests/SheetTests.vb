@@ -5,13 +5,14 @@
 Public Class SheetTests
 
     ''' <summary>Part 1: a sheet with HY1001FP1 denied by the approver (approval screen's Deny), then Enrollment > New again with another
-    ''' plan: the calculator lists that plan's lines and the registration's dues are that plan's.</summary>
+    ''' plan: the calculator lists that plan's lines (in any order; its Merit 10 % with the line of day 0 it reduces, not the
+    ''' first) and the registration's dues are that plan's.</summary>
     <Fact>
     Public Sub SheetRedoneWithAnotherPlanAfterItsDenialListsThatPlan()
         Dim regno = JobsG1Tests.NewRegistration()
         Dim plan = Unique("HY1001FP")
         Exec("INSERT INTO feeplans (feeplancode, centre, program, feeplanname, validfrom, validto) VALUES (@p0, 'HY', '1001', 'one instalment', '2020-01-01', '2099-12-31')", plan)
-        Exec("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax) VALUES (@p0, 'FL', 'Course Fee', '0', 'DD', 'CF', 30000, 18)", plan)
+        Exec("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax, scholtype, scholper) VALUES (@p0, 'FL', 'Course Fee', '0', 'DD', 'CF', 2000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'CF', 30000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'CF', -3000, 18, 'Merit', 10)", plan)
         Dim chosen = ""
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Dim reason = AnswerInputBox("Denial Request", "Wrong plan")
@@ -22,8 +23,8 @@ Public Class SheetTests
             Find(Of Button)(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.approvalscreen)().Single(), "Button2").PerformClick()
             DefaultForm("Home").Close()
             Dim calc = EnrolmentPathTests.Calculator(regno, plan, chosen)
-            Assert.Equal({"DD 35400"}, Find(Of DataGridView)(calc, "dgschol").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(4).Value & " " & r.Cells(10).Value))
-            Assert.Equal("30000", Scalar("SELECT GROUP_CONCAT(amount) FROM dues WHERE eno = @p0", regno))
+            Assert.Equal({"DD 2360", "DD 31860"}, Find(Of DataGridView)(calc, "dgschol").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(4).Value & " " & r.Cells(10).Value).OrderBy(Function(a) CStr(a)))
+            Assert.Equal("-3000,2000,30000", Scalar("SELECT GROUP_CONCAT(amount ORDER BY amount) FROM dues WHERE eno = @p0", regno))
         Finally
             answer.Stop()
             reason.Stop()
