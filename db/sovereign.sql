@@ -4705,13 +4705,14 @@ BEGIN
     END IF;
 END $$
 
--- The replacement: the replaced instruments (same payid, not yet cleared) are marked Replaced; the new ones get ids and a
--- receipt and go into payments (a prepaid instrument is taken over); each pair is recorded for the acknowledgement. An excess
--- added on a replaced instrument ("Excess :" its club) is Paid when the new instruments bring it over the replaced ones.
+-- The replacement: each row ticked (splits: date, Fee+Tax, mode, club) marks its instrument (not yet cleared) Replaced or,
+-- when it is none, pays an excess of that club ("Excess :" the club) and Fee+Tax; the new ones get ids and a receipt and go
+-- into payments (a prepaid instrument is taken over), each recorded for the acknowledgement with the instruments replaced.
 DROP PROCEDURE IF EXISTS sp_insertpaymentsnr2 $$
 CREATE PROCEDURE sp_insertpaymentsnr2(IN eno VARCHAR(25))
 BEGIN
-    DECLARE n INT;
+    DECLARE n, k INT;
+    DECLARE t DATETIME DEFAULT NOW();
     DECLARE rc VARCHAR(50);
     SELECT COUNT(*) INTO n FROM paymentsn p WHERE p.eno = eno;
     IF n = 0 THEN
@@ -4719,21 +4720,25 @@ BEGIN
     ELSE
         INSERT INTO g3_counters (name, value) VALUES ('receipt', 1) ON DUPLICATE KEY UPDATE value = value + 1;
         SELECT CONCAT('RR', LPAD(c.value, 8, '0')) INTO rc FROM g3_counters c WHERE c.name = 'receipt';
+        SET k = (SELECT MIN(s.id) FROM splits s WHERE s.eno = eno);
+        WHILE k IS NOT NULL DO
+            UPDATE payments o SET o.status = 'Replaced', o.statusdate = t
+            WHERE o.eno = eno AND o.mode IN ('PDC', 'CDC', 'DD') AND IFNULL(o.status, '') IN ('', 'Pending', 'Bounced')
+              AND EXISTS (SELECT 1 FROM splits s WHERE s.id = k AND s.insid = IFNULL(o.payid, 0) AND g3_date(s.dt) = o.dated
+                            AND s.mode = o.mode AND ABS(s.amt - o.amount) <= 1) LIMIT 1;
+            IF ROW_COUNT() = 0 THEN
+                UPDATE dues d SET d.status = 'Paid' WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
+                  AND EXISTS (SELECT 1 FROM splits s WHERE s.id = k AND d.scholtype = CONCAT('Excess :', s.insid)
+                                AND ABS(d.amount + ROUND(d.amount * IFNULL(d.strate, 0) / 100) - s.amt) <= 1) LIMIT 1;
+            END IF;
+            SET k = (SELECT MIN(s.id) FROM splits s WHERE s.eno = eno AND s.id > k);
+        END WHILE;
         INSERT INTO replacements (enrollmentno, sname, rdate, oldinsno, newinsno, newmode, bank, amount, receiptno)
         SELECT n1.eno, r.candidatename, CURDATE(),
-               (SELECT GROUP_CONCAT(o.insno) FROM payments o WHERE o.eno = n1.eno AND o.payid = n1.payid
-                  AND o.mode IN ('PDC', 'CDC', 'DD') AND IFNULL(o.status, '') IN ('', 'Pending', 'Bounced')),
+               (SELECT GROUP_CONCAT(o.insno) FROM payments o WHERE o.eno = n1.eno AND o.status = 'Replaced' AND o.statusdate = t),
                n1.insno, n1.mode, n1.bank, n1.amount, rc
         FROM paymentsn n1 LEFT JOIN enrollment e ON e.eno = n1.eno LEFT JOIN registration r ON r.regno = IFNULL(e.regno, n1.eno)
         WHERE n1.eno = eno;
-        UPDATE dues d SET d.status = 'Paid' WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-          AND (SELECT SUM(x.amount) FROM paymentsn x WHERE x.eno = eno AND d.scholtype = CONCAT('Excess :', x.payid))
-            - (SELECT IFNULL(SUM(o.amount), 0) FROM payments o WHERE o.eno = eno AND d.scholtype = CONCAT('Excess :', o.payid)
-                 AND o.mode IN ('PDC', 'CDC', 'DD') AND IFNULL(o.status, '') IN ('', 'Pending', 'Bounced'))
-            + 10 >= d.amount + ROUND(d.amount * IFNULL(d.strate, 0) / 100);
-        UPDATE payments o JOIN (SELECT DISTINCT x.payid FROM paymentsn x WHERE x.eno = eno) k ON k.payid = o.payid
-        SET o.status = 'Replaced', o.statusdate = NOW()
-        WHERE o.eno = eno AND o.mode IN ('PDC', 'CDC', 'DD') AND IFNULL(o.status, '') IN ('', 'Pending', 'Bounced');
         UPDATE payments o JOIN paymentsn x ON x.insid = o.insid AND x.eno = eno
         SET o.status = NULL, o.payid = x.payid, o.splitid = x.splitid, o.receiptno = rc WHERE o.status = 'Prepaid';
         INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre,

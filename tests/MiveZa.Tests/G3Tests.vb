@@ -382,12 +382,14 @@ Public Class G3Tests
         Assert.Equal("0", Query("CALL spn_strdetail2n(@p0, 'SOLRENOR')", eno).Rows(0)(0).ToString())
     End Sub
 
-    ''' <summary>The replacement screen's instrument of 5900 (Fee+Tax) replaced, in one split dated <paramref name="due"/>,
-    ''' by a DD 303030 of Axis Bank of today for <paramref name="amount"/> (the split and entry screens in the shell's right
-    ''' pane).</summary>
-    Friend Shared Sub ReplaceWithDd(f As Form, due As String, Optional amount As String = "5900")
+    ''' <summary>The replacement screen's rows of the Fee+Tax <paramref name="ticked"/> (the only rows ticked) replaced, in one
+    ''' split dated <paramref name="due"/>, by a DD 303030 of Axis Bank of today for <paramref name="amount"/> (the split and
+    ''' entry screens in the shell's right pane).</summary>
+    Friend Shared Sub ReplaceWithDd(f As Form, due As String, Optional amount As String = "5900", Optional ticked As String = "5900")
         Dim panel = Pane("SplitContainer1", True)
-        Find(Of DataGridView)(f, "dgschol").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(10).Value) = "5900").Cells(0).Value = True
+        For Each r As DataGridViewRow In Find(Of DataGridView)(f, "dgschol").Rows
+            r.Cells(0).Value = ticked.Split(" "c).Contains(CStr(r.Cells(10).Value))
+        Next
         Dim answer = AnswerInputBoxAsking("How many splits", "1")
         Find(Of Button)(f, "Button5").PerformClick()
         answer.Stop()

@@ -206,7 +206,7 @@ Public Class JobsG3bTests
         Dim due = Today.AddDays(30)
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
              "VALUES (@p0, @p2, 'PDC', '414141', @p3, 'HDFC Bank', 2360, 2000, 'HY', 'Elnotor Books', 'Books', 3, 0, 'Pending'), " &
-             "(@p1, @p2, 'PDC', '424242', @p3, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 4, 0, 'Pending')", eno & "/B1", eno & "/C1", eno, due)
+             "(@p1, @p2, 'PDC', '424242', @p3, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 3, 0, 'Pending')", eno & "/B1", eno & "/C1", eno, due)
         Dim enr = EditEnrolment(eno)
         Click(enr, "ReplacementToolStripMenuItem1")
         Dim mega = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.ReplacementMega)().Single()
@@ -222,6 +222,8 @@ Public Class JobsG3bTests
         Assert.Equal(1, split.Rows.Count)
         Assert.Equal("2360", split.Rows(0)("amt").ToString())
         Assert.Equal("3", split.Rows(0)("insid").ToString())
+        G3Tests.ReplaceWithDd(mega, due.ToString("yyyy-MM-dd"), "2360", "2360")
+        Assert.Equal("Replaced,Pending", Scalar("SELECT GROUP_CONCAT(status ORDER BY insid) FROM payments WHERE eno = @p0", eno))
     End Sub
 
 End Class

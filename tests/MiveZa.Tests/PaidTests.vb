@@ -103,20 +103,54 @@ Public Class PaidTests
         Assert.Empty(CollectTests.Listed(enr))
     End Sub
 
-    ''' <summary>Both dues collected, then Replacement: Add excess 1180 on the second's instrument (5900), and the two rows
-    ''' replaced by one DD of 7080: the excess is Paid, nothing is owed.</summary>
-    <Fact>
-    Public Sub ExcessCollectedByAReplacementIsPaid()
+    ''' <summary>Both dues collected, then Replacement: Add excess (each of <paramref name="excesses"/>) on the second's
+    ''' instrument (5900), and the rows of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are
+    ''' Replaced and those excesses Paid, no others (issue 36); Collect Dues lists what is owed, enosearch's paid is what
+    ''' stands collected.</summary>
+    <Theory>
+    <InlineData("1180", "5900 1180", "7080", "", 18880)>
+    <InlineData("", "11800 5900", "17700", "", 17700)>
+    <InlineData("1180", "1180", "1180", "", 18880)>
+    <InlineData("1180 590", "5900 1180", "7080", "590", 18880)>
+    Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr))
         Click(enr, "ReplacementToolStripMenuItem")
         Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single()
-        Find(Of DataGridView)(f, "dgschol").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(10).Value) = "5900").Cells(0).Value = True
-        Typed = Function(prompt) "1180"
-        Find(Of Button)(f, "Button1").PerformClick()
-        Typed = Nothing
-        G3Tests.ReplaceWithDd(f, DateTime.Today.ToString("yyyy-MM-dd"), "7080")
-        Assert.Empty(CollectTests.Listed(enr))
+        For Each excess In excesses.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+            For Each r As DataGridViewRow In Find(Of DataGridView)(f, "dgschol").Rows
+                r.Cells(0).Value = CStr(r.Cells(10).Value) = "5900"
+            Next
+            Typed = Function(prompt) excess
+            Find(Of Button)(f, "Button1").PerformClick()
+            Typed = Nothing
+        Next
+        G3Tests.ReplaceWithDd(f, DateTime.Today.ToString("yyyy-MM-dd"), amount, ticked)
+        Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
+        Assert.Equal(paid, CInt(Val(Scalar("SELECT paid FROM enosearch WHERE enrollmentno = @p0", eno))))
+    End Sub
+
+    ''' <summary>At centre 50 with the first due's club 3 and the second's 1: the first collected, the second split (2900 +
+    ''' 3000) and the 2900 part collected (club 3, as parts are numbered after the highest club listed), then the first's DD
+    ''' replaced: the part stays collected (issue 36).</summary>
+    <Fact>
+    Public Sub SplitPartOfAReplacedInstrumentsClubStaysCollected()
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET clubid = IF(clubid = 1, 3, 1) WHERE eno = @p0", e))
+        MiveZa.global1.DEFAULTRCCODE = "50"
+        Find(Of DataGridView)(dues, "dgschol").Item(0, 0).Value = True
+        CollectTests.Collect(dues)
+        Click(enr, "CollectDuesToolStripMenuItem")
+        dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "2900", "3000", 0)
+        For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
+            r.Cells(0).Value = CStr(r.Cells(10).Value) = "2900"
+        Next
+        CollectTests.Collect(dues)
+        Click(enr, "ReplacementToolStripMenuItem")
+        G3Tests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"), "11800", "11800")
+        Assert.Equal({"3000"}, CollectTests.Listed(enr))
+        Assert.Equal(14700, CInt(Val(Scalar("SELECT paid FROM enosearch WHERE enrollmentno = @p0", eno))))
     End Sub
 
 End Class
