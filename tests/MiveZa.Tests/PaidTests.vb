@@ -5,7 +5,8 @@
 ''' </summary>
 Public Class PaidTests
 
-    ''' <summary>Under an OPTIONAL exit plan the refundable second due (5900) is left blank (PARTIAL: YES): it stays Due.</summary>
+    ''' <summary>Under an OPTIONAL exit plan the refundable second due (5900) is left blank (PARTIAL: YES): it stays Due. A waived
+    ''' instalment (Course 5000 and its concession of 5000 in one club, 0 in 60 days) is Paid by its 0 instrument.</summary>
     <Fact>
     Public Sub DueLeftUncollectedStaysDue()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
@@ -13,6 +14,9 @@ Public Class PaidTests
                                                      Exec("INSERT IGNORE INTO feeplans (feeplancode, exitplan) VALUES ('HYEXITOPT', 'OPTIONAL')")
                                                      Exec("UPDATE enrollment SET feeplancode = 'HYEXITOPT' WHERE eno = @p0", e)
                                                      Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0 AND clubid = 1", e)
+                                                     Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, favour, clubid, status) VALUES " &
+                                                          "(@p0, NULL, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 60 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 3, 'Due'), " &
+                                                          "(@p0, ' - Merit', 'TF', -5000, 18, DATE_ADD(CURDATE(), INTERVAL 60 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 3, 'Due')", e)
                                                  End Sub)
         Typed = Function(prompt) "YES"
         CollectTests.Collect(dues, blank:=1)
@@ -62,6 +66,59 @@ Public Class PaidTests
         CollectTests.Collect(dues)
         Assert.Equal({"3000", "5900"}, CollectTests.Listed(enr))
         Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND favour = 'FEE FL HDFC'", eno))
+    End Sub
+
+    ''' <summary>At centre 50, the first due (11800) split (6000 + 5800, or 5900 + 5900 beside the second due of 5900), then,
+    ''' when told, a look-alike second due (11800 in 10 days) split too (5900 + 5900), and only the parts ticked collected: the
+    ''' due split is paid, not the look-alike (of the same favour and category, Fee+Tax the parts' sum or the last split).</summary>
+    <Theory>
+    <InlineData("5900 5900", False, "5900")>
+    <InlineData("6000 5800", True, "6000 5800")>
+    Public Sub SplitMoneyPaysTheDueSplitNotALookAlike(parts As String, second As Boolean, ticked As String)
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) If second Then Exec("UPDATE dues SET amount = 10000, duedate = DATE_ADD(CURDATE(), INTERVAL 10 DAY) WHERE eno = @p0 AND clubid = 2", e))
+        MiveZa.global1.DEFAULTRCCODE = "50"
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split(" "c)(1), 0)
+        If second Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "5900", "5900", 0)
+        Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        For Each v In ticked.Split(" "c)
+            grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = v AndAlso CStr(r.Cells(9).Value) <> "" AndAlso Not True.Equals(r.Cells(0).Value)).Cells(0).Value = True
+        Next
+        CollectTests.Collect(dues)
+        Assert.Equal("Due", Scalar("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno))
+        Assert.Equal(If(second, {"11800"}, {"5900", "5900"}), CollectTests.Listed(enr))
+    End Sub
+
+    ''' <summary>With no refundable date, an excess of 590 added on the 6000 part of the first due split (6000 + 5800), or
+    ''' on the two dues merged (17700), and those rows ticked collected (at centre 50; elsewhere every row): a part's money
+    ''' pays the due split, the merged row's the dues merged, and the excess is Paid only when collected.</summary>
+    <Theory>
+    <InlineData("HY", "6000", "6000 590", "", "Paid")>
+    <InlineData("50", "6000", "6000 590", "5800 5900", "Paid")>
+    <InlineData("50", "17700", "17700", "590", "Due")>
+    Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, ticked As String, owed As String, excess As String)
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
+        MiveZa.global1.DEFAULTRCCODE = centre
+        Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        If row = "6000" Then
+            SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "6000", "5800", 0)
+        Else
+            grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
+            Find(Of Button)(dues, "Button6").PerformClick()
+        End If
+        For Each r As DataGridViewRow In grid.Rows
+            r.Cells(0).Value = CStr(r.Cells(10).Value) = row
+        Next
+        Typed = Function(prompt) "590"
+        Find(Of Button)(dues, "Button3").PerformClick()
+        Typed = Nothing
+        For Each r As DataGridViewRow In grid.Rows
+            r.Cells(0).Value = ticked.Split(" "c).Contains(CStr(r.Cells(10).Value))
+        Next
+        CollectTests.Collect(dues)
+        Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
+        Assert.Equal(excess, Scalar("SELECT status FROM dues WHERE eno = @p0 AND scholtype = 'Excess'", eno))
     End Sub
 
     ''' <summary>At centre 50 (no refundable date) an excess of 590 added on the first due (11800) and only the due ticked and
