@@ -14,6 +14,7 @@ Public Class ConcessionTests
     <InlineData("(@p0, NULL, 'CF', 40000, '0', 'DD', 'Old', 'C'), (@p0, NULL, 'BK', 2000, '0', 'DD', 'Upgrade', 'C'), (@p0, NULL, 'CF', 30000, '0', 'DD', 'Upgrade', 'C'), (@p0, ' - Merit', 'CF', -3000, '0', 'DD', 'Upgrade', 'C')", "2360 31860 47200")>
     <InlineData("(@p0, NULL, 'TF', 2000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, 'Merit', 'TF', -3000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P')", "2124 28320 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 2000, '0', 'DD', 'New', 'P'), (@p0, 'Merit', 'TF', -3000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P')", "2124 28320 41300 47200")>
+    <InlineData("(@p0, NULL, 'BK', 2000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'BK', -2000, '0', 'DD', 'New', 'P')", "0 41300 47200")>
     Public Sub TransferCollectsEachInstalmentNetOfItsConcession(rows As String, owed As String)
         Dim eno As String = Nothing
         Dim enr = TransferTests.EditEnrolment(eno)

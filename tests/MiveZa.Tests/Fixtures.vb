@@ -300,7 +300,7 @@ Public Module Fixtures
     Public Sub FillInstruments(g As DataGridView, prefix As String, Optional mode As String = "DD", Optional days As Integer = 0)
         For i = 0 To g.RowCount - 1
             Dim dd = i = 0 OrElse CStr(g.Item(2, i).Value) = "DD"
-            g.Item(5, i).Value = g.Item(1, i).Value
+            g.Item(5, i).Value = CStr(g.Item(1, i).Value)
             g.Item(6, i).Value = If(dd, "DD", mode)
             g.Item(7, i).Value = DateTime.Today.AddDays(If(dd, 0, days)).ToString("dd-MM-yyyy")
             g.Item(8, i).Value = prefix & i
