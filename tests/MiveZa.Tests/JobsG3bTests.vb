@@ -201,7 +201,7 @@ Public Class JobsG3bTests
     End Sub
 
     <Fact>
-    Public Sub ElnotorReplacementListsTheBooksInstrumentsAndHandsTheChosenToTheSplit()
+    Public Sub ElnotorReplacementListsTheBooksInstrumentsAndReplacesTheChosenOnly()
         Dim eno = JobsG4Tests.Student()
         Dim due = Today.AddDays(30)
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &

@@ -100,23 +100,14 @@ Public Class PaidTests
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
         MiveZa.global1.DEFAULTRCCODE = centre
-        Dim grid = Find(Of DataGridView)(dues, "dgschol")
         If row = "6000" Then
             SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "6000", "5800", 0)
         Else
+            Dim grid = Find(Of DataGridView)(dues, "dgschol")
             grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
             Find(Of Button)(dues, "Button6").PerformClick()
         End If
-        For Each r As DataGridViewRow In grid.Rows
-            r.Cells(0).Value = CStr(r.Cells(10).Value) = row
-        Next
-        Typed = Function(prompt) "590"
-        Find(Of Button)(dues, "Button3").PerformClick()
-        Typed = Nothing
-        For Each r As DataGridViewRow In grid.Rows
-            r.Cells(0).Value = ticked.Split(" "c).Contains(CStr(r.Cells(10).Value))
-        Next
-        CollectTests.Collect(dues)
+        CollectWithExcess(dues, row, "590", ticked)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(excess, Scalar("SELECT status FROM dues WHERE eno = @p0 AND scholtype = 'Excess'", eno))
     End Sub
@@ -129,22 +120,26 @@ Public Class PaidTests
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
         MiveZa.global1.DEFAULTRCCODE = "50"
-        Dim collect = Sub(row As Integer, excess As String, ticked As String)
-                          Dim grid = Find(Of DataGridView)(dues, "dgschol")
-                          grid.Item(0, row).Value = True
-                          Typed = Function(prompt) excess
-                          Find(Of Button)(dues, "Button3").PerformClick()
-                          Typed = Nothing
-                          For Each r As DataGridViewRow In grid.Rows
-                              r.Cells(0).Value = CStr(r.Cells(10).Value) = ticked
-                          Next
-                          CollectTests.Collect(dues)
-                      End Sub
-        collect(0, "590", "11800")
+        CollectWithExcess(dues, "11800", "590", "11800")
         Assert.Equal({"590", "5900"}, CollectTests.Listed(enr))
-        dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
-        collect(1, "1180", "1180")
+        CollectWithExcess(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single(), "5900", "1180", "1180")
         Assert.Equal({"590", "5900"}, CollectTests.Listed(enr))
+    End Sub
+
+    ''' <summary>Collect Dues' Add excess (Button3) of <paramref name="excess"/> on the row of the Fee+Tax <paramref name="row"/>,
+    ''' then the rows of the Fee+Tax <paramref name="ticked"/> (the only rows ticked) collected.</summary>
+    Private Shared Sub CollectWithExcess(dues As Form, row As String, excess As String, ticked As String)
+        Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        For Each r As DataGridViewRow In grid.Rows
+            r.Cells(0).Value = CStr(r.Cells(10).Value) = row
+        Next
+        Typed = Function(prompt) excess
+        Find(Of Button)(dues, "Button3").PerformClick()
+        Typed = Nothing
+        For Each r As DataGridViewRow In grid.Rows
+            r.Cells(0).Value = ticked.Split(" "c).Contains(CStr(r.Cells(10).Value))
+        Next
+        CollectTests.Collect(dues)
     End Sub
 
     ''' <summary>With every due paid, Add excess takes an admin fee of 1180 (1392 with tax, no club): collected, it is Paid.</summary>
