@@ -7390,7 +7390,8 @@ BEGIN
 END $$
 
 -- Dues without a club get one each (by due date), a concession that of its instalment (same date, mode and head, of the
--- same plan: the line its rate was taken of, else the largest); a registration number means its enrolment's.
+-- same plan: the line its rate was taken of, else the largest; of equal lines, the one with fewest concessions of its
+-- rate, one concession at a time); a registration number means its enrolment's.
 DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
 BEGIN
@@ -7400,10 +7401,15 @@ BEGIN
     SET @g4_club = m;
     UPDATE dues d SET d.clubid = (@g4_club := @g4_club + 1)
     WHERE d.eno = eno AND d.clubid IS NULL ORDER BY d.duedate;
-    UPDATE dues d SET d.clubid = IFNULL((SELECT i.clubid FROM dues i WHERE i.eno = d.eno AND i.duedate = d.duedate
-        AND i.mode = d.mode AND i.amount > 0 AND i.clubid > m AND i.feehead = d.feehead AND i.tobe <=> d.tobe
-        ORDER BY ABS(i.amount * d.scholper / 100 + d.amount) < 1 DESC, i.amount DESC LIMIT 1), d.clubid)
-    WHERE d.eno = eno AND d.amount < 0 AND d.clubid > m;
+    UPDATE dues d SET d.clubid = -d.clubid WHERE d.eno = eno AND d.amount < 0 AND d.clubid > m;
+    REPEAT
+        UPDATE dues d SET d.clubid = IFNULL((SELECT i.clubid FROM dues i WHERE i.eno = d.eno AND i.duedate = d.duedate
+            AND i.mode = d.mode AND i.amount > 0 AND i.clubid > m AND i.feehead = d.feehead AND i.tobe <=> d.tobe
+            ORDER BY ABS(i.amount * d.scholper / 100 + d.amount) < 1 DESC, i.amount DESC,
+                (SELECT COUNT(*) FROM dues c WHERE c.eno = d.eno AND c.clubid = i.clubid AND c.scholper <=> d.scholper)
+            LIMIT 1), -d.clubid)
+        WHERE d.eno = eno AND d.clubid < -m LIMIT 1;
+    UNTIL ROW_COUNT() = 0 END REPEAT;
     SELECT 'OK' AS result;
 END $$
 
