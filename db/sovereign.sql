@@ -3167,8 +3167,9 @@ BEGIN
 END $$
 
 -- A collection's dues are paid as far as what was collected for them covers them (one partly covered keeps the rest
--- Due and the part collected as a Paid row; a club netting to 0 is Paid by its 0 instrument): a club's instruments
--- (paymentsn, kept under src; payid, the admin fee's club is NULL) its dues, one equal to an instrument first,
+-- Due and the part collected as a Paid row; a club whose money covers its open Fee+Tax within 10 is Paid whole): a
+-- club's instruments (paymentsn, kept under src; payid, the admin fee's and a replacement's excess's club is NULL;
+-- with no split id, or of a club with a due but an excess) its dues, one equal to an instrument first,
 -- concessions with them; the parts of a split (instruments whose club has no due but an excess), a split group
 -- (splitid) at a time, the due split, which is not on the sheet (duesm), of the parts' favour and category: the one of
 -- a part's date and mode (its sheet row) first, then the one whose Fee+Tax is their sum, then the last split's
@@ -3177,16 +3178,16 @@ END $$
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
-    DECLARE c, f, a, m BIGINT;
+    DECLARE c, f, a, m, w BIGINT;
     DECLARE k, done INT DEFAULT 0;
     DECLARE q, q0 VARCHAR(20) DEFAULT '';
     DECLARE t DECIMAL(15,2);
     DECLARE s VARCHAR(500);
     DECLARE dt DATE;
-    DECLARE o CURSOR FOR SELECT x.q, x.m, d.clubid, d.amount, d.strate, d.scholtype, d.duedate FROM dues d
+    DECLARE o CURSOR FOR SELECT x.q, x.m, d.clubid, d.amount, d.strate, d.scholtype, d.duedate, u.f FROM dues d
         JOIN (SELECT CONCAT('c', IFNULL(p.payid, '')) AS q, 0 AS sp, p.payid AS k, SUM(p.amount) AS m, NULL AS fav, NULL AS cat
-              FROM paymentsn p WHERE p.eno = src AND EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND x.clubid <=> p.payid
-                AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(x.scholtype, '') NOT LIKE 'Excess%') GROUP BY p.payid
+              FROM paymentsn p WHERE p.eno = src AND (IFNULL(p.splitid, 0) = 0 OR EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno
+                AND x.clubid <=> p.payid AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(x.scholtype, '') NOT LIKE 'Excess%')) GROUP BY p.payid
               UNION ALL
               SELECT CONCAT('s', p.splitid), 1, p.splitid, SUM(p.amount), MIN(p.favour), MIN(p.category) FROM paymentsn p
               WHERE p.eno = src AND p.splitid > 0 AND NOT EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND x.clubid <=> p.payid
@@ -3208,11 +3209,11 @@ BEGIN
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1) DESC, d.duedate;
     DECLARE CONTINUE HANDLER FOR NOT FOUND SET done = 1;
     OPEN o;
-    FETCH o INTO q, m, k, a, t, s, dt;
+    FETCH o INTO q, m, k, a, t, s, dt, w;
     WHILE done = 0 DO
         IF q <> q0 THEN SET c = m, q0 = q; END IF;
         SET f = a + ROUND(a * IFNULL(t, 0) / 100);
-        IF c > 10 OR m = 0 AND f < 0 THEN
+        IF c > 10 OR q LIKE 'c%' AND m + 10 >= w THEN
             INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
                 clubid, splitid, status, createdon)
             SELECT d.eno, d.scholtype, d.feehead, d.amount - ROUND(d.amount * (f - c) / f), d.strate, d.duedate, d.mode, d.feecategory,
@@ -3224,7 +3225,7 @@ BEGIN
               AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled') LIMIT 1;
             IF ROW_COUNT() > 0 THEN SET c = c - f; END IF;
         END IF;
-        FETCH o INTO q, m, k, a, t, s, dt;
+        FETCH o INTO q, m, k, a, t, s, dt, w;
     END WHILE;
     CLOSE o;
 END $$

@@ -6,7 +6,8 @@
 Public Class PaidTests
 
     ''' <summary>Under an OPTIONAL exit plan the refundable second due (5900) is left blank (PARTIAL: YES): it stays Due. A waived
-    ''' instalment (Course 5000 and its concession of 5000 in one club, 0 in 60 days) is Paid by its 0 instrument.</summary>
+    ''' instalment (Course 5000 and its concession of 5000 in one club, 0 in 60 days) with an excess of 1180 added on it, and
+    ''' one waived but 8 (9 with tax) in another club, are Paid by their instruments (0 and 1180, 9).</summary>
     <Fact>
     Public Sub DueLeftUncollectedStaysDue()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
@@ -17,8 +18,11 @@ Public Class PaidTests
                                                      Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, favour, clubid, status) VALUES " &
                                                           "(@p0, NULL, 'TF', 5000, 18, DATE_ADD(CURDATE(), INTERVAL 60 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 3, 'Due'), " &
                                                           "(@p0, ' - Merit', 'TF', -5000, 18, DATE_ADD(CURDATE(), INTERVAL 60 DAY), 'DD', 'Course Fee', 'FEE FL DBS', 3, 'Due')", e)
+                                                     Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, favour, clubid, status) SELECT eno, scholtype, feehead, amount + 8 * (amount < 0), strate, duedate, mode, feecategory, favour, 4, status FROM dues WHERE eno = @p0 AND clubid = 3", e)
                                                  End Sub)
-        Typed = Function(prompt) "YES"
+        Find(Of DataGridView)(dues, "dgschol").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(10).Value) = "0").Cells(0).Value = True
+        Typed = Function(prompt) If(prompt.Contains("Excess"), "1180", "YES")
+        Find(Of Button)(dues, "Button3").PerformClick()
         CollectTests.Collect(dues, blank:=1)
         Assert.Equal({"5900"}, CollectTests.Listed(enr))
     End Sub
@@ -113,8 +117,8 @@ Public Class PaidTests
     End Sub
 
     ''' <summary>At centre 50 (no refundable date) an excess of 590 added on the first due (11800) and only the due ticked and
-    ''' collected: the excess stays owed; then 1180 added on the second (5900) and only the excess collected: the second due
-    ''' stays owed.</summary>
+    ''' collected: the excess stays owed; then 1180 added on the second (5900) and only the two excesses collected: they are
+    ''' Paid, the second due stays owed.</summary>
     <Fact>
     Public Sub ExcessIsPaidOnlyWhenCollected()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
@@ -122,8 +126,8 @@ Public Class PaidTests
         MiveZa.global1.DEFAULTRCCODE = "50"
         CollectWithExcess(dues, "11800", "590", "11800")
         Assert.Equal({"590", "5900"}, CollectTests.Listed(enr))
-        CollectWithExcess(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single(), "5900", "1180", "1180")
-        Assert.Equal({"590", "5900"}, CollectTests.Listed(enr))
+        CollectWithExcess(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single(), "5900", "1180", "1180 590")
+        Assert.Equal({"5900"}, CollectTests.Listed(enr))
     End Sub
 
     ''' <summary>Collect Dues' Add excess (Button3) of <paramref name="excess"/> on the row of the Fee+Tax <paramref name="row"/>,
@@ -158,12 +162,13 @@ Public Class PaidTests
     ''' <summary>Both dues collected, then Replacement: Add excess (each of <paramref name="excesses"/>) on the second's
     ''' instrument (5900), and the rows of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are
     ''' Replaced and those excesses Paid, no others (issue 36); Collect Dues lists what is owed, enosearch's paid is what
-    ''' stands collected.</summary>
+    ''' stands collected; what is owed then collected there is Paid.</summary>
     <Theory>
     <InlineData("1180", "5900 1180", "7080", "", 18880)>
     <InlineData("", "11800 5900", "17700", "", 17700)>
     <InlineData("1180", "1180", "1180", "", 18880)>
     <InlineData("1180 590", "5900 1180", "7080", "590", 18880)>
+    <InlineData("1180 590", "5900", "5900", "1770", 17700)>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr))
@@ -180,6 +185,9 @@ Public Class PaidTests
         G3Tests.ReplaceWithDd(f, DateTime.Today.ToString("yyyy-MM-dd"), amount, ticked)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(paid, CInt(Val(Scalar("SELECT paid FROM enosearch WHERE enrollmentno = @p0", eno))))
+        If owed = "" Then Return
+        CollectTests.Collect(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single())
+        Assert.Empty(CollectTests.Listed(enr))
     End Sub
 
     ''' <summary>At centre 50 with the first due's club 3 and the second's 1: the first collected, the second split (2900 +
