@@ -1611,21 +1611,28 @@ BEGIN
     END IF;
 END $$
 
+-- The tax on fees whose amounts times their rates (%) sum to t, rounded once, half to even (as the screens' Math.Round).
+DROP FUNCTION IF EXISTS g1_tax $$
+CREATE FUNCTION g1_tax(t DECIMAL(30,4)) RETURNS BIGINT DETERMINISTIC
+    RETURN ROUND(t / 100) - (MOD(t, 200) = 50) $$
+
 -- The dues per company of the enrolment report (sp_getduesreport1), or those in favour of company c only (particulars,
--- amount, cn, feehead1), without those cancelled when lockdown is 1.
+-- amount, cn, feehead1; the tax as enosearch counts it), without those cancelled when lockdown is 1.
 DROP PROCEDURE IF EXISTS g1_duesreport $$
 CREATE PROCEDURE g1_duesreport(IN eno VARCHAR(25), IN c VARCHAR(10), IN lockdown INT)
 BEGIN
     WITH d AS (SELECT du.*, IFNULL(c, COALESCE(cp.companycode, ce.companycode)) AS cn FROM dues du
                LEFT JOIN companies cp ON cp.companycode = du.favour
                LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
-               WHERE du.eno = eno AND (c IS NULL OR du.favour = c) AND (lockdown = 0 OR IFNULL(du.status, '') <> 'Cancelled'))
+               WHERE du.eno = eno AND (c IS NULL OR du.favour = c) AND (lockdown = 0 OR IFNULL(du.status, '') <> 'Cancelled')),
+         t AS (SELECT d.cn, SUM(d.amount) AS amount, MAX(IFNULL(d.strate, 0)) AS strate, IF(d.clubid IS NULL,
+                      SUM(g1_tax(d.amount * IFNULL(d.strate, 0))), g1_tax(SUM(d.amount * IFNULL(d.strate, 0)))) AS tax FROM d GROUP BY d.cn, d.clubid)
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 0) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
     FROM d
     UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 0), d.cn, '2' FROM d GROUP BY d.cn
-    UNION ALL SELECT CONCAT('GST @ ', TRIM(TRAILING '.' FROM TRIM(TRAILING '0' FROM MAX(IFNULL(d.strate, 0)))), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 0), d.cn, '3' FROM d GROUP BY d.cn
-    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 0), d.cn, '4' FROM d GROUP BY d.cn;
+    UNION ALL SELECT CONCAT('GST @ ', TRIM(TRAILING '.' FROM TRIM(TRAILING '0' FROM MAX(t.strate))), '%'), FORMAT(SUM(t.tax), 0), t.cn, '3' FROM t GROUP BY t.cn
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(t.amount + t.tax), 0), t.cn, '4' FROM t GROUP BY t.cn;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Zaldedor $$
@@ -1778,7 +1785,7 @@ BEGIN
     ORDER BY d.duedate;
 END $$
 
--- Dues the transfer made (from its time on, paid or not), per company, as sp_getduesreport1.
+-- Dues the transfer made (from its time on, paid or not), per company, as sp_getduesreport1 (the tax as enosearch counts it).
 DROP PROCEDURE IF EXISTS sp_getduesreport3 $$
 CREATE PROCEDURE sp_getduesreport3(IN eno VARCHAR(25))
 BEGIN
@@ -1786,13 +1793,15 @@ BEGIN
     WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
                LEFT JOIN companies cp ON cp.companycode = du.favour
                LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
-               WHERE du.eno = eno AND IFNULL(du.status, '') <> 'Cancelled' AND (td IS NULL OR IFNULL(du.createdon, '1900-01-01') >= td))
+               WHERE du.eno = eno AND IFNULL(du.status, '') <> 'Cancelled' AND (td IS NULL OR IFNULL(du.createdon, '1900-01-01') >= td)),
+         t AS (SELECT d.cn, SUM(d.amount) AS amount, MAX(IFNULL(d.strate, 0)) AS strate, IF(d.clubid IS NULL,
+                      SUM(g1_tax(d.amount * IFNULL(d.strate, 0))), g1_tax(SUM(d.amount * IFNULL(d.strate, 0)))) AS tax FROM d GROUP BY d.cn, d.clubid)
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 2) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
     FROM d
     UNION ALL SELECT 'Total', FORMAT(SUM(d.amount), 2), d.cn, '2' FROM d GROUP BY d.cn
-    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(IFNULL(d.strate, 0)), 2), '%'), FORMAT(SUM(d.amount * IFNULL(d.strate, 0) / 100), 2), d.cn, '3' FROM d GROUP BY d.cn
-    UNION ALL SELECT 'Grand Total', FORMAT(SUM(d.amount * (1 + IFNULL(d.strate, 0) / 100)), 2), d.cn, '4' FROM d GROUP BY d.cn;
+    UNION ALL SELECT CONCAT('GST @ ', FORMAT(MAX(t.strate), 2), '%'), FORMAT(SUM(t.tax), 2), t.cn, '3' FROM t GROUP BY t.cn
+    UNION ALL SELECT 'Grand Total', FORMAT(SUM(t.amount + t.tax), 2), t.cn, '4' FROM t GROUP BY t.cn;
 END $$
 
 -- The transfer report's enrolment details, by position as sp_getenoreport (0-22).
@@ -7951,7 +7960,7 @@ BEGIN
 END $$
 
 -- Dues per company (particulars, amount, cn, feehead1 as the sort key): the fee heads, their total,
--- the tax at the dues' rate and the grand total.
+-- the tax (as enosearch counts it) and the grand total.
 DROP PROCEDURE IF EXISTS sp_getduesreport1 $$
 CREATE PROCEDURE sp_getduesreport1(IN eno VARCHAR(25))
 BEGIN
@@ -8023,9 +8032,10 @@ ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS eno VARCHAR(25), ADD COLUMN IF NOT
   ADD COLUMN IF NOT EXISTS total DECIMAL(12,2), ADD COLUMN IF NOT EXISTS duedate DATE;
 
 -- enosearch (the cancel due request and acknowledgement, the batch demand note): one row an enrolment, its
--- dues (totalfee, without those cancelled, a club at a time: its summed fee with the tax rounded once, half to even,
--- as the screens' Math.Round does), paid, still due and the next due date, and its latest cancel dues request
--- (canceldate, the amount asked to be cancelled, cancelstatus) from part g3's cancelduesreq.
+-- dues (totalfee, without those cancelled, a club at a time, a due with no club alone: its summed fee and its dues'
+-- taxes at their own rates, summed and rounded once, half to even, as the screens' Math.Round does), paid, still due
+-- and the next due date, and its latest cancel dues request (canceldate, the amount asked to be cancelled,
+-- cancelstatus) from part g3's cancelduesreq.
 DROP TABLE IF EXISTS enosearch;
 CREATE OR REPLACE VIEW enosearch AS
 SELECT e.eno AS enrollmentno, e.regno, r.candidatename AS sname, e.cstudy AS studycentre, e.batchcode,
@@ -8035,9 +8045,8 @@ SELECT e.eno AS enrollmentno, e.regno, r.candidatename AS sname, e.cstudy AS stu
 FROM enrollment e
 LEFT JOIN registration r ON r.regno = e.regno
 LEFT JOIN programs p ON p.programcode = e.cprogram
-LEFT JOIN (SELECT x.eno, SUM(x.amount + ROUND(x.amount * x.strate / 100) - (MOD(x.amount * x.strate, 200) = 50)) AS totalfee,
-                  MIN(x.duedate) AS duedate
-           FROM (SELECT eno, SUM(amount) AS amount, MAX(IFNULL(strate, 0)) AS strate,
+LEFT JOIN (SELECT x.eno, SUM(x.fee) AS totalfee, MIN(x.duedate) AS duedate
+           FROM (SELECT eno, SUM(amount) + IF(clubid IS NULL, SUM(g1_tax(amount * IFNULL(strate, 0))), g1_tax(SUM(amount * IFNULL(strate, 0)))) AS fee,
                         MIN(IF(IFNULL(status, '') IN ('Paid', 'Cancelled'), NULL, duedate)) AS duedate
                  FROM dues WHERE IFNULL(status, '') <> 'Cancelled' GROUP BY eno, clubid) x GROUP BY x.eno) d ON d.eno = e.eno
 LEFT JOIN (SELECT x.eno, SUM(x.amount) AS paid FROM payments x

@@ -1,40 +1,62 @@
 ''' <summary>
-''' Issues 27 and 32: the enrolment exports' fee and paid on enosearch's basis (with tax, as the screens round it; no
+''' Issues 27, 32 and 40: the enrolment exports' fee and paid on enosearch's basis (with tax, as the screens round it; no
 ''' cancelled dues, no replaced or cancelled instruments), and Fee Plans' end date.
 ''' </summary>
 Public Class BasisTests
 
     ''' <summary>Collect Dues of a club of 10015 and 10035 at 5 % (as merged: 21052 with tax, its half rupee rounded once, to
-    ''' even) and 5000 at 18 %, the 5900 replaced by a DD, then that due and DD cancelled (Admin > Cancel Dues approves):
-    ''' export, MIS and enosearch agree.</summary>
-    <Fact>
-    Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid()
+    ''' even) and 5000 at 18 %, the 5900 replaced by a DD, then that due and DD cancelled (Admin > Cancel Dues approves); of
+    ''' 10000 at 12 % merged with 5000 at 18 % (16800, then the 300 asked next); or of both dues, then two admin fees of 1025
+    ''' (no club) collected apart: export, MIS and enosearch agree, and Dues and Payments' grand total (cancelled dues too).</summary>
+    <Theory>
+    <InlineData("cancel", 21052, "26,952")>
+    <InlineData("rates", 17100, "17,100")>
+    <InlineData("admin", 20118, "20,118")>
+    Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid(path As String, fee As Decimal, total As String)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim merged = Sub(e As String)
+                         If path = "rates" Then Exec("UPDATE dues SET strate = 12 WHERE eno = @p0 AND clubid = 1", e)
+                         If path <> "cancel" Then Return
                          Exec("UPDATE dues SET amount = 10015, strate = 5 WHERE eno = @p0 AND clubid = 1", e)
                          Exec("INSERT INTO dues (eno, amount, strate, duedate, mode, clubid, status) " &
                               "SELECT eno, 10035, 5, duedate, mode, 1, 'Due' FROM dues WHERE eno = @p0 AND clubid = 1", e)
                      End Sub
-        CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr, merged))
-        Click(enr, "ReplacementToolStripMenuItem")
-        G3Tests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"))
-        Click(enr, "ManualToolStripMenuItem")
-        Dim tick = Sub(f As Form, column As Integer, value As String) Find(Of DataGridView)(f, "dgschol1").Rows.Cast(Of DataGridViewRow).
-                       Single(Function(r) CStr(r.Cells(column).Value) = value).Cells(0).Value = True
-        Dim pays = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.canceldues1).Single()
-        tick(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.canceldues).Single(), 4, "5000")
-        tick(pays, 4, "303030")
-        Find(Of ComboBox)(pays, "cmbreason").SelectedIndex = 1
-        Answer = "Yes"
-        Find(Of Button)(pays, "Button2").PerformClick()
-        Answer = "OK"
-        Dim requests = Find(Of DataGridView)(OpenItem("CancelDuesToolStripMenuItem"), "dgadmin")
-        Dim remark = AnswerInputBoxAsking("Enter Remark", "ok")
-        Dim row = requests.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(4).Value) = eno).Index
-        GetType(MiveZa.Admin).GetMethod("dgadmin_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(requests.FindForm(), {requests, New DataGridViewCellEventArgs(0, row)})
-        remark.Stop()
-        Assert.Contains("1 dues and 1 payments cancelled for " & eno, Messages)
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, merged)
+        Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        If path = "rates" Then grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True : Find(Of Button)(dues, "Button6").PerformClick()
+        CollectTests.Collect(dues)
+        For Each excess In If(path = "admin", {"1025", "1025"}, If(path = "rates", {""}, New String() {}))
+            Click(enr, "CollectDuesToolStripMenuItem")
+            dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+            Typed = Function(prompt) excess
+            If excess <> "" Then Find(Of Button)(dues, "Button3").PerformClick()
+            Typed = Nothing
+            CollectTests.Collect(dues)
+        Next
+        Click(enr, "DuesAndPaymentsToolStripMenuItem")
+        Assert.Equal(total, Find(Of DataGridView)(Pane("SplitContainer2", False), "dgschol1").Rows.Cast(Of DataGridViewRow).
+                     Single(Function(r) "Grand Total".Equals(r.Cells(0).Value)).Cells(1).Value.ToString())
+        If path = "cancel" Then
+            Click(enr, "ReplacementToolStripMenuItem")
+            G3Tests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"))
+            Click(enr, "ManualToolStripMenuItem")
+            Dim tick = Sub(f As Form, column As Integer, value As String) Find(Of DataGridView)(f, "dgschol1").Rows.Cast(Of DataGridViewRow).
+                           Single(Function(r) CStr(r.Cells(column).Value) = value).Cells(0).Value = True
+            Dim pays = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.canceldues1).Single()
+            tick(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.canceldues).Single(), 4, "5000")
+            tick(pays, 4, "303030")
+            Find(Of ComboBox)(pays, "cmbreason").SelectedIndex = 1
+            Answer = "Yes"
+            Find(Of Button)(pays, "Button2").PerformClick()
+            Answer = "OK"
+            Dim requests = Find(Of DataGridView)(OpenItem("CancelDuesToolStripMenuItem"), "dgadmin")
+            Dim remark = AnswerInputBoxAsking("Enter Remark", "ok")
+            Dim row = requests.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(4).Value) = eno).Index
+            GetType(MiveZa.Admin).GetMethod("dgadmin_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(requests.FindForm(), {requests, New DataGridViewCellEventArgs(0, row)})
+            remark.Stop()
+            Assert.Contains("1 dues and 1 payments cancelled for " & eno, Messages)
+        End If
         Dim export = OpenItem("ExportEnrolmentDataToolStripMenuItem")
         Find(Of RadioButton)(export, "rbedate").Checked = True
         JobsG4Tests.Clear("CorFinEnrollmentDat.xlsx")
@@ -51,7 +73,7 @@ Public Class BasisTests
         Dim mis = JobsG4Tests.Row(JobsG4Tests.Sheet("EnrData.xlsx"), "eno", eno)
         Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
         For Each r As Object In New Object() {exported, mis, basis}
-            Assert.Equal({21052D, 21052D}, {CDec(r("totalfee")), CDec(r("paid"))})
+            Assert.Equal({fee, fee}, {CDec(r("totalfee")), CDec(r("paid"))})
         Next
     End Sub
 
