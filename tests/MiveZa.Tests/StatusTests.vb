@@ -23,8 +23,9 @@ Public Class StatusTests
     End Sub
 
     ''' <summary>Part 4: Details of > Transfer after a fee-plan transfer collected through transfer9 lists the new plan's
-    ''' dues (paid) under Upgrade Dues and the old plan's paid due under Old Dues; the old plan's payment, made earlier on
-    ''' the transfer's day, under Previous Payments (issue 31, part 5).</summary>
+    ''' dues (paid) under Upgrade Dues, their GST and Grand Total as collected (issue 40, part 3), and the old plan's paid
+    ''' due under Old Dues; the old plan's payment, made earlier on the transfer's day, under Previous Payments (issue 31,
+    ''' part 5).</summary>
     <Fact>
     Public Sub TransferReportListsTheNewPlansPaidDuesAsUpgradeDues()
         Dim eno As String = Nothing
@@ -34,6 +35,7 @@ Public Class StatusTests
         Exec("INSERT INTO payments (eno, mode, insno, dated, paydate, bank, amount, receiptno, enteredon) " &
              "VALUES (@p0, 'DD', '551201', CURDATE(), CURDATE(), 'HDFC BANK', 11800, 'R-5512', NOW() - INTERVAL 1 SECOND)", eno)
         TransferTests.ApprovedTransfer(eno)
+        Exec("UPDATE pfdues SET amount = 35002 WHERE eno = @p0 AND amount = 35000", eno)
         Click(enr, "TransferToolStripMenuItem1")
         TransferTests.CollectTransfer(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single(), "55020")
         Try
@@ -45,7 +47,9 @@ Public Class StatusTests
         Dim upgrade = text.Substring(0, Math.Max(text.IndexOf("Old Dues"), 0)), old = text.Substring(upgrade.Length)
         Assert.Contains("Upgrade Dues", upgrade)
         Assert.Contains("40,000.00", upgrade)
-        Assert.Contains("35,000.00", upgrade)
+        Assert.Contains("35,002.00", upgrade)
+        Assert.Matches("GST @ 18.00%\s+13,500\.00", upgrade)
+        Assert.Matches("Grand Total\s+88,502\.00", upgrade)
         Assert.Contains("10,000.00", old)
         Assert.DoesNotContain("40,000.00", old)
         Dim previous = text.Substring(text.IndexOf("Previous Payments"))
