@@ -3170,10 +3170,11 @@ END $$
 -- Due and the part collected as a Paid row; a club netting to 0 is Paid by its 0 instrument): a club's instruments
 -- (paymentsn, kept under src; payid, the admin fee's club is NULL) its dues, one equal to an instrument first,
 -- concessions with them; the parts of a split (instruments whose club has no due but an excess), a split group
--- (splitid) at a time, the due split, which is not on the sheet (duesm), of the parts' favour and category: the one of
--- a part's date and mode (its sheet row) first, then the one whose Fee+Tax is their sum, then the last split's
--- (splits), then by date. An excess (Add excess: in the club of the row it was added on, a part's with its split group)
--- is paid first when an instrument of its club equals it, else last.
+-- (splitid) at a time, the due split, which is not on the sheet (duesm) or is a row of the last split (splits; an excess
+-- added on it keeps its club on the sheet), of the parts' favour and category: the one of a part's date and mode (its
+-- sheet row) first, then the last split's, then the one whose Fee+Tax is their sum, then by date. An excess (Add
+-- excess: in the club of the row it was added on, a part's with its split group) is paid first when an instrument of its
+-- club equals it, else last.
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
@@ -3192,8 +3193,10 @@ BEGIN
               WHERE p.eno = src AND p.splitid > 0 AND NOT EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND x.clubid <=> p.payid
                 AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(x.scholtype, '') NOT LIKE 'Excess%') GROUP BY p.splitid) x
           ON IF(x.sp = 0, d.clubid <=> x.k, d.favour <=> x.fav AND d.feecategory <=> x.cat
-                AND NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
-                AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
+                AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
+                     AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
+                     OR EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+                                AND ABS(s.amt - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1))
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
                      MIN(u.mode) AS mode FROM dues u WHERE u.eno = eno AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid) u
@@ -3202,8 +3205,8 @@ BEGIN
         ORDER BY x.q, IF(d.scholtype LIKE 'Excess%', 2 - 2 * EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 10), 1),
                  EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = u.dt AND n.mode = u.mode) DESC,
-                 ABS(u.f - x.m) <= 10 DESC,
                  EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = u.dt AND s.mode = u.mode AND ABS(s.amt - u.f) <= 1) DESC,
+                 ABS(u.f - x.m) <= 10 DESC,
                  u.dt, d.clubid, d.amount < 0 DESC, EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1) DESC, d.duedate;
     DECLARE CONTINUE HANDLER FOR NOT FOUND SET done = 1;

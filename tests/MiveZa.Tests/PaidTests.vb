@@ -68,19 +68,21 @@ Public Class PaidTests
         Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND favour = 'FEE FL HDFC'", eno))
     End Sub
 
-    ''' <summary>At centre 50, the first due (11800) split (6000 + 5800, or 5900 + 5900 beside the second due of 5900), then,
-    ''' when told, a look-alike second due (11800 in 10 days) split too (5900 + 5900), and only the parts ticked collected: the
-    ''' due split is paid, not the look-alike (of the same favour and category, Fee+Tax the parts' sum or the last split).</summary>
+    ''' <summary>At centre 50, the first due (11800) split (6000 + 5800, or 5900 + 5900 beside the second due of 5900 in 30 days
+    ''' or of the same day and mode), then, when told, a look-alike second due (11800 in 10 days) split too (5900 + 5900), and
+    ''' only the parts ticked collected: the due split is paid, not the look-alike (of the same favour and category, Fee+Tax the
+    ''' parts' sum or the last split).</summary>
     <Theory>
-    <InlineData("5900 5900", False, "5900")>
-    <InlineData("6000 5800", True, "6000 5800")>
-    Public Sub SplitMoneyPaysTheDueSplitNotALookAlike(parts As String, second As Boolean, ticked As String)
+    <InlineData("5900 5900", False, "5900", 30)>
+    <InlineData("6000 5800", True, "6000 5800", 10)>
+    <InlineData("5900 5900", False, "5900", 0)>
+    Public Sub SplitMoneyPaysTheDueSplitNotALookAlike(parts As String, second As Boolean, ticked As String, day As Integer)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) If second Then Exec("UPDATE dues SET amount = 10000, duedate = DATE_ADD(CURDATE(), INTERVAL 10 DAY) WHERE eno = @p0 AND clubid = 2", e))
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET amount = IF(@p1, 10000, amount), duedate = DATE_ADD(CURDATE(), INTERVAL @p2 DAY) WHERE eno = @p0 AND clubid = 2", e, second, day))
         MiveZa.global1.DEFAULTRCCODE = "50"
-        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split(" "c)(1), 0)
-        If second Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "5900", "5900", 0)
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split(" "c)(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
+        If second Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "5900", "5900", 0)
         For Each v In ticked.Split(" "c)
             grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = v AndAlso CStr(r.Cells(9).Value) <> "" AndAlso Not True.Equals(r.Cells(0).Value)).Cells(0).Value = True
         Next
@@ -90,24 +92,29 @@ Public Class PaidTests
     End Sub
 
     ''' <summary>With no refundable date, an excess of 590 added on the 6000 part of the first due split (6000 + 5800), or
-    ''' on the two dues merged (17700), and those rows ticked collected (at centre 50; elsewhere every row): a part's money
-    ''' pays the due split, the merged row's the dues merged, and the excess is Paid only when collected.</summary>
+    ''' on the two dues merged (17700), or (<paramref name="before"/>) on the first due (11800) before it is so split or
+    ''' merged, and those rows ticked collected (at centre 50; elsewhere every row): a part's money pays the due split, the
+    ''' merged row's the dues merged, and the excess is Paid only when collected.</summary>
     <Theory>
-    <InlineData("HY", "6000", "6000 590", "", "Paid")>
-    <InlineData("50", "6000", "6000 590", "5800 5900", "Paid")>
-    <InlineData("50", "17700", "17700", "590", "Due")>
-    Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, ticked As String, owed As String, excess As String)
+    <InlineData("HY", "6000", False, "6000 590", "", "Paid")>
+    <InlineData("50", "6000", False, "6000 590", "5800 5900", "Paid")>
+    <InlineData("50", "17700", False, "17700", "590", "Due")>
+    <InlineData("HY", "6000", True, "", "", "Paid")>
+    <InlineData("50", "6000", True, "6000 5800 590", "5900", "Paid")>
+    Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
         MiveZa.global1.DEFAULTRCCODE = centre
-        If row = "6000" Then
-            SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "6000", "5800", 0)
-        Else
-            Dim grid = Find(Of DataGridView)(dues, "dgschol")
-            grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
-            Find(Of Button)(dues, "Button6").PerformClick()
-        End If
-        CollectWithExcess(dues, row, "590", ticked)
+        Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        CollectWithExcess(dues, If(before, "11800", row), "590", ticked, before,
+                          Sub()
+                              If row = "6000" Then
+                                  SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "6000", "5800", 0)
+                              Else
+                                  grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
+                                  Find(Of Button)(dues, "Button6").PerformClick()
+                              End If
+                          End Sub)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(excess, Scalar("SELECT status FROM dues WHERE eno = @p0 AND scholtype = 'Excess'", eno))
     End Sub
@@ -126,19 +133,23 @@ Public Class PaidTests
         Assert.Equal({"590", "5900"}, CollectTests.Listed(enr))
     End Sub
 
-    ''' <summary>Collect Dues' Add excess (Button3) of <paramref name="excess"/> on the row of the Fee+Tax <paramref name="row"/>,
-    ''' then the rows of the Fee+Tax <paramref name="ticked"/> (the only rows ticked) collected.</summary>
-    Private Shared Sub CollectWithExcess(dues As Form, row As String, excess As String, ticked As String)
-        Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        For Each r As DataGridViewRow In grid.Rows
-            r.Cells(0).Value = CStr(r.Cells(10).Value) = row
-        Next
+    ''' <summary>Collect Dues' Add excess (Button3) of <paramref name="excess"/> on the row of the Fee+Tax <paramref name="row"/>
+    ''' after (or, <paramref name="before"/>, before, with nothing ticked) what <paramref name="change"/> does, then the rows
+    ''' of the Fee+Tax <paramref name="ticked"/> (the only rows ticked) collected.</summary>
+    Private Shared Sub CollectWithExcess(dues As Form, row As String, excess As String, ticked As String, Optional before As Boolean = False, Optional change As Action = Nothing)
+        Dim tick = Sub(rows As String)
+                       For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
+                           r.Cells(0).Value = rows.Split(" "c).Contains(CStr(r.Cells(10).Value))
+                       Next
+                   End Sub
+        If Not before Then change?.Invoke()
+        tick(row)
         Typed = Function(prompt) excess
         Find(Of Button)(dues, "Button3").PerformClick()
         Typed = Nothing
-        For Each r As DataGridViewRow In grid.Rows
-            r.Cells(0).Value = ticked.Split(" "c).Contains(CStr(r.Cells(10).Value))
-        Next
+        tick("")
+        If before Then change?.Invoke()
+        tick(ticked)
         CollectTests.Collect(dues)
     End Sub
 
