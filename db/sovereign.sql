@@ -3178,7 +3178,8 @@ END $$
 -- A collection's dues are paid as far as what was collected for them covers them (one partly covered keeps the rest
 -- Due and the part collected as a Paid row; a club whose money covers its open Fee+Tax within 10 is Paid whole): a
 -- club's instruments (paymentsn, kept under src; payid, the admin fee's and a replacement's excess's club is NULL;
--- with no split id, or of a club with a due but an excess) its dues, one equal to an instrument first,
+-- with no split id, or of a club with a due but an excess) its dues (a club that has none left, as a merge moves an
+-- excess added on a merged row, the excess of its sheet row's date, mode and Fee+Tax), one equal to an instrument first,
 -- concessions with them; the parts of a split (instruments whose club has no due but an excess), a split group
 -- (splitid) at a time, the due split, which is not on the sheet (duesm) or is a row of the last split (splits; an excess
 -- added on it keeps its club on the sheet), of the parts' favour and category: the one of a part's date and mode (its
@@ -3202,7 +3203,11 @@ BEGIN
               SELECT CONCAT('s', p.splitid), 1, p.splitid, SUM(p.amount), MIN(p.favour), MIN(p.category) FROM paymentsn p
               WHERE p.eno = src AND p.splitid > 0 AND NOT EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND x.clubid <=> p.payid
                 AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(x.scholtype, '') NOT LIKE 'Excess%') GROUP BY p.splitid) x
-          ON IF(x.sp = 0, d.clubid <=> x.k, d.favour <=> x.fav AND d.feecategory <=> x.cat
+          ON IF(x.sp = 0, d.clubid <=> x.k OR d.scholtype LIKE 'Excess%' AND NOT EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno
+                  AND y.clubid <=> x.k AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled')) AND EXISTS (SELECT 1 FROM duesm n
+                  WHERE n.eno = src AND n.clubid <=> x.k AND g3_date(n.dt) = d.duedate AND n.mode = d.mode
+                  AND ABS(n.amt - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1),
+                d.favour <=> x.fav AND d.feecategory <=> x.cat
                 AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
                      OR EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode

@@ -105,6 +105,7 @@ Public Class PaidTests
     <InlineData("50", "17700", False, "17700", "590", "Due")>
     <InlineData("HY", "6000", True, "", "", "Paid")>
     <InlineData("50", "6000", True, "6000 5800 590", "5900", "Paid")>
+    <InlineData("HY", "17700", True, "", "", "Paid")>
     Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
