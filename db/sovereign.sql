@@ -3185,7 +3185,8 @@ END $$
 -- added on it keeps its club on the sheet), of the parts' favour and category: the one of a part's date and mode (its
 -- sheet row) first, then the last split's, then the one whose Fee+Tax is their sum, then by date. An excess (Add
 -- excess: in the club of the row it was added on, a part's with its split group) is paid first when an instrument of its
--- club equals it, else last.
+-- club equals it, else last. Each due is paid at its own rate (a merged club may hold dues of one amount and date at
+-- two rates).
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
@@ -3236,10 +3237,10 @@ BEGIN
             SELECT d.eno, d.scholtype, d.feehead, d.amount - ROUND(d.amount * (f - c) / f), d.strate, d.duedate, d.mode, d.feecategory,
                    d.scholper, d.favour, d.refundable, d.clubid, d.splitid, 'Paid', NOW()
             FROM dues d WHERE c + 10 < f AND d.eno = eno AND d.clubid <=> k AND d.amount = a AND d.scholtype <=> s AND d.duedate <=> dt
-              AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled') LIMIT 1;
+              AND d.strate <=> t AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled') LIMIT 1;
             UPDATE dues d SET d.amount = IF(c + 10 < f, ROUND(d.amount * (f - c) / f), d.amount), d.status = IF(c + 10 < f, d.status, 'Paid')
             WHERE d.eno = eno AND d.clubid <=> k AND d.amount = a AND d.scholtype <=> s AND d.duedate <=> dt
-              AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled') LIMIT 1;
+              AND d.strate <=> t AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled') LIMIT 1;
             IF ROW_COUNT() > 0 THEN SET c = c - f; END IF;
         END IF;
         FETCH o INTO q, m, k, a, t, s, dt, w;

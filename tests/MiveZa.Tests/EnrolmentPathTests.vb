@@ -18,25 +18,53 @@ Public Class EnrolmentPathTests
         Assert.Equal(chosen & " " & chosen, Scalar("SELECT CONCAT(e.batchcode, ' ', b.batch) FROM enrollment e JOIN batchassociation b ON b.eno = e.eno WHERE e.eno = @p0", eno))
     End Sub
 
-    ''' <summary>The calculator's Split (feecalc4) of the PDC instalment into two PDCs: the instalment ends Paid by its parts.</summary>
-    <Fact>
-    Public Sub InstalmentSplitOnTheSheetEndsPaidWhenFinalised()
-        Dim eno = Enrol("", True)
+    ''' <summary>The calculator's Split (feecalc4) of the PDC instalment into two PDCs; or a plan of the given lines: Books
+    ''' 2000 and a Waiver of 1992 (a club of 8); Books 2000 wholly waived with an excess of 1180 added on it (Add excess,
+    ''' Button1); PDCs of 10000 at 5 % in 60 days and at 5 %, 18 % and 5 % in 90, merged (Button6) at the earliest's 5 %. Once
+    ''' finalised, Collect Dues asks what is owed, and when that is collected every due is Paid and enosearch's paid is
+    ''' its fee.</summary>
+    <Theory>
+    <InlineData(Nothing, "", "", 88500)>
+    <InlineData("'Books', '0', 'DD', 'BK', 2000, 0, NULL, NULL), (@p0, 'FL', 'Books', '0', 'DD', 'BK', -1992, 0, 'Waiver', NULL", "", "", 8)>
+    <InlineData("'Books', '0', 'DD', 'BK', 2000, 18, NULL, NULL), (@p0, 'FL', 'Books', '0', 'DD', 'BK', -2000, 18, 'Merit', 100", "Button1", "", 1180)>
+    <InlineData("'Course Fee', '60', 'PDC', 'CF', 10000, 5, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 5, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 5, NULL, NULL", "Button6", "1300", 43300)>
+    Public Sub InstalmentsOnTheSheetEndPaidWhenFinalised(lines As String, button As String, owed As String, fee As Integer)
+        Dim eno = Enrol("", lines Is Nothing, lines:=lines, change:=Sub(calc)
+                                                                  If button = "" Then Return
+                                                                  For Each r As DataGridViewRow In Find(Of DataGridView)(calc, "dgschol").Rows
+                                                                      r.Cells(0).Value = CStr(r.Cells(4).Value) = "PDC" OrElse CStr(r.Cells(10).Value) = "0"
+                                                                  Next
+                                                                  Typed = Function(prompt) "1180"
+                                                                  Find(Of Button)(calc, button).PerformClick()
+                                                                  Typed = Nothing
+                                                              End Sub)
+        SignIn()
+        Dim enr = EditEnrolment(eno)
+        Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
+        If owed <> "" Then CollectTests.Collect(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single())
         Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
-        Assert.Equal("47200.00 20000.00 21300.00", Scalar("SELECT GROUP_CONCAT(amount ORDER BY dated, amount SEPARATOR ' ') FROM payments WHERE eno = @p0", eno))
+        Assert.Equal({fee, fee}, Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0).ItemArray.Select(Function(v) CInt(v)))
     End Sub
 
-    ''' <summary>Enrollment > New of a fresh registration with HY1001FP1 and the first batch (chosen) of the year (the default
-    ''' unless given), its PDC split in two when split, an instrument a row, the sheet submitted, L1-approved by another user
-    ''' and finalised; the enrolment.</summary>
-    Friend Shared Function Enrol(ByRef chosen As String, split As Boolean, Optional ay As String = Nothing) As String
+    ''' <summary>Enrollment > New of a fresh registration with HY1001FP1 (or a plan of the <paramref name="lines"/> of
+    ''' feeplandetails, favour FL, from the category on) and the first batch (chosen) of the year (the default unless given),
+    ''' its PDC split in two when split, then what <paramref name="change"/> does on the calculator, an instrument a row,
+    ''' the sheet submitted, L1-approved by another user and finalised; the enrolment.</summary>
+    Friend Shared Function Enrol(ByRef chosen As String, split As Boolean, Optional ay As String = Nothing, Optional lines As String = Nothing,
+                                 Optional change As Action(Of MiveZa.feecalc3) = Nothing) As String
         Dim regno = G1.NewRegistration()
+        Dim plan = If(lines Is Nothing, "HY1001FP1", Unique("HY1001FP"))
+        If lines IsNot Nothing Then
+            Exec("INSERT INTO feeplans (feeplancode, centre, program, feeplanname, validfrom, validto) VALUES (@p0, 'HY', '1001', 'sheet', '2020-01-01', '2099-12-31')", plan)
+            Exec("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax, scholtype, scholper) VALUES (@p0, 'FL', " & lines & ")", plan)
+        End If
         Dim answer = AnswerInputBox("Confirm Academic Year", "YES")
         Try
-            Dim calc = Calculator(regno, "HY1001FP1", chosen, ay)
-            Dim plan = Find(Of DataGridView)(calc, "dgschol").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(4).Value & " " & r.Cells(10).Value)
-            Assert.Equal({"DD 47200", "PDC 41300"}, plan)
+            Dim calc = Calculator(regno, plan, chosen, ay)
+            Dim rows = Find(Of DataGridView)(calc, "dgschol").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(4).Value & " " & r.Cells(10).Value)
+            If lines Is Nothing Then Assert.Equal({"DD 47200", "PDC 41300"}, rows)
             If split Then SplitSecondDue(Of MiveZa.feecalc4)(calc, "PDC", "20000", "21300")
+            change?.Invoke(calc)
             Submit(calc)
         Finally
             answer.Stop()
