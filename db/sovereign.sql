@@ -7409,8 +7409,9 @@ BEGIN
 END $$
 
 -- Dues without a club get one each (by due date), a concession that of its instalment (same date, mode and head, of the
--- same plan: the line its rate was taken of, else the largest; of equal lines, the one with fewest concessions of its
--- rate, one concession at a time); a registration number means its enrolment's.
+-- same plan), one concession at a time in the order added: the line its rate was taken of (of what the line has left
+-- after the concessions already joined, as feecalc2 takes a second percentage), else, or of several, the one with the
+-- most left; a registration number means its enrolment's.
 DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
 BEGIN
@@ -7424,8 +7425,8 @@ BEGIN
     REPEAT
         UPDATE dues d SET d.clubid = IFNULL((SELECT i.clubid FROM dues i WHERE i.eno = d.eno AND i.duedate = d.duedate
             AND i.mode = d.mode AND i.amount > 0 AND i.clubid > m AND i.feehead = d.feehead AND i.tobe <=> d.tobe
-            ORDER BY ABS(i.amount * d.scholper / 100 + d.amount) < 1 DESC, i.amount DESC,
-                (SELECT COUNT(*) FROM dues c WHERE c.eno = d.eno AND c.clubid = i.clubid AND c.scholper <=> d.scholper)
+            ORDER BY ABS((SELECT SUM(c.amount) FROM dues c WHERE c.eno = d.eno AND c.clubid = i.clubid) * d.scholper / 100
+                + d.amount) < 1 DESC, (SELECT SUM(c.amount) FROM dues c WHERE c.eno = d.eno AND c.clubid = i.clubid) DESC
             LIMIT 1), -d.clubid)
         WHERE d.eno = eno AND d.clubid < -m LIMIT 1;
     UNTIL ROW_COUNT() = 0 END REPEAT;
