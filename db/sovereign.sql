@@ -3181,12 +3181,12 @@ END $$
 -- with no split id, or of a club with a due but an excess) its dues (a club that has none left, as a merge moves an
 -- excess added on a merged row, the excess of its sheet row's date, mode and Fee+Tax), one equal to an instrument first,
 -- concessions with them; the parts of a split (instruments whose club has no due but an excess), a split group
--- (splitid) at a time, the due split, which is not on the sheet (duesm) or is a row of the last split (splits; an excess
--- added on it keeps its club on the sheet), of the parts' favour and category: the one of a part's date and mode (its
--- sheet row) first, then the last split's, then the one whose Fee+Tax is their sum, then by date. An excess (Add
--- excess: in the club of the row it was added on, a part's with its split group) is paid first when an instrument of its
--- club equals it, else last. Each due is paid at its own rate (a merged club may hold dues of one amount and date at
--- two rates).
+-- (splitid) at a time, the due split, which is not on the sheet (duesm) or whose club's open dues but an excess (a line
+-- and its concessions together) are a row of the last split (splits; an excess added on it keeps its club on the
+-- sheet), of the parts' favour and category: the one of a part's date and mode (its sheet row) first, then the last
+-- split's, then the one whose Fee+Tax is their sum, then by date. An excess (Add excess: in the club of the row it was
+-- added on, a part's with its split group) is paid first when an instrument of its club equals it, else last. Each due
+-- is paid at its own rate (a merged club may hold dues of one amount and date at two rates).
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
@@ -3212,7 +3212,8 @@ BEGIN
                 AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
                      OR EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
-                                AND ABS(s.amt - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1))
+                                AND ABS(s.amt - (SELECT SUM(y.amount + ROUND(y.amount * IFNULL(y.strate, 0) / 100)) FROM dues y WHERE y.eno = eno
+                                AND y.clubid <=> d.clubid AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%')) <= 1))
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
                      MIN(u.mode) AS mode FROM dues u WHERE u.eno = eno AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid) u

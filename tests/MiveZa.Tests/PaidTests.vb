@@ -96,9 +96,10 @@ Public Class PaidTests
     End Sub
 
     ''' <summary>With no refundable date, an excess of 590 added on the 6000 part of the first due split (6000 + 5800), or
-    ''' on the two dues merged (17700), or (<paramref name="before"/>) on the first due (11800) before it is so split or
-    ''' merged, and those rows ticked collected (at centre 50; elsewhere every row): a part's money pays the due split, the
-    ''' merged row's the dues merged, and the excess is Paid only when collected.</summary>
+    ''' on the two dues merged (17700), or (<paramref name="before"/>) on the first due (11800; 10620 with a Merit of -1000
+    ''' beside a PDC second, then split 5310 + 5310) before it is so split or merged, and those rows ticked collected (at
+    ''' centre 50; elsewhere every row): a part's money pays the due split, the merged row's the dues merged, and the excess
+    ''' is Paid only when collected; what is then owed collected, enosearch's fee is what was paid.</summary>
     <Theory>
     <InlineData("HY", "6000", False, "6000 590", "", "Paid")>
     <InlineData("50", "6000", False, "6000 590", "5800 5900", "Paid")>
@@ -106,15 +107,21 @@ Public Class PaidTests
     <InlineData("HY", "6000", True, "", "", "Paid")>
     <InlineData("50", "6000", True, "6000 5800 590", "5900", "Paid")>
     <InlineData("HY", "17700", True, "", "", "Paid")>
+    <InlineData("HY", "5310", True, "", "", "Paid")>
+    <InlineData("50", "5310", True, "5310 590", "5900", "Paid")>
     Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String)
-        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, first = If(row = "5310", 10620, 11800)
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
+                                                     Exec("UPDATE dues SET refundable = NULL, mode = IF(@p1 AND clubid = 2, 'PDC', mode) WHERE eno = @p0", e, first < 11800)
+                                                     Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, splitid, status) " &
+                                                          "SELECT eno, ' - Merit', feehead, -1000, strate, duedate, mode, feecategory, 10, favour, clubid, splitid, status FROM dues WHERE eno = @p0 AND clubid = 1 AND @p1", e, first < 11800)
+                                                 End Sub)
         MiveZa.global1.DEFAULTRCCODE = centre
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        CollectWithExcess(dues, If(before, "11800", row), "590", ticked, before,
+        CollectWithExcess(dues, If(before, CStr(first), row), "590", ticked, before,
                           Sub()
-                              If row = "6000" Then
-                                  SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "6000", "5800", 0)
+                              If row <> "17700" Then
+                                  SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", row, CStr(first - Val(row)), 0)
                               Else
                                   grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
                                   Find(Of Button)(dues, "Button6").PerformClick()
@@ -122,6 +129,16 @@ Public Class PaidTests
                           End Sub)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(excess, Scalar("SELECT status FROM dues WHERE eno = @p0 AND scholtype = 'Excess'", eno))
+        If owed <> "" Then
+            Dim rest = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+            For Each r As DataGridViewRow In Find(Of DataGridView)(rest, "dgschol").Rows
+                r.Cells(0).Value = True
+            Next
+            CollectTests.Collect(rest)
+            Assert.Empty(CollectTests.Listed(enr))
+        End If
+        Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
+        Assert.Equal(CInt(basis(0)), CInt(basis(1)))
     End Sub
 
     ''' <summary>At centre 50 (no refundable date) an excess of 590 added on the first due (11800) and only the due ticked and
