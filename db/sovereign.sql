@@ -3176,7 +3176,8 @@ BEGIN
 END $$
 
 -- A collection's dues are paid as far as what was collected for them covers them (one partly covered keeps the rest
--- Due and the part collected as a Paid row; a club whose money covers its open Fee+Tax within 10 is Paid whole): a
+-- Due and the part collected as a Paid row; a club whose money covers its open Fee+Tax within 10 is Paid whole, but an
+-- excess that no instrument of its club equals: the 10 are for rounding, an excess left out stays Due): a
 -- club's instruments (paymentsn, kept under src; payid, the admin fee's and a replacement's excess's club is NULL;
 -- with no split id, or of a club with a due but an excess) its dues (a club that has none left, as a merge moves an
 -- excess added on a merged row, the excess of its sheet row's date, mode and Fee+Tax), one equal to an instrument first,
@@ -3186,7 +3187,7 @@ END $$
 -- sheet row) first, then the last split's, then the one whose Fee+Tax is their sum, then by date. An excess (Add
 -- excess: in the club of the row it was added on, a part's with its split group) is paid first when an instrument of its
 -- club equals it, else last. Each due is paid at its own rate (a merged club may hold dues of one amount and date at
--- two rates).
+-- two rates), its tax rounded half to even (g1_tax, as enosearch and Collect Dues).
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
@@ -3230,8 +3231,9 @@ BEGIN
     FETCH o INTO q, m, k, a, t, s, dt, w;
     WHILE done = 0 DO
         IF q <> q0 THEN SET c = m, q0 = q; END IF;
-        SET f = a + ROUND(a * IFNULL(t, 0) / 100);
-        IF c > 10 OR q LIKE 'c%' AND m + 10 >= w THEN
+        SET f = a + g1_tax(a * IFNULL(t, 0));
+        IF c > 10 OR q LIKE 'c%' AND m + 10 >= w AND (IFNULL(s, '') NOT LIKE 'Excess%'
+                OR EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> k AND ABS(p.amount - f) <= 10)) THEN
             INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
                 clubid, splitid, status, createdon)
             SELECT d.eno, d.scholtype, d.feehead, d.amount - ROUND(d.amount * (f - c) / f), d.strate, d.duedate, d.mode, d.feecategory,

@@ -6,16 +6,18 @@ Public Class BasisTests
 
     ''' <summary>Collect Dues of a club of 10015 and 10035 at 5 % (as merged: 21052 with tax, its half rupee rounded once, to
     ''' even) and 5000 at 18 %, the 5900 replaced by a DD, then that due and DD cancelled (Admin > Cancel Dues approves); of
-    ''' 10000 at 12 % merged with 5000 at 18 % (16800, then the 300 asked next); or of both dues, then two admin fees of 1025
-    ''' (no club) collected apart: export, MIS and enosearch agree, and Dues and Payments' grand total (cancelled dues too).</summary>
+    ''' 10000 at 12 % merged with <paramref name="second"/> at 18 % (16800, then the 300 asked next; of 5025, 16828, then
+    ''' the 301 left, its tax of 2104.5 rounded to even); or of both dues, then two admin fees of 1025 (no club) collected
+    ''' apart: export, MIS and enosearch agree, and Dues and Payments' grand total (cancelled dues too).</summary>
     <Theory>
     <InlineData("cancel", 21052, "26,952")>
     <InlineData("rates", 17100, "17,100")>
+    <InlineData("rates", 17129, "17,129", 5025)>
     <InlineData("admin", 20118, "20,118")>
-    Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid(path As String, fee As Decimal, total As String)
+    Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid(path As String, fee As Decimal, total As String, Optional second As Integer = 5000)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim merged = Sub(e As String)
-                         If path = "rates" Then Exec("UPDATE dues SET strate = 12 WHERE eno = @p0 AND clubid = 1", e)
+                         If path = "rates" Then Exec("UPDATE dues SET strate = IF(clubid = 1, 12, strate), amount = IF(clubid = 1, amount, @p1) WHERE eno = @p0", e, second)
                          If path <> "cancel" Then Return
                          Exec("UPDATE dues SET amount = 10015, strate = 5 WHERE eno = @p0 AND clubid = 1", e)
                          Exec("INSERT INTO dues (eno, amount, strate, duedate, mode, clubid, status) " &

@@ -124,17 +124,19 @@ Public Class PaidTests
         Assert.Equal(excess, Scalar("SELECT status FROM dues WHERE eno = @p0 AND scholtype = 'Excess'", eno))
     End Sub
 
-    ''' <summary>At centre 50 (no refundable date) an excess of 590 added on the first due (11800) and only the due ticked and
-    ''' collected: the excess stays owed; then 1180 added on the second (5900) and only the two excesses collected: they are
-    ''' Paid, the second due stays owed.</summary>
-    <Fact>
-    Public Sub ExcessIsPaidOnlyWhenCollected()
+    ''' <summary>At centre 50 (no refundable date) an excess of <paramref name="excess"/> (listed as <paramref name="owed"/>)
+    ''' added on the first due (11800) and only the due ticked and collected: the excess stays owed, one of 10 too; then 1180
+    ''' added on the second (5900) and only the two excesses collected: they are Paid, the second due stays owed.</summary>
+    <Theory>
+    <InlineData("590", "590")>
+    <InlineData("10", "9")>
+    Public Sub ExcessIsPaidOnlyWhenCollected(excess As String, owed As String)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
         MiveZa.global1.DEFAULTRCCODE = "50"
-        CollectWithExcess(dues, "11800", "590", "11800")
-        Assert.Equal({"590", "5900"}, CollectTests.Listed(enr))
-        CollectWithExcess(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single(), "5900", "1180", "1180 590")
+        CollectWithExcess(dues, "11800", excess, "11800")
+        Assert.Equal({owed, "5900"}, CollectTests.Listed(enr))
+        CollectWithExcess(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single(), "5900", "1180", "1180 " & owed)
         Assert.Equal({"5900"}, CollectTests.Listed(enr))
     End Sub
 
