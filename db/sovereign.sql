@@ -3993,28 +3993,32 @@ CREATE FUNCTION g3_eno(n VARCHAR(1000)) RETURNS VARCHAR(1000) READS SQL DATA
     RETURN IFNULL((SELECT e.eno FROM enrollment e WHERE e.regno = n AND NOT EXISTS (SELECT 1 FROM enrollment x WHERE x.eno = n)
                    ORDER BY e.enrdate DESC LIMIT 1), n) $$
 
--- Dues already split into parts: one row a (club, split); none → Collectdues asks sp_collectdues.
+-- Dues already split into parts: one row a (club, split), as sp_collectdues; none → Collectdues asks sp_collectdues.
 DROP PROCEDURE IF EXISTS sp_collectdues1 $$
 CREATE PROCEDURE sp_collectdues1(IN eno VARCHAR(50))
 BEGIN
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
-           MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
+           MIN(d.mode) AS Mode, IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
+           g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(d.splitid, 0) AS splitid
-    FROM dues d
-    WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
+    FROM (SELECT x.*, ROW_NUMBER() OVER () AS n FROM dues x WHERE x.eno = eno) d
+    WHERE IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
       AND EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND IFNULL(x.splitid, 0) > 0 AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled'))
-    GROUP BY d.clubid, d.splitid ORDER BY MIN(d.duedate);
+    GROUP BY d.clubid, d.splitid, IF(d.clubid IS NULL, d.n, 0) ORDER BY MIN(d.duedate), d.clubid;
 END $$
 
--- The unpaid dues, one row a club: Category, Favour, Insdate, Mode, stax, Fee, Refundable, clubid, splitid.
+-- The unpaid dues, one row a club (a due with no club a row of its own), by date then club: Category, Favour, Insdate,
+-- Mode, stax, Fee, Refundable, clubid, splitid; stax the rate that gives the tax enosearch counts (the dues' own taxes,
+-- rounded once), the highest when that gives it.
 DROP PROCEDURE IF EXISTS sp_collectdues $$
 CREATE PROCEDURE sp_collectdues(IN eno VARCHAR(50))
 BEGIN
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
-           MIN(d.mode) AS Mode, MAX(IFNULL(d.strate, 0)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
+           MIN(d.mode) AS Mode, IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
+           g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
-    FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-    GROUP BY d.clubid ORDER BY MIN(d.duedate);
+    FROM (SELECT x.*, ROW_NUMBER() OVER () AS n FROM dues x WHERE x.eno = eno) d WHERE IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
+    GROUP BY d.clubid, IF(d.clubid IS NULL, d.n, 0) ORDER BY MIN(d.duedate), d.clubid;
 END $$
 
 -- "Add excess payment" / admin fee: a due row added to the enrolment.

@@ -6,16 +6,26 @@ Public Class BasisTests
 
     ''' <summary>Collect Dues of a club of 10015 and 10035 at 5 % (as merged: 21052 with tax, its half rupee rounded once, to
     ''' even) and 5000 at 18 %, the 5900 replaced by a DD, then that due and DD cancelled (Admin > Cancel Dues approves); of
-    ''' 10000 at 12 % merged with 5000 at 18 % (16800, then the 300 asked next); or of both dues, then two admin fees of 1025
-    ''' (no club) collected apart: export, MIS and enosearch agree, and Dues and Payments' grand total (cancelled dues too).</summary>
+    ''' 10000 at 12 % merged with 5000 at 18 % (16800, then the 300 asked next; or the merge left and Collect Dues reopened:
+    ''' 17100); of 10000 at 5 % and 5000 at 18 % of one date merged (at the first club's 5 %: 15750, then 650); of
+    ''' 10000 at 18 % and 5000 at 0 % (16800), or two of 1025 at 18 % (2418), with no club; or of both dues, then two admin
+    ''' fees of 1025 (no club) collected apart: nothing is left owed, export, MIS and enosearch agree, and Dues and Payments'
+    ''' grand total (cancelled dues too).</summary>
     <Theory>
     <InlineData("cancel", 21052, "26,952")>
     <InlineData("rates", 17100, "17,100")>
+    <InlineData("reopen", 17100, "17,100")>
+    <InlineData("order", 16400, "16,400")>
+    <InlineData("noclub", 16800, "16,800")>
+    <InlineData("admins", 2418, "2,418")>
     <InlineData("admin", 20118, "20,118")>
     Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid(path As String, fee As Decimal, total As String)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim merge = {"rates", "reopen", "order"}.Contains(path)
         Dim merged = Sub(e As String)
-                         If path = "rates" Then Exec("UPDATE dues SET strate = 12 WHERE eno = @p0 AND clubid = 1", e)
+                         If path = "rates" OrElse path = "reopen" Then Exec("UPDATE dues SET strate = 12 WHERE eno = @p0 AND clubid = 1", e)
+                         If path = "order" Then Exec("UPDATE dues SET strate = IF(clubid = 1, 5, 18), duedate = CURDATE() WHERE eno = @p0", e)
+                         If path = "noclub" OrElse path = "admins" Then Exec("UPDATE dues SET amount = IF(@p1, 1025, amount), strate = IF(@p1 OR clubid = 1, 18, 0), clubid = NULL WHERE eno = @p0", e, path = "admins")
                          If path <> "cancel" Then Return
                          Exec("UPDATE dues SET amount = 10015, strate = 5 WHERE eno = @p0 AND clubid = 1", e)
                          Exec("INSERT INTO dues (eno, amount, strate, duedate, mode, clubid, status) " &
@@ -23,9 +33,9 @@ Public Class BasisTests
                      End Sub
         Dim dues = CollectTests.OpenCollectDues(eno, enr, merged)
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        If path = "rates" Then grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True : Find(Of Button)(dues, "Button6").PerformClick()
-        CollectTests.Collect(dues)
-        For Each excess In If(path = "admin", {"1025", "1025"}, If(path = "rates", {""}, New String() {}))
+        If merge Then grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True : Find(Of Button)(dues, "Button6").PerformClick()
+        If path <> "reopen" Then CollectTests.Collect(dues)
+        For Each excess In If(path = "admin", {"1025", "1025"}, If(merge, {""}, New String() {}))
             Click(enr, "CollectDuesToolStripMenuItem")
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
             Typed = Function(prompt) excess
@@ -33,6 +43,7 @@ Public Class BasisTests
             Typed = Nothing
             CollectTests.Collect(dues)
         Next
+        Assert.Empty(CollectTests.Listed(enr))
         Click(enr, "DuesAndPaymentsToolStripMenuItem")
         Assert.Equal(total, Find(Of DataGridView)(Pane("SplitContainer2", False), "dgschol1").Rows.Cast(Of DataGridViewRow).
                      Single(Function(r) "Grand Total".Equals(r.Cells(0).Value)).Cells(1).Value.ToString())

@@ -173,14 +173,14 @@ Public Class PaidTests
 
     ''' <summary>Both dues collected, then Replacement: Add excess (each of <paramref name="excesses"/>) on the second's
     ''' instrument (5900), and the rows of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are
-    ''' Replaced and those excesses Paid, no others (issue 36); Collect Dues lists what is owed, enosearch's paid is what
-    ''' stands collected; what is owed then collected there is Paid.</summary>
+    ''' Replaced and those excesses Paid, no others (issue 36); Collect Dues lists what is owed (an excess of no club a row of
+    ''' its own), enosearch's paid is what stands collected; what is owed then collected there is Paid.</summary>
     <Theory>
     <InlineData("1180", "5900 1180", "7080", "", 18880)>
     <InlineData("", "11800 5900", "17700", "", 17700)>
     <InlineData("1180", "1180", "1180", "", 18880)>
     <InlineData("1180 590", "5900 1180", "7080", "590", 18880)>
-    <InlineData("1180 590", "5900", "5900", "1770", 17700)>
+    <InlineData("1180 590", "5900", "5900", "590 1180", 17700)>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr))
