@@ -3214,7 +3214,7 @@ BEGIN
                 AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
                      OR EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
-                                AND ABS(s.amt - (SELECT SUM(y.amount + ROUND(y.amount * IFNULL(y.strate, 0) / 100)) FROM dues y WHERE y.eno = eno
+                                AND ABS(s.amt - (SELECT SUM(y.amount) + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno
                                 AND y.clubid <=> d.clubid AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%')) <= 1))
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
