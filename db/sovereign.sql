@@ -4002,8 +4002,8 @@ DROP PROCEDURE IF EXISTS sp_collectdues1 $$
 CREATE PROCEDURE sp_collectdues1(IN eno VARCHAR(50))
 BEGIN
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
-           MIN(d.mode) AS Mode, IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
-           g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
+           MIN(d.mode) AS Mode, IFNULL(IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
+           g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)), MAX(IFNULL(d.strate, 0))) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(d.splitid, 0) AS splitid
     FROM (SELECT x.*, ROW_NUMBER() OVER () AS n FROM dues x WHERE x.eno = eno) d
     WHERE IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
@@ -4013,13 +4013,13 @@ END $$
 
 -- The unpaid dues, one row a club (a due with no club a row of its own), by date then club: Category, Favour, Insdate,
 -- Mode, stax, Fee, Refundable, clubid, splitid; stax the rate that gives the tax enosearch counts (the dues' own taxes,
--- rounded once), the highest when that gives it.
+-- rounded once), the highest when that gives it; a due with no amount counts as 0 (a club of such dues: Fee 0 at the highest).
 DROP PROCEDURE IF EXISTS sp_collectdues $$
 CREATE PROCEDURE sp_collectdues(IN eno VARCHAR(50))
 BEGIN
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
-           MIN(d.mode) AS Mode, IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
-           g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
+           MIN(d.mode) AS Mode, IFNULL(IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
+           g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)), MAX(IFNULL(d.strate, 0))) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
     FROM (SELECT x.*, ROW_NUMBER() OVER () AS n FROM dues x WHERE x.eno = eno) d WHERE IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
     GROUP BY d.clubid, IF(d.clubid IS NULL, d.n, 0) ORDER BY MIN(d.duedate), d.clubid;
@@ -8059,7 +8059,8 @@ ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS eno VARCHAR(25), ADD COLUMN IF NOT
 -- enosearch (the cancel due request and acknowledgement, the batch demand note): one row an enrolment, its
 -- dues (totalfee, without those cancelled, a club at a time, a due with no club alone: its summed fee and its dues'
 -- taxes at their own rates, summed and rounded once, half to even, as the screens' Math.Round does), paid, still due
--- and the next due date, and its latest cancel dues request (canceldate, the amount asked to be cancelled,
+-- and the next due date, and its latest cancel dues request (canceldate; the amount asked to be cancelled, counted as
+-- totalfee counts it: the dues asked of one club, the club of the due each names, together, one of no club alone;
 -- cancelstatus) from part g3's cancelduesreq.
 DROP TABLE IF EXISTS enosearch;
 CREATE OR REPLACE VIEW enosearch AS
@@ -8076,11 +8077,14 @@ LEFT JOIN (SELECT x.eno, SUM(x.fee) AS totalfee, MIN(x.duedate) AS duedate
                  FROM dues WHERE IFNULL(status, '') <> 'Cancelled' GROUP BY eno, clubid) x GROUP BY x.eno) d ON d.eno = e.eno
 LEFT JOIN (SELECT x.eno, SUM(x.amount) AS paid FROM payments x
            WHERE IFNULL(x.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') GROUP BY x.eno) y ON y.eno = e.eno
-LEFT JOIN (SELECT q.eno, q.reqon, q.status,
-                  (SELECT SUM(ROUND(z.amount * (1 + IFNULL(z.strate, 0) / 100))) FROM cancelduesreq z
-                   WHERE z.eno = q.eno AND DATE(z.reqon) = DATE(q.reqon) AND IFNULL(z.status, '') = IFNULL(q.status, '')) AS cancelamount
+LEFT JOIN (SELECT q.eno, q.reqon, q.status, SUM(z.fee) AS cancelamount
            FROM cancelduesreq q
-           WHERE q.id = (SELECT MAX(w.id) FROM cancelduesreq w WHERE w.eno = q.eno)) c ON c.eno = e.eno;
+           LEFT JOIN (SELECT z.eno, DATE(z.reqon) AS reqday, IFNULL(z.status, '') AS status, SUM(z.amount) + g1_tax(SUM(z.amount * IFNULL(z.strate, 0))) AS fee
+                      FROM (SELECT r.*, (SELECT d.clubid FROM dues d WHERE d.eno = r.eno AND d.feecategory <=> r.feecategory AND d.amount <=> r.amount
+                                         AND DATE_FORMAT(d.duedate, '%Y-%m-%d') = r.duedate LIMIT 1) AS clubid FROM cancelduesreq r) z
+                      GROUP BY z.eno, DATE(z.reqon), IFNULL(z.status, ''), z.clubid, IF(z.clubid IS NULL, z.id, 0)) z
+             ON z.eno = q.eno AND z.reqday = DATE(q.reqon) AND z.status = IFNULL(q.status, '')
+           WHERE q.id = (SELECT MAX(w.id) FROM cancelduesreq w WHERE w.eno = q.eno) GROUP BY q.id, q.eno, q.reqon, q.status) c ON c.eno = e.eno;
 
 -- strdt1 (Tax Difference Demand, STR followup, expstr): one row an enrolment with instruments, what they paid
 -- (feepaid), the tax difference they still owe at today's rate (taxdue, part g3's g3_taxdiff), what was

@@ -5,15 +5,18 @@
 Public Class BasisTests
 
     ''' <summary>Collect Dues of a club of 10015 and 10035 at 5 % (as merged: 21052 with tax, its half rupee rounded once, to
-    ''' even) and 5000 at 18 %, the 5900 replaced by a DD, then that due and DD cancelled (Admin > Cancel Dues approves); of
+    ''' even) and 5000 at 18 %, the 5900 replaced by a DD, then that due and DD cancelled, or the club's two dues and its DD
+    ''' (Admin > Cancel Dues approves; the amount the request cancels is what the fee fell by: 21052, not 21053); of
     ''' 10000 at 12 % merged with <paramref name="second"/> at 18 % (16800, then the 300 asked next; of 5025, 16828, then
     ''' the 301 left, its tax of 2104.5 rounded to even; or the merge left and Collect Dues reopened: 17100); of 10000 at
     ''' 5 % and 5000 at 18 % of one date merged (at the first club's 5 %: 15750, then 650); of 10000 at 18 % and 5000 at
     ''' 0 % (16800), or two of 1025 at 18 % (2418), with no club; or of both dues, then two admin
-    ''' fees of 1025 (no club) collected apart: nothing is left owed, export, MIS and enosearch agree, and Dues and Payments'
+    ''' fees of 1025 (no club) collected apart; or of both dues beside a due with no amount in a club of its own (as
+    ''' feecalc2 leaves one; listed at 0, it is left Due): nothing is left owed, export, MIS and enosearch agree, and Dues and Payments'
     ''' grand total (cancelled dues too).</summary>
     <Theory>
     <InlineData("cancel", 21052, "26,952")>
+    <InlineData("cancelclub", 5900, "26,952")>
     <InlineData("rates", 17100, "17,100")>
     <InlineData("rates", 17129, "17,129", 5025)>
     <InlineData("reopen", 17100, "17,100")>
@@ -21,6 +24,7 @@ Public Class BasisTests
     <InlineData("noclub", 16800, "16,800")>
     <InlineData("admins", 2418, "2,418")>
     <InlineData("admin", 20118, "20,118")>
+    <InlineData("empty", 17700, "17,700")>
     Public Sub EnrolmentExportAndMisShowAPaidEnrolmentsFeeAsPaid(path As String, fee As Decimal, total As String, Optional second As Integer = 5000)
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim merge = {"rates", "reopen", "order"}.Contains(path)
@@ -28,7 +32,9 @@ Public Class BasisTests
                          If path = "rates" OrElse path = "reopen" Then Exec("UPDATE dues SET strate = IF(clubid = 1, 12, strate), amount = IF(clubid = 1, amount, @p1) WHERE eno = @p0", e, second)
                          If path = "order" Then Exec("UPDATE dues SET strate = IF(clubid = 1, 5, 18), duedate = CURDATE() WHERE eno = @p0", e)
                          If path = "noclub" OrElse path = "admins" Then Exec("UPDATE dues SET amount = IF(@p1, 1025, amount), strate = IF(@p1 OR clubid = 1, 18, 0), clubid = NULL WHERE eno = @p0", e, path = "admins")
-                         If path <> "cancel" Then Return
+                         If path = "empty" Then Exec("INSERT INTO dues (eno, feehead, duedate, mode, feecategory, favour, clubid, status) " &
+                                                     "SELECT eno, feehead, duedate, mode, feecategory, favour, 3, 'Due' FROM dues WHERE eno = @p0 AND clubid = 1", e)
+                         If Not path.StartsWith("cancel") Then Return
                          Exec("UPDATE dues SET amount = 10015, strate = 5 WHERE eno = @p0 AND clubid = 1", e)
                          Exec("INSERT INTO dues (eno, amount, strate, duedate, mode, clubid, status) " &
                               "SELECT eno, 10035, 5, duedate, mode, 1, 'Due' FROM dues WHERE eno = @p0 AND clubid = 1", e)
@@ -45,19 +51,21 @@ Public Class BasisTests
             Typed = Nothing
             CollectTests.Collect(dues)
         Next
-        Assert.Empty(CollectTests.Listed(enr))
+        Assert.Equal(If(path = "empty", {"0"}, New String() {}), CollectTests.Listed(enr))
         Click(enr, "DuesAndPaymentsToolStripMenuItem")
         Assert.Equal(total, Find(Of DataGridView)(Pane("SplitContainer2", False), "dgschol1").Rows.Cast(Of DataGridViewRow).
                      Single(Function(r) "Grand Total".Equals(r.Cells(0).Value)).Cells(1).Value.ToString())
-        If path = "cancel" Then
+        If path.StartsWith("cancel") Then
             Click(enr, "ReplacementToolStripMenuItem")
             G3Tests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"))
             Click(enr, "ManualToolStripMenuItem")
             Dim tick = Sub(f As Form, column As Integer, value As String) Find(Of DataGridView)(f, "dgschol1").Rows.Cast(Of DataGridViewRow).
                            Single(Function(r) CStr(r.Cells(column).Value) = value).Cells(0).Value = True
             Dim pays = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.canceldues1).Single()
-            tick(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.canceldues).Single(), 4, "5000")
-            tick(pays, 4, "303030")
+            For Each cancelled In If(path = "cancel", {"5000"}, {"10015", "10035"})
+                tick(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.canceldues).Single(), 4, cancelled)
+            Next
+            tick(pays, 4, If(path = "cancel", "303030", "610100"))
             Find(Of ComboBox)(pays, "cmbreason").SelectedIndex = 1
             Answer = "Yes"
             Find(Of Button)(pays, "Button2").PerformClick()
@@ -68,7 +76,8 @@ Public Class BasisTests
             GetType(MiveZa.Admin).GetMethod("dgadmin_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
                 Invoke(requests.FindForm(), {requests, New DataGridViewCellEventArgs(0, row)})
             remark.Stop()
-            Assert.Contains("1 dues and 1 payments cancelled for " & eno, Messages)
+            Assert.Contains(If(path = "cancel", 1, 2) & " dues and 1 payments cancelled for " & eno, Messages)
+            Assert.Equal(CDec(total) - fee, CDec(Scalar("SELECT cancelamount FROM enosearch WHERE enrollmentno = @p0", eno)))
         End If
         Dim export = OpenItem("ExportEnrolmentDataToolStripMenuItem")
         Find(Of RadioButton)(export, "rbedate").Checked = True

@@ -9,7 +9,8 @@ Public Class ConcessionTests
     ''' lines of day 0 (either first) beside the plan's own TF Merit (no rate), on two equal TF lines of day 0 (Merit
     ''' 10 %, Full 100 % or 60 % taken of each), on TF lines a rupee apart (60 % or Merit 10 %), on two TF lines given a
     ''' typed 9000 each (kept as the rate), and on two TF lines given a second percentage (60 % or Merit 10 %, taken of
-    ''' what the first left, as feecalc2 works it out): transfer8 lists each instalment net of the concessions made from
+    ''' what the first left, as feecalc2 works it out), and beside the empty line feecalc2 adds before "Invalid amount ..."
+    ''' (no amount, listed at 0): transfer8 lists each instalment net of the concessions made from
     ''' it (in any order of a day's), transfer9's collection stores those amounts and no negative payment, and the
     ''' instalments and concessions all end Paid.</summary>
     <Theory>
@@ -26,6 +27,7 @@ Public Class ConcessionTests
     <InlineData("(@p0, NULL, 'TF', 16000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -9000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -9000, '0', 'DD', 'New', 'P')", "7080 8260 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 16000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9600, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9000, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -3840, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -3600, '0', 'DD', 'New', 'P')", "2832 3021 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 2000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -180, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -2700, '0', 'DD', 'New', 'P')", "1912 28674 41300 47200")>
+    <InlineData("(@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', NULL, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -1500, '0', 'DD', 'New', 'P')", "0 15930 41300 47200")>
     Public Sub TransferCollectsEachInstalmentNetOfItsConcession(rows As String, owed As String)
         Dim eno As String = Nothing
         Dim enr = TransferTests.EditEnrolment(eno)
@@ -37,7 +39,7 @@ Public Class ConcessionTests
         Assert.Equal(owed.Split(" "c), Find(Of DataGridView)(t8, "dgschol").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(10).Value)).OrderBy(Function(a) CInt(a)))
         TransferTests.CollectTransfer(t8, "55020")
         Assert.Equal(owed.Split(" "c), Query("SELECT CAST(amount AS SIGNED) FROM payments WHERE eno = @p0 ORDER BY amount", eno).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
-        Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
+        Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND amount IS NOT NULL", eno))
     End Sub
 
 End Class
