@@ -3176,7 +3176,8 @@ BEGIN
 END $$
 
 -- A collection's dues are paid as far as what was collected for them covers them (one partly covered keeps the rest
--- Due and the part collected as a Paid row; a club whose money covers its open Fee+Tax within 10 is Paid whole, but an
+-- Due and the part collected as a Paid row; 10 or less left pays only a due it covers whole, as an excess of 10 on a
+-- split part or on a row then merged; a club whose money covers its open Fee+Tax within 10 is Paid whole, but an
 -- excess that no instrument of its club equals: the 10 are for rounding, an excess left out stays Due): a
 -- club's instruments (paymentsn, kept under src; payid, the admin fee's and a replacement's excess's club is NULL;
 -- with no split id, or of a club with a due but an excess) its dues (a club that has none left, as a merge moves an
@@ -3234,7 +3235,7 @@ BEGIN
     WHILE done = 0 DO
         IF q <> q0 THEN SET c = m, q0 = q; END IF;
         SET f = a + g1_tax(a * IFNULL(t, 0));
-        IF c > 10 OR q LIKE 'c%' AND m + 10 >= w AND (IFNULL(s, '') NOT LIKE 'Excess%'
+        IF c > 10 OR c >= f AND f > 0 OR q LIKE 'c%' AND m + 10 >= w AND (IFNULL(s, '') NOT LIKE 'Excess%'
                 OR EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> k AND ABS(p.amount - f) <= 10)) THEN
             INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
                 clubid, splitid, status, createdon)

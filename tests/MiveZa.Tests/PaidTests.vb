@@ -95,11 +95,12 @@ Public Class PaidTests
         Assert.Equal(If(second, {"11800"}, {"5900", "5900"}), CollectTests.Listed(enr))
     End Sub
 
-    ''' <summary>With no refundable date, an excess of 590 added on the 6000 part of the first due split (6000 + 5800), or
+    ''' <summary>With no refundable date, an excess of 590 (or <paramref name="amount"/>: 10 on a part, listed 9; 9 before the
+    ''' merge, as a 10 typed is stored 8, 9 with tax) added on the 6000 part of the first due split (6000 + 5800), or
     ''' on the two dues merged (17700), or (<paramref name="before"/>) on the first due (11800; 10620 with a Merit of -1000
     ''' beside a PDC second, then split 5310 + 5310) before it is so split or merged, and those rows ticked collected (at
     ''' centre 50; elsewhere every row): a part's money pays the due split, the merged row's the dues merged, and the excess
-    ''' is Paid only when collected; what is then owed collected, enosearch's fee is what was paid.</summary>
+    ''' is Paid only when collected, one of 10 or less too; what is then owed collected, enosearch's fee is what was paid.</summary>
     <Theory>
     <InlineData("HY", "6000", False, "6000 590", "", "Paid")>
     <InlineData("50", "6000", False, "6000 590", "5800 5900", "Paid")>
@@ -109,7 +110,9 @@ Public Class PaidTests
     <InlineData("HY", "17700", True, "", "", "Paid")>
     <InlineData("HY", "5310", True, "", "", "Paid")>
     <InlineData("50", "5310", True, "5310 590", "5900", "Paid")>
-    Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String)
+    <InlineData("50", "6000", False, "6000 5800", "9 5900", "Due", "10")>
+    <InlineData("50", "17700", True, "17700 9", "", "Paid", "9")>
+    Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String, Optional amount As String = "590")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing, first = If(row = "5310", 10620, 11800)
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
                                                      Exec("UPDATE dues SET refundable = NULL, mode = IF(@p1 AND clubid = 2, 'PDC', mode) WHERE eno = @p0", e, first < 11800)
@@ -118,7 +121,7 @@ Public Class PaidTests
                                                  End Sub)
         MiveZa.global1.DEFAULTRCCODE = centre
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        CollectWithExcess(dues, If(before, CStr(first), row), "590", ticked, before,
+        CollectWithExcess(dues, If(before, CStr(first), row), amount, ticked, before,
                           Sub()
                               If row <> "17700" Then
                                   SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", row, CStr(first - Val(row)), 0)
