@@ -3183,8 +3183,9 @@ END $$
 -- excess added on a merged row, the excess of its sheet row's date, mode and Fee+Tax), one equal to an instrument first,
 -- concessions with them; the parts of a split (instruments whose club has no due but an excess), a split group
 -- (splitid) at a time, the due split, which is not on the sheet (duesm) or whose club's open dues but an excess (a line
--- and its concessions together) are a row of the last split (splits; an excess added on it keeps its club on the
--- sheet), of the parts' favour and category: the one of a part's date and mode (its sheet row) first, then the last
+-- and its concessions together) are a row of the last split (splits, of the date and mode of one of the club's dues: a
+-- merged club's dues of later dates are split with it; an excess added on it keeps its club on the sheet), of the
+-- parts' favour and category: the one of a part's date and mode (its sheet row) first, then the last
 -- split's, then the one whose Fee+Tax is their sum, then by date. An excess (Add excess: in the club of the row it was
 -- added on, a part's with its split group) is paid first when an instrument of its club equals it, else last. Each due
 -- is paid at its own rate (a merged club may hold dues of one amount and date at two rates), its tax rounded half to
@@ -3213,7 +3214,8 @@ BEGIN
                 d.favour <=> x.fav AND d.feecategory <=> x.cat
                 AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
-                     OR EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+                     OR EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno
+                                AND y.clubid <=> d.clubid AND y.duedate = g3_date(s.dt) AND y.mode = s.mode)
                                 AND ABS(s.amt - (SELECT SUM(y.amount) + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno
                                 AND y.clubid <=> d.clubid AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%')) <= 1))
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))

@@ -20,23 +20,32 @@ Public Class EnrolmentPathTests
 
     ''' <summary>The calculator's Split (feecalc4) of the PDC instalment into two PDCs; or a plan of the given lines: Books
     ''' 2000 and a Waiver of 1992 (a club of 8); Books 2000 wholly waived with an excess of 1180 added on it (Add excess,
-    ''' Button1); PDCs of 10000 at 5 % in 60 days and at 5 %, 18 % and 5 % in 90, merged (Button6) at the earliest's 5 %. Once
-    ''' finalised, Collect Dues asks what is owed, and when that is collected every due is Paid and enosearch's paid is
-    ''' its fee.</summary>
+    ''' Button1); PDCs of 10000 at 5 % in 60 days and at 5 %, 18 % and 5 % in 90, merged (Button6) at the earliest's 5 %; PDCs
+    ''' of 10000 at 18 % in 60 and 90 days merged, an excess of 1180 added on the merged row, which is then split into PDCs
+    ''' of <paramref name="parts"/>. Once finalised, Collect Dues asks what is owed, and when that is collected every due is
+    ''' Paid and enosearch's paid is its fee.</summary>
     <Theory>
     <InlineData(Nothing, "", "", 88500)>
     <InlineData("'Books', '0', 'DD', 'BK', 2000, 0, NULL, NULL), (@p0, 'FL', 'Books', '0', 'DD', 'BK', -1992, 0, 'Waiver', NULL", "", "", 8)>
     <InlineData("'Books', '0', 'DD', 'BK', 2000, 18, NULL, NULL), (@p0, 'FL', 'Books', '0', 'DD', 'BK', -2000, 18, 'Merit', 100", "Button1", "", 1180)>
     <InlineData("'Course Fee', '60', 'PDC', 'CF', 10000, 5, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 5, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 5, NULL, NULL", "Button6", "1300", 43300)>
-    Public Sub InstalmentsOnTheSheetEndPaidWhenFinalised(lines As String, button As String, owed As String, fee As Integer)
+    <InlineData("'Course Fee', '60', 'PDC', 'CF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 18, NULL, NULL", "Button6 Button1", "", 24780, "11800")>
+    Public Sub InstalmentsOnTheSheetEndPaidWhenFinalised(lines As String, button As String, owed As String, fee As Integer, Optional parts As String = "")
         Dim eno = Enrol("", lines Is Nothing, lines:=lines, change:=Sub(calc)
-                                                                  If button = "" Then Return
-                                                                  For Each r As DataGridViewRow In Find(Of DataGridView)(calc, "dgschol").Rows
-                                                                      r.Cells(0).Value = CStr(r.Cells(4).Value) = "PDC" OrElse CStr(r.Cells(10).Value) = "0"
+                                                                  Dim grid = Find(Of DataGridView)(calc, "dgschol")
+                                                                  For Each b In button.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+                                                                      For Each r As DataGridViewRow In grid.Rows
+                                                                          r.Cells(0).Value = CStr(r.Cells(4).Value) = "PDC" OrElse CStr(r.Cells(10).Value) = "0"
+                                                                      Next
+                                                                      Typed = Function(prompt) "1180"
+                                                                      Find(Of Button)(calc, b).PerformClick()
+                                                                      Typed = Nothing
                                                                   Next
-                                                                  Typed = Function(prompt) "1180"
-                                                                  Find(Of Button)(calc, button).PerformClick()
-                                                                  Typed = Nothing
+                                                                  If parts = "" Then Return
+                                                                  For Each r As DataGridViewRow In grid.Rows
+                                                                      r.Cells(0).Value = False
+                                                                  Next
+                                                                  SplitSecondDue(Of MiveZa.feecalc4)(calc, "PDC", parts, parts, 0)
                                                               End Sub)
         SignIn()
         Dim enr = EditEnrolment(eno)

@@ -97,9 +97,11 @@ Public Class PaidTests
 
     ''' <summary>With no refundable date, an excess of 590 added on the 6000 part of the first due split (6000 + 5800), or
     ''' on the two dues merged (17700), or (<paramref name="before"/>) on the first due (11800; 10620 with a Merit of -1000
-    ''' beside a PDC second, then split 5310 + 5310) before it is so split or merged, and those rows ticked collected (at
-    ''' centre 50; elsewhere every row): a part's money pays the due split, the merged row's the dues merged, and the excess
-    ''' is Paid only when collected; what is then owed collected, enosearch's fee is what was paid.</summary>
+    ''' beside a PDC second, then split 5310 + 5310) before it is so split or merged, or on the two dues merged (17700, beside
+    ''' a PDC of 4720 in 40 days) before that row is split 8850 + 8850, and those rows ticked collected (at centre 50;
+    ''' elsewhere every row): a part's money pays the due split (a merged row's parts all the dues merged, of both dates), the
+    ''' merged row's the dues merged, and the excess is Paid only when collected; what is then owed collected, enosearch's
+    ''' fee is what was paid.</summary>
     <Theory>
     <InlineData("HY", "6000", False, "6000 590", "", "Paid")>
     <InlineData("50", "6000", False, "6000 590", "5800 5900", "Paid")>
@@ -109,22 +111,30 @@ Public Class PaidTests
     <InlineData("HY", "17700", True, "", "", "Paid")>
     <InlineData("HY", "5310", True, "", "", "Paid")>
     <InlineData("50", "5310", True, "5310 590", "5900", "Paid")>
+    <InlineData("HY", "8850", True, "", "", "Paid")>
+    <InlineData("50", "8850", True, "8850 590", "4720", "Paid")>
     Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String)
-        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, first = If(row = "5310", 10620, 11800)
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, first = If(row = "5310", 10620, If(row = "8850", 17700, 11800))
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
                                                      Exec("UPDATE dues SET refundable = NULL, mode = IF(@p1 AND clubid = 2, 'PDC', mode) WHERE eno = @p0", e, first < 11800)
                                                      Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, splitid, status) " &
                                                           "SELECT eno, ' - Merit', feehead, -1000, strate, duedate, mode, feecategory, 10, favour, clubid, splitid, status FROM dues WHERE eno = @p0 AND clubid = 1 AND @p1", e, first < 11800)
+                                                     Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, clubid, splitid, status) " &
+                                                          "SELECT eno, feehead, 4000, strate, DATE_ADD(duedate, INTERVAL 10 DAY), 'PDC', feecategory, favour, 3, splitid, status FROM dues WHERE eno = @p0 AND clubid = 2 AND @p1", e, first > 11800)
                                                  End Sub)
         MiveZa.global1.DEFAULTRCCODE = centre
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
+        Dim merge = Sub()
+                        grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
+                        Find(Of Button)(dues, "Button6").PerformClick()
+                    End Sub
+        If first > 11800 Then merge()
         CollectWithExcess(dues, If(before, CStr(first), row), "590", ticked, before,
                           Sub()
-                              If row <> "17700" Then
-                                  SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", row, CStr(first - Val(row)), 0)
+                              If row = "17700" Then
+                                  merge()
                               Else
-                                  grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
-                                  Find(Of Button)(dues, "Button6").PerformClick()
+                                  SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", row, CStr(first - Val(row)), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = CStr(first)).Index)
                               End If
                           End Sub)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
