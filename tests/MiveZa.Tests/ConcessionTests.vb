@@ -7,9 +7,10 @@ Public Class ConcessionTests
     ''' <summary>Finalise > Transfer of the approved transfer to HY1001FP1 with Merit 10 % on Course Fee, as transfer4 saves
     ''' it (Books first on day 0) and as transfer7 consolidates it beside the old plan's Course Fee (stage C), on two TF
     ''' lines of day 0 (either first) beside the plan's own TF Merit (no rate), on two equal TF lines of day 0 (Merit
-    ''' 10 %, Full 100 % or 60 % taken of each), on TF lines a rupee apart (60 % or Merit 10 %), on two TF lines given a
-    ''' typed 9000 each (kept as the rate), and on two TF lines given a second percentage (60 % or Merit 10 %, taken of
-    ''' what the first left, as feecalc2 works it out): transfer8 lists each instalment net of the concessions made from
+    ''' 10 %, Full 100 % or 60 % taken of each), on TF lines a rupee apart (60 %, either first, or Merit 10 %), on two TF
+    ''' lines given a typed 9000 each, or 4000 each on lines far apart (kept as the rate), and on two TF lines given a
+    ''' second percentage (60 % or Merit 10 %, taken of what the first left, or Merit 10 % taken of the whole line after a
+    ''' typed 10 %, as feecalc2 works it out): transfer8 lists each instalment net of the concessions made from
     ''' it (in any order of a day's), transfer9's collection stores those amounts and no negative payment, and the
     ''' instalments and concessions all end Paid.</summary>
     <Theory>
@@ -26,11 +27,14 @@ Public Class ConcessionTests
     <InlineData("(@p0, NULL, 'TF', 16000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -9000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -9000, '0', 'DD', 'New', 'P')", "7080 8260 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 16000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9600, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9000, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -3840, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -3600, '0', 'DD', 'New', 'P')", "2832 3021 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 2000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -180, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -2700, '0', 'DD', 'New', 'P')", "1912 28674 41300 47200")>
+    <InlineData("(@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15001, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9000, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9001, '0', 'DD', 'New', 'P')", "7080 7080 41300 47200")>
+    <InlineData("(@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 10000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -4000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -4000, '0', 'DD', 'New', 'P')", "7080 30680 41300 47200")>
+    <InlineData("(@p0, NULL, 'TF', 2000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P')", "1888 28320 41300 47200")>
     Public Sub TransferCollectsEachInstalmentNetOfItsConcession(rows As String, owed As String)
         Dim eno As String = Nothing
         Dim enr = TransferTests.EditEnrolment(eno)
         Exec("INSERT INTO pfdues (eno, scholtype, feehead, amount, insdate, mode, tobe, stage) VALUES " & rows, eno)
-        Exec("UPDATE pfdues SET strate = 18, feecategory = 'Course Fee', favour = 'FL', scholper = CASE scholtype WHEN ' - Merit' THEN '10' WHEN ' - Full' THEN '100' WHEN ' - Sixty' THEN '60' WHEN ' - Fixed' THEN '9000' END WHERE eno = @p0", eno)
+        Exec("UPDATE pfdues SET strate = 18, feecategory = 'Course Fee', favour = 'FL', scholper = CASE scholtype WHEN ' - Merit' THEN '10' WHEN ' - Full' THEN '100' WHEN ' - Sixty' THEN '60' WHEN ' - Fixed' THEN -amount END WHERE eno = @p0", eno)
         TransferTests.ApprovedTransfer(eno)
         Click(enr, "TransferToolStripMenuItem1")
         Dim t8 = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
