@@ -3180,12 +3180,15 @@ END $$
 -- excess that no instrument of its club equals: the 10 are for rounding, an excess left out stays Due): a
 -- club's instruments (paymentsn, kept under src; payid, the admin fee's and a replacement's excess's club is NULL;
 -- with no split id, or of a club with a due but an excess) its dues (a club that has none left, as a merge moves an
--- excess added on a merged row, the excess of its sheet row's date, mode and Fee+Tax), one equal to an instrument first,
--- concessions with them; the parts of a split (instruments whose club has no due but an excess), a split group
--- (splitid) at a time, the due split, which is not on the sheet (duesm) or whose club's open dues but an excess (a line
--- and its concessions together) are a row of the last split (splits; an excess added on it keeps its club on the
--- sheet), of the parts' favour and category: the one of a part's date and mode (its sheet row) first, then the last
--- split's, then the one whose Fee+Tax is their sum, then by date. An excess (Add excess: in the club of the row it was
+-- excess added on a merged row, the excess of its sheet row's date, mode and Fee+Tax; instruments of no club, those of
+-- one favour and category as a club, the dues of no club of theirs with a sheet row of no club, of their favour,
+-- category, date, mode and Fee+Tax: each a row of its own), one equal to an instrument first, concessions with them;
+-- the parts of a split (instruments whose club has no due but an excess), a split group (splitid) at a time, the due
+-- split, which is not on the sheet (duesm) or whose club's open dues but an excess (a line and its concessions
+-- together; a due of no club itself) are a row of the last split (splits; an excess added on it keeps its club on the
+-- sheet), of the parts' favour and category: a due of no club that is a row of the last split first, then the one of a
+-- part's date and mode (its sheet row), then the last split's, then the one whose Fee+Tax is their sum, then by date
+-- (the open dues of no club of one favour and category are one club here and in the cover). An excess (Add excess: in the club of the row it was
 -- added on, a part's with its split group) is paid first when an instrument of its club equals it, else last. Each due
 -- is paid at its own rate (a merged club may hold dues of one amount and date at two rates), its tax rounded half to
 -- even (g1_tax, as enosearch and Collect Dues).
@@ -3194,19 +3197,24 @@ CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
     DECLARE c, f, a, m, w BIGINT;
     DECLARE k, done INT DEFAULT 0;
-    DECLARE q, q0 VARCHAR(20) DEFAULT '';
+    DECLARE q, q0 VARCHAR(500) DEFAULT '';
     DECLARE t DECIMAL(15,2);
     DECLARE s VARCHAR(500);
     DECLARE dt DATE;
     DECLARE o CURSOR FOR SELECT x.q, x.m, d.clubid, d.amount, d.strate, d.scholtype, d.duedate, u.f FROM dues d
-        JOIN (SELECT CONCAT('c', IFNULL(p.payid, '')) AS q, 0 AS sp, p.payid AS k, SUM(p.amount) AS m, NULL AS fav, NULL AS cat
+        JOIN (SELECT CONCAT('c', IFNULL(p.payid, CONCAT_WS('/', '', MIN(p.favour), MIN(p.category)))) AS q, 0 AS sp, p.payid AS k,
+                     SUM(p.amount) AS m, MIN(p.favour) AS fav, MIN(p.category) AS cat
               FROM paymentsn p WHERE p.eno = src AND (IFNULL(p.splitid, 0) = 0 OR EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno
-                AND x.clubid <=> p.payid AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(x.scholtype, '') NOT LIKE 'Excess%')) GROUP BY p.payid
+                AND x.clubid <=> p.payid AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(x.scholtype, '') NOT LIKE 'Excess%'))
+              GROUP BY p.payid, IF(p.payid IS NULL, p.favour, ''), IF(p.payid IS NULL, p.category, '')
               UNION ALL
               SELECT CONCAT('s', p.splitid), 1, p.splitid, SUM(p.amount), MIN(p.favour), MIN(p.category) FROM paymentsn p
               WHERE p.eno = src AND p.splitid > 0 AND NOT EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND x.clubid <=> p.payid
                 AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(x.scholtype, '') NOT LIKE 'Excess%') GROUP BY p.splitid) x
-          ON IF(x.sp = 0, d.clubid <=> x.k OR d.scholtype LIKE 'Excess%' AND NOT EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno
+          ON IF(x.sp = 0, d.clubid <=> x.k AND (x.k IS NOT NULL OR d.favour <=> x.fav AND d.feecategory <=> x.cat AND EXISTS (SELECT 1
+                  FROM duesm n WHERE n.eno = src AND n.clubid IS NULL AND n.fav <=> d.favour AND n.feecat <=> d.feecategory AND g3_date(n.dt) = d.duedate
+                  AND n.mode = d.mode AND ABS(n.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1))
+                OR d.scholtype LIKE 'Excess%' AND NOT EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno
                   AND y.clubid <=> x.k AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled')) AND EXISTS (SELECT 1 FROM duesm n
                   WHERE n.eno = src AND n.clubid <=> x.k AND g3_date(n.dt) = d.duedate AND n.mode = d.mode
                   AND ABS(n.amt - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1),
@@ -3214,14 +3222,18 @@ BEGIN
                 AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
                      OR EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
-                                AND ABS(s.amt - (SELECT SUM(y.amount) + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno
-                                AND y.clubid <=> d.clubid AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%')) <= 1))
+                                AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
+                                + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
+                                AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1))
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
-                     MIN(u.mode) AS mode FROM dues u WHERE u.eno = eno AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid) u
-          ON u.clubid <=> d.clubid
+                     MIN(u.mode) AS mode, MIN(u.favour) AS fav, MIN(u.feecategory) AS cat FROM dues u WHERE u.eno = eno
+                     AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid, IF(u.clubid IS NULL, CONCAT_WS('/', u.favour, u.feecategory), '')) u
+          ON u.clubid <=> d.clubid AND (d.clubid IS NOT NULL OR u.fav <=> d.favour AND u.cat <=> d.feecategory)
         WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-        ORDER BY x.q, IF(d.scholtype LIKE 'Excess%', 2 - 2 * EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
+        ORDER BY x.q, d.clubid IS NULL AND EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+                   AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1) DESC,
+                 IF(d.scholtype LIKE 'Excess%', 2 - 2 * EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 10), 1),
                  EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = u.dt AND n.mode = u.mode) DESC,
                  EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = u.dt AND s.mode = u.mode AND ABS(s.amt - u.f) <= 1) DESC,

@@ -190,19 +190,33 @@ Public Class PaidTests
         Assert.Empty(CollectTests.Listed(enr))
     End Sub
 
-    ''' <summary>Both dues collected, then Replacement: Add excess (each of <paramref name="excesses"/>) on the second's
-    ''' instrument (5900), and the rows of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are
-    ''' Replaced and those excesses Paid, no others (issue 36); Collect Dues lists what is owed (an excess of no club a row of
-    ''' its own), enosearch's paid is what stands collected; what is owed then collected there is Paid.</summary>
+    ''' <summary>Both dues collected (then, when told, an <paramref name="admin"/> fee added in Collect Dues and left owed), then
+    ''' Replacement: Add excess (each of <paramref name="excesses"/>) on the second's instrument (5900), and the rows of the
+    ''' Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no others
+    ''' (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what stands
+    ''' collected; what is owed then collected there is Paid, its row of the Fee+Tax the sum of <paramref name="parts"/> split
+    ''' in those DDs, and first, at centre 50, the row of the Favour or Fee+Tax <paramref name="alone"/> ticked alone: what it
+    ''' was collected for is Paid, no other no-club due, <paramref name="left"/> listed.</summary>
     <Theory>
     <InlineData("1180", "5900 1180", "7080", "", 18880)>
     <InlineData("", "11800 5900", "17700", "", 17700)>
     <InlineData("1180", "1180", "1180", "", 18880)>
     <InlineData("1180 590", "5900 1180", "7080", "590", 18880)>
     <InlineData("1180 590", "5900", "5900", "590 1180", 17700)>
-    Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer)
+    <InlineData("1180", "5900", "5900", "1180 1180", 17700, "1000", "", "Example Academy Pvt - Admission & Infrastructure Fee A/c", "1180")>
+    <InlineData("1180", "5900", "5900", "1180", 17700, "", "1000 180")>
+    <InlineData("1180 590", "5900", "5900", "590 1180", 17700, "", "1000 180")>
+    <InlineData("590 1180", "5900", "5900", "590 1180", 17700, "", "1000 180", "1000", "181 590")>
+    Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
+                                                   Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr))
+        If admin <> "" Then
+            Click(enr, "CollectDuesToolStripMenuItem")
+            Typed = Function(prompt) admin
+            Find(Of Button)(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single(), "Button3").PerformClick()
+            Typed = Nothing
+        End If
         Click(enr, "ReplacementToolStripMenuItem")
         Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single()
         For Each excess In excesses.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
@@ -217,7 +231,25 @@ Public Class PaidTests
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(paid, CInt(Val(Scalar("SELECT paid FROM enosearch WHERE enrollmentno = @p0", eno))))
         If owed = "" Then Return
-        CollectTests.Collect(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single())
+        Dim dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        Dim rows = Function() Find(Of DataGridView)(dues, "dgschol").Rows.Cast(Of DataGridViewRow)()
+        Dim picked = Function(r As DataGridViewRow) {CStr(r.Cells(2).Value), CStr(r.Cells(10).Value)}.Contains(alone)
+        If parts <> "" Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split(" "c)(1),
+                                                                   rows().First(Function(r) Val(r.Cells(10).Value) = parts.Split(" "c).Sum(Function(v) Val(v))).Index)
+        If alone <> "" Then
+            MiveZa.global1.DEFAULTRCCODE = "50"
+            For Each r In rows()
+                r.Cells(0).Value = picked(r)
+            Next
+            CollectTests.Collect(dues)
+            Assert.Equal(left.Split(" "c), CollectTests.Listed(enr))
+            dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+            Assert.DoesNotContain(rows(), Function(r) picked(r))
+            For Each r In rows()
+                r.Cells(0).Value = True
+            Next
+        End If
+        CollectTests.Collect(dues)
         Assert.Empty(CollectTests.Listed(enr))
     End Sub
 
