@@ -3175,25 +3175,25 @@ BEGIN
     WHERE q.regno = regno AND q.slno = (SELECT MAX(x.slno) FROM (SELECT * FROM feecalcrequest) x WHERE x.regno = regno);
 END $$
 
--- A collection's dues are paid as far as what was collected for them covers them (one partly covered keeps the rest
--- Due and the part collected as a Paid row; 10 or less left pays only a due it covers whole, as an excess of 10 on a
--- split part or on a row then merged; a club whose money covers its open Fee+Tax within 10 is Paid whole, but an
--- excess that no instrument of its club equals: the 10 are for rounding, an excess left out stays Due): a
--- club's instruments (paymentsn, kept under src; payid, the admin fee's and a replacement's excess's club is NULL;
--- with no split id, or of a club with a due but an excess) its dues (a club that has none left, as a merge moves an
--- excess added on a merged row, the excess of its sheet row's date, mode and Fee+Tax; instruments of no club, those of
--- one favour and category as a club, the dues of no club of theirs with a sheet row of no club, of their favour,
--- category, date, mode and Fee+Tax: each a row of its own), one equal to an instrument first, concessions with them;
--- the parts of a split (instruments whose club has no due but an excess), a split group (splitid) at a time, the due
--- split, which is not on the sheet (duesm) or whose club's open dues but an excess (a line and its concessions
--- together; a due of no club itself) are a row of the last split (splits, of the date and mode of one of the club's
--- dues: a merged club's dues of later dates are split with it; an excess added on it keeps its club on the sheet), of
--- the parts' favour and category: a due of no club that is a row of the last split first, then the one of a part's
--- date and mode (its sheet row), then the last split's, then the one whose Fee+Tax is their sum, then by date (the open
--- dues of no club of one favour and category are one club here and in the cover). An excess (Add excess: in the club of the row it was
--- added on, a part's with its split group) is paid first when an instrument of its club equals it, else last. Each due
--- is paid at its own rate (a merged club may hold dues of one amount and date at two rates), its tax rounded half to
--- even (g1_tax, as enosearch and Collect Dues).
+-- A collection's dues are paid as far as what was collected for them covers them (one partly covered keeps the rest Due
+-- and the part collected as a Paid row; 10 or less left pays only a due it covers whole, as an excess of 10 on a split
+-- part or on a row then merged; a club whose money covers its open Fee+Tax within 10 is Paid whole, but an excess that
+-- no instrument of its club equals: the 10 are for rounding, an excess left out stays Due): a club's instruments
+-- (paymentsn, kept under src; payid, the admin fee's and a replacement's excess's club is NULL; with no split id, or of
+-- a club with a due but an excess) its dues (a club that has none left, as a merge moves an excess added on a merged
+-- row, the excess of its sheet row's date, mode and Fee+Tax; instruments of no club, those of one favour and category
+-- as a club, the dues of no club of theirs with a sheet row of no club, of their favour, category, date, mode and
+-- Fee+Tax: each a row of its own), one equal to an instrument first, concessions with them; the parts of a split
+-- (instruments whose club has no due but an excess), a split group (splitid) at a time, the due split, which is not on
+-- the sheet (duesm) or whose club's open dues but an excess (a line and its concessions together; a due of no club
+-- itself) are a row of the last split (splits, of the date and mode of one of the club's dues: a merged club's dues of
+-- later dates are split with it; an excess added on it keeps its club on the sheet), of the parts' favour and category:
+-- a due of no club that is a row of the last split first, then the one of a part's date and mode (its sheet row), then
+-- the last split's, then the one whose Fee+Tax is their sum, then by date (the open dues of no club of one favour and
+-- category are one club here and in the cover). An excess (Add excess: in the club of the row it was added on, a part's
+-- with its split group) is paid first when an instrument of its club equals it, else last. Each due is paid at its own
+-- rate (a merged club may hold dues of one amount and date at two rates), its tax rounded half to even (g1_tax, as
+-- enosearch and Collect Dues).
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
@@ -4028,7 +4028,8 @@ END $$
 
 -- The unpaid dues, one row a club (a due with no club a row of its own), by date then club: Category, Favour, Insdate,
 -- Mode, stax, Fee, Refundable, clubid, splitid; stax the rate that gives the tax enosearch counts (the dues' own taxes,
--- rounded once), the highest when that gives it; a due with no amount counts as 0 (a club of such dues: Fee 0 at the highest).
+-- rounded once), the highest when that gives it; a due with no amount counts as 0 (a club of such dues: Fee 0 at the
+-- highest).
 DROP PROCEDURE IF EXISTS sp_collectdues $$
 CREATE PROCEDURE sp_collectdues(IN eno VARCHAR(50))
 BEGIN
@@ -7432,10 +7433,10 @@ BEGIN
 END $$
 
 -- Dues without a club get one each (by due date), a concession that of its instalment (same date, mode and head, of the
--- same plan), one concession at a time in the order added: a line its rate was taken of within a rupee (of the line's own
--- amount, or of what it has left after the concessions already joined, as feecalc2 takes a second percentage), else any;
--- of these the one with the fewest concessions joined, then the closest fit, then the most left; a registration number
--- means its enrolment's.
+-- same plan), one concession at a time in the order added: a line its rate was taken of within a rupee (of the line's
+-- own amount, or of what it has left after the concessions already joined, as feecalc2 takes a second percentage), else
+-- any; of these the one with the fewest concessions joined, then the closest fit, then the most left; a registration
+-- number means its enrolment's.
 DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
 BEGIN
