@@ -5902,14 +5902,15 @@ BEGIN
     ORDER BY e.billdate, e.eno, d.duedate;
 END $$
 
--- exportdues (Admin Dues): admission dues falling due between the dates.
+-- exportdues (Admin Dues): admission dues and the Administrative Fee (Admin Charges, AF: Collect Dues, Replacement,
+-- ReplacementMega, the calculator) falling due between the dates.
 DROP PROCEDURE IF EXISTS sp_exportdues_Admin $$
 CREATE PROCEDURE sp_exportdues_Admin(IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
     SELECT e.eno, r.candidatename, e.cstudy, e.cprogram, e.batchcode, d.feehead, d.feecategory, d.favour, d.mode,
            d.duedate, d.amount, d.strate, ROUND(d.amount * IFNULL(d.strate, 0) / 100) AS tax, d.status
     FROM dues d JOIN enrollment e ON e.eno = d.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE (d.admin = 'Yes' OR d.feecategory LIKE '%Admission%')
+    WHERE (d.admin = 'Yes' OR d.feecategory LIKE '%Admission%' OR d.scholtype = 'Admin Charges' AND d.feehead = 'AF')
       AND d.duedate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
     ORDER BY d.duedate, e.eno;
 END $$

@@ -182,6 +182,8 @@ Public Class JobsG4Tests
         Assert.Equal("R" & eno, Row(Sheet("CorFinExportConfirmation.xlsx"), "insid", eno & "C1")("regno"))
     End Sub
 
+    ''' <summary>Bill Date lists the dues of the enrolments billed in the dates; Admin Dues lists the Administrative Fee
+    ''' that Collect Dues adds (1000, with every due paid) with its enrolment, and not its Course dues.</summary>
     <Fact>
     Public Sub ExportFeeduesDataExportsTheDuesOfTheBilledEnrolments()
         Dim eno = Student()
@@ -191,6 +193,16 @@ Public Class JobsG4Tests
         Find(Of RadioButton)(f, "optBillDate").Checked = True
         Go(f, "B_proceed")
         Assert.Equal("3600", Row(Sheet("ExportDuesData_Bill*.xlsx"), "eno", eno)("tax"))
+        Dim admin = "", enr As MiveZa.enrscr1 = Nothing
+        Dim dues = CollectTests.OpenCollectDues(admin, enr, Sub(e) Exec("UPDATE dues SET status = 'Paid' WHERE eno = @p0", e))
+        Typed = Function(prompt) "1000"
+        Find(Of Button)(dues, "Button3").PerformClick()
+        Typed = Nothing
+        f = OpenItem("ExportFeeduesDataToolStripMenuItem")
+        Clear("ExportDuesData*.xlsx")
+        Find(Of RadioButton)(f, "optDueDate").Checked = True
+        Go(f, "B_proceed")
+        Assert.Equal("1000", Row(Sheet("ExportDuesData*.xlsx"), "eno", admin)("amount"))
     End Sub
 
     <Fact>
