@@ -22,14 +22,16 @@ Public Class EnrolmentPathTests
     ''' 2000 and a Waiver of 1992 (a club of 8); Books 2000 wholly waived with an excess of 1180 added on it (Add excess,
     ''' Button1); PDCs of 10000 at 5 % in 60 days and at 5 %, 18 % and 5 % in 90, merged (Button6) at the earliest's 5 %; PDCs
     ''' of 10000 at 18 % in 60 and 90 days merged, an excess of 1180 added on the merged row, which is then split into PDCs
-    ''' of <paramref name="parts"/>. Once finalised, Collect Dues asks what is owed, and when that is collected every due is
-    ''' Paid and enosearch's paid is its fee.</summary>
+    ''' of <paramref name="parts"/>; TF 10000 and TF 4001 whose rows carry 60 % then 60 % line by line (-6000, -2400 of the
+    ''' 10000 line, then -2401, -960 of the 4001 line: 1888 and 755). Once finalised, Collect Dues asks what is owed, and when
+    ''' that is collected every due is Paid, no instrument is negative and enosearch's paid is its fee.</summary>
     <Theory>
     <InlineData(Nothing, "", "", 88500)>
     <InlineData("'Books', '0', 'DD', 'BK', 2000, 0, NULL, NULL), (@p0, 'FL', 'Books', '0', 'DD', 'BK', -1992, 0, 'Waiver', NULL", "", "", 8)>
     <InlineData("'Books', '0', 'DD', 'BK', 2000, 18, NULL, NULL), (@p0, 'FL', 'Books', '0', 'DD', 'BK', -2000, 18, 'Merit', 100", "Button1", "", 1180)>
     <InlineData("'Course Fee', '60', 'PDC', 'CF', 10000, 5, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 5, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 5, NULL, NULL", "Button6", "1300", 43300)>
     <InlineData("'Course Fee', '60', 'PDC', 'CF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 18, NULL, NULL", "Button6 Button1", "", 24780, "11800")>
+    <InlineData("'Course Fee', '0', 'DD', 'TF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', 4001, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -6000, 18, 'Sixty', 60), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -2400, 18, 'Sixty', 60), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -2401, 18, 'Sixty', 60), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -960, 18, 'Sixty', 60", "", "", 2643)>
     Public Sub InstalmentsOnTheSheetEndPaidWhenFinalised(lines As String, button As String, owed As String, fee As Integer, Optional parts As String = "")
         Dim eno = Enrol("", lines Is Nothing, lines:=lines, change:=Sub(calc)
                                                                   Dim grid = Find(Of DataGridView)(calc, "dgschol")
@@ -52,6 +54,7 @@ Public Class EnrolmentPathTests
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         If owed <> "" Then CollectTests.Collect(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single())
         Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM payments WHERE eno = @p0 AND amount < 0", eno))
         Assert.Equal({fee, fee}, Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0).ItemArray.Select(Function(v) CInt(v)))
     End Sub
 
