@@ -10,7 +10,8 @@ Public Class ConcessionTests
     ''' 10 %, Full 100 % or 60 % taken of each), on TF lines a rupee apart (60 %, either first, or Merit 10 %), on two TF
     ''' lines given a typed 9000 each, or 4000 each on lines far apart (kept as the rate), on two TF lines given a
     ''' second percentage (60 % or Merit 10 %, taken of what the first left, or Merit 10 % taken of the whole line after a
-    ''' typed 10 %, as feecalc2 works it out), and beside the empty line feecalc2 adds before "Invalid amount ..." (no
+    ''' typed 10 %, as feecalc2 works it out), on TF 15000 / 15001 given 60 % each beside the plan's own Merit 10 %
+    ''' (and a PDC line), and beside the empty line feecalc2 adds before "Invalid amount ..." (no
     ''' amount, listed at 0): transfer8 lists each instalment net of the concessions made from
     ''' it (in any order of a day's), transfer9's collection stores those amounts and no negative payment, and the
     ''' instalments and concessions all end Paid.</summary>
@@ -32,6 +33,7 @@ Public Class ConcessionTests
     <InlineData("(@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15001, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9000, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9001, '0', 'DD', 'New', 'P')", "7080 7080 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 10000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -4000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -4000, '0', 'DD', 'New', 'P')", "7080 30680 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 2000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P')", "1888 28320 41300 47200")>
+    <InlineData("(@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15001, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -1500, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 20000, '90', 'PDC', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9000, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9001, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -12000, '90', 'PDC', 'New', 'P')", "5310 7080 9440 41300 47200")>
     Public Sub TransferCollectsEachInstalmentNetOfItsConcession(rows As String, owed As String)
         Dim eno As String = Nothing
         Dim enr = TransferTests.EditEnrolment(eno)
