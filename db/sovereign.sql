@@ -7434,11 +7434,10 @@ BEGIN
 END $$
 
 -- Dues without a club get one each (by due date), a concession that of its instalment (same date, mode and head, of the
--- same plan), one concession at a time in the order added: a line its rate was taken of within half a rupee (feecalc2
--- keeps a concession in an Integer, rounded half to even, so exactly half a rupee off is one it gives; of the line's
--- own amount, or of what it has left after the concessions already joined, as feecalc2 takes a second percentage), else
--- any; of these the one with the fewest concessions joined, then the closest fit, then the most left; a registration
--- number means its enrolment's.
+-- same plan), one concession at a time in the order added: a line its rate was taken of within half a rupee, .5 too
+-- (feecalc2 keeps it in an Integer, rounding half to even; of the line's own amount, or of what it has left after the
+-- concessions already joined, as feecalc2 takes a second percentage), else any; of these the one with the fewest
+-- concessions joined, then the closest fit, then the most left; a registration number means its enrolment's.
 DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
 BEGIN
