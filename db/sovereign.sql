@@ -3187,13 +3187,16 @@ END $$
 -- (instruments whose club has no due but an excess), a split group (splitid) at a time, the due split, which is not on
 -- the sheet (duesm) or whose club's open dues but an excess (a line and its concessions together; a due of no club
 -- itself) are a row of the last split (splits, of the date and mode of one of the club's dues: a merged club's dues of
--- later dates are split with it; an excess added on it keeps its club on the sheet), of the parts' favour and category:
--- a due of no club that is a row of the last split first, then the one of a part's date and mode (its sheet row), then
--- the last split's, then the one whose Fee+Tax is their sum, then by date (the open dues of no club of one favour and
--- category are one club here and in the cover). An excess (Add excess: in the club of the row it was added on, a part's
--- with its split group) is paid first when an instrument of its club equals it, else last. Each due is paid at its own
--- rate (a merged club may hold dues of one amount and date at two rates), its tax rounded half to even (g1_tax, as
--- enosearch and Collect Dues).
+-- later dates are split with it; an excess added on it keeps its club on the sheet) or, of a split made before the last
+-- (a split id below the sheet's highest: splits holds only the last split), a due of no club of a part's date and mode
+-- (its sheet row) whose Fee+Tax is the parts' sum, of the parts' favour and category: of a split before the last the
+-- due of a part's date and mode whose Fee+Tax (a club's open dues together) is the parts' sum first, then a due of no
+-- club that is a row of the last split, then the one of a part's date and mode (its sheet row), then the last split's,
+-- then the one whose Fee+Tax is their sum, then by date (the open dues of no club of one favour and category are one
+-- club here and in the cover). An excess (Add excess: in the club of the row it was added on, a part's with its split
+-- group) is paid first when an instrument of its club equals it, else last. Each due is paid at its own rate (a merged
+-- club may hold dues of one amount and date at two rates), its tax rounded half to even (g1_tax, as enosearch and
+-- Collect Dues).
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
@@ -3227,14 +3230,20 @@ BEGIN
                                 OR EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno AND y.clubid = d.clubid AND y.duedate = g3_date(s.dt) AND y.mode = s.mode))
                                 AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
                                 + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
-                                AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1))
+                                AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1)
+                     OR d.clubid IS NULL AND x.k < (SELECT MAX(n.splitid) FROM duesm n WHERE n.eno = src) AND ABS(x.m - d.amount - g1_tax(d.amount
+                                * IFNULL(d.strate, 0))) <= 10 AND EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k
+                                AND g3_date(n.dt) = d.duedate AND n.mode = d.mode))
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
                      MIN(u.mode) AS mode, MIN(u.favour) AS fav, MIN(u.feecategory) AS cat FROM dues u WHERE u.eno = eno
                      AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid, IF(u.clubid IS NULL, CONCAT_WS('/', u.favour, u.feecategory), '')) u
           ON u.clubid <=> d.clubid AND (d.clubid IS NOT NULL OR u.fav <=> d.favour AND u.cat <=> d.feecategory)
         WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-        ORDER BY x.q, d.clubid IS NULL AND EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+        ORDER BY x.q, x.sp = 1 AND x.k < (SELECT MAX(n.splitid) FROM duesm n WHERE n.eno = src) AND EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src
+                   AND n.splitid = x.k AND g3_date(n.dt) = IF(d.clubid IS NULL, d.duedate, u.dt) AND n.mode = IF(d.clubid IS NULL, d.mode, u.mode))
+                   AND ABS(IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), u.f) - x.m) <= 10 DESC,
+                 d.clubid IS NULL AND EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
                    AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1) DESC,
                  IF(d.scholtype LIKE 'Excess%', 2 - 2 * EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 10), 1),

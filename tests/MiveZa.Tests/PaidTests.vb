@@ -203,13 +203,15 @@ Public Class PaidTests
         Assert.Empty(CollectTests.Listed(enr))
     End Sub
 
-    ''' <summary>Both dues collected (then, when told, an <paramref name="admin"/> fee added in Collect Dues and left owed), then
-    ''' Replacement: Add excess (each of <paramref name="excesses"/>) on the second's instrument (5900), and the rows of the
-    ''' Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no others
-    ''' (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what stands
-    ''' collected; what is owed then collected there is Paid, its row of the Fee+Tax the sum of <paramref name="parts"/> split
-    ''' in those DDs, and first, at centre 50, the row of the Favour or Fee+Tax <paramref name="alone"/> ticked alone: what it
-    ''' was collected for is Paid, no other no-club due, <paramref name="left"/> listed.</summary>
+    ''' <summary>Both dues (at <paramref name="centre"/>, but the row of the Fee+Tax <paramref name="kept"/>) collected (then, when
+    ''' told, an <paramref name="admin"/> fee added in Collect Dues and left owed), then Replacement: Add excess (each of
+    ''' <paramref name="excesses"/>) on the second's instrument (5900; after a "/", on the one of that Fee+Tax), and the rows
+    ''' of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no
+    ''' others (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
+    ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
+    ''' pair of <paramref name="parts"/> split in those DDs in turn, in the one screen (issue 51), and, all collected at once,
+    ''' enosearch's fee is what was paid; first, at centre 50, the row of the Favour or Fee+Tax <paramref name="alone"/> ticked
+    ''' alone: what it was collected for is Paid, no other no-club due, <paramref name="left"/> listed.</summary>
     <Theory>
     <InlineData("1180", "5900 1180", "7080", "", 18880)>
     <InlineData("", "11800 5900", "17700", "", 17700)>
@@ -219,10 +221,21 @@ Public Class PaidTests
     <InlineData("1180", "5900", "5900", "1180 1180", 17700, "1000", "", "Example Academy Pvt - Admission & Infrastructure Fee A/c", "1180")>
     <InlineData("1180 590", "5900", "5900", "590 1180", 17700, "", "1000 180")>
     <InlineData("590 1180", "5900", "5900", "590 1180", 17700, "", "1000 180", "1000", "181 590")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "1000 180 500 90")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "1000 180 500 90", "", "", "50")>
+    <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "1000 180 6000 5800", "", "", "50", "11800")>
+    <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "6000 5800 1000 180", "", "", "50", "11800")>
+    <InlineData("1180/11800 590 354", "5900", "5900", "354 590 1180", 17700, "", "1000 180 500 90")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
-                                                   Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "")
+                                                   Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
+                                                   Optional centre As String = "HY", Optional kept As String = "")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        CollectTests.Collect(CollectTests.OpenCollectDues(eno, enr))
+        Dim dues = CollectTests.OpenCollectDues(eno, enr)
+        MiveZa.global1.DEFAULTRCCODE = centre
+        For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
+            r.Cells(0).Value = CStr(r.Cells(10).Value) <> kept
+        Next
+        CollectTests.Collect(dues)
         If admin <> "" Then
             Click(enr, "CollectDuesToolStripMenuItem")
             Typed = Function(prompt) admin
@@ -233,9 +246,9 @@ Public Class PaidTests
         Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single()
         For Each excess In excesses.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
             For Each r As DataGridViewRow In Find(Of DataGridView)(f, "dgschol").Rows
-                r.Cells(0).Value = CStr(r.Cells(10).Value) = "5900"
+                r.Cells(0).Value = CStr(r.Cells(10).Value) = (excess & "/5900").Split("/"c)(1)
             Next
-            Typed = Function(prompt) excess
+            Typed = Function(prompt) excess.Split("/"c)(0)
             Find(Of Button)(f, "Button1").PerformClick()
             Typed = Nothing
         Next
@@ -243,11 +256,14 @@ Public Class PaidTests
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(paid, CInt(Val(Scalar("SELECT paid FROM enosearch WHERE enrollmentno = @p0", eno))))
         If owed = "" Then Return
-        Dim dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         Dim rows = Function() Find(Of DataGridView)(dues, "dgschol").Rows.Cast(Of DataGridViewRow)()
         Dim picked = Function(r As DataGridViewRow) {CStr(r.Cells(2).Value), CStr(r.Cells(10).Value)}.Contains(alone)
-        If parts <> "" Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split(" "c)(1),
-                                                                   rows().First(Function(r) Val(r.Cells(10).Value) = parts.Split(" "c).Sum(Function(v) Val(v))).Index)
+        Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+        For i = 0 To pair.Length - 2 Step 2
+            Dim sum = Val(pair(i)) + Val(pair(i + 1))
+            SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", pair(i), pair(i + 1), rows().First(Function(r) Val(r.Cells(10).Value) = sum).Index)
+        Next
         If alone <> "" Then
             MiveZa.global1.DEFAULTRCCODE = "50"
             For Each r In rows()
@@ -257,12 +273,15 @@ Public Class PaidTests
             Assert.Equal(left.Split(" "c), CollectTests.Listed(enr))
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
             Assert.DoesNotContain(rows(), Function(r) picked(r))
-            For Each r In rows()
-                r.Cells(0).Value = True
-            Next
         End If
+        For Each r In rows()
+            r.Cells(0).Value = True
+        Next
         CollectTests.Collect(dues)
         Assert.Empty(CollectTests.Listed(enr))
+        If alone <> "" Then Return
+        Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
+        Assert.Equal(CInt(basis(0)), CInt(basis(1)))
     End Sub
 
     ''' <summary>At centre 50 with the first due's club 3 and the second's 1: the first collected, the second split (2900 +
