@@ -3201,7 +3201,7 @@ DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
     DECLARE c, f, a, m, w BIGINT;
-    DECLARE k, done INT DEFAULT 0;
+    DECLARE k, done, l INT DEFAULT 0;
     DECLARE q, q0 VARCHAR(500) DEFAULT '';
     DECLARE t DECIMAL(15,2);
     DECLARE s VARCHAR(500);
@@ -3231,17 +3231,16 @@ BEGIN
                                 AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
                                 + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
                                 AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1)
-                     OR d.clubid IS NULL AND x.k < (SELECT MAX(n.splitid) FROM duesm n WHERE n.eno = src) AND ABS(x.m - d.amount - g1_tax(d.amount
-                                * IFNULL(d.strate, 0))) <= 10 AND EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k
-                                AND g3_date(n.dt) = d.duedate AND n.mode = d.mode))
+                     OR d.clubid IS NULL AND x.k < l AND ABS(x.m - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 10 AND EXISTS (SELECT 1
+                                FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = d.duedate AND n.mode = d.mode))
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
                      MIN(u.mode) AS mode, MIN(u.favour) AS fav, MIN(u.feecategory) AS cat FROM dues u WHERE u.eno = eno
                      AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid, IF(u.clubid IS NULL, CONCAT_WS('/', u.favour, u.feecategory), '')) u
           ON u.clubid <=> d.clubid AND (d.clubid IS NOT NULL OR u.fav <=> d.favour AND u.cat <=> d.feecategory)
         WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-        ORDER BY x.q, x.sp = 1 AND x.k < (SELECT MAX(n.splitid) FROM duesm n WHERE n.eno = src) AND EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src
-                   AND n.splitid = x.k AND g3_date(n.dt) = IF(d.clubid IS NULL, d.duedate, u.dt) AND n.mode = IF(d.clubid IS NULL, d.mode, u.mode))
+        ORDER BY x.q, x.sp = 1 AND x.k < l AND EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k
+                   AND g3_date(n.dt) = IF(d.clubid IS NULL, d.duedate, u.dt) AND n.mode = IF(d.clubid IS NULL, d.mode, u.mode))
                    AND ABS(IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), u.f) - x.m) <= 10 DESC,
                  d.clubid IS NULL AND EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
                    AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1) DESC,
@@ -3253,6 +3252,7 @@ BEGIN
                  u.dt, d.clubid, d.amount < 0 DESC, EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1) DESC, d.duedate;
     DECLARE CONTINUE HANDLER FOR NOT FOUND SET done = 1;
+    SELECT MAX(n.splitid) INTO l FROM duesm n WHERE n.eno = src;
     OPEN o;
     FETCH o INTO q, m, k, a, t, s, dt, w;
     WHILE done = 0 DO
