@@ -23,8 +23,10 @@ Public Class EnrolmentPathTests
     ''' Button1); PDCs of 10000 at 5 % in 60 days and at 5 %, 18 % and 5 % in 90, merged (Button6) at the earliest's 5 %; PDCs
     ''' of 10000 at 18 % in 60 and 90 days merged, an excess of 1180 added on the merged row, which is then split into PDCs
     ''' of <paramref name="parts"/>; TF 10000 and TF 4001 whose rows carry 60 % then 60 % line by line (-6000, -2400 of the
-    ''' 10000 line, then -2401, -960 of the 4001 line: 1888 and 755). Once finalised, Collect Dues asks what is owed, and when
-    ''' that is collected every due is Paid, no instrument is negative and enosearch's paid is its fee.</summary>
+    ''' 10000 line, then -2401, -960 of the 4001 line: 1888 and 755); so TF 11947 and TF 3585 at 70 % (-8363, -2509, -2510,
+    ''' -752: 1269 and 381) and TF 10004 and TF 5003 at 50 % (-5002, -2501, -2502, -1250: 2951 and 1476). Once finalised,
+    ''' Collect Dues asks what is owed, and when that is collected every due is Paid, no instrument is negative (the
+    ''' instruments are <paramref name="paid"/> when given) and enosearch's paid is its fee.</summary>
     <Theory>
     <InlineData(Nothing, "", "", 88500)>
     <InlineData("'Books', '0', 'DD', 'BK', 2000, 0, NULL, NULL), (@p0, 'FL', 'Books', '0', 'DD', 'BK', -1992, 0, 'Waiver', NULL", "", "", 8)>
@@ -32,7 +34,9 @@ Public Class EnrolmentPathTests
     <InlineData("'Course Fee', '60', 'PDC', 'CF', 10000, 5, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 5, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 5, NULL, NULL", "Button6", "1300", 43300)>
     <InlineData("'Course Fee', '60', 'PDC', 'CF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '90', 'PDC', 'CF', 10000, 18, NULL, NULL", "Button6 Button1", "", 24780, "11800")>
     <InlineData("'Course Fee', '0', 'DD', 'TF', 10000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', 4001, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -6000, 18, 'Sixty', 60), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -2400, 18, 'Sixty', 60), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -2401, 18, 'Sixty', 60), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -960, 18, 'Sixty', 60", "", "", 2643)>
-    Public Sub InstalmentsOnTheSheetEndPaidWhenFinalised(lines As String, button As String, owed As String, fee As Integer, Optional parts As String = "")
+    <InlineData("'Course Fee', '0', 'DD', 'TF', 11947, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', 3585, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -8363, 18, 'Seventy', 70), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -2509, 18, 'Seventy', 70), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -2510, 18, 'Seventy', 70), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -752, 18, 'Seventy', 70", "", "", 1650, "", "381 1269")>
+    <InlineData("'Course Fee', '0', 'DD', 'TF', 10004, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', 5003, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -5002, 18, 'Fifty', 50), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -2501, 18, 'Fifty', 50), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -2502, 18, 'Fifty', 50), (@p0, 'FL', 'Course Fee', '0', 'DD', 'TF', -1250, 18, 'Fifty', 50", "", "", 4427, "", "1476 2951")>
+    Public Sub InstalmentsOnTheSheetEndPaidWhenFinalised(lines As String, button As String, owed As String, fee As Integer, Optional parts As String = "", Optional paid As String = "")
         Dim eno = Enrol("", lines Is Nothing, lines:=lines, change:=Sub(calc)
                                                                   Dim grid = Find(Of DataGridView)(calc, "dgschol")
                                                                   For Each b In button.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
@@ -54,6 +58,7 @@ Public Class EnrolmentPathTests
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         If owed <> "" Then CollectTests.Collect(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single())
         Assert.Equal("Paid", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0", eno))
+        If paid <> "" Then Assert.Equal(paid, Scalar("SELECT GROUP_CONCAT(CAST(amount AS SIGNED) ORDER BY amount SEPARATOR ' ') FROM payments WHERE eno = @p0", eno))
         Assert.Equal("0", Scalar("SELECT COUNT(*) FROM payments WHERE eno = @p0 AND amount < 0", eno))
         Assert.Equal({fee, fee}, Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0).ItemArray.Select(Function(v) CInt(v)))
     End Sub
