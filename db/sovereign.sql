@@ -7443,9 +7443,9 @@ BEGIN
 END $$
 
 -- Dues without a club get one each (by due date), a concession that of its instalment (same date, mode and head, of the
--- same plan), one concession at a time in the order added: a line its rate was taken of within half a rupee, .5 too
--- (feecalc2 keeps it in an Integer, rounding half to even; of the line's own amount, or of what it has left after the
--- concessions already joined, as feecalc2 takes a second percentage), else any; of these the one with the fewest
+-- same plan), one concession at a time in the order added: a line where feecalc2's rounding (half to even, into an
+-- Integer) of the concession's rate of the line's own amount, or of what it has left after the concessions already
+-- joined (as feecalc2 takes a second percentage), is the concession, else any; of these the one with the fewest
 -- concessions joined, then the closest fit, then the most left; a registration number means its enrolment's.
 DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
@@ -7461,8 +7461,8 @@ BEGIN
         UPDATE dues d SET d.clubid = IFNULL((SELECT i.clubid FROM dues i JOIN dues c ON c.eno = i.eno AND c.clubid = i.clubid
             WHERE i.eno = d.eno AND i.duedate = d.duedate AND i.mode = d.mode AND i.amount > 0 AND i.clubid > m
             AND i.feehead = d.feehead AND i.tobe <=> d.tobe GROUP BY i.clubid
-            ORDER BY LEAST(ABS(i.amount * d.scholper / 100 + d.amount), ABS(SUM(c.amount) * d.scholper / 100 + d.amount))
-                <= 0.5 DESC, SUM(c.amount < 0), LEAST(0.5, ABS(i.amount * d.scholper / 100 + d.amount),
+            ORDER BY -d.amount IN (g1_tax(i.amount * d.scholper), g1_tax(SUM(c.amount) * d.scholper)) DESC,
+                SUM(c.amount < 0), LEAST(0.5, ABS(i.amount * d.scholper / 100 + d.amount),
                 ABS(SUM(c.amount) * d.scholper / 100 + d.amount)), SUM(c.amount) DESC LIMIT 1), -d.clubid)
         WHERE d.eno = eno AND d.clubid < -m LIMIT 1;
     UNTIL ROW_COUNT() = 0 END REPEAT;

@@ -11,7 +11,8 @@ Public Class ConcessionTests
     ''' lines given a typed 9000 each, or 4000 each on lines far apart (kept as the rate), on two TF lines given a
     ''' second percentage (60 % or Merit 10 %, taken of what the first left, or Merit 10 % taken of the whole line after a
     ''' typed 10 %, as feecalc2 works it out), on TF 15000 / 15001 given 60 % each beside the plan's own Merit 10 %
-    ''' (and a PDC line), and beside the empty line feecalc2 adds before "Invalid amount ..." (no
+    ''' (and a PDC line), on TF 15002 / 15003 given 50 % each (7501, and 7501.5 that feecalc2 rounds to even, 7502)
+    ''' beside the same, and beside the empty line feecalc2 adds before "Invalid amount ..." (no
     ''' amount, listed at 0): transfer8 lists each instalment net of the concessions made from
     ''' it (in any order of a day's), transfer9's collection stores those amounts and no negative payment, and the
     ''' instalments and concessions all end Paid.</summary>
@@ -34,11 +35,12 @@ Public Class ConcessionTests
     <InlineData("(@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 10000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -4000, '0', 'DD', 'New', 'P'), (@p0, ' - Fixed', 'TF', -4000, '0', 'DD', 'New', 'P')", "7080 30680 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 2000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 30000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -200, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -3000, '0', 'DD', 'New', 'P')", "1888 28320 41300 47200")>
     <InlineData("(@p0, NULL, 'TF', 15000, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15001, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -1500, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 20000, '90', 'PDC', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9000, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -9001, '0', 'DD', 'New', 'P'), (@p0, ' - Sixty', 'TF', -12000, '90', 'PDC', 'New', 'P')", "5310 7080 9440 41300 47200")>
+    <InlineData("(@p0, NULL, 'TF', 15002, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 15003, '0', 'DD', 'New', 'P'), (@p0, ' - Merit', 'TF', -1500, '0', 'DD', 'New', 'P'), (@p0, NULL, 'TF', 20000, '90', 'PDC', 'New', 'P'), (@p0, ' - Fifty', 'TF', -7501, '0', 'DD', 'New', 'P'), (@p0, ' - Fifty', 'TF', -7502, '0', 'DD', 'New', 'P'), (@p0, ' - Fifty', 'TF', -10000, '90', 'PDC', 'New', 'P')", "7081 8851 11800 41300 47200")>
     Public Sub TransferCollectsEachInstalmentNetOfItsConcession(rows As String, owed As String)
         Dim eno As String = Nothing
         Dim enr = TransferTests.EditEnrolment(eno)
         Exec("INSERT INTO pfdues (eno, scholtype, feehead, amount, insdate, mode, tobe, stage) VALUES " & rows, eno)
-        Exec("UPDATE pfdues SET strate = 18, feecategory = 'Course Fee', favour = 'FL', scholper = CASE scholtype WHEN ' - Merit' THEN '10' WHEN ' - Full' THEN '100' WHEN ' - Sixty' THEN '60' WHEN ' - Fixed' THEN -amount END WHERE eno = @p0", eno)
+        Exec("UPDATE pfdues SET strate = 18, feecategory = 'Course Fee', favour = 'FL', scholper = CASE scholtype WHEN ' - Merit' THEN '10' WHEN ' - Full' THEN '100' WHEN ' - Sixty' THEN '60' WHEN ' - Fifty' THEN '50' WHEN ' - Fixed' THEN -amount END WHERE eno = @p0", eno)
         TransferTests.ApprovedTransfer(eno)
         Click(enr, "TransferToolStripMenuItem1")
         Dim t8 = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single()
