@@ -102,7 +102,8 @@ Public Class PaidTests
     ''' a PDC of 4720 in 40 days) before that row is split 8850 + 8850, and those rows ticked collected (at centre 50;
     ''' elsewhere every row): a part's money pays the due split (a merged row's parts all the dues merged, of both dates), the
     ''' merged row's the dues merged, and the excess is Paid only when collected, one of 10 or less too; what is then owed
-    ''' collected, enosearch's fee is what was paid.</summary>
+    ''' collected, enosearch's fee is what was paid. With <paramref name="other"/>, the PDC of 4720 is there too and, after,
+    ''' the row of those parts' sum (the second due or the PDC) is split in them (issue 55).</summary>
     <Theory>
     <InlineData("HY", "6000", False, "6000 590", "", "Paid")>
     <InlineData("50", "6000", False, "6000 590", "5800 5900", "Paid")>
@@ -116,14 +117,17 @@ Public Class PaidTests
     <InlineData("50", "8850", True, "8850 590", "4720", "Paid")>
     <InlineData("50", "6000", False, "6000 5800", "9 5900", "Due", "10")>
     <InlineData("50", "17700", True, "17700 9", "", "Paid", "9")>
-    Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String, Optional amount As String = "590")
+    <InlineData("HY", "6000", True, "", "", "Paid", "590", "3000 2900")>
+    <InlineData("50", "6000", True, "6000 5800 590 3000 2900", "4720", "Paid", "590", "3000 2900")>
+    <InlineData("HY", "8850", True, "", "", "Paid", "590", "2360 2360")>
+    Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String, Optional amount As String = "590", Optional other As String = "")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing, first = If(row = "5310", 10620, If(row = "8850", 17700, 11800))
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
                                                      Exec("UPDATE dues SET refundable = NULL, mode = IF(@p1 AND clubid = 2, 'PDC', mode) WHERE eno = @p0", e, first < 11800)
                                                      Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, splitid, status) " &
                                                           "SELECT eno, ' - Merit', feehead, -1000, strate, duedate, mode, feecategory, 10, favour, clubid, splitid, status FROM dues WHERE eno = @p0 AND clubid = 1 AND @p1", e, first < 11800)
                                                      Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, clubid, splitid, status) " &
-                                                          "SELECT eno, feehead, 4000, strate, DATE_ADD(duedate, INTERVAL 10 DAY), 'PDC', feecategory, favour, 3, splitid, status FROM dues WHERE eno = @p0 AND clubid = 2 AND @p1", e, first > 11800)
+                                                          "SELECT eno, feehead, 4000, strate, DATE_ADD(duedate, INTERVAL 10 DAY), 'PDC', feecategory, favour, 3, splitid, status FROM dues WHERE eno = @p0 AND clubid = 2 AND @p1", e, first > 11800 OrElse other <> "")
                                                  End Sub)
         MiveZa.global1.DEFAULTRCCODE = centre
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
@@ -139,6 +143,7 @@ Public Class PaidTests
                               Else
                                   SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", row, CStr(first - Val(row)), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = CStr(first)).Index)
                               End If
+                              If other <> "" Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", other.Split(" "c)(0), other.Split(" "c)(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(10).Value) = Val(other.Split(" "c)(0)) + Val(other.Split(" "c)(1))).Index)
                           End Sub)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(excess, Scalar("SELECT status FROM dues WHERE eno = @p0 AND scholtype = 'Excess'", eno))
