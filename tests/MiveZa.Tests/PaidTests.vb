@@ -209,9 +209,10 @@ Public Class PaidTests
     ''' of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no
     ''' others (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
-    ''' pair of <paramref name="parts"/> split in those DDs in turn, in the one screen (issue 51), and, all collected at once,
-    ''' enosearch's fee is what was paid; first, at centre 50, the row of the Favour or Fee+Tax <paramref name="alone"/> ticked
-    ''' alone: what it was collected for is Paid, no other no-club due, <paramref name="left"/> listed.</summary>
+    ''' pair of <paramref name="parts"/> split in those DDs in turn, in the one screen (issue 51), and enosearch's fee is what
+    ''' was paid; first, at centre 50, the row of the Favour or the rows of the Fee+Tax <paramref name="alone"/> ticked alone:
+    ''' what they were collected for is Paid (a due whose parts are all ticked, whole), no other no-club due, <paramref name="left"/>
+    ''' listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so paid may end 1 over).</summary>
     <Theory>
     <InlineData("1180", "5900 1180", "7080", "", 18880)>
     <InlineData("", "11800 5900", "17700", "", 17700)>
@@ -226,6 +227,9 @@ Public Class PaidTests
     <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "1000 180 6000 5800", "", "", "50", "11800")>
     <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "6000 5800 1000 180", "", "", "50", "11800")>
     <InlineData("1180/11800 590 354", "5900", "5900", "354 590 1180", 17700, "", "1000 180 500 90")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "1000 180 500 90", "1000 90", "181 500", "50")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "1000 180 500 90", "1000 180", "590", "50")>
+    <InlineData("1180/11800 1175", "5900", "5900", "1175 1180", 17700, "", "1000 180 600 575", "1000 180", "1175", "50")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
                                                    Optional centre As String = "HY", Optional kept As String = "")
@@ -258,7 +262,7 @@ Public Class PaidTests
         If owed = "" Then Return
         dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         Dim rows = Function() Find(Of DataGridView)(dues, "dgschol").Rows.Cast(Of DataGridViewRow)()
-        Dim picked = Function(r As DataGridViewRow) {CStr(r.Cells(2).Value), CStr(r.Cells(10).Value)}.Contains(alone)
+        Dim alones = alone.Split(" "c), picked = Function(r As DataGridViewRow) CStr(r.Cells(2).Value) = alone OrElse alones.Contains(CStr(r.Cells(10).Value))
         Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
         For i = 0 To pair.Length - 2 Step 2
             Dim sum = Val(pair(i)) + Val(pair(i + 1))
@@ -271,6 +275,9 @@ Public Class PaidTests
             Next
             CollectTests.Collect(dues)
             Assert.Equal(left.Split(" "c), CollectTests.Listed(enr))
+            For i = 0 To pair.Length - 2 Step 2
+                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND clubid IS NULL AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
+            Next
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
             Assert.DoesNotContain(rows(), Function(r) picked(r))
         End If
@@ -279,9 +286,8 @@ Public Class PaidTests
         Next
         CollectTests.Collect(dues)
         Assert.Empty(CollectTests.Listed(enr))
-        If alone <> "" Then Return
         Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
-        Assert.Equal(CInt(basis(0)), CInt(basis(1)))
+        Assert.InRange(CInt(basis(1)), CInt(basis(0)), CInt(basis(0)) + If(alone = "", 0, 1))
     End Sub
 
     ''' <summary>At centre 50 with the first due's club 3 and the second's 1: the first collected, the second split (2900 +
