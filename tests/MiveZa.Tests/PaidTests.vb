@@ -203,13 +203,15 @@ Public Class PaidTests
         Assert.Empty(CollectTests.Listed(enr))
     End Sub
 
-    ''' <summary>Both dues (at <paramref name="centre"/>, but the row of the Fee+Tax <paramref name="kept"/>) collected (then, when
+    ''' <summary>Both dues (at <paramref name="centre"/>, but the row of the Fee+Tax or mode <paramref name="kept"/>: a PDC, an 11800
+    ''' of club 3 in 40 days added beside them) collected (then, when
     ''' told, an <paramref name="admin"/> fee added in Collect Dues and left owed), then Replacement: Add excess (each of
     ''' <paramref name="excesses"/>) on the second's instrument (5900; after a "/", on the one of that Fee+Tax), and the rows
     ''' of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no
     ''' others (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
-    ''' pair of <paramref name="parts"/> split in those DDs in turn, in the one screen (issue 51), and, all collected at once,
+    ''' pair of <paramref name="parts"/> (else two whose Fee+Tax add up to it, ticked together) split in those DDs (or in the mode
+    ''' named before a pair, from there on) in turn, in the one screen (issues 51, 55), and, all collected at once,
     ''' enosearch's fee is what was paid; first, at centre 50, the row of the Favour or Fee+Tax <paramref name="alone"/> ticked
     ''' alone: what it was collected for is Paid, no other no-club due, <paramref name="left"/> listed.</summary>
     <Theory>
@@ -226,14 +228,18 @@ Public Class PaidTests
     <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "1000 180 6000 5800", "", "", "50", "11800")>
     <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "6000 5800 1000 180", "", "", "50", "11800")>
     <InlineData("1180/11800 590 354", "5900", "5900", "354 590 1180", 17700, "", "1000 180 500 90")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "1000 770 PDC 6000 5800", "", "", "50", "PDC")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "7000 5980 500 90", "", "", "50", "PDC")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
                                                    Optional centre As String = "HY", Optional kept As String = "")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        Dim dues = CollectTests.OpenCollectDues(eno, enr)
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
+                                                            "SELECT eno, feehead, amount, strate, DATE_ADD(duedate, INTERVAL 40 DAY), 'PDC', feecategory, favour, refundable, 3, splitid, status " &
+                                                            "FROM dues WHERE eno = @p0 AND clubid = 1 AND @p1", e, kept = "PDC"))
         MiveZa.global1.DEFAULTRCCODE = centre
         For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
-            r.Cells(0).Value = CStr(r.Cells(10).Value) <> kept
+            r.Cells(0).Value = Not {CStr(r.Cells(10).Value), CStr(r.Cells(4).Value)}.Contains(kept)
         Next
         CollectTests.Collect(dues)
         If admin <> "" Then
@@ -259,11 +265,18 @@ Public Class PaidTests
         dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         Dim rows = Function() Find(Of DataGridView)(dues, "dgschol").Rows.Cast(Of DataGridViewRow)()
         Dim picked = Function(r As DataGridViewRow) {CStr(r.Cells(2).Value), CStr(r.Cells(10).Value)}.Contains(alone)
-        Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-        For i = 0 To pair.Length - 2 Step 2
-            Dim sum = Val(pair(i)) + Val(pair(i + 1))
-            SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", pair(i), pair(i + 1), rows().First(Function(r) Val(r.Cells(10).Value) = sum).Index)
-        Next
+        Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).ToList(), mode = "DD"
+        Do While pair.Count > 1
+            If Val(pair(0)) = 0 Then mode = pair(0) : pair.RemoveAt(0)
+            Dim sum = Val(pair(0)) + Val(pair(1))
+            Dim row = rows().FirstOrDefault(Function(r) Val(r.Cells(10).Value) = sum)
+            If row Is Nothing Then
+                row = rows().First(Function(r) rows().Any(Function(o) o IsNot r AndAlso Val(o.Cells(10).Value) + Val(r.Cells(10).Value) = sum))
+                rows().First(Function(o) o IsNot row AndAlso Val(o.Cells(10).Value) + Val(row.Cells(10).Value) = sum).Cells(0).Value = True
+            End If
+            SplitSecondDue(Of MiveZa.collectdues1)(dues, mode, pair(0), pair(1), row.Index)
+            pair.RemoveRange(0, 2)
+        Loop
         If alone <> "" Then
             MiveZa.global1.DEFAULTRCCODE = "50"
             For Each r In rows()
