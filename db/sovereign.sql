@@ -3186,14 +3186,11 @@ END $$
 -- Fee+Tax: each a row of its own), one equal to an instrument first, concessions with them; the parts of a split
 -- (instruments whose club has no due but an excess), a split group (splitid) at a time, the due split, which is not on
 -- the sheet (duesm) or whose club's open dues but an excess (a line and its concessions together; a due of no club
--- itself) are a row of the last split (splits, of the date and mode of one of the club's dues: a merged club's dues of
--- later dates are split with it; an excess added on it keeps its club on the sheet) or, of a split made before the last
--- (a split id below the sheet's highest: splits holds only the last split), a due of no club of a part's date and mode
--- (its sheet row) whose Fee+Tax is the parts' sum, of the parts' favour and category: of a split before the last the
--- due of a part's date and mode whose Fee+Tax (a club's open dues together) is the parts' sum first, then a due of no
--- club that is a row of the last split, then the one of a part's date and mode (its sheet row), then the last split's,
--- then the one whose Fee+Tax is their sum, then by date (the open dues of no club of one favour and category are one
--- club here and in the cover). An excess (Add excess: in the club of the row it was added on, a part's with its split
+-- itself) are a row the split was made of (splits2, the split whose parts are on the sheet under its split id: of the
+-- date and mode of one of the club's dues: a merged club's dues of later dates are split with it; an excess added on it
+-- keeps its club on the sheet), of the parts' favour and category: a due of no club that is a row of the split first,
+-- then the one of a part's date and mode (its sheet row), then the split's, then the one whose Fee+Tax is their sum,
+-- then by date (the open dues of no club of one favour and category are one club here and in the cover). An excess (Add excess: in the club of the row it was added on, a part's with its split
 -- group) is paid first when an instrument of its club equals it, else last. Each due is paid at its own rate (a merged
 -- club may hold dues of one amount and date at two rates), its tax rounded half to even (g1_tax, as enosearch and
 -- Collect Dues).
@@ -3201,7 +3198,7 @@ DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
     DECLARE c, f, a, m, w BIGINT;
-    DECLARE k, done, l INT DEFAULT 0;
+    DECLARE k, done INT DEFAULT 0;
     DECLARE q, q0 VARCHAR(500) DEFAULT '';
     DECLARE t DECIMAL(15,2);
     DECLARE s VARCHAR(500);
@@ -3226,33 +3223,31 @@ BEGIN
                 d.favour <=> x.fav AND d.feecategory <=> x.cat
                 AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
-                     OR EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND (d.clubid IS NULL AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+                     OR EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND (d.clubid IS NULL AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
                                 OR EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno AND y.clubid = d.clubid AND y.duedate = g3_date(s.dt) AND y.mode = s.mode))
                                 AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
                                 + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
-                                AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1)
-                     OR d.clubid IS NULL AND x.k < l AND ABS(x.m - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 10 AND EXISTS (SELECT 1
-                                FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = d.duedate AND n.mode = d.mode))
+                                AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1))
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
                      MIN(u.mode) AS mode, MIN(u.favour) AS fav, MIN(u.feecategory) AS cat FROM dues u WHERE u.eno = eno
                      AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid, IF(u.clubid IS NULL, CONCAT_WS('/', u.favour, u.feecategory), '')) u
           ON u.clubid <=> d.clubid AND (d.clubid IS NOT NULL OR u.fav <=> d.favour AND u.cat <=> d.feecategory)
         WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-        ORDER BY x.q, x.sp = 1 AND x.k < l AND EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k
-                   AND g3_date(n.dt) = IF(d.clubid IS NULL, d.duedate, u.dt) AND n.mode = IF(d.clubid IS NULL, d.mode, u.mode))
-                   AND ABS(IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), u.f) - x.m) <= 10 DESC,
-                 d.clubid IS NULL AND EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+        ORDER BY x.q, d.clubid IS NULL AND EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0
+                   AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
                    AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1) DESC,
                  IF(d.scholtype LIKE 'Excess%', 2 - 2 * EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 10), 1),
                  EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = u.dt AND n.mode = u.mode) DESC,
-                 EXISTS (SELECT 1 FROM splits s WHERE s.eno = src AND g3_date(s.dt) = u.dt AND s.mode = u.mode AND ABS(s.amt - u.f) <= 1) DESC,
+                 EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND g3_date(s.dt) = u.dt AND s.mode = u.mode
+                   AND ABS(s.amt - u.f) <= 1) DESC,
                  ABS(u.f - x.m) <= 10 DESC,
                  u.dt, d.clubid, d.amount < 0 DESC, EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1) DESC, d.duedate;
     DECLARE CONTINUE HANDLER FOR NOT FOUND SET done = 1;
-    SELECT MAX(n.splitid) INTO l FROM duesm n WHERE n.eno = src;
+    UPDATE splits2 s SET s.splitid = (SELECT MAX(n.splitid) FROM (SELECT * FROM splits2) p JOIN duesm n ON n.eno = src AND n.dt = p.dt
+        AND n.mode = p.mode AND n.amt = p.amt AND n.clubid = n.splitid + p.i WHERE p.eno = src AND p.b = s.b AND p.i > 0) WHERE s.eno = src;
     OPEN o;
     FETCH o INTO q, m, k, a, t, s, dt, w;
     WHILE done = 0 DO
@@ -3288,6 +3283,7 @@ BEGIN
     CALL g1_paydues(regno, regno);
     DELETE FROM paymentsn WHERE paymentsn.eno = regno;
     DELETE FROM duesm WHERE duesm.eno = regno;
+    DELETE FROM splits2 WHERE splits2.eno = regno;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_updatewalletusedE $$
@@ -3503,6 +3499,12 @@ ALTER TABLE cashchallan ADD COLUMN IF NOT EXISTS centre VARCHAR(50) NULL, ADD CO
 CREATE TABLE IF NOT EXISTS splits1 (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE splits1 ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS dt VARCHAR(25) NULL,
     ADD COLUMN IF NOT EXISTS amt INT NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(10) NULL;
+-- Each split made (sp_checksplit): its ticked rows (i 0) and its parts in order (i 1, 2 …: on the sheet, the club of a part
+-- is the split id + i), b the last ticked row's id; g1_paydues gives it the split id of its parts on the sheet.
+CREATE TABLE IF NOT EXISTS splits2 (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE splits2 ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS b INT NULL, ADD COLUMN IF NOT EXISTS i INT NULL,
+    ADD COLUMN IF NOT EXISTS dt VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS amt INT NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(10) NULL,
+    ADD COLUMN IF NOT EXISTS splitid INT NULL;
 CREATE TABLE IF NOT EXISTS g3_counters (name VARCHAR(20) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
 CREATE TABLE IF NOT EXISTS feeplans (feeplancode VARCHAR(250) NOT NULL PRIMARY KEY);
 ALTER TABLE feeplans ADD COLUMN IF NOT EXISTS exitplan VARCHAR(20) NULL;
@@ -4112,13 +4114,18 @@ BEGIN
     SELECT LAST_INSERT_ID() AS id;
 END $$
 
--- A message when the parts do not add up to the instruments split; empty when they do.
+-- A message when the parts do not add up to the instruments split; empty when they do, and the split is kept (splits2).
 DROP PROCEDURE IF EXISTS sp_checksplit $$
 CREATE PROCEDURE sp_checksplit(IN eno VARCHAR(25))
 BEGIN
     DECLARE a, b BIGINT;
     SELECT IFNULL(SUM(s.amt), 0) INTO a FROM splits s WHERE s.eno = g3_eno(eno);
     SELECT IFNULL(SUM(s.amt), 0) INTO b FROM splits1 s WHERE s.eno = g3_eno(eno);
+    INSERT INTO splits2 (eno, b, i, dt, amt, mode)
+    SELECT s.eno, (SELECT MAX(t.id) FROM splits t WHERE t.eno = s.eno), 0, s.dt, s.amt, s.mode FROM splits s
+    WHERE ABS(a - b) <= 10 AND s.eno = g3_eno(eno)
+    UNION ALL SELECT s.eno, (SELECT MAX(t.id) FROM splits t WHERE t.eno = s.eno), ROW_NUMBER() OVER (ORDER BY s.id), s.dt, s.amt,
+        s.mode FROM splits1 s WHERE ABS(a - b) <= 10 AND s.eno = g3_eno(eno);
     SELECT IF(ABS(a - b) > 10, CONCAT('Split amounts (', b, ') do not match the selected instruments (', a, ')'), '') AS msg;
 END $$
 
