@@ -3190,10 +3190,10 @@ END $$
 -- date and mode of one of the club's dues: a merged club's dues of later dates are split with it; an excess added on it
 -- keeps its club on the sheet), of the parts' favour and category: a due of no club that is a row of the split first,
 -- then the one of a part's date and mode (its sheet row), then the split's, then the one whose Fee+Tax is their sum,
--- then by date (the open dues of no club of one favour and category are one club here and in the cover). An excess (Add excess: in the club of the row it was added on, a part's with its split
--- group) is paid first when an instrument of its club equals it, else last. Each due is paid at its own rate (a merged
--- club may hold dues of one amount and date at two rates), its tax rounded half to even (g1_tax, as enosearch and
--- Collect Dues).
+-- then by date (the open dues of no club of one favour and category are one club here and in the cover). An excess
+-- (Add excess: in the club of the row it was added on, a part's with its split group) is paid first when an
+-- instrument of its club equals it, else last. Each due is paid at its own rate (a merged club may hold dues of one
+-- amount and date at two rates), its tax rounded half to even (g1_tax, as enosearch and Collect Dues).
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
@@ -3223,7 +3223,8 @@ BEGIN
                 d.favour <=> x.fav AND d.feecategory <=> x.cat
                 AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
-                     OR EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND (d.clubid IS NULL AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+                     OR EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0
+                                AND (d.clubid IS NULL AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
                                 OR EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno AND y.clubid = d.clubid AND y.duedate = g3_date(s.dt) AND y.mode = s.mode))
                                 AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
                                 + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
