@@ -4119,14 +4119,14 @@ END $$
 DROP PROCEDURE IF EXISTS sp_checksplit $$
 CREATE PROCEDURE sp_checksplit(IN eno VARCHAR(25))
 BEGIN
-    DECLARE a, b BIGINT;
-    SELECT IFNULL(SUM(s.amt), 0) INTO a FROM splits s WHERE s.eno = g3_eno(eno);
+    DECLARE a, b, k BIGINT;
+    SELECT IFNULL(SUM(s.amt), 0), MAX(s.id) INTO a, k FROM splits s WHERE s.eno = g3_eno(eno);
     SELECT IFNULL(SUM(s.amt), 0) INTO b FROM splits1 s WHERE s.eno = g3_eno(eno);
-    INSERT INTO splits2 (eno, b, i, dt, amt, mode)
-    SELECT s.eno, (SELECT MAX(t.id) FROM splits t WHERE t.eno = s.eno), 0, s.dt, s.amt, s.mode FROM splits s
-    WHERE ABS(a - b) <= 10 AND s.eno = g3_eno(eno)
-    UNION ALL SELECT s.eno, (SELECT MAX(t.id) FROM splits t WHERE t.eno = s.eno), ROW_NUMBER() OVER (ORDER BY s.id), s.dt, s.amt,
-        s.mode FROM splits1 s WHERE ABS(a - b) <= 10 AND s.eno = g3_eno(eno);
+    IF ABS(a - b) <= 10 THEN
+        INSERT INTO splits2 (eno, b, i, dt, amt, mode)
+        SELECT s.eno, k, 0, s.dt, s.amt, s.mode FROM splits s WHERE s.eno = g3_eno(eno)
+        UNION ALL SELECT s.eno, k, ROW_NUMBER() OVER (ORDER BY s.id), s.dt, s.amt, s.mode FROM splits1 s WHERE s.eno = g3_eno(eno);
+    END IF;
     SELECT IF(ABS(a - b) > 10, CONCAT('Split amounts (', b, ') do not match the selected instruments (', a, ')'), '') AS msg;
 END $$
 

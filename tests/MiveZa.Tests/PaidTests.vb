@@ -143,7 +143,8 @@ Public Class PaidTests
                               Else
                                   SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", row, CStr(first - Val(row)), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = CStr(first)).Index)
                               End If
-                              If other <> "" Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", other.Split(" "c)(0), other.Split(" "c)(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(10).Value) = Val(other.Split(" "c)(0)) + Val(other.Split(" "c)(1))).Index)
+                              Dim o = other.Split(" "c)
+                              If other <> "" Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", o(0), o(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(10).Value) = Val(o(0)) + Val(o(1))).Index)
                           End Sub)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(excess, Scalar("SELECT status FROM dues WHERE eno = @p0 AND scholtype = 'Excess'", eno))
