@@ -3184,13 +3184,13 @@ END $$
 -- row, the excess of its sheet row's date, mode and Fee+Tax; instruments of no club, those of one favour and category
 -- as a club, the dues of no club of theirs with a sheet row of no club, of their favour, category, date, mode and
 -- Fee+Tax: each a row of its own), one equal to an instrument first, concessions with them; the parts of a split
--- (instruments whose club has no due but an excess), a split group (splitid) at a time, the due split, which is not on
--- the sheet (duesm) or whose club's open dues but an excess (a line and its concessions together; a due of no club
--- itself) are a row the split was made of (splits2, the split whose parts are on the sheet under its split id: of the
--- date and mode of one of the club's dues: a merged club's dues of later dates are split with it; an excess added on it
--- keeps its club on the sheet), of the parts' favour and category: a due of no club that is a row of the split first,
--- then the one of a part's date and mode (its sheet row), then the split's, then the one whose Fee+Tax is their sum,
--- then by date (the open dues of no club of one favour and category are one club here and in the cover). An excess
+-- (instruments whose club has no due but an excess), a split group (splitid) at a time, the due split: of the parts'
+-- favour and category and not on the sheet (duesm), or, of any favour and category, whose club's open dues but an
+-- excess (a line and its concessions together; a due of no club itself) are a row the split was made of (splits2 of
+-- that split id, while a part of it stands on the sheet at its place: of the date and mode of one of the club's dues:
+-- a merged club's dues of later dates are split with it; an excess added on it keeps its club on the sheet): a due of
+-- no club that is a row of the split first, then the one of a part's date and mode (its sheet row), then the split's,
+-- then the one whose Fee+Tax is their sum, then one of the parts' favour and category, then by date (the open dues of no club of one favour and category are one club here and in the cover). An excess
 -- (Add excess: in the club of the row it was added on, a part's with its split group) is paid first when an
 -- instrument of its club equals it, else last. Each due is paid at its own rate (a merged club may hold dues of one
 -- amount and date at two rates), its tax rounded half to even (g1_tax, as enosearch and Collect Dues).
@@ -3221,14 +3221,14 @@ BEGIN
                   WHERE n.eno = src AND n.clubid <=> x.k AND g3_date(n.dt) = d.duedate AND n.mode = d.mode
                   AND ABS(n.amt - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1),
                 d.favour <=> x.fav AND d.feecategory <=> x.cat
-                AND (NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
+                AND NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
                      OR EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0
                                 AND (d.clubid IS NULL AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
                                 OR EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno AND y.clubid = d.clubid AND y.duedate = g3_date(s.dt) AND y.mode = s.mode))
                                 AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
                                 + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
-                                AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1))
+                                AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1)
                 OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
                      MIN(u.mode) AS mode, MIN(u.favour) AS fav, MIN(u.feecategory) AS cat FROM dues u WHERE u.eno = eno
@@ -3243,12 +3243,13 @@ BEGIN
                  EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = u.dt AND n.mode = u.mode) DESC,
                  EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND g3_date(s.dt) = u.dt AND s.mode = u.mode
                    AND ABS(s.amt - u.f) <= 1) DESC,
-                 ABS(u.f - x.m) <= 10 DESC,
+                 ABS(u.f - x.m) <= 10 DESC, x.sp = 0 OR d.favour <=> x.fav AND d.feecategory <=> x.cat DESC,
                  u.dt, d.clubid, d.amount < 0 DESC, EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1) DESC, d.duedate;
     DECLARE CONTINUE HANDLER FOR NOT FOUND SET done = 1;
-    UPDATE splits2 s SET s.splitid = (SELECT MAX(n.splitid) FROM (SELECT * FROM splits2) p JOIN duesm n ON n.eno = src AND n.dt = p.dt
-        AND n.mode = p.mode AND n.amt = p.amt AND n.clubid = n.splitid + p.i WHERE p.eno = src AND p.b = s.b AND p.i > 0) WHERE s.eno = src;
+    UPDATE splits2 s SET s.splitid = NULL WHERE s.eno = src AND NOT EXISTS (SELECT 1 FROM (SELECT * FROM splits2) p JOIN duesm n
+        ON n.eno = src AND n.dt = p.dt AND n.mode = p.mode AND n.amt = p.amt AND n.splitid = p.splitid AND n.clubid = n.splitid + p.i
+        WHERE p.b = s.b AND p.i > 0);
     OPEN o;
     FETCH o INTO q, m, k, a, t, s, dt, w;
     WHILE done = 0 DO
@@ -3501,7 +3502,8 @@ CREATE TABLE IF NOT EXISTS splits1 (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE splits1 ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS dt VARCHAR(25) NULL,
     ADD COLUMN IF NOT EXISTS amt INT NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(10) NULL;
 -- Each split made (sp_checksplit): its ticked rows (i 0) and its parts in order (i 1, 2 …: on the sheet, the club of a part
--- is the split id + i), b the last ticked row's id; g1_paydues gives it the split id of its parts on the sheet.
+-- is the split id + i), b the last ticked row's id, splitid the split id Collect Dues gives it (1 + the highest club
+-- listed or made in the screen); g1_paydues drops that id when no part of it stands on the sheet under it.
 CREATE TABLE IF NOT EXISTS splits2 (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE splits2 ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS b INT NULL, ADD COLUMN IF NOT EXISTS i INT NULL,
     ADD COLUMN IF NOT EXISTS dt VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS amt INT NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(10) NULL,
@@ -4025,9 +4027,11 @@ CREATE FUNCTION g3_eno(n VARCHAR(1000)) RETURNS VARCHAR(1000) READS SQL DATA
                    ORDER BY e.enrdate DESC LIMIT 1), n) $$
 
 -- Dues already split into parts: one row a (club, split), as sp_collectdues; none → Collectdues asks sp_collectdues.
+-- A Collect Dues screen opens here: splits kept before it (a screen closed, Replacement, feecalc4) are dropped.
 DROP PROCEDURE IF EXISTS sp_collectdues1 $$
 CREATE PROCEDURE sp_collectdues1(IN eno VARCHAR(50))
 BEGIN
+    DELETE FROM splits2 WHERE splits2.eno = g3_eno(eno);
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
            MIN(d.mode) AS Mode, IFNULL(IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
            g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)), MAX(IFNULL(d.strate, 0))) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
@@ -4115,17 +4119,20 @@ BEGIN
     SELECT LAST_INSERT_ID() AS id;
 END $$
 
--- A message when the parts do not add up to the instruments split; empty when they do, and the split is kept (splits2).
+-- A message when the parts do not add up to the instruments split; empty when they do, and the split is kept (splits2)
+-- under the split id updatesplit gives it: 1 + the highest club of the open dues or of the parts kept before it.
 DROP PROCEDURE IF EXISTS sp_checksplit $$
 CREATE PROCEDURE sp_checksplit(IN eno VARCHAR(25))
 BEGIN
-    DECLARE a, b, k BIGINT;
+    DECLARE a, b, k, x BIGINT;
     SELECT IFNULL(SUM(s.amt), 0), MAX(s.id) INTO a, k FROM splits s WHERE s.eno = g3_eno(eno);
     SELECT IFNULL(SUM(s.amt), 0) INTO b FROM splits1 s WHERE s.eno = g3_eno(eno);
+    SELECT 1 + GREATEST(IFNULL(MAX(d.clubid), 0), IFNULL((SELECT MAX(s.splitid + s.i) FROM splits2 s WHERE s.eno = g3_eno(eno)), 0)) INTO x
+    FROM dues d WHERE d.eno = g3_eno(eno) AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
     IF ABS(a - b) <= 10 THEN
-        INSERT INTO splits2 (eno, b, i, dt, amt, mode)
-        SELECT s.eno, k, 0, s.dt, s.amt, s.mode FROM splits s WHERE s.eno = g3_eno(eno)
-        UNION ALL SELECT s.eno, k, ROW_NUMBER() OVER (ORDER BY s.id), s.dt, s.amt, s.mode FROM splits1 s WHERE s.eno = g3_eno(eno);
+        INSERT INTO splits2 (eno, b, i, dt, amt, mode, splitid)
+        SELECT s.eno, k, 0, s.dt, s.amt, s.mode, x FROM splits s WHERE s.eno = g3_eno(eno)
+        UNION ALL SELECT s.eno, k, ROW_NUMBER() OVER (ORDER BY s.id), s.dt, s.amt, s.mode, x FROM splits1 s WHERE s.eno = g3_eno(eno);
     END IF;
     SELECT IF(ABS(a - b) > 10, CONCAT('Split amounts (', b, ') do not match the selected instruments (', a, ')'), '') AS msg;
 END $$
