@@ -383,32 +383,36 @@ Public Class G3Tests
     End Sub
 
     ''' <summary>The replacement screen's rows of the Fee+Tax <paramref name="ticked"/> (the only rows ticked) replaced, in one
-    ''' split dated <paramref name="due"/>, by a DD 303030 of Axis Bank of today for <paramref name="amount"/> (the split and
-    ''' entry screens in the shell's right pane).</summary>
+    ''' split dated <paramref name="due"/> (or one a part of <paramref name="amount"/>), by a DD 303030 (303031 …) of Axis Bank
+    ''' of today for <paramref name="amount"/> (each part) (the split and entry screens in the shell's right pane).</summary>
     Friend Shared Sub ReplaceWithDd(f As Form, due As String, Optional amount As String = "5900", Optional ticked As String = "5900")
-        Dim panel = Pane("SplitContainer1", True)
+        Dim panel = Pane("SplitContainer1", True), amounts = amount.Split(" "c)
         For Each r As DataGridViewRow In Find(Of DataGridView)(f, "dgschol").Rows
             r.Cells(0).Value = ticked.Split(" "c).Contains(CStr(r.Cells(10).Value))
         Next
-        Dim answer = AnswerInputBoxAsking("How many splits", "1")
+        Dim answer = AnswerInputBoxAsking("How many splits", CStr(amounts.Length))
         Find(Of Button)(f, "Button5").PerformClick()
         answer.Stop()
         Assert.True(panel.Controls.OfType(Of MiveZa.replacement1).Any(), String.Join(" | ", Messages))
         Dim splitter = panel.Controls.OfType(Of MiveZa.replacement1).Last()
         Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
-        parts.Item(0, 0).Value = "DD"
-        parts.Item(1, 0).Value = due
-        parts.Item(2, 0).Value = amount
+        For i = 0 To amounts.Length - 1
+            parts.Item(0, i).Value = "DD"
+            parts.Item(1, i).Value = due
+            parts.Item(2, i).Value = amounts(i)
+        Next
         Find(Of Button)(splitter, "Button6").PerformClick()
         Pump()
         Dim entry = panel.Controls.OfType(Of MiveZa.replacement2).Last()
         Dim grid = Find(Of DataGridView)(entry, "dgschol1")
-        Assert.True(grid.RowCount = 1, String.Join(" | ", Messages))
-        grid.Item(5, 0).Value = grid.Item(1, 0).Value.ToString()
-        grid.Item(6, 0).Value = "DD"
-        grid.Item(7, 0).Value = DateTime.Today.ToString("yyyy-MM-dd")
-        grid.Item(8, 0).Value = "303030"
-        grid.Item(9, 0).Value = "Axis Bank"
+        Assert.True(grid.RowCount = amounts.Length, String.Join(" | ", Messages))
+        For i = 0 To amounts.Length - 1
+            grid.Item(5, i).Value = grid.Item(1, i).Value.ToString()
+            grid.Item(6, i).Value = "DD"
+            grid.Item(7, i).Value = DateTime.Today.ToString("yyyy-MM-dd")
+            grid.Item(8, i).Value = "30303" & i
+            grid.Item(9, i).Value = "Axis Bank"
+        Next
         Find(Of Button)(entry, "Button2").PerformClick()
         Pump()
         Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Replaced!")), String.Join(" | ", Messages))

@@ -75,17 +75,25 @@ Public Class PaidTests
     ''' <summary>At centre 50, the first due (11800) split (6000 + 5800, or 5900 + 5900 beside the second due of 5900 in 30 days
     ''' or of the same day and mode), then, when told, a look-alike second due (11800 in 10 days) split too (5900 + 5900), and
     ''' only the parts ticked collected: the due split is paid, not the look-alike (of the same favour and category, Fee+Tax the
-    ''' parts' sum or the last split).</summary>
+    ''' parts' sum or the last split); with <paramref name="closed"/>, the second due (5900, the same day) split in those
+    ''' parts first in a screen left uncollected (Collect Dues opened again) and the first split in three: that split pays
+    ''' nothing (issue 59). What is then owed collected, enosearch's fee is what was paid.</summary>
     <Theory>
     <InlineData("5900 5900", False, "5900", 30)>
     <InlineData("6000 5800", True, "6000 5800", 10)>
     <InlineData("5900 5900", False, "5900", 0)>
-    Public Sub SplitMoneyPaysTheDueSplitNotALookAlike(parts As String, second As Boolean, ticked As String, day As Integer)
+    <InlineData("3000 2900 5900", False, "3000 2900", 0, "3000 2900")>
+    Public Sub SplitMoneyPaysTheDueSplitNotALookAlike(parts As String, second As Boolean, ticked As String, day As Integer, Optional closed As String = "")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET amount = IF(@p1, 10000, amount), duedate = DATE_ADD(CURDATE(), INTERVAL @p2 DAY) WHERE eno = @p0 AND clubid = 2", e, second, day))
         MiveZa.global1.DEFAULTRCCODE = "50"
+        If closed <> "" Then
+            SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", closed.Split(" "c)(0), closed.Split(" "c)(1))
+            Click(enr, "CollectDuesToolStripMenuItem")
+            dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        End If
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split(" "c)(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split({" "c}, 2)(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
         If second Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "5900", "5900", 0)
         For Each v In ticked.Split(" "c)
             grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = v AndAlso CStr(r.Cells(9).Value) <> "" AndAlso Not True.Equals(r.Cells(0).Value)).Cells(0).Value = True
@@ -93,6 +101,14 @@ Public Class PaidTests
         CollectTests.Collect(dues)
         Assert.Equal("Due", Scalar("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno))
         Assert.Equal(If(second, {"11800"}, {"5900", "5900"}), CollectTests.Listed(enr))
+        dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
+            r.Cells(0).Value = True
+        Next
+        CollectTests.Collect(dues)
+        Assert.Empty(CollectTests.Listed(enr))
+        Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
+        Assert.Equal(CInt(basis(0)), CInt(basis(1)))
     End Sub
 
     ''' <summary>With no refundable date, an excess of 590 (or <paramref name="amount"/>: 10 on a part, listed 9; 9 before the
@@ -217,10 +233,12 @@ Public Class PaidTests
     ''' others (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
     ''' pair of <paramref name="parts"/> (else two whose Fee+Tax add up to it, ticked together) split in those DDs (or in the mode
-    ''' named before a pair, from there on) in turn, in the one screen (issues 51, 55), and enosearch's fee is what was paid;
-    ''' first, at centre 50, the row of the Favour or the rows of the Fee+Tax <paramref name="alone"/> ticked alone: what they
-    ''' were collected for is Paid (a due whose parts are all ticked, whole), no other no-club due, <paramref name="left"/>
-    ''' listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so paid may end 1 over).</summary>
+    ''' named before a pair, from there on; a pair's second of parts joined by "+", in those) in turn, in the one screen (issues
+    ''' 51, 55), and enosearch's fee is what was paid; first, at centre 50, the row of the Favour or the rows of the Fee+Tax
+    ''' <paramref name="alone"/> ticked alone: what they were collected for is Paid (a due whose parts are all ticked, whole), no
+    ''' other no-club due, <paramref name="left"/> listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so
+    ''' paid may end 1 over). With <paramref name="beside"/>, dues of those Fee+Tax (DD today, clubs 3, 4 …, of no club when
+    ''' marked "/") are added after the first collection: the split Replacement keeps pays none of them (issue 59).</summary>
     <Theory>
     <InlineData("1180", "5900 1180", "7080", "", 18880)>
     <InlineData("", "11800 5900", "17700", "", 17700)>
@@ -240,9 +258,11 @@ Public Class PaidTests
     <InlineData("1180/11800 1175", "5900", "5900", "1175 1180", 17700, "", "1000 180 600 575", "1000 180", "1175", "50")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "1000 770 PDC 6000 5800", "", "", "50", "PDC")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "7000 5980 500 90", "", "", "50", "PDC")>
+    <InlineData("", "5900", "3000 2900", "5900 11800", 5900, "", "3000 2900+5900", "3000 2900", "5900 5900", "50", "11800", "5900")>
+    <InlineData("1180", "5900 1180", "3540 3540", "1180 7080", 18880, "", "3540 3540", "3540", "1180", "50", "", "7080 1180/")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
-                                                   Optional centre As String = "HY", Optional kept As String = "")
+                                                   Optional centre As String = "HY", Optional kept As String = "", Optional beside As String = "")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
                                                             "SELECT eno, feehead, amount, strate, DATE_ADD(duedate, INTERVAL 40 DAY), 'PDC', feecategory, favour, refundable, 3, splitid, status " &
@@ -252,6 +272,12 @@ Public Class PaidTests
             r.Cells(0).Value = Not {CStr(r.Cells(10).Value), CStr(r.Cells(4).Value)}.Contains(kept)
         Next
         CollectTests.Collect(dues)
+        Dim club = 2
+        For Each b In beside.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+            club += 1
+            Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+                 "(@p0, 'TF', @p1 / 1.18, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'No', IF(@p2, NULL, @p3), 0, 'Due')", eno, Val(b), b.EndsWith("/"), club)
+        Next
         If admin <> "" Then
             Click(enr, "CollectDuesToolStripMenuItem")
             Typed = Function(prompt) admin
@@ -278,13 +304,13 @@ Public Class PaidTests
         Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), todo = pair.ToList(), mode = "DD"
         Do While todo.Count > 1
             If Val(todo(0)) = 0 Then mode = todo(0) : todo.RemoveAt(0)
-            Dim sum = Val(todo(0)) + Val(todo(1))
+            Dim sum = Val(todo(0)) + todo(1).Split("+"c).Sum(Function(v) Val(v))
             Dim row = rows().FirstOrDefault(Function(r) Val(r.Cells(10).Value) = sum)
             If row Is Nothing Then
                 row = rows().First(Function(r) rows().Any(Function(o) o IsNot r AndAlso Val(o.Cells(10).Value) + Val(r.Cells(10).Value) = sum))
                 rows().First(Function(o) o IsNot row AndAlso Val(o.Cells(10).Value) + Val(row.Cells(10).Value) = sum).Cells(0).Value = True
             End If
-            SplitSecondDue(Of MiveZa.collectdues1)(dues, mode, todo(0), todo(1), row.Index)
+            SplitSecondDue(Of MiveZa.collectdues1)(dues, mode, todo(0), todo(1).Replace("+"c, " "c), row.Index)
             todo.RemoveRange(0, 2)
         Loop
         If alone <> "" Then
@@ -295,7 +321,7 @@ Public Class PaidTests
             CollectTests.Collect(dues)
             Assert.Equal(left.Split(" "c), CollectTests.Listed(enr))
             For i = 0 To pair.Length - 2 Step 2
-                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND clubid IS NULL AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
+                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
             Next
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
             Assert.DoesNotContain(rows(), Function(r) picked(r))
