@@ -309,21 +309,22 @@ Public Module Fixtures
         Next
     End Sub
 
-    ''' <summary>Splits the due in the second row (or <paramref name="row"/>) of the screen's dgschol in two (Button5, 2 typed): the
-    ''' split screen beside it (<typeparamref name="T"/>) takes a part a row, in the mode, of the first bank and of that amount,
-    ''' and is done (Button6).</summary>
+    ''' <summary>Splits the due in the second row (or <paramref name="row"/>) of the screen's dgschol in two (Button5, 2 typed; in
+    ''' more when <paramref name="second"/> is amounts joined by "+"): the split screen beside it (<typeparamref name="T"/>)
+    ''' takes a part a row, in the mode, of the first bank and of that amount, and is done (Button6).</summary>
     Public Sub SplitSecondDue(Of T As Form)(screen As Form, mode As String, first As String, second As String, Optional row As Integer = 1)
         Find(Of DataGridView)(screen, "dgschol").Item(0, row).Value = True
-        Typed = Function(prompt) "2"
+        Dim amounts = (first & "+" & second).Split("+"c)
+        Typed = Function(prompt) CStr(amounts.Length)
         Find(Of Button)(screen, "Button5").PerformClick()
         Pump()
         Typed = Nothing
         Dim split = Pane("SplitContainer1", True).Controls.OfType(Of T)().Single()
         Dim parts = Find(Of DataGridView)(split, "dgschol")
-        For i = 0 To 1
+        For i = 0 To amounts.Length - 1
             parts.Item(0, i).Value = mode
             parts.Item(1, i).Value = CType(parts.Columns(1), DataGridViewComboBoxColumn).Items(0)
-            parts.Item(2, i).Value = {first, second}(i)
+            parts.Item(2, i).Value = amounts(i)
         Next
         Find(Of Button)(split, "Button6").PerformClick()
         Pump()

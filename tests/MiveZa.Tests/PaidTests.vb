@@ -216,8 +216,10 @@ Public Class PaidTests
     ''' of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no
     ''' others (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
-    ''' pair of <paramref name="parts"/> (else two whose Fee+Tax add up to it, ticked together) split in those DDs (or in the mode
-    ''' named before a pair, from there on) in turn, in the one screen (issues 51, 55), and enosearch's fee is what was paid;
+    ''' pair of <paramref name="parts"/> (a second of amounts joined by "+" gives more parts; else two rows whose Fee+Tax add up
+    ''' to it, ticked together) split in those DDs (or in the mode named before a pair, from there on) in turn, in the one
+    ''' screen (issues 51, 55; 59: a no-club row split first in parts that begin as the club row's then do), and enosearch's
+    ''' fee is what was paid;
     ''' first, at centre 50, the row of the Favour or the rows of the Fee+Tax <paramref name="alone"/> ticked alone: what they
     ''' were collected for is Paid (a due whose parts are all ticked, whole), no other no-club due, <paramref name="left"/>
     ''' listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so paid may end 1 over).</summary>
@@ -240,6 +242,9 @@ Public Class PaidTests
     <InlineData("1180/11800 1175", "5900", "5900", "1175 1180", 17700, "", "1000 180 600 575", "1000 180", "1175", "50")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "1000 770 PDC 6000 5800", "", "", "50", "PDC")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "7000 5980 500 90", "", "", "50", "PDC")>
+    <InlineData("4720", "5900", "5900", "4720 11800", 5900, "", "2000 2720 2000 9800", "", "", "50", "11800")>
+    <InlineData("4720 590", "5900", "5900", "590 4720 11800", 5900, "", "2000 2720 2000 9800", "2000 2720 9800", "590", "50", "11800")>
+    <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "1000 180 1000 180+10620", "", "", "50", "11800")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
                                                    Optional centre As String = "HY", Optional kept As String = "")
@@ -278,7 +283,7 @@ Public Class PaidTests
         Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), todo = pair.ToList(), mode = "DD"
         Do While todo.Count > 1
             If Val(todo(0)) = 0 Then mode = todo(0) : todo.RemoveAt(0)
-            Dim sum = Val(todo(0)) + Val(todo(1))
+            Dim sum = Val(todo(0)) + todo(1).Split("+"c).Sum(Function(v) Val(v))
             Dim row = rows().FirstOrDefault(Function(r) Val(r.Cells(10).Value) = sum)
             If row Is Nothing Then
                 row = rows().First(Function(r) rows().Any(Function(o) o IsNot r AndAlso Val(o.Cells(10).Value) + Val(r.Cells(10).Value) = sum))
@@ -295,7 +300,7 @@ Public Class PaidTests
             CollectTests.Collect(dues)
             Assert.Equal(left.Split(" "c), CollectTests.Listed(enr))
             For i = 0 To pair.Length - 2 Step 2
-                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND clubid IS NULL AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
+                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
             Next
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
             Assert.DoesNotContain(rows(), Function(r) picked(r))
