@@ -234,7 +234,8 @@ Public Class PaidTests
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
     ''' pair of <paramref name="parts"/> (else two whose Fee+Tax add up to it, ticked together) split in those DDs (or in the mode
     ''' named before a pair, from there on; a pair's second of parts joined by "+", in those) in turn, in the one screen (issues
-    ''' 51, 55), and enosearch's fee is what was paid; first, at centre 50, the row of the Favour or the rows of the Fee+Tax
+    ''' 51, 55; 59: a no-club row split first in parts that begin as the club row's), and enosearch's fee is what was paid;
+    ''' first, at centre 50, the row of the Favour or the rows of the Fee+Tax
     ''' <paramref name="alone"/> ticked alone: what they were collected for is Paid (a due whose parts are all ticked, whole), no
     ''' other no-club due, <paramref name="left"/> listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so
     ''' paid may end 1 over). With <paramref name="beside"/>, dues of those Fee+Tax (DD today, clubs 3, 4 …, of no club when
@@ -260,6 +261,9 @@ Public Class PaidTests
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "7000 5980 500 90", "", "", "50", "PDC")>
     <InlineData("", "5900", "3000 2900", "5900 11800", 5900, "", "3000 2900+5900", "3000 2900", "5900 5900", "50", "11800", "5900")>
     <InlineData("1180", "5900 1180", "3540 3540", "1180 7080", 18880, "", "3540 3540", "3540", "1180", "50", "", "7080 1180/")>
+    <InlineData("4720", "5900", "5900", "4720 11800", 5900, "", "2000 2720 2000 9800", "", "", "50", "11800")>
+    <InlineData("4720 590", "5900", "5900", "590 4720 11800", 5900, "", "2000 2720 2000 9800", "2000 2720 9800", "590", "50", "11800")>
+    <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "1000 180 1000 180+10620", "", "", "50", "11800")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
                                                    Optional centre As String = "HY", Optional kept As String = "", Optional beside As String = "")
