@@ -211,12 +211,14 @@ Public Class PaidTests
 
     ''' <summary>Both dues (at <paramref name="centre"/>, but the row of the Fee+Tax or mode <paramref name="kept"/>: a PDC, an
     ''' 11800 of club 3 in 40 days added beside them) collected (then, when told, an <paramref name="admin"/> fee added in
-    ''' Collect Dues and left owed), then Replacement: Add excess (each of
+    ''' Collect Dues and left owed; the PDC added only then, as Add excess takes an admin fee on an empty screen alone),
+    ''' then Replacement: Add excess (each of
     ''' <paramref name="excesses"/>) on the second's instrument (5900; after a "/", on the one of that Fee+Tax), and the rows
     ''' of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no
     ''' others (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
-    ''' pair of <paramref name="parts"/> (else two whose Fee+Tax add up to it, ticked together) split in those DDs (or in the mode
+    ''' pair of <paramref name="parts"/> (else two whose Fee+Tax add up to it, ticked together, of two favours too: issue 59)
+    ''' split in those DDs (or in the mode
     ''' named before a pair, from there on) in turn, in the one screen (issues 51, 55), and enosearch's fee is what was paid;
     ''' first, at centre 50, the row of the Favour or the rows of the Fee+Tax <paramref name="alone"/> ticked alone: what they
     ''' were collected for is Paid (a due whose parts are all ticked, whole), no other no-club due, <paramref name="left"/>
@@ -240,13 +242,16 @@ Public Class PaidTests
     <InlineData("1180/11800 1175", "5900", "5900", "1175 1180", 17700, "", "1000 180 600 575", "1000 180", "1175", "50")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "1000 770 PDC 6000 5800", "", "", "50", "PDC")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "7000 5980 500 90", "", "", "50", "PDC")>
+    <InlineData("590", "5900", "5900", "590 1180", 17700, "1000", "1000 770")>
+    <InlineData("590", "5900", "5900", "590 1180 11800", 17700, "1000", "1000 770 PDC 6000 5800", "", "", "HY", "PDC")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
                                                    Optional centre As String = "HY", Optional kept As String = "")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
-                                                            "SELECT eno, feehead, amount, strate, DATE_ADD(duedate, INTERVAL 40 DAY), 'PDC', feecategory, favour, refundable, 3, splitid, status " &
-                                                            "FROM dues WHERE eno = @p0 AND clubid = 1 AND @p1", e, kept = "PDC"))
+        Dim pdc = Sub(e As String, now As Boolean) Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
+                                                        "SELECT eno, feehead, amount, strate, DATE_ADD(duedate, INTERVAL 40 DAY), 'PDC', feecategory, favour, refundable, 3, splitid, 'Due' " &
+                                                        "FROM dues WHERE eno = @p0 AND clubid = 1 AND @p1", e, now AndAlso kept = "PDC")
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) pdc(e, admin = ""))
         MiveZa.global1.DEFAULTRCCODE = centre
         For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
             r.Cells(0).Value = Not {CStr(r.Cells(10).Value), CStr(r.Cells(4).Value)}.Contains(kept)
@@ -257,6 +262,7 @@ Public Class PaidTests
             Typed = Function(prompt) admin
             Find(Of Button)(Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single(), "Button3").PerformClick()
             Typed = Nothing
+            pdc(eno, True)
         End If
         Click(enr, "ReplacementToolStripMenuItem")
         Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single()
