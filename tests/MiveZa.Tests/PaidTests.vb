@@ -72,27 +72,39 @@ Public Class PaidTests
         Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND favour = 'FEE FL HDFC'", eno))
     End Sub
 
-    ''' <summary>At centre 50, the first due (11800) split (6000 + 5800, or 5900 + 5900 beside the second due of 5900 in 30 days
-    ''' or of the same day and mode), then, when told, a look-alike second due (11800 in 10 days) split too (5900 + 5900), and
-    ''' only the parts ticked collected: the due split is paid, not the look-alike (of the same favour and category, Fee+Tax the
-    ''' parts' sum or the last split).</summary>
+    ''' <summary>At centre 50, the first due (11800) split in the first two of <paramref name="parts"/> (6000 + 5800, or 5900 +
+    ''' 5900 beside the second due of 5900 in 30 days or of the same day and mode), then, when told, a look-alike second due
+    ''' (11800 in 10 days) split too (5900 + 5900), or the second due (5900 the same day) split in the other two (3000 + 2900
+    ''' after 3000 + 8800: first parts alike, issue 59), and only the parts ticked (of two alike, the last split's) collected:
+    ''' the due split is paid, not the look-alike (of the same favour and category, Fee+Tax the parts' sum or the last split;
+    ''' beside the second due's own split, the first due, left wholly Due); what is then owed collected, enosearch's fee is
+    ''' what was paid.</summary>
     <Theory>
     <InlineData("5900 5900", False, "5900", 30)>
     <InlineData("6000 5800", True, "6000 5800", 10)>
     <InlineData("5900 5900", False, "5900", 0)>
+    <InlineData("3000 8800 3000 2900", False, "3000", 0)>
     Public Sub SplitMoneyPaysTheDueSplitNotALookAlike(parts As String, second As Boolean, ticked As String, day As Integer)
-        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, p = parts.Split(" "c)
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET amount = IF(@p1, 10000, amount), duedate = DATE_ADD(CURDATE(), INTERVAL @p2 DAY) WHERE eno = @p0 AND clubid = 2", e, second, day))
         MiveZa.global1.DEFAULTRCCODE = "50"
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split(" "c)(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
-        If second Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "5900", "5900", 0)
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", p(0), p(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
+        If second OrElse p.Length > 2 Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", If(second, "5900", p(2)), If(second, "5900", p(3)), 0)
         For Each v In ticked.Split(" "c)
-            grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = v AndAlso CStr(r.Cells(9).Value) <> "" AndAlso Not True.Equals(r.Cells(0).Value)).Cells(0).Value = True
+            grid.Rows.Cast(Of DataGridViewRow).OrderByDescending(Function(r) Val(r.Cells(9).Value)).First(Function(r) CStr(r.Cells(10).Value) = v AndAlso CStr(r.Cells(9).Value) <> "" AndAlso Not True.Equals(r.Cells(0).Value)).Cells(0).Value = True
         Next
         CollectTests.Collect(dues)
-        Assert.Equal("Due", Scalar("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno))
-        Assert.Equal(If(second, {"11800"}, {"5900", "5900"}), CollectTests.Listed(enr))
+        Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND clubid = @p1", eno, If(p.Length > 2, 1, 2)))
+        Assert.Equal(If(p.Length > 2, {p(3), "11800"}, If(second, {"11800"}, {"5900", "5900"})), CollectTests.Listed(enr))
+        dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
+            r.Cells(0).Value = True
+        Next
+        CollectTests.Collect(dues)
+        Assert.Empty(CollectTests.Listed(enr))
+        Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
+        Assert.Equal(CInt(basis(0)), CInt(basis(1)))
     End Sub
 
     ''' <summary>With no refundable date, an excess of 590 (or <paramref name="amount"/>: 10 on a part, listed 9; 9 before the
