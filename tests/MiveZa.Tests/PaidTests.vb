@@ -230,9 +230,10 @@ Public Class PaidTests
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
     ''' pair of <paramref name="parts"/> (else two whose Fee+Tax add up to it, ticked together) split in those DDs (or in the mode
     ''' named before a pair, from there on) in turn, in the one screen (issues 51, 55), and enosearch's fee is what was paid;
-    ''' first, at centre 50, the row of the Favour or the rows of the Fee+Tax <paramref name="alone"/> ticked alone: what they
-    ''' were collected for is Paid (a due whose parts are all ticked, whole), no other no-club due, <paramref name="left"/>
-    ''' listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so paid may end 1 over).</summary>
+    ''' first, at centre 50, the row of the Favour or the rows of the Fee+Tax <paramref name="alone"/> (or the parts of the
+    ''' split of that Fee+Tax, where two splits' first parts are alike: issue 59) ticked alone: what they were collected for
+    ''' is Paid (a due whose parts are all ticked, whole), no other no-club due, <paramref name="left"/> listed (a due paid
+    ''' in part keeps its rest rounded: 181 of 1180 for 1000, so paid may end 1 over).</summary>
     <Theory>
     <InlineData("1180", "5900 1180", "7080", "", 18880)>
     <InlineData("", "11800 5900", "17700", "", 17700)>
@@ -252,6 +253,8 @@ Public Class PaidTests
     <InlineData("1180/11800 1175", "5900", "5900", "1175 1180", 17700, "", "1000 180 600 575", "1000 180", "1175", "50")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "1000 770 PDC 6000 5800", "", "", "50", "PDC")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180 11800", 17700, "", "7000 5980 500 90", "", "", "50", "PDC")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "500 90 500 680", "590", "1180", "50")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "500 90 500 680", "1180", "590", "50")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
                                                    Optional centre As String = "HY", Optional kept As String = "")
@@ -286,7 +289,8 @@ Public Class PaidTests
         If owed = "" Then Return
         dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         Dim rows = Function() Find(Of DataGridView)(dues, "dgschol").Rows.Cast(Of DataGridViewRow)()
-        Dim alones = alone.Split(" "c), picked = Function(r As DataGridViewRow) CStr(r.Cells(2).Value) = alone OrElse alones.Contains(CStr(r.Cells(10).Value))
+        Dim alones = alone.Split(" "c), made As New List(Of DataGridViewRow)
+        Dim picked = Function(r As DataGridViewRow) CStr(r.Cells(2).Value) = alone OrElse alones.Contains(CStr(r.Cells(10).Value)) OrElse made.Contains(r)
         Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), todo = pair.ToList(), mode = "DD"
         Do While todo.Count > 1
             If Val(todo(0)) = 0 Then mode = todo(0) : todo.RemoveAt(0)
@@ -297,6 +301,7 @@ Public Class PaidTests
                 rows().First(Function(o) o IsNot row AndAlso Val(o.Cells(10).Value) + Val(row.Cells(10).Value) = sum).Cells(0).Value = True
             End If
             SplitSecondDue(Of MiveZa.collectdues1)(dues, mode, todo(0), todo(1), row.Index)
+            If alones.Contains(CStr(sum)) Then made.AddRange(rows().Skip(rows().Count() - 2))
             todo.RemoveRange(0, 2)
         Loop
         If alone <> "" Then
@@ -307,7 +312,7 @@ Public Class PaidTests
             CollectTests.Collect(dues)
             Assert.Equal(left.Split(" "c), CollectTests.Listed(enr))
             For i = 0 To pair.Length - 2 Step 2
-                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND clubid IS NULL AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
+                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) OrElse alones.Contains(CStr(Val(pair(i)) + Val(pair(i + 1)))) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND clubid IS NULL AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
             Next
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
             Assert.DoesNotContain(rows(), Function(r) picked(r))
