@@ -72,19 +72,23 @@ Public Class PaidTests
         Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND favour = 'FEE FL HDFC'", eno))
     End Sub
 
-    ''' <summary>At centre 50, the first due (11800) split (6000 + 5800, or 5900 + 5900 beside the second due of 5900 in 30 days
-    ''' or of the same day and mode), then, when told, a look-alike second due (11800 in 10 days) split too (5900 + 5900), and
-    ''' only the parts ticked collected: the due split is paid, not the look-alike (of the same favour and category, Fee+Tax the
-    ''' parts' sum or the last split); with <paramref name="closed"/>, the second due (5900, the same day) split in those
-    ''' parts first in a screen left uncollected (Collect Dues opened again) and the first split in three: that split pays
-    ''' nothing (issue 59). What is then owed collected, enosearch's fee is what was paid.</summary>
+    ''' <summary>At centre 50, the first due (11800) split in the first two of <paramref name="parts"/> (6000 + 5800, or 5900 +
+    ''' 5900 beside the second due of 5900 in 30 days or of the same day and mode; a second of parts joined by "+", in those),
+    ''' then, when told, a look-alike second due (11800 in 10 days) split too (5900 + 5900), or the second due (5900 the same
+    ''' day) split in the other two (3000 + 2900 after 3000 + 8800: first parts alike, issue 59), and only the parts ticked
+    ''' (of two alike, the last split's) collected: the due split is paid, not the look-alike (of the same favour and
+    ''' category, Fee+Tax the parts' sum or the last split; beside the second due's own split, the first due, left wholly
+    ''' Due); with <paramref name="closed"/>, the second due split in those parts first in a screen left uncollected (Collect
+    ''' Dues opened again): that split pays nothing (issue 59). What is then owed collected, enosearch's fee is what was
+    ''' paid.</summary>
     <Theory>
     <InlineData("5900 5900", False, "5900", 30)>
     <InlineData("6000 5800", True, "6000 5800", 10)>
     <InlineData("5900 5900", False, "5900", 0)>
-    <InlineData("3000 2900 5900", False, "3000 2900", 0, "3000 2900")>
+    <InlineData("3000 8800 3000 2900", False, "3000", 0)>
+    <InlineData("3000 2900+5900", False, "3000 2900", 0, "3000 2900")>
     Public Sub SplitMoneyPaysTheDueSplitNotALookAlike(parts As String, second As Boolean, ticked As String, day As Integer, Optional closed As String = "")
-        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, p = parts.Split(" "c)
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET amount = IF(@p1, 10000, amount), duedate = DATE_ADD(CURDATE(), INTERVAL @p2 DAY) WHERE eno = @p0 AND clubid = 2", e, second, day))
         MiveZa.global1.DEFAULTRCCODE = "50"
         If closed <> "" Then
@@ -93,14 +97,14 @@ Public Class PaidTests
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         End If
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", parts.Split(" "c)(0), parts.Split({" "c}, 2)(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
-        If second Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "5900", "5900", 0)
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", p(0), p(1).Replace("+"c, " "c), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
+        If second OrElse p.Length > 2 Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", If(second, "5900", p(2)), If(second, "5900", p(3)), 0)
         For Each v In ticked.Split(" "c)
-            grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = v AndAlso CStr(r.Cells(9).Value) <> "" AndAlso Not True.Equals(r.Cells(0).Value)).Cells(0).Value = True
+            grid.Rows.Cast(Of DataGridViewRow).OrderByDescending(Function(r) Val(r.Cells(9).Value)).First(Function(r) CStr(r.Cells(10).Value) = v AndAlso CStr(r.Cells(9).Value) <> "" AndAlso Not True.Equals(r.Cells(0).Value)).Cells(0).Value = True
         Next
         CollectTests.Collect(dues)
-        Assert.Equal("Due", Scalar("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno))
-        Assert.Equal(If(second, {"11800"}, {"5900", "5900"}), CollectTests.Listed(enr))
+        Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND clubid = @p1", eno, If(p.Length > 2, 1, 2)))
+        Assert.Equal(If(p.Length > 2, {p(3), "11800"}, If(second, {"11800"}, {"5900", "5900"})), CollectTests.Listed(enr))
         dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
             r.Cells(0).Value = True
@@ -267,6 +271,8 @@ Public Class PaidTests
     <InlineData("1180", "5900", "5900", "1180 11800", 5900, "", "1000 180 1000 180+10620", "", "", "50", "11800")>
     <InlineData("590", "5900", "5900", "590 1180", 17700, "1000", "1000 770")>
     <InlineData("590", "5900", "5900", "590 1180 11800", 17700, "1000", "1000 770 PDC 6000 5800", "", "", "HY", "PDC")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "500 90 500 680", "590", "1180", "50")>
+    <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "500 90 500 680", "1180", "590", "50")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
                                                    Optional centre As String = "HY", Optional kept As String = "", Optional beside As String = "")
@@ -309,7 +315,8 @@ Public Class PaidTests
         If owed = "" Then Return
         dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         Dim rows = Function() Find(Of DataGridView)(dues, "dgschol").Rows.Cast(Of DataGridViewRow)()
-        Dim alones = alone.Split(" "c), picked = Function(r As DataGridViewRow) CStr(r.Cells(2).Value) = alone OrElse alones.Contains(CStr(r.Cells(10).Value))
+        Dim alones = alone.Split(" "c), made As New List(Of DataGridViewRow)
+        Dim picked = Function(r As DataGridViewRow) CStr(r.Cells(2).Value) = alone OrElse alones.Contains(CStr(r.Cells(10).Value)) OrElse made.Contains(r)
         Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), todo = pair.ToList(), mode = "DD"
         Do While todo.Count > 1
             If Val(todo(0)) = 0 Then mode = todo(0) : todo.RemoveAt(0)
@@ -320,6 +327,7 @@ Public Class PaidTests
                 rows().First(Function(o) o IsNot row AndAlso Val(o.Cells(10).Value) + Val(row.Cells(10).Value) = sum).Cells(0).Value = True
             End If
             SplitSecondDue(Of MiveZa.collectdues1)(dues, mode, todo(0), todo(1).Replace("+"c, " "c), row.Index)
+            If alones.Contains(CStr(sum)) Then made.AddRange(rows().Skip(rows().Count() - 1 - todo(1).Split("+"c).Length))
             todo.RemoveRange(0, 2)
         Loop
         If alone <> "" Then
@@ -330,7 +338,7 @@ Public Class PaidTests
             CollectTests.Collect(dues)
             Assert.Equal(left.Split(" "c), CollectTests.Listed(enr))
             For i = 0 To pair.Length - 2 Step 2
-                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
+                If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) OrElse alones.Contains(CStr(Val(pair(i)) + Val(pair(i + 1)))) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
             Next
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
             Assert.DoesNotContain(rows(), Function(r) picked(r))
