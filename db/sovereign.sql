@@ -3190,10 +3190,11 @@ END $$
 -- that split id, while a part of it stands on the sheet at its place: of the date and mode of one of the club's dues:
 -- a merged club's dues of later dates are split with it; an excess added on it keeps its club on the sheet): a due of
 -- no club that is a row of the split first, then the one of a part's date and mode (its sheet row), then the split's,
--- then the one whose Fee+Tax is their sum, then one of the parts' favour and category, then by date (the open dues of no club of one favour and category are one club here and in the cover). An excess
--- (Add excess: in the club of the row it was added on, a part's with its split group) is paid first when an
--- instrument of its club equals it, else last. Each due is paid at its own rate (a merged club may hold dues of one
--- amount and date at two rates), its tax rounded half to even (g1_tax, as enosearch and Collect Dues).
+-- then the one whose Fee+Tax is their sum, then one of the parts' favour and category, then by date (the open dues of
+-- no club of one favour and category are one club here and in the cover). An excess (Add excess: in the club of the
+-- row it was added on, a part's with its split group) is paid first when an instrument of its club equals it, else last.
+-- Each due is paid at its own rate (a merged club may hold dues of one amount and date at two rates), its tax rounded
+-- half to even (g1_tax, as enosearch and Collect Dues).
 DROP PROCEDURE IF EXISTS g1_paydues $$
 CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
