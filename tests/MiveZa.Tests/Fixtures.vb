@@ -310,10 +310,10 @@ Public Module Fixtures
     End Sub
 
     ''' <summary>Splits the due in the second row (or <paramref name="row"/>) of the screen's dgschol in two (Button5, 2 typed; more
-    ''' when <paramref name="second"/> names several parts): the split screen beside it (<typeparamref name="T"/>) takes a part
-    ''' a row, in the mode, of the first bank and of that amount, and is done (Button6).</summary>
+    ''' when <paramref name="second"/> is amounts joined by "+"): the split screen beside it (<typeparamref name="T"/>) takes a
+    ''' part a row, in the mode, of the first bank and of that amount, and is done (Button6).</summary>
     Public Sub SplitSecondDue(Of T As Form)(screen As Form, mode As String, first As String, second As String, Optional row As Integer = 1)
-        Dim amounts = (first & " " & second).Split(" "c)
+        Dim amounts = (first & "+" & second).Split("+"c)
         Find(Of DataGridView)(screen, "dgschol").Item(0, row).Value = True
         Typed = Function(prompt) CStr(amounts.Length)
         Find(Of Button)(screen, "Button5").PerformClick()

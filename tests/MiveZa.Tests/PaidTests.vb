@@ -97,7 +97,7 @@ Public Class PaidTests
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         End If
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", p(0), p(1).Replace("+"c, " "c), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
+        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", p(0), p(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(8).Value) = "1").Index)
         If second OrElse p.Length > 2 Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", If(second, "5900", p(2)), If(second, "5900", p(3)), 0)
         For Each v In ticked.Split(" "c)
             grid.Rows.Cast(Of DataGridViewRow).OrderByDescending(Function(r) Val(r.Cells(9).Value)).First(Function(r) CStr(r.Cells(10).Value) = v AndAlso CStr(r.Cells(9).Value) <> "" AndAlso Not True.Equals(r.Cells(0).Value)).Cells(0).Value = True
@@ -105,14 +105,20 @@ Public Class PaidTests
         CollectTests.Collect(dues)
         Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND clubid = @p1", eno, If(p.Length > 2, 1, 2)))
         Assert.Equal(If(p.Length > 2, {p(3), "11800"}, If(second, {"11800"}, {"5900", "5900"})), CollectTests.Listed(enr))
-        dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        CollectWhatIsLeft(enr, eno)
+    End Sub
+
+    ''' <summary>Every row the Collect Dues screen in the right pane lists ticked and collected: nothing is left listed, and
+    ''' enosearch's paid is its fee (or up to <paramref name="over"/> more).</summary>
+    Private Shared Sub CollectWhatIsLeft(enr As MiveZa.enrscr1, eno As String, Optional over As Integer = 0)
+        Dim dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
         For Each r As DataGridViewRow In Find(Of DataGridView)(dues, "dgschol").Rows
             r.Cells(0).Value = True
         Next
         CollectTests.Collect(dues)
         Assert.Empty(CollectTests.Listed(enr))
         Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
-        Assert.Equal(CInt(basis(0)), CInt(basis(1)))
+        Assert.InRange(CInt(basis(1)), CInt(basis(0)), CInt(basis(0)) + over)
     End Sub
 
     ''' <summary>With no refundable date, an excess of 590 (or <paramref name="amount"/>: 10 on a part, listed 9; 9 before the
@@ -326,7 +332,7 @@ Public Class PaidTests
                 row = rows().First(Function(r) rows().Any(Function(o) o IsNot r AndAlso Val(o.Cells(10).Value) + Val(r.Cells(10).Value) = sum))
                 rows().First(Function(o) o IsNot row AndAlso Val(o.Cells(10).Value) + Val(row.Cells(10).Value) = sum).Cells(0).Value = True
             End If
-            SplitSecondDue(Of MiveZa.collectdues1)(dues, mode, todo(0), todo(1).Replace("+"c, " "c), row.Index)
+            SplitSecondDue(Of MiveZa.collectdues1)(dues, mode, todo(0), todo(1), row.Index)
             If alones.Contains(CStr(sum)) Then made.AddRange(rows().Skip(rows().Count() - 1 - todo(1).Split("+"c).Length))
             todo.RemoveRange(0, 2)
         Loop
@@ -343,13 +349,7 @@ Public Class PaidTests
             dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
             Assert.DoesNotContain(rows(), Function(r) picked(r))
         End If
-        For Each r In rows()
-            r.Cells(0).Value = True
-        Next
-        CollectTests.Collect(dues)
-        Assert.Empty(CollectTests.Listed(enr))
-        Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
-        Assert.InRange(CInt(basis(1)), CInt(basis(0)), CInt(basis(0)) + If(alone = "", 0, 1))
+        CollectWhatIsLeft(enr, eno, If(alone = "", 0, 1))
     End Sub
 
     ''' <summary>At centre 50 with the first due's club 3 and the second's 1: the first collected, the second split (2900 +
