@@ -3189,10 +3189,12 @@ END $$
 -- excess (a line and its concessions together; a due of no club itself) are a row the split was made of (splits2 of
 -- that split id, while a part of it stands on the sheet at its place: of the date and mode of one of the club's dues:
 -- a merged club's dues of later dates are split with it; an excess added on it keeps its club on the sheet): a due of
--- no club that is a row of the split first, then the one of a part's date and mode (its sheet row), then the split's,
--- then the one whose Fee+Tax is their sum, then one of the parts' favour and category, then by date (the open dues of
--- no club of one favour and category are one club here and in the cover). An excess (Add excess: in the club of the
--- row it was added on, a part's with its split group) is paid first when an instrument of its club equals it, else last.
+-- no club or an Excess that is a row of the split first (an excess row split pays its Excess due, of the row's date,
+-- mode and Fee+Tax; of such rows, the one of the parts' favour and category first), then the one of a part's date and
+-- mode (its sheet row), then the split's, then the one whose Fee+Tax is their sum, then one of the parts' favour and
+-- category, then by date (the open dues of no club of one favour and category are one club here and in the cover).
+-- An excess (Add excess: in the club of the row it was added on, a part's with its split group) is paid first when an
+-- instrument of its club equals it, else last.
 -- Each due is paid at its own rate (a merged club may hold dues of one amount and date at two rates), its tax rounded
 -- half to even (g1_tax, as enosearch and Collect Dues).
 DROP PROCEDURE IF EXISTS g1_paydues $$
@@ -3230,15 +3232,17 @@ BEGIN
                                 AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
                                 + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
                                 AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1)
-                OR d.scholtype LIKE 'Excess%' AND EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid))
+                OR d.scholtype LIKE 'Excess%' AND (EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid)
+                   OR EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+                   AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1)))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
                      MIN(u.mode) AS mode, MIN(u.favour) AS fav, MIN(u.feecategory) AS cat FROM dues u WHERE u.eno = eno
                      AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid, IF(u.clubid IS NULL, CONCAT_WS('/', u.favour, u.feecategory), '')) u
           ON u.clubid <=> d.clubid AND (d.clubid IS NOT NULL OR u.fav <=> d.favour AND u.cat <=> d.feecategory)
         WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-        ORDER BY x.q, d.clubid IS NULL AND EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0
-                   AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
-                   AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1) DESC,
+        ORDER BY x.q, (d.clubid IS NULL OR d.scholtype LIKE 'Excess%') AND EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k
+                   AND s.i = 0 AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+                   AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1) * (1 + (d.favour <=> x.fav AND d.feecategory <=> x.cat)) DESC,
                  IF(d.scholtype LIKE 'Excess%', 2 - 2 * EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 10), 1),
                  EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = u.dt AND n.mode = u.mode) DESC,
