@@ -3240,9 +3240,9 @@ BEGIN
                      AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid, IF(u.clubid IS NULL, CONCAT_WS('/', u.favour, u.feecategory), '')) u
           ON u.clubid <=> d.clubid AND (d.clubid IS NOT NULL OR u.fav <=> d.favour AND u.cat <=> d.feecategory)
         WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
-        ORDER BY x.q, (d.clubid IS NULL OR IFNULL(d.scholtype, '') LIKE 'Excess%') AND EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k
-                   AND s.i = 0 AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
-                   AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1) * (1 + (d.favour <=> x.fav AND d.feecategory <=> x.cat)) DESC,
+        ORDER BY x.q, ((d.clubid IS NULL OR IFNULL(d.scholtype, '') LIKE 'Excess%') AND EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src
+                   AND s.splitid = x.k AND s.i = 0 AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
+                   AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1)) * (1 + (d.favour <=> x.fav AND d.feecategory <=> x.cat)) DESC,
                  IF(d.scholtype LIKE 'Excess%', 2 - 2 * EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 10), 1),
                  EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = u.dt AND n.mode = u.mode) DESC,
