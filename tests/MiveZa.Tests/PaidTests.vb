@@ -188,13 +188,40 @@ Public Class PaidTests
 
     ''' <summary>At centre 50 (no refundable date) an excess of <paramref name="excess"/> (listed as <paramref name="owed"/>)
     ''' added on the first due (11800) and only the due ticked and collected: the excess stays owed, one of 10 too; then 1180
-    ''' added on the second (5900) and only the two excesses collected: they are Paid, the second due stays owed.</summary>
+    ''' added on the second (5900) and only the two excesses collected: they are Paid, the second due stays owed. With
+    ''' <paramref name="parts"/>, at HY, of a plan's dues at 50 % instead (2951 and 1476, as finalised): the excess added on
+    ''' the 2951, then split in the first two parts (the 1476 in the next two), every row collected: every due is Paid, none
+    ''' cut, nothing listed, enosearch's fee is what was paid (issue 62).</summary>
     <Theory>
     <InlineData("590", "590")>
     <InlineData("10", "9")>
-    Public Sub ExcessIsPaidOnlyWhenCollected(excess As String, owed As String)
-        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
-        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e) Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e))
+    <InlineData("590", "", "500 90")>
+    <InlineData("590", "", "500 90 500 976")>
+    <InlineData("590", "", "300 290 500 976")>
+    Public Sub ExcessIsPaidOnlyWhenCollected(excess As String, owed As String, Optional parts As String = "")
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, p = parts.Split(" "c)
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
+                                                     Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e)
+                                                     If parts = "" Then Return
+                                                     Exec("DELETE FROM dues WHERE eno = @p0", e)
+                                                     Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, status) " &
+                                                          "SELECT @p0, IF(a < 0, 'Fifty', NULL), 'TF', a, 18, CURDATE(), 'DD', 'Course Fee', IF(a < 0, 50, NULL), 'FL', c, 'Due' FROM " &
+                                                          "(SELECT 10004 a, 1 c UNION ALL SELECT -5002, 1 UNION ALL SELECT -2501, 1 UNION ALL SELECT 5003, 2 UNION ALL SELECT -2502, 2 UNION ALL SELECT -1250, 2) x", e)
+                                                 End Sub)
+        If parts <> "" Then
+            CollectWithExcess(dues, "2951", excess, "2951 1476 " & parts, True,
+                              Sub()
+                                  For i = 0 To p.Length - 2 Step 2
+                                      Dim sum = Val(p(i)) + Val(p(i + 1))
+                                      SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", p(i), p(i + 1), Find(Of DataGridView)(dues, "dgschol").Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(10).Value) = sum).Index)
+                                  Next
+                              End Sub)
+            Assert.Empty(CollectTests.Listed(enr))
+            Assert.Equal("Paid 7", Scalar("SELECT CONCAT(GROUP_CONCAT(DISTINCT status), ' ', COUNT(*)) FROM dues WHERE eno = @p0", eno))
+            Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
+            Assert.Equal(CInt(basis(0)), CInt(basis(1)))
+            Return
+        End If
         MiveZa.global1.DEFAULTRCCODE = "50"
         CollectWithExcess(dues, "11800", excess, "11800")
         Assert.Equal({owed, "5900"}, CollectTests.Listed(enr))
