@@ -129,7 +129,9 @@ Public Class PaidTests
     ''' elsewhere every row): a part's money pays the due split (a merged row's parts all the dues merged, of both dates), the
     ''' merged row's the dues merged, and the excess is Paid only when collected, one of 10 or less too; what is then owed
     ''' collected, enosearch's fee is what was paid. With <paramref name="other"/>, the PDC of 4720 is there too and, after,
-    ''' the row of those parts' sum (the second due or the PDC) is split in them (issue 55).</summary>
+    ''' the row of those parts' sum (the second due, the PDC or the excess) is split in them (issue 55); an amount "a/b" is
+    ''' an excess of a added on the row of the Fee+Tax b (the second due, then DD today; no PDC), split in them before the
+    ''' row is (issue 62).</summary>
     <Theory>
     <InlineData("HY", "6000", False, "6000 590", "", "Paid")>
     <InlineData("50", "6000", False, "6000 590", "5800 5900", "Paid")>
@@ -146,14 +148,16 @@ Public Class PaidTests
     <InlineData("HY", "6000", True, "", "", "Paid", "590", "3000 2900")>
     <InlineData("50", "6000", True, "6000 5800 590 3000 2900", "4720", "Paid", "590", "3000 2900")>
     <InlineData("HY", "8850", True, "", "", "Paid", "590", "2360 2360")>
+    <InlineData("HY", "2000", True, "", "", "Paid", "4720/5900", "2000 2720")>
+    <InlineData("50", "3000", True, "2000 2720", "5900 11800", "Paid", "4720/5900", "2000 2720")>
     Public Sub ExcessBesideASplitOrMergedRowIsPaidOnlyWhenCollected(centre As String, row As String, before As Boolean, ticked As String, owed As String, excess As String, Optional amount As String = "590", Optional other As String = "")
-        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, first = If(row = "5310", 10620, If(row = "8850", 17700, 11800))
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, first = If(row = "5310", 10620, If(row = "8850", 17700, 11800)), at = amount.Split("/"c)
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
-                                                     Exec("UPDATE dues SET refundable = NULL, mode = IF(@p1 AND clubid = 2, 'PDC', mode) WHERE eno = @p0", e, first < 11800)
+                                                     Exec("UPDATE dues SET refundable = NULL, mode = IF(@p1 AND clubid = 2, 'PDC', mode), duedate = IF(@p2 AND clubid = 2, CURDATE(), duedate) WHERE eno = @p0", e, first < 11800, at.Length > 1)
                                                      Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, splitid, status) " &
                                                           "SELECT eno, ' - Merit', feehead, -1000, strate, duedate, mode, feecategory, 10, favour, clubid, splitid, status FROM dues WHERE eno = @p0 AND clubid = 1 AND @p1", e, first < 11800)
                                                      Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, clubid, splitid, status) " &
-                                                          "SELECT eno, feehead, 4000, strate, DATE_ADD(duedate, INTERVAL 10 DAY), 'PDC', feecategory, favour, 3, splitid, status FROM dues WHERE eno = @p0 AND clubid = 2 AND @p1", e, first > 11800 OrElse other <> "")
+                                                          "SELECT eno, feehead, 4000, strate, DATE_ADD(duedate, INTERVAL 10 DAY), 'PDC', feecategory, favour, 3, splitid, status FROM dues WHERE eno = @p0 AND clubid = 2 AND @p1", e, first > 11800 OrElse other <> "" AndAlso at.Length = 1)
                                                  End Sub)
         MiveZa.global1.DEFAULTRCCODE = centre
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
@@ -162,15 +166,16 @@ Public Class PaidTests
                         Find(Of Button)(dues, "Button6").PerformClick()
                     End Sub
         If first > 11800 Then merge()
-        CollectWithExcess(dues, If(before, CStr(first), row), amount, ticked, before,
+        CollectWithExcess(dues, If(at.Length > 1, at(1), If(before, CStr(first), row)), at(0), ticked, before,
                           Sub()
+                              Dim o = other.Split(" "c), split = Sub() SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", o(0), o(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(10).Value) = Val(o(0)) + Val(o(1))).Index)
+                              If at.Length > 1 Then split()
                               If row = "17700" Then
                                   merge()
                               Else
                                   SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", row, CStr(first - Val(row)), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(10).Value) = CStr(first)).Index)
                               End If
-                              Dim o = other.Split(" "c)
-                              If other <> "" Then SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", o(0), o(1), grid.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(10).Value) = Val(o(0)) + Val(o(1))).Index)
+                              If other <> "" AndAlso at.Length = 1 Then split()
                           End Sub)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(excess, Scalar("SELECT status FROM dues WHERE eno = @p0 AND scholtype = 'Excess'", eno))
