@@ -52,24 +52,51 @@ Public Class PaidTests
 
     ''' <summary>At centre 50 with a due equal to the second (5900, same date and mode) but in favour of HDFC and of the lower
     ''' club: the second split in two, and only the first due and the 2900 part ticked and collected. 3000 of the split due
-    ''' and the HDFC due stay owed, nothing of the HDFC due Paid.</summary>
-    <Fact>
-    Public Sub SplitDuePartlyCollectedKeepsTheRestOwed()
-        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+    ''' and the HDFC due stay owed, nothing of the HDFC due Paid. Or (issue 62) with the finalised dues of a <paramref name="plan"/>
+    ''' (TF 10004 and 5003 at 50 %: 2951 and 1476; TF 11947 and 3585 at 70 %: 1269 and 381) and an excess of 590 added on the
+    ''' first, the row of each pair of <paramref name="parts"/>' sum split in them in turn (the excess last), and only the rows
+    ''' of the Fee+Tax <paramref name="ticked"/> (of the excess's split) collected: <paramref name="owed"/> listed, the excess
+    ''' Paid (in part: 90 stays owed), no other due cut. What is then owed collected, enosearch's fee is what was paid.</summary>
+    <Theory>
+    <InlineData("", "2900 3000", "11800 2900", "3000 5900", "Due")>
+    <InlineData("Fifty 10004 -5002 -2501 5003 -2502 -1250", "500 976 500 90", "500 90", "1476 2951", "Paid")>
+    <InlineData("Fifty 10004 -5002 -2501 5003 -2502 -1250", "500 90", "2951 500 90", "1476", "Paid")>
+    <InlineData("Seventy 11947 -8363 -2509 3585 -2510 -752", "500 769 500 90", "500 90", "381 1269", "Paid")>
+    <InlineData("Fifty 10004 -5002 -2501 5003 -2502 -1250", "500 90", "2951 500", "90 1476", "Due,Paid")>
+    Public Sub SplitDuePartlyCollectedKeepsTheRestOwed(plan As String, parts As String, ticked As String, owed As String, status As String)
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, a = plan.Split(" "c), p = parts.Split(" "c)
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
                                                      Exec("UPDATE dues SET clubid = 3 WHERE eno = @p0 AND clubid = 2", e)
                                                      Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
-                                                          "SELECT eno, feehead, amount, strate, duedate, mode, feecategory, 'FEE FL HDFC', refundable, 2, 0, status FROM dues WHERE eno = @p0 AND clubid = 3", e)
+                                                          "SELECT eno, feehead, amount, strate, duedate, mode, feecategory, 'FEE FL HDFC', refundable, 2, 0, status FROM dues WHERE eno = @p0 AND clubid = 3 AND @p1 = ''", e, plan)
+                                                     Exec("DELETE FROM dues WHERE eno = @p0 AND @p1 <> ''", e, plan)
+                                                     For i = 1 To a.Length - 1
+                                                         Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, status) VALUES " &
+                                                              "(@p0, IF(@p1 < 0, @p2, NULL), 'TF', @p1, 18, CURDATE(), 'DD', 'Course Fee', IF(@p1 < 0, IF(@p2 = 'Fifty', 50, 70), NULL), 'FL', @p3, 'Due')", e, Val(a(i)), a(0), If(i < 4, 1, 2))
+                                                     Next
                                                  End Sub)
         MiveZa.global1.DEFAULTRCCODE = "50"
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
-        SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", "2900", "3000", grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(8).Value) = "3").Index)
-        For Each r As DataGridViewRow In grid.Rows
-            r.Cells(0).Value = {"11800", "2900"}.Contains(CStr(r.Cells(10).Value))
+        If plan <> "" Then
+            grid.Item(0, 0).Value = True
+            Typed = Function(prompt) "590"
+            Find(Of Button)(dues, "Button3").PerformClick()
+            Typed = Nothing
+            For Each r As DataGridViewRow In grid.Rows
+                r.Cells(0).Value = False
+            Next
+        End If
+        For i = 0 To p.Length - 1 Step 2
+            Dim sum = Val(p(i)) + Val(p(i + 1))
+            SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", p(i), p(i + 1), grid.Rows.Cast(Of DataGridViewRow).Last(Function(r) Val(r.Cells(10).Value) = sum).Index)
+        Next
+        For Each v In ticked.Split(" "c)
+            grid.Rows.Cast(Of DataGridViewRow).OrderByDescending(Function(r) Val(r.Cells(9).Value)).First(Function(r) CStr(r.Cells(10).Value) = v).Cells(0).Value = True
         Next
         CollectTests.Collect(dues)
-        Assert.Equal({"3000", "5900"}, CollectTests.Listed(enr))
-        Assert.Equal("Due", Scalar("SELECT GROUP_CONCAT(DISTINCT status) FROM dues WHERE eno = @p0 AND favour = 'FEE FL HDFC'", eno))
+        Assert.Equal(owed.Split(" "c), CollectTests.Listed(enr))
+        Assert.Equal(status, Scalar("SELECT GROUP_CONCAT(DISTINCT status ORDER BY status) FROM dues WHERE eno = @p0 AND (favour = 'FEE FL HDFC' OR scholtype = 'Excess')", eno))
+        CollectWhatIsLeft(enr, eno)
     End Sub
 
     ''' <summary>At centre 50, the first due (11800) split in the first two of <paramref name="parts"/> (6000 + 5800, or 5900 +
