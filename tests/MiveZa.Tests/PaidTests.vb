@@ -243,14 +243,17 @@ Public Class PaidTests
     ''' of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no
     ''' others (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
-    ''' pair of <paramref name="parts"/> (else two whose Fee+Tax add up to it, ticked together, of two favours too) split in
-    ''' those DDs (or in the mode named before a pair, from there on; a pair's second of parts joined by "+", in those) in turn,
-    ''' in the one screen (issues 51, 55; 59: a no-club row split first in parts that begin as the club row's), and
-    ''' enosearch's fee is what was paid; first, at centre 50, the row of the Favour or the rows of the Fee+Tax
-    ''' <paramref name="alone"/> ticked alone: what they were collected for is Paid (a due whose parts are all ticked, whole), no
-    ''' other no-club due, <paramref name="left"/> listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so
-    ''' paid may end 1 over). With <paramref name="beside"/>, dues of those Fee+Tax (DD today, clubs 3, 4 …, of no club when
-    ''' marked "/") are added after the first collection: the split Replacement keeps pays none of them (issue 59).</summary>
+    ''' pair of <paramref name="parts"/> (of the Favour <paramref name="alone"/> first; else two whose Fee+Tax add up to it,
+    ''' ticked together, of two favours too) split in those DDs (or in the mode named before a pair, from there on; a pair's
+    ''' second of parts joined by "+", in those) in turn, in the one screen (issues 51, 55; 59: a no-club row split first in
+    ''' parts that begin as the club row's), and enosearch's fee is what was paid; first, at centre 50, the rows of the Favour
+    ''' or of the Fee+Tax <paramref name="alone"/> ticked alone: what they were collected for is Paid (a due whose parts are all
+    ''' ticked, whole; every due of the Favour), no other no-club due (issue 62: nor a look-alike of another favour),
+    ''' <paramref name="left"/> listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so paid may end 1
+    ''' over). With <paramref name="beside"/>, dues of those Fee+Tax (DD today, clubs 3, 4 …, of no club when marked "/") are
+    ''' added after the first collection: the split Replacement keeps pays none of them (issue 59). With
+    ''' <paramref name="closed"/>, the row of those parts' sum (not of the Favour alone) is split in them first in a screen left
+    ''' uncollected (Collect Dues opened again).</summary>
     <Theory>
     <InlineData("1180", "5900 1180", "7080", "", 18880)>
     <InlineData("", "11800 5900", "17700", "", 17700)>
@@ -279,9 +282,11 @@ Public Class PaidTests
     <InlineData("590", "5900", "5900", "590 1180 11800", 17700, "1000", "1000 770 PDC 6000 5800", "", "", "HY", "PDC")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "500 90 500 680", "590", "1180", "50")>
     <InlineData("1180/11800 590", "5900", "5900", "590 1180", 17700, "", "500 90 500 680", "1180", "590", "50")>
+    <InlineData("1180", "5900", "5900", "1180 1180", 17700, "1000", "1000 180", "FEE FL DBS", "1180", "50")>
+    <InlineData("1180", "5900", "5900", "1180 1180", 17700, "1000", "1000 180", "FEE FL DBS", "1180", "50", "", "", "1000 180")>
     Public Sub ExcessCollectedByAReplacementIsPaid(excesses As String, ticked As String, amount As String, owed As String, paid As Integer,
                                                    Optional admin As String = "", Optional parts As String = "", Optional alone As String = "", Optional left As String = "",
-                                                   Optional centre As String = "HY", Optional kept As String = "", Optional beside As String = "")
+                                                   Optional centre As String = "HY", Optional kept As String = "", Optional beside As String = "", Optional closed As String = "")
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim pdc = Sub(e As String, now As Boolean) Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
                                                         "SELECT eno, feehead, amount, strate, DATE_ADD(duedate, INTERVAL 40 DAY), 'PDC', feecategory, favour, refundable, 3, splitid, 'Due' " &
@@ -324,10 +329,16 @@ Public Class PaidTests
         Dim alones = alone.Split(" "c), made As New List(Of DataGridViewRow)
         Dim picked = Function(r As DataGridViewRow) CStr(r.Cells(2).Value) = alone OrElse alones.Contains(CStr(r.Cells(10).Value)) OrElse made.Contains(r)
         Dim pair = parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), todo = pair.ToList(), mode = "DD"
+        If closed <> "" Then
+            Dim c = closed.Split(" "c)
+            SplitSecondDue(Of MiveZa.collectdues1)(dues, "DD", c(0), c(1), rows().First(Function(r) Val(r.Cells(10).Value) = Val(c(0)) + Val(c(1)) AndAlso CStr(r.Cells(2).Value) <> alone).Index)
+            Click(enr, "CollectDuesToolStripMenuItem")
+            dues = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues)().Single()
+        End If
         Do While todo.Count > 1
             If Val(todo(0)) = 0 Then mode = todo(0) : todo.RemoveAt(0)
             Dim sum = Val(todo(0)) + todo(1).Split("+"c).Sum(Function(v) Val(v))
-            Dim row = rows().FirstOrDefault(Function(r) Val(r.Cells(10).Value) = sum)
+            Dim row = rows().OrderBy(Function(r) CStr(r.Cells(2).Value) <> alone).FirstOrDefault(Function(r) Val(r.Cells(10).Value) = sum)
             If row Is Nothing Then
                 row = rows().First(Function(r) rows().Any(Function(o) o IsNot r AndAlso Val(o.Cells(10).Value) + Val(r.Cells(10).Value) = sum))
                 rows().First(Function(o) o IsNot row AndAlso Val(o.Cells(10).Value) + Val(row.Cells(10).Value) = sum).Cells(0).Value = True
@@ -343,6 +354,7 @@ Public Class PaidTests
             Next
             CollectTests.Collect(dues)
             Assert.Equal(left.Split(" "c), CollectTests.Listed(enr))
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM dues WHERE eno = @p0 AND favour = @p1 AND IFNULL(status, '') <> 'Paid'", eno, alone)))
             For i = 0 To pair.Length - 2 Step 2
                 If alones.Contains(pair(i)) AndAlso alones.Contains(pair(i + 1)) OrElse alones.Contains(CStr(Val(pair(i)) + Val(pair(i + 1)))) Then Assert.Equal("Paid", Scalar("SELECT MAX(status) FROM dues WHERE eno = @p0 AND amount * (100 + strate) = @p1 * 100", eno, Val(pair(i)) + Val(pair(i + 1))))
             Next
