@@ -64,16 +64,12 @@ Public Class PaidTests
     <InlineData("Seventy 11947 -8363 -2509 3585 -2510 -752", "500 769 500 90", "500 90", "381 1269", "Paid")>
     <InlineData("Fifty 10004 -5002 -2501 5003 -2502 -1250", "500 90", "2951 500", "90 1476", "Due,Paid")>
     Public Sub SplitDuePartlyCollectedKeepsTheRestOwed(plan As String, parts As String, ticked As String, owed As String, status As String)
-        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, a = plan.Split(" "c), p = parts.Split(" "c)
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing, p = parts.Split(" "c)
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
                                                      Exec("UPDATE dues SET clubid = 3 WHERE eno = @p0 AND clubid = 2", e)
                                                      Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) " &
-                                                          "SELECT eno, feehead, amount, strate, duedate, mode, feecategory, 'FEE FL HDFC', refundable, 2, 0, status FROM dues WHERE eno = @p0 AND clubid = 3 AND @p1 = ''", e, plan)
-                                                     Exec("DELETE FROM dues WHERE eno = @p0 AND @p1 <> ''", e, plan)
-                                                     For i = 1 To a.Length - 1
-                                                         Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, status) VALUES " &
-                                                              "(@p0, IF(@p1 < 0, @p2, NULL), 'TF', @p1, 18, CURDATE(), 'DD', 'Course Fee', IF(@p1 < 0, IF(@p2 = 'Fifty', 50, 70), NULL), 'FL', @p3, 'Due')", e, Val(a(i)), a(0), If(i < 4, 1, 2))
-                                                     Next
+                                                          "SELECT eno, feehead, amount, strate, duedate, mode, feecategory, 'FEE FL HDFC', refundable, 2, 0, status FROM dues WHERE eno = @p0 AND clubid = 3", e)
+                                                     If plan <> "" Then FinalisedDues(e, plan)
                                                  End Sub)
         MiveZa.global1.DEFAULTRCCODE = "50"
         Dim grid = Find(Of DataGridView)(dues, "dgschol")
@@ -97,6 +93,18 @@ Public Class PaidTests
         Assert.Equal(owed.Split(" "c), CollectTests.Listed(enr))
         Assert.Equal(status, Scalar("SELECT GROUP_CONCAT(DISTINCT status ORDER BY status) FROM dues WHERE eno = @p0 AND (favour = 'FEE FL HDFC' OR scholtype = 'Excess')", eno))
         CollectWhatIsLeft(enr, eno)
+    End Sub
+
+    ''' <summary>The enrolment's dues replaced by a plan's as the calculator finalises them (<paramref name="plan"/>: the
+    ''' concessions' name, Fifty at 50 % or Seventy at 70 %, then the lines, three a club: TF, DD today at 18 %, favour FL,
+    ''' Course Fee).</summary>
+    Private Shared Sub FinalisedDues(eno As String, plan As String)
+        Dim a = plan.Split(" "c)
+        Exec("DELETE FROM dues WHERE eno = @p0", eno)
+        For i = 1 To a.Length - 1
+            Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, status) VALUES " &
+                 "(@p0, IF(@p1 < 0, @p2, NULL), 'TF', @p1, 18, CURDATE(), 'DD', 'Course Fee', IF(@p1 < 0, IF(@p2 = 'Fifty', 50, 70), NULL), 'FL', @p3, 'Due')", eno, Val(a(i)), a(0), If(i < 4, 1, 2))
+        Next
     End Sub
 
     ''' <summary>At centre 50, the first due (11800) split in the first two of <paramref name="parts"/> (6000 + 5800, or 5900 +
@@ -234,11 +242,7 @@ Public Class PaidTests
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing, p = parts.Split(" "c)
         Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
                                                      Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0", e)
-                                                     If parts = "" Then Return
-                                                     Exec("DELETE FROM dues WHERE eno = @p0", e)
-                                                     Exec("INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, clubid, status) " &
-                                                          "SELECT @p0, IF(a < 0, 'Fifty', NULL), 'TF', a, 18, CURDATE(), 'DD', 'Course Fee', IF(a < 0, 50, NULL), 'FL', c, 'Due' FROM " &
-                                                          "(SELECT 10004 a, 1 c UNION ALL SELECT -5002, 1 UNION ALL SELECT -2501, 1 UNION ALL SELECT 5003, 2 UNION ALL SELECT -2502, 2 UNION ALL SELECT -1250, 2) x", e)
+                                                     If parts <> "" Then FinalisedDues(e, "Fifty 10004 -5002 -2501 5003 -2502 -1250")
                                                  End Sub)
         If parts <> "" Then
             CollectWithExcess(dues, "2951", excess, "2951 1476 " & parts, True,
