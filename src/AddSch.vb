@@ -16,7 +16,7 @@ Public Class AddSch
             ssqlparam2(0).Direction = Data.ParameterDirection.Input
             ' Spaces are stripped from name and PIN for the duplicate check only; the insert below
             ' keeps the name's spaces.
-            ssqlparam2(0).Value = Replace(Replace(tname.Text, " ", ""), "'", "''")
+            ssqlparam2(0).Value = Replace(tname.Text, " ", "")
             ssqlparam2(1) = New System.Data.SqlClient.SqlParameter("@pin", System.Data.SqlDbType.NVarChar, 50)
             ssqlparam2(1).Direction = Data.ParameterDirection.Input
             ssqlparam2(1).Value = Replace(Replace(spin.Text, " ", ""), "'", "''")
@@ -32,18 +32,18 @@ Public Class AddSch
             Dim ssqlparam1(8) As System.Data.SqlClient.SqlParameter
             ssqlparam1(0) = New System.Data.SqlClient.SqlParameter("@sch", System.Data.SqlDbType.NVarChar, 500)
             ssqlparam1(0).Direction = Data.ParameterDirection.Input
-            ssqlparam1(0).Value = Replace(tname.Text, "'", "''")
+            ssqlparam1(0).Value = tname.Text
             ssqlparam1(1) = New System.Data.SqlClient.SqlParameter("@add", System.Data.SqlDbType.VarChar, 500)
             ssqlparam1(1).Direction = Data.ParameterDirection.Input
             ' Empty fields are sent as DBNull so the procedure gets NULL, not an empty string.
-            If taddress.Text = "" Then ssqlparam1(1).Value = DBNull.Value Else ssqlparam1(1).Value = Replace(taddress.Text.ToString, "'", "''")
+            If taddress.Text = "" Then ssqlparam1(1).Value = DBNull.Value Else ssqlparam1(1).Value = taddress.Text.ToString
 
             ssqlparam1(2) = New System.Data.SqlClient.SqlParameter("@city", System.Data.SqlDbType.NVarChar, 100)
             ssqlparam1(2).Direction = Data.ParameterDirection.Input
-            If cmbcity.Text = "" Then ssqlparam1(2).Value = DBNull.Value Else ssqlparam1(2).Value = Replace(cmbcity.Text, "'", "''")
+            If cmbcity.Text = "" Then ssqlparam1(2).Value = DBNull.Value Else ssqlparam1(2).Value = cmbcity.Text
             ssqlparam1(3) = New System.Data.SqlClient.SqlParameter("@state", System.Data.SqlDbType.NVarChar, 100)
             ssqlparam1(3).Direction = Data.ParameterDirection.Input
-            If cmbstate.Text = "" Then ssqlparam1(3).Value = DBNull.Value Else ssqlparam1(3).Value = Replace(cmbstate.Text, "'", "''")
+            If cmbstate.Text = "" Then ssqlparam1(3).Value = DBNull.Value Else ssqlparam1(3).Value = cmbstate.Text
             ssqlparam1(4) = New System.Data.SqlClient.SqlParameter("@country", System.Data.SqlDbType.NVarChar, 500)
             ssqlparam1(4).Direction = Data.ParameterDirection.Input
             If tcountry.Text = "" Then ssqlparam1(4).Value = DBNull.Value Else ssqlparam1(4).Value = Trim(tcountry.Text)
@@ -122,7 +122,7 @@ Public Class AddSch
                 Dim ssqlparam2(1) As System.Data.SqlClient.SqlParameter
                 ssqlparam2(0) = New System.Data.SqlClient.SqlParameter("@sch", System.Data.SqlDbType.NVarChar, 500)
                 ssqlparam2(0).Direction = Data.ParameterDirection.Input
-                ssqlparam2(0).Value = Replace(Replace(tname.Text, " ", ""), "'", "''")
+                ssqlparam2(0).Value = Replace(tname.Text, " ", "")
                 ssqlparam2(1) = New System.Data.SqlClient.SqlParameter("@pin", System.Data.SqlDbType.NVarChar, 50)
                 ssqlparam2(1).Direction = Data.ParameterDirection.Input
                 ssqlparam2(1).Value = Replace(Replace(spin.Text, " ", ""), "'", "''")

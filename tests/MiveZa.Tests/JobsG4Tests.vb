@@ -795,6 +795,24 @@ Public Class JobsG4Tests
     End Sub
 
     <Fact>
+    Public Sub RegistrationAddsASchoolWithAnApostropheOnce()
+        Dim name = Unique("St. Mary's ")
+        Dim reg = OpenItem("NewToolStripMenuItem")
+        Find(Of RadioButton)(reg, "optFresh").Checked = True
+        Find(Of Button)(reg, "btnGo").PerformClick()
+        For i = 1 To 2
+            Find(Of Button)(reg, "btnAddSchool").PerformClick()
+            Dim add = Application.OpenForms.OfType(Of MiveZa.AddSch).Single()
+            Find(Of TextBox)(add, "tname").Text = name
+            Find(Of TextBox)(add, "spin").Text = "560001"
+            Find(Of Button)(add, "OK_Button").PerformClick()
+            If i = 2 Then add.Close()
+        Next
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM schools WHERE schoolname = @p0", name))
+        Assert.Equal("This school name already found", Messages.Last())
+    End Sub
+
+    <Fact>
     Public Sub EditDetailsLoadsTheStudentAndFindsTheSchool()
         Dim eno = Student()
         Dim school = "Cedar Grove " & eno.Substring(eno.Length - 8)
