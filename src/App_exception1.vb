@@ -60,14 +60,14 @@ Public Class App_exception1
     ''' rebuilt many times per repaint.
     ''' </summary>
     Private Sub dgschol_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgschol.CellFormatting
-        Dim dues As Integer = 0
-        Dim col As Integer = 0
+        Dim dues As Decimal = 0
+        Dim col As Decimal = 0
         For k As System.Int16 = 0 To dgschol.Rows.Count - 1
             ' Columns are read by position: index 5 holds dues and 6 collections. A row with both
             ' filled counts only as a due; a row with both empty is neither counted nor coloured.
             If dgschol.Item(5, k).Value.ToString() = "" = False Then
-                ' Val reads the leading number and gives 0 for text; the Double sum is rounded to
-                ' Integer at each addition, so "10.5" adds 10.
+                ' Val reads the leading number and gives 0 for text; fractional parts are kept
+                ' in the sum, so "10.5" adds 10.5.
                 dues = dues + Val(dgschol.Item(5, k).Value.ToString())
                 dgschol.Rows(k).DefaultCellStyle.BackColor = Color.Yellow
             ElseIf dgschol.Item(6, k).Value.ToString() = "" = False Then
@@ -82,7 +82,7 @@ Public Class App_exception1
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Totals cover every row, hidden or not, so the labels read the same under all three
         ' filters.
-        Dim dues As Integer = 0 : Dim col As Integer = 0
+        Dim dues As Decimal = 0 : Dim col As Decimal = 0
         dgschol.DataSource = dts
         dgschol.Refresh()
         ' Clearing the current cell first avoids the exception the grid raises when the row
@@ -103,7 +103,7 @@ Public Class App_exception1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim dues As Integer = 0 : Dim col As Integer = 0
+        Dim dues As Decimal = 0 : Dim col As Decimal = 0
         dgschol.DataSource = dts
         dgschol.Refresh()
         dgschol.CurrentCell = Nothing
@@ -121,7 +121,7 @@ Public Class App_exception1
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim dues As Integer = 0 : Dim col As Integer = 0
+        Dim dues As Decimal = 0 : Dim col As Decimal = 0
         dgschol.DataSource = dts
         dgschol.Refresh()
         dgschol.CurrentCell = Nothing
