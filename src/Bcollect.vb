@@ -45,7 +45,7 @@ Public Class Bcollect
         Dim en0 = ""
         Dim en1 = ""
         Dim dtt As New DataTable
-        Dim sw As System.IO.StreamWriter
+        Dim sw As System.IO.StreamWriter = Nothing
         ' If either box is empty both checks are skipped, and the empty strings go to the
         ' procedure as dates. The hint "ddMMyyyy" is not empty and fails the parse instead.
         If (t_date1.Text <> "" And t_date2.Text <> "") Then
@@ -88,6 +88,8 @@ Public Class Bcollect
                 dtt = global1.enrcheck2("sp_BankReconcilation_J", sqlParameter0)
             ElseIf butt = 2 Then
                 dtt = global1.enrcheck2("missingneft", sqlParameter0)
+            Else
+                Return
             End If
             DataGridView1.DataSource = dtt
         Catch vdfvd As Exception
@@ -97,6 +99,7 @@ Public Class Bcollect
         Dim mypath = System.IO.Path.GetTempPath
         ' Strips a "file:\" prefix so the string can be used as a plain folder path.
         mypath = Replace(mypath, "file:\", "")
+        Try
         If butt = 1 Then
             sw = New System.IO.StreamWriter(mypath & "Bconcile.xls")
         ElseIf butt = 2 Then
@@ -125,7 +128,12 @@ Public Class Bcollect
             Next
             sw.WriteLine()
         Next
-        sw.Close()
+        Catch ioe As Exception
+            MsgBox(ioe.Message)
+            Return
+        Finally
+            If sw IsNot Nothing Then sw.Close()
+        End Try
         Button3.Enabled = True
     End Sub
 
@@ -231,6 +239,7 @@ Public Class Bcollect
             dtt = global1.enrcheck2("missingneft", sqlParameter0)
             ' The grid may still hold the columns of the collections view, so they are cleared
             ' before the eleven fixed columns are built.
+            DataGridView1.DataSource = Nothing
             DataGridView1.Columns.Clear()
             DataGridView1.Rows.Clear()
 

@@ -469,6 +469,42 @@ Public Class G3Tests
     End Sub
 
     <Fact>
+    Public Sub BankReconciliationShowsTheMissingNeftsAfterTheCollections()
+        SignIn()
+        Dim req = Unique("REQ")
+        Query("INSERT INTO neftrequests (Req_id, Appl_user_id, Req_dtls, Stts_flg, Corp_code, Err_cd, Err_desc, Req_dt_time, Amount, Infosenton, accountno, utr) " &
+              "VALUES (@p0, 'AXIS', 'credit', 'F', '1001', 'E12', 'Timeout', NOW(), 9000, NOW(), @p1, @p2)", req, "1001" & req, "U" & req)
+        Dim f As New MiveZa.Bcollect
+        f.Show()
+        Pump()
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "Button2").PerformClick()
+        Find(Of Button)(f, "Button4").PerformClick()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim shown = grid.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells(1).Value) = req)
+        f.Close()
+        Assert.DoesNotContain("Fill Table Error", Messages)
+        Assert.True(shown)
+    End Sub
+
+    <Fact>
+    Public Sub BankReconciliationDownloadWaitsForAView()
+        SignIn()
+        Dim f As New MiveZa.Bcollect
+        f.Show()
+        Pump()
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Dim open = Find(Of Button)(f, "Button3").Enabled
+        f.Close()
+        Assert.False(open)
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
     Public Sub VerifyBankCorrectsTheInstrumentOfABankLine()
         SignIn()
         Dim txn = Unique("AX")
