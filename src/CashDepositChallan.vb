@@ -28,20 +28,22 @@ Public Class CashDepositChallan
     End Sub
     Public Shared Sub GenPDF(ByVal FileNam, ByVal AccountNo, ByVal Amt, ByVal AmtInWords)
         Dim strPDF As String
+        Dim r As PdfReader = Nothing
+        Dim filstrm As FileStream = Nothing
         Try
             strPDF = Directory.GetCurrentDirectory + "\" + FileNam + ".pdf"
 
             ' The timestamp gives each generated slip its own temp file name, so a copy still open
             ' in a viewer is not overwritten.
-            Dim strFileNama As String = Now.ToString("ddMMyyhhmmsss")
+            Dim strFileNama As String = Now.ToString("ddMMyyHHmmsss")
 
             Dim strCopy As String = Path.GetTempPath + (FileNam + "_" + strFileNama + ".pdf")
-            Dim r As New PdfReader(strPDF)
+            r = New PdfReader(strPDF)
             ' The new document takes page 1's size so the fixed text coordinates line up with the
             ' template.
             Dim pagesize = r.GetPageSizeWithRotation(1)
             Dim document As New Document(pagesize)
-            Dim filstrm As New FileStream(strCopy, FileMode.Create, FileAccess.Write)
+            filstrm = New FileStream(strCopy, FileMode.Create, FileAccess.Write)
             Dim writer As PdfWriter = PdfWriter.GetInstance(document, filstrm)
             document.Open()
             Dim cb As PdfContentByte = writer.DirectContent
@@ -72,7 +74,7 @@ Public Class CashDepositChallan
             cb.EndText()
 
             Dim page As PdfImportedPage = writer.GetImportedPage(r, 1)
-            cb.AddTemplate(page, 0, 0)
+            writer.DirectContentUnder.AddTemplate(page, 0, 0)
 
             document.Close()
             filstrm.Close()
@@ -87,6 +89,9 @@ Public Class CashDepositChallan
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If filstrm IsNot Nothing Then filstrm.Close()
+            If r IsNot Nothing Then r.Close()
         End Try
 
 
@@ -149,9 +154,14 @@ Public Class CashDepositChallan
             If strgate = "Y" Then
                 AccountNo = txtAcNo.Text.ToString
                 Amt = txtAmt.Text.ToString
-                ' The amount holds digits only, because of the KeyPress filter, so it converts as
-                ' whole rupees with no decimals or sign.
-                AmtInWords = ConNoToNum.NumberToText(Convert.ToInt64(Amt))
+                ' The KeyPress filter admits digits only, but pasted text can bypass it, so the amount
+                ' is parsed as whole rupees before it is converted.
+                Dim amtValue As Long
+                If Not Long.TryParse(txtAmt.Text.ToString, amtValue) Then
+                    MsgBox("Invalid inputs. Check your amount")
+                    Exit Sub
+                End If
+                AmtInWords = ConNoToNum.NumberToText(amtValue)
                 ' FileNam picks the template file, which must exist in the working directory as
                 ' FileNam + ".pdf".
                 If cmbAccountCat.Text.ToString.Contains("SOLRENOR Ltd") Then
