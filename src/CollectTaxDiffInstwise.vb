@@ -262,13 +262,13 @@ Public Class CollectTaxDiffInstwise
         Dim c As Integer = dgschol1.CurrentCell.ColumnIndex
         rowval = dgschol1.CurrentCell.RowIndex
         Select Case c
-            Case 5
+            Case 11
                 Dim a As Integer = 0
                 Dim i As Integer
                 For i = 0 To dgschol1.RowCount - 1
-                    If dgschol1.Item(5, i).Value <> Nothing Then
-                        If dgschol1.Item(5, i).Value.ToString() <> "" And ((dgschol1.Item(5, i).Value >= dgschol1.Item(1, i).Value And dgschol1.Item(5, i).Value <= (dgschol1.Item(1, i).Value + 10)) Or (dgschol1.Item(5, i).Value <= dgschol1.Item(1, i).Value And dgschol1.Item(5, i).Value >= (dgschol1.Item(1, i).Value - 10))) Then
-                            a += Val(dgschol1.Item(5, i).Value.ToString())
+                    If dgschol1.Item(11, i).Value <> Nothing Then
+                        If dgschol1.Item(11, i).Value.ToString() <> "" And ((Val(dgschol1.Item(11, i).Value) >= Val(dgschol1.Item(3, i).Value) And Val(dgschol1.Item(11, i).Value) <= (Val(dgschol1.Item(3, i).Value) + 10)) Or (Val(dgschol1.Item(11, i).Value) <= Val(dgschol1.Item(3, i).Value) And Val(dgschol1.Item(11, i).Value) >= (Val(dgschol1.Item(3, i).Value) - 10))) Then
+                            a += Val(dgschol1.Item(11, i).Value.ToString())
                         Else
                             MsgBox("Amount Mismatch")
                             Exit Select
@@ -314,7 +314,7 @@ Public Class CollectTaxDiffInstwise
             Case 14
                 ' This only warns. The value is padded or cut to six characters later, in
                 ' checkvalidity.
-                If dgschol1.Item(14, rowval).Value.ToString.Length <> 6 Then
+                If dgschol1.Item(14, rowval).Value IsNot Nothing AndAlso dgschol1.Item(14, rowval).Value.ToString.Length <> 6 Then
                     MsgBox("Please enter 6 digits Instrument No")
                 Else
                 End If
@@ -348,6 +348,7 @@ Public Class CollectTaxDiffInstwise
         a = checkvalidity()
         If a <> "0" Then
             MsgBox(a)
+            Button2.Enabled = True
         Else
             Try
                 Dim b = savepaymentsn()
@@ -358,6 +359,7 @@ Public Class CollectTaxDiffInstwise
                         MsgBox("Please check amount entry. Tolerence is Rs.10.00 only")
                     End If
                     MsgBox(b)
+                    Button2.Enabled = True
                     Exit Sub
                 Else
                     MsgBox("Successfully Inserted! " & vbCrLf & "Thanks")
@@ -367,6 +369,7 @@ Public Class CollectTaxDiffInstwise
 
             Catch ex As Exception
                 MsgBox("Error in submission")
+                Button2.Enabled = True
             End Try
 
         End If
@@ -407,15 +410,15 @@ Public Class CollectTaxDiffInstwise
                                     er = er + 1
                                 End If
                                 ' A value already rewritten to yyyy-MM-dd by the cell-edit handler
-                                ' makes the ddMMyyyy parse throw. The empty Catch then leaves er
-                                ' at 0, so such a value passes.
+                                ' is parsed with that pattern as well. A value matching neither
+                                ' pattern throws, and the Catch counts it as an error.
                                 Try
                                     Dim d1 As DateTime
                                     Dim dx As String
                                     dx = Format(Date.Now, "ddMMyyyy")
                                     d1 = DateTime.ParseExact(dx, "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
                                     Dim d11 As DateTime = DateTime.ParseExact(dgschol1.Item(2, j).Value, "yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture)
-                                    Dim d12 As DateTime = DateTime.ParseExact(dgschol1.Item(13, j).Value, "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
+                                    Dim d12 As DateTime = DateTime.ParseExact(dgschol1.Item(13, j).Value.ToString, New String() {"ddMMyyyy", "yyyy-MM-dd"}, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None)
                                     Dim d122 As Integer = DateDiff(DateInterval.Day, d12, d11)
                                     Dim d112 As Integer = DateDiff(DateInterval.Day, d1, d12)
                                     Dim d1122 As Integer = DateDiff(DateInterval.Day, d1, d11)
@@ -427,7 +430,7 @@ Public Class CollectTaxDiffInstwise
 
                                     End If
                                 Catch ex As Exception
-
+                                    er = er + 1
                                 End Try
 
 
@@ -444,10 +447,12 @@ Public Class CollectTaxDiffInstwise
                             blank = blank + 1
                         Else
                             If dgschol1.Item(14, j).Value.ToString <> "" Then
-                                ' Longer than six characters keeps the last six: "AB1234567"
+                                ' Longer than six characters keeps the last six: "1234567"
                                 ' becomes "234567". Shorter is left-padded with zeros: "123"
                                 ' becomes "000123".
-                                If Len(dgschol1.Item(14, j).Value.ToString) > 6 Then
+                                If Not IsNumeric(dgschol1.Item(14, j).Value.ToString) Then
+                                    er = er + 1
+                                ElseIf Len(dgschol1.Item(14, j).Value.ToString) > 6 Then
                                     Dim pl As Integer = Len(dgschol1.Item(14, j).Value.ToString)
                                     dgschol1.Item(14, j).Value = dgschol1.Item(14, j).Value.ToString().Substring(pl - 6)
                                 ElseIf Len(dgschol1.Item(14, j).Value.ToString) < 6 Then
@@ -529,19 +534,18 @@ Public Class CollectTaxDiffInstwise
 
         If tf = True Then
 
-            For k = 0 To dgschol1.RowCount - 1
-                Dim dtn As New DataTable
-                Dim prmn(0) As SqlParameter
-                prmn(0) = New SqlClient.SqlParameter("@eno", SqlDbType.VarChar, 25)
-                prmn(0).Direction = ParameterDirection.Input
-                prmn(0).Value = current_eno
-                dtn = enrcheck("sp_deletepaymentsn", prmn)
-                If dtn.Rows.Count > 0 Then
-                    If InStr(dtn.Rows(0).Item(0).ToString, "Error") > 0 Then
-                        MsgBox(dtn.Rows(0).Item(0).ToString)
-                        Exit Function
-                    End If
+            Dim dtn As New DataTable
+            Dim prmn(0) As SqlParameter
+            prmn(0) = New SqlClient.SqlParameter("@eno", SqlDbType.VarChar, 25)
+            prmn(0).Direction = ParameterDirection.Input
+            prmn(0).Value = current_eno
+            dtn = enrcheck("sp_deletepaymentsn", prmn)
+            If dtn.Rows.Count > 0 Then
+                If InStr(dtn.Rows(0).Item(0).ToString, "Error") > 0 Then
+                    Return dtn.Rows(0).Item(0).ToString
                 End If
+            End If
+            For k = 0 To dgschol1.RowCount - 1
                 ' Rows with an empty amount are not inserted.
                 If Not IsNothing(dgschol1.Item(11, k).Value) Then
                     If dgschol1.Item(11, k).Value.ToString <> "" Then
@@ -553,7 +557,7 @@ Public Class CollectTaxDiffInstwise
                         prmb(1) = New SqlClient.SqlParameter("@mode", SqlDbType.VarChar, 10)
                         prmb(1).Direction = ParameterDirection.Input
                         ' Empty cells are sent as DBNull rather than as empty strings.
-                        If dgschol1.Item(12, k).Value.ToString = "" Then
+                        If dgschol1.Item(12, k).Value Is Nothing OrElse dgschol1.Item(12, k).Value.ToString = "" Then
                             prmb(1).Value = DBNull.Value
                         Else
                             prmb(1).Value = dgschol1.Item(12, k).Value

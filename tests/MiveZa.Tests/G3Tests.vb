@@ -583,6 +583,30 @@ Public Class G3Tests
     End Sub
 
     <Fact>
+    Public Sub TaxDifferenceInstrumentwiseSavesARowWithNoModeChosen()
+        SignIn()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        MiveZa.global1.current_centre = "HY"
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
+              "VALUES (@p0, @p1, 'DD', '141414', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T4", eno)
+        Dim f As New MiveZa.CollectTaxDiffInstwise
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        grid.Item(11, 0).Value = grid.Item(3, 0).Value.ToString()
+        grid.Item(13, 0).Value = DateTime.Today.ToString("yyyy-MM-dd")
+        grid.Item(14, 0).Value = "575757"
+        grid.Item(15, 0).Value = "Axis Bank"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Inserted!")), String.Join(" | ", Messages))
+        Dim paid = Query("SELECT mode, insno FROM payments WHERE eno = @p0 AND category = 'Tax Difference'", eno)
+        Assert.Equal("575757", paid.Rows(0)("insno").ToString())
+        Assert.True(IsDBNull(paid.Rows(0)("mode")))
+    End Sub
+
+    <Fact>
     Public Sub NeftModificationAdminDeniesARefundRequest()
         SignIn()
         Dim regno = Unique("G3D")
