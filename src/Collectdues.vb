@@ -301,8 +301,9 @@ Public Class Collectdues
                 If dt.Rows.Count > 0 Then
                     If InStr(dt.Rows(0).Item(0).ToString(), "Error") > 0 Then
                         MsgBox(dt.Rows(0).Item(0).ToString())
-                        ' If this fails, rows below this one are already removed from the grid,
-                        ' while this row and those above stay.
+                        ' If this fails, the grid is reloaded from the stored dues, so the merged
+                        ' row is not shown beside originals that remain.
+                        showdefaultclub()
                         Exit Sub
                     End If
                 End If
