@@ -210,10 +210,10 @@ Public Class CollectionNew
 
     Private Sub btnApplyMoreSchol_Click(sender As Object, e As EventArgs) Handles btnApplyMoreSchol.Click
 
-        For Each ctl As Control In Eform1.SplitContainer2.Panel2.Controls
-
+        For idx As Integer = Eform1.SplitContainer2.Panel2.Controls.Count - 1 To 0 Step -1
+            Dim ctl As Control = Eform1.SplitContainer2.Panel2.Controls(idx)
             Eform1.SplitContainer2.Panel2.Controls.Remove(ctl)
-
+            If ctl IsNot Me Then ctl.Dispose()
         Next
         ' The grid and total labels are placed in shared variables before the scholarship screen
         ' is opened.
