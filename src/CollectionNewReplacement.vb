@@ -133,12 +133,10 @@ Public Class CollectionNewReplacement
             CloseConnection(cmd1.Connection)
         End Try
         If drawnfrom.Rows.Count > 0 Then
-            ' Any first bank name that contains "Error" is treated as a failure. Returning here
-            ' skips columns 9 to 11 and the row fill, and the rest of the form assumes those
-            ' exist.
+            ' Any first bank name that contains "Error" is treated as a failure. The message is
+            ' shown and the form is still built, with an empty Drawn from list.
             If InStr(drawnfrom.Rows(0)(0).ToString, "Error") > 0 Then
                 MsgBox(drawnfrom.Rows(0)(0).ToString)
-                Return
             Else
                 drawn.Items.Clear()
                 For i = 0 To drawnfrom.Rows.Count - 1
@@ -328,6 +326,7 @@ Public Class CollectionNewReplacement
         ' first failing row.
         If msg <> "0" Then
             MsgBox(msg)
+            Button2.Enabled = True
         Else
             Try
                 nf = savepaymentsn()
@@ -335,6 +334,7 @@ Public Class CollectionNewReplacement
                 ' cleared. This includes the case where no row had an amount.
                 If nf <> "" Then
                     MsgBox(nf)
+                    Button2.Enabled = True
                     Return
                 Else
                     clearpanel12()
@@ -342,6 +342,7 @@ Public Class CollectionNewReplacement
                 End If
             Catch ex As Exception
                 MsgBox("Error in submission")
+                Button2.Enabled = True
             End Try
         End If
     End Sub
@@ -361,7 +362,7 @@ Public Class CollectionNewReplacement
                         tot11 = 0
                         ' Every row must have an amount here, even though savepaymentsn skips rows
                         ' without one.
-                        If IsDBNull(dgschol1.Item(5, l).Value) Or dgschol1.Item(5, l).Value.ToString = "" Then
+                        If IsNothing(dgschol1.Item(5, l).Value) OrElse IsDBNull(dgschol1.Item(5, l).Value) OrElse dgschol1.Item(5, l).Value.ToString = "" Then
                             tot11 = tot11 + 1
                         End If
                         ' This applies the same tolerance of 10 either side of Fee + Tax as the
@@ -383,9 +384,9 @@ Public Class CollectionNewReplacement
                         If IsDBNull(dgschol1.Item(7, l).Value) Or dgschol1.Item(7, l).Value = "" Then
                             tot11 = tot11 + 1
                         End If
-                        ' A value already rewritten to yyyy-MM-dd passes IsDate. Its ddMMyyyy
-                        ' parse then throws, and the empty Catch leaves the row accepted.
-                        If dgschol1.Item(7, l).Value.ToString <> "" Then
+                        ' A value already rewritten to yyyy-MM-dd passes IsDate and is parsed in
+                        ' that format. A value that cannot be parsed fails the row.
+                        If Not IsNothing(dgschol1.Item(7, l).Value) AndAlso dgschol1.Item(7, l).Value.ToString <> "" Then
                             If Not IsDate(dgschol1.Item(7, l).Value) Then
                                 dgschol1.Rows(l).HeaderCell.Style.BackColor = Color.DarkRed
                                 tot11 = tot11 + 1
@@ -396,8 +397,8 @@ Public Class CollectionNewReplacement
                                 sdate = Format(Date.Now, "ddMMyyyy")
                                 datenow = DateTime.ParseExact(sdate, "ddMMyyyy",
                                            System.Globalization.CultureInfo.InvariantCulture)
-                                Dim daten As DateTime = DateTime.ParseExact(dgschol1.Item(7, l).Value, "ddMMyyyy",
-                                           System.Globalization.CultureInfo.InvariantCulture)
+                                Dim daten As DateTime = DateTime.ParseExact(dgschol1.Item(7, l).Value.ToString, New String() {"ddMMyyyy", "yyyy-MM-dd"},
+                                           System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None)
                                 Dim dated11 As DateTime = DateTime.ParseExact(dgschol1.Item(3, l).Value, "yyyy-MM-dd",
                                           System.Globalization.CultureInfo.InvariantCulture)
                                 Dim cal As Integer = DateDiff(DateInterval.Day, daten, dated11)
@@ -411,7 +412,7 @@ Public Class CollectionNewReplacement
                                     tot11 = tot11 + 1
                                 End If
                             Catch
-
+                                tot11 = tot11 + 1
                             End Try
                         End If
                         If tot11 <> 0 Then
@@ -432,9 +433,9 @@ Public Class CollectionNewReplacement
                             ElseIf Len(dgschol1.Item(8, l).Value.ToString) < 6 Then
                                 dgschol1.Item(8, l).Value = Microsoft.VisualBasic.Right("00000" & Trim(dgschol1.Item(8, l).Value.ToString), 6)
                             Else
-                                ' The digit check runs only when the entry was already exactly six
-                                ' characters long. Values that were cut or padded are not checked
-                                ' for digits on this pass.
+                                ' Entries that were already exactly six characters long are checked
+                                ' for digits here. Values that were cut or padded are checked for
+                                ' digits after this block.
                                 If Len(dgschol1.Item(8, l).Value.ToString) = 0 Then
                                     tot11 = tot11 + 1
                                 Else
@@ -442,6 +443,9 @@ Public Class CollectionNewReplacement
                                         tot11 = tot11 + 1
                                     End If
                                 End If
+                            End If
+                            If IsNumeric(dgschol1.Item(8, l).Value.ToString) = False Then
+                                tot11 = tot11 + 1
                             End If
                         End If
                         If tot11 <> 0 Then
@@ -480,7 +484,7 @@ Public Class CollectionNewReplacement
                     sqlParama(1) = New SqlParameter("@mode", SqlDbType.VarChar, 10)
                     sqlParama(1).Direction = Data.ParameterDirection.Input
                     ' Optional cells that are empty are sent as NULL instead of empty text.
-                    If dgschol1.Item(6, i).Value.ToString = "" Then
+                    If IsNothing(dgschol1.Item(6, i).Value) OrElse dgschol1.Item(6, i).Value.ToString = "" Then
                         sqlParama(1).Value = DBNull.Value
                     Else
                         sqlParama(1).Value = dgschol1.Item(6, i).Value

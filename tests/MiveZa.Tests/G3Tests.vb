@@ -214,6 +214,32 @@ Public Class G3Tests
     End Sub
 
     <Fact>
+    Public Sub NewCollectionAsksForTheAmountOfARowLeftEmpty()
+        SignIn()
+        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        MiveZa.global1.current_centre = "HY"
+        Dim f As New MiveZa.CollectionNew
+        f.Show()
+        Pump()
+        Dim host = EmptyShell()
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        Dim x = Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.CollectionNewReplacement).Single()
+        Dim grid = Find(Of DataGridView)(x, "dgschol1")
+        grid.Item(5, 0).Value = grid.Item(1, 0).Value.ToString()
+        grid.Item(6, 0).Value = "DD"
+        grid.Item(7, 0).Value = grid.Item(3, 0).Value.ToString()
+        grid.Item(8, 0).Value = "123450"
+        grid.Item(9, 0).Value = "Axis Bank"
+        Find(Of Button)(x, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        host.Hide()
+        Assert.Contains("check Amount in Row = 2, col= 4", Messages)
+        Assert.Equal("0", Query("SELECT COUNT(*) FROM payments WHERE eno = @p0", eno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
     Public Sub ManualDepositSlipSavesTheInstrumentsUnderTheSlip()
         SignIn()
         Dim slip = "M" & DateTime.Now.ToString("HHmmssfff")
