@@ -27,6 +27,7 @@ Public Class CreateIns
         Catch ex As Exception
             dt_err.Columns.Add("desc", System.Type.GetType("System.String"))
             dt_err.Rows.Add("Error " + ex.ToString)
+            MsgBox("Error loading the bank list: " + ex.Message)
         End Try
         ' Runs whether or not Fill failed, because the Catch does not rethrow.
         CloseConnection(cmd.Connection)
