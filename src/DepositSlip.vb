@@ -24,7 +24,7 @@ Public Class DepositSlip
                 loadcentres(c(0))
             End If
         Catch ex As Exception
-            MsgBox("Report Error / Not Installed. Please Install correct verion of Crystral Report from http://www.portal-one.example/downloads/CRpt/Creport_32.rar")
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub loadcentres(ByVal user) 'load centres
@@ -166,11 +166,12 @@ Public Class DepositSlip
         ' list runs the due-instrument search when Create is ticked. Switching mode clears the
         ' items, which keeps the two paths apart.
         If CmbSlip.Items.Count > 0 Then
-            If CmbSlip.SelectedItem.ToString <> "" Then
+            If CmbSlip.SelectedItem IsNot Nothing AndAlso CmbSlip.SelectedItem.ToString <> "" Then
                 Try
                     Dim CrV1 As New CrystalDecisions.Windows.Forms.CrystalReportViewer
                     ' The report replaces the grid in Panel9, and a height of 1 hides the action
                     ' bar. The search branch below restores the grid and a height of 90.
+                    releasereports()
                     Panel9.Controls.Clear()
                     Panel10.Height = 1
                     Panel9.Dock = DockStyle.Fill
@@ -194,6 +195,7 @@ Public Class DepositSlip
             End If
         Else
             If Rbcreate.Checked = True Then
+                releasereports()
                 Panel9.Controls.Clear()
                 Panel10.Height = 90
                 Panel9.Dock = DockStyle.Top
@@ -281,6 +283,18 @@ Public Class DepositSlip
             End If
         End If
     End Sub
+    Private Sub releasereports()
+        Dim viewers = Panel9.Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)().ToList()
+        For Each v In viewers
+            Dim doc = TryCast(v.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+            v.ReportSource = Nothing
+            If doc IsNot Nothing Then
+                doc.Close()
+                doc.Dispose()
+            End If
+            v.Dispose()
+        Next
+    End Sub
     ''' <summary>
     ''' This repeats the grid rebuild in B_proceed_Click, leaving the Select column at index 0.
     ''' </summary>
@@ -364,7 +378,7 @@ Public Class DepositSlip
                 ' 0, so column 10 is the tenth result column of sp_getfdues. Column 1 is its first
                 ' column, sent as @insid. Moving or dropping the Select column shifts both.
                 If dgins(10, x).Value <> "" Then
-                    If InStr(ckins, UCase(dgins(10, x).Value)) = 0 Then
+                    If InStr("," & ckins, "," & UCase(dgins(10, x).Value) & ",") = 0 Then
                         ckins += UCase(dgins(10, x).Value) & ","
                     End If
                 End If
@@ -442,6 +456,7 @@ Public Class DepositSlip
                     End If
                 Next
                 Dim CrV1 As New CrystalDecisions.Windows.Forms.CrystalReportViewer
+                releasereports()
                 Panel9.Controls.Clear()
                 Panel10.Height = 1
                 Panel9.Dock = DockStyle.Fill

@@ -43,6 +43,15 @@ Namespace CrystalDecisions.CrystalReports.Engine
             rows = Nothing
         End Sub
 
+        ''' <summary>Closing or disposing the report drops its rows, as Refresh does.</summary>
+        Public Sub Close()
+            rows = Nothing
+        End Sub
+
+        Public Sub Dispose()
+            rows = Nothing
+        End Sub
+
         Friend Function GetData() As DataTable
             If rows Is Nothing Then rows = ReadRows()
             Return rows
