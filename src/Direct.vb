@@ -124,14 +124,14 @@ Public Class Direct
             MsgBox("Please input student is male/female.")
             Exit Sub
         ElseIf (Not tdob.Text = "ddMMyyyy") Then
-            If (IsDate(tdob.Text) = False) Then
+            If (Trim(tdob.Text) <> "") Then
                 Try
                     Dim dateString As String
                     Dim format As String
                     Dim result As Date
                     dateString = Trim(tdob.Text)
                     format = "ddMMyyyy"
-                    result = DateTime.ParseExact(dateString, format, System.Globalization.CultureInfo.InvariantCulture)
+                    result = DateTime.ParseExact(dateString, New String() {format, "yyyy-MM-dd"}, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None)
                     ' The cutoff is today minus nine years, and a negative difference means the
                     ' birth date is after that cutoff. With today 2015-06-01, a birth date of
                     ' 2006-07-01 is rejected and 2006-05-01 is accepted.
@@ -554,8 +554,8 @@ Public Class Direct
                 Dim da1 As New SqlDataAdapter(command1)
                 command1.Connection = OpenConnection()
 
-                ' Any exception here becomes an error row in exists2, and no message is shown, so
-                ' the copy step below still runs. Because every exception is caught, the
+                ' Any exception here becomes an error row in exists2 and a message is shown; the
+                ' copy step below still runs. Because every exception is caught, the
                 ' connection is always closed after the Try.
                 Try
                     da1.Fill(exists2)
@@ -571,6 +571,7 @@ Public Class Direct
                 Catch ex As Exception
                     exists2.Columns.Add("desc", System.Type.GetType("System.String"))
                     exists2.Rows.Add("Error " + ex.ToString())
+                    MsgBox("Error in creating online account. " + ex.Message)
                 End Try
 
                 CloseConnection(command1.Connection)
@@ -631,8 +632,8 @@ Public Class Direct
 
         End If
 
-        ' Text already in yyyy-MM-dd fails this exact parse and shows the message but is left
-        ' unchanged. Button5 then accepts it through IsDate.
+        ' Text already in yyyy-MM-dd is accepted by this parse as well and is rewritten in the
+        ' same form.
         If Not tdob.Text = "ddMMyyyy" Then
             Try
                 Dim dateString As String
@@ -640,7 +641,7 @@ Public Class Direct
                 Dim result As Date
                 dateString = Trim(tdob.Text)
                 format = "ddMMyyyy"
-                result = DateTime.ParseExact(dateString, format, System.Globalization.CultureInfo.InvariantCulture)
+                result = DateTime.ParseExact(dateString, New String() {format, "yyyy-MM-dd"}, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None)
                 If DateDiff(DateInterval.Day, result, DateAdd(DateInterval.Year, -9, Today)) < 0 Then
                     MsgBox("Invalid date of birth")
                     Exit Sub
