@@ -85,10 +85,17 @@ Public Class ExpInstAck
             tempFolder = Replace(tempFolder, "file:\", "")
             tempFile = tempFolder & "InstrumentAcknowledgement.xlsx"
             ' The file name is fixed for both export types, so each export replaces the last one.
-            ' If that file is still open from an earlier run, Delete fails and the click ends with
-            ' an error.
+            ' If that file is still open from an earlier run, Delete fails and the export is
+            ' abandoned with a message.
             If IO.File.Exists(tempFile) Then
-                IO.File.Delete(tempFile)
+                Try
+                    IO.File.Delete(tempFile)
+                Catch ex As Exception
+                    oexcelbook.Close(False)
+                    ObjExcel.Quit()
+                    MsgBox(ex.Message)
+                    Exit Sub
+                End Try
             End If
             oexcelbook.SaveAs(tempFile)
             oexcelbook.Close()
