@@ -135,6 +135,9 @@ Public Class ExportConfirmation
             getSqlData()
         Catch ex As Exception
             MsgBox("Fill Table Error")
+        Finally
+            Me.Cursor = Cursors.Default
+            PlsWaitListBox.Visible = False
         End Try
     End Sub
 
@@ -227,8 +230,6 @@ Public Class ExportConfirmation
             ExcelEx.ExportToExcel(dss, filepath)
             ' Opens the workbook with whatever program is registered for .xlsx files.
             System.Diagnostics.Process.Start(filepath)
-            ' The wait message is hidden only after a successful export and open; on failure it
-            ' stays visible.
             PlsWaitListBox.Visible = False
 
         Catch ex As Exception
