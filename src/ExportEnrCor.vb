@@ -48,12 +48,13 @@ Public Class ExportEnrCor
     Private Sub B_proceed_Click(sender As System.Object, e As System.EventArgs) Handles B_proceed.Click
         PlsWaitListBox.Items.Clear()
         Try
-            ' The wait message is hidden only after a successful export.
             PlsWaitListBox.Visible = True
             PlsWaitListBox.Items.Add("Please Wait .... ")
             Call getSqlData()
         Catch ex As Exception
             MsgBox("Fill Table Error")
+        Finally
+            PlsWaitListBox.Visible = False
         End Try
     End Sub
 
@@ -141,6 +142,7 @@ Public Class ExportEnrCor
 
                     Catch ex As Exception
                         MsgBox("Fill Table Error")
+                        Me.Cursor = Cursors.Default
                         Exit Function
                     End Try
 
