@@ -46,6 +46,8 @@ Public Class ExportFeedetailsCor
 
         Catch exp As Exception
             MsgBox("Fill Table Error")
+        Finally
+            PlsWaitListBox.Visible = False
         End Try
 
     End Sub
@@ -175,8 +177,8 @@ Public Class ExportFeedetailsCor
 
             System.Diagnostics.Process.Start(fileName)
 
-            ' The wait message is hidden only when the export succeeds. After a failure it stays
-            ' visible.
+            ' The wait message is hidden here when the export succeeds. The click handler also
+            ' hides it once the operation has ended.
             PlsWaitListBox.Visible = False
         Catch exp As Exception
             MsgBox("Exc:" + exp.Message.ToString)
