@@ -20,6 +20,8 @@ Public Class ExportMaster
             getSqlData()
         Catch ex As Exception
             MsgBox("Fill Table Error")
+        Finally
+            PlsWaitListBox.Visible = False
         End Try
     End Sub
     Private Function getSqlData()
@@ -91,7 +93,6 @@ Public Class ExportMaster
             ex.ExportToExcel(dss, path)
             ' Opens the workbook with the program registered for .xlsx files.
             System.Diagnostics.Process.Start(path)
-            ' The wait message is hidden only after a successful export and open.
             PlsWaitListBox.Visible = False
 
         Catch ez As Exception
