@@ -195,8 +195,8 @@ Public Class ExportNEFTModifyDetails
                 GoTo do_nothing
             End Try
         End If
-        Me.Cursor = Cursors.Default
 do_nothing:
+        Me.Cursor = Cursors.Default
     End Function
 
     Private Sub ExportDataToExcel(ByVal dss As DataSet)
@@ -230,6 +230,7 @@ do_nothing:
             MsgBox("Exc:" & ex.Message.ToString)
 
         Finally
+            PlsWaitListBox.Visible = False
 
         End Try
 

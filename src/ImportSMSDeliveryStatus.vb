@@ -247,11 +247,10 @@ Public Class ImportSMSDeliveryStatus
 
             clsExcelExporter.ExportToExcel(dss, FullPath)
             System.Diagnostics.Process.Start(FullPath)
-            PlsWaitListBox.Visible = False
         Catch ex As Exception
             MsgBox("Exc:" & ex.Message.ToString)
         Finally
-
+            PlsWaitListBox.Visible = False
         End Try
         Me.Cursor = Cursors.Default
     End Sub

@@ -115,13 +115,12 @@ Public Class exportpayments
             excp.ExportToExcel(dss, FileName)
             ' This opens the workbook with whatever program handles .xlsx files.
             System.Diagnostics.Process.Start(FileName)
-            ' Hidden only on success; after a failure the wait message stays visible.
-            PlsWaitListBox.Visible = False
 
         Catch ex As Exception
             MsgBox("Exc:" & ex.Message.ToString)
 
         Finally
+            PlsWaitListBox.Visible = False
 
         End Try
         Me.Cursor = Cursors.Default
