@@ -112,8 +112,9 @@ Public Class ExportRegCor
                             MsgBox("No data is found for the requested parameters")
                         End If
                     Catch ex As Exception
+                        MsgBox(ex.ToString)
                     Finally
-
+                        Me.Cursor = Cursors.Default
                     End Try
                 End If
             End If
@@ -136,8 +137,8 @@ Public Class ExportRegCor
                 System.IO.File.Delete(filepath)
             End If
 
-            ' ExportToExcel swallows its own errors. A failed save then surfaces here only when
-            ' Process.Start cannot find the file.
+            ' ExportToExcel passes its own errors on, so a failed save surfaces in the Catch below
+            ' with its own message.
             ExportToExcel(dss, filepath)
             System.Diagnostics.Process.Start(filepath)
         Catch ex As Exception
@@ -148,8 +149,9 @@ Public Class ExportRegCor
 
     End Sub
     Public Sub ExportToExcel(ByVal dataSet As DataSet, ByVal outputPath As String)
+        Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
-            Dim xlApp As New Microsoft.Office.Interop.Excel.Application 'create excel application object 
+            xlApp = New Microsoft.Office.Interop.Excel.Application 'create excel application object 
             Dim xlWorkBook As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Add(Type.Missing) 'create workbook object and add workbook 
             Dim objData2(,) As Object
             Dim j As Integer = 0 ' 
@@ -181,7 +183,7 @@ Public Class ExportRegCor
                 ' sheets stay in the saved file.
                 xlWorkSheet = DirectCast(xlWorkBook.Sheets.Add(xlWorkBook.Sheets(j), Type.Missing, 1, Microsoft.Office.Interop.Excel.XlSheetType.xlWorksheet), Microsoft.Office.Interop.Excel.Worksheet) 'create new worksheet 
                 ' Excel rejects sheet names longer than 31 characters. That failure ends up in the
-                ' empty Catch below.
+                ' Catch below.
                 xlWorkSheet.Name = dt.TableName 'add table name to worksheet 
                 Dim fm As String = [String].Format("A1:{0}{1}", ColumnAlpha, dt.Rows.Count + 1) 'take range 
                 ' The whole array goes to Excel in one assignment instead of one call per cell.
@@ -204,6 +206,11 @@ Public Class ExportRegCor
             GC.Collect()
             GC.WaitForPendingFinalizers()
         Catch ex As Exception
+            If xlApp IsNot Nothing Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+            End If
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -357,6 +364,7 @@ Public Class ExportRegCor
             End Try
         End If
 
+        Dim excel As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
             'to call stored procedure
             Dim params(0) As SqlParameter
@@ -371,7 +379,7 @@ Public Class ExportRegCor
                 MsgBox("Error in creating Report, Please try again.")
                 Exit Sub
             End If
-            Dim excel As New Microsoft.Office.Interop.Excel.Application
+            excel = New Microsoft.Office.Interop.Excel.Application
             Dim wBook As Microsoft.Office.Interop.Excel.Workbook
             Dim wSheet As Microsoft.Office.Interop.Excel.Worksheet
 
@@ -426,7 +434,11 @@ Public Class ExportRegCor
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-
+            If excel IsNot Nothing Then
+                excel.DisplayAlerts = False
+                excel.Quit()
+            End If
+            Me.Cursor = Cursors.Default
         End Try
         Me.Cursor = Cursors.Default
 

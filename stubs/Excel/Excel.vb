@@ -40,6 +40,9 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>Sheets in a new workbook; 3 as in the Excel versions the code was written for.</summary>
         Public Property SheetsInNewWorkbook As Integer = 3
 
+        ''' <summary>Set by the program before Quit; this stand-in asks nothing, so it changes nothing.</summary>
+        Public Property DisplayAlerts As Boolean = True
+
         Public ReadOnly Property Workbooks As Workbooks
             Get
                 Return _workbooks
