@@ -46,6 +46,8 @@ Public Class ExportValidation
             getSqlData()
         Catch ex As Exception
             MsgBox("Fill Table Error")
+        Finally
+            Cursor = Cursors.Default
         End Try
     End Sub
     Private Function getSqlData()
@@ -137,13 +139,10 @@ Public Class ExportValidation
 
             objExp.ExportToExcel(dss, filePath)
             Process.Start(filePath)
-            ' This runs only when the export succeeds, so on failure the wait message stays
-            ' visible.
-            PlsWaitListBox.Visible = False
         Catch ex As Exception
             MsgBox("Exc:" + ex.Message.ToString)
         Finally
-
+            PlsWaitListBox.Visible = False
         End Try
         Cursor = Cursors.Default
     End Sub
