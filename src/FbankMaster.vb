@@ -122,12 +122,11 @@ Public Class FbankMaster
 
         Dim res, result2 As String
         Dim dt3, dt4 As DataTable
-        Dim Closing As Integer = 0
-        ' Int drops the fraction, so the confirmed figure can differ from the stored values, which
-        ' go through Val with decimals. For example, 100.50 + 20.75 - 0 - 0 shows as 120, while
-        ' 121.25 is what gets saved. Non-numeric text makes Int throw here, before any prompt. A
-        ' total beyond the Integer range overflows.
-        Closing = Int(t_opbal.Text.ToString) + Int(t_fee.Text.ToString) + Int(t_other.Text.ToString) - Int(t_bankc.Text.ToString) - Int(t_trans.Text.ToString)
+        Dim Closing As Decimal = 0
+        ' The amounts go through Val with decimals, as the stored values do, so the confirmed
+        ' figure matches what gets saved. For example, 100.50 + 20.75 - 0 - 0 shows as 121.25.
+        ' Text that Val cannot read counts as 0 here, as it does when saved.
+        Closing = CDec(Val(t_opbal.Text)) + CDec(Val(t_fee.Text)) + CDec(Val(t_other.Text)) - CDec(Val(t_bankc.Text)) - CDec(Val(t_trans.Text))
 
         res = InputBox("Closing Balance for " + Convert.ToDateTime(dtp_valuedt.Text).ToString("dd-MMM-yyyy") + " is " + Closing.ToString + ". Are you sure to Insert? Yes/No", "Confirmation of Closing balance")
         ' Only "yes" in any letter case, ignoring spaces, goes on. Cancel returns an empty string
@@ -276,8 +275,8 @@ Public Class FbankMaster
     Private Sub dtp_valuedt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtp_valuedt.LostFocus
         ' The balance is locked again on every lookup. Only a "New Entry" reply unlocks it for
         ' manual input.
-        t_opbal.ReadOnly = True
         If datechanged = True Then
+            t_opbal.ReadOnly = True
             If cmb_acnum.Text <> "" Then
                 Dim pasu(2) As SqlParameter
                 pasu(0) = New SqlParameter("@acnumber", SqlDbType.VarChar, 50)
