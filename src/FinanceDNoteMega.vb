@@ -8,13 +8,13 @@ Public Class FinanceDNoteMega
         If Me.cmbcentre.Text <> "" And Me.cmbclass.Text <> "" Then
             ' The centre code is the first two characters of the selected entry. Batches reload
             ' when either box loses focus, so centre and class can be picked in any order.
-            loadbatches(Me.cmbcentre.Text.Substring(0, 2), Me.cmbclass.Text)
+            loadbatches(Strings.Left(Me.cmbcentre.Text, 2), Me.cmbclass.Text)
         End If
     End Sub
 
     Private Sub cmbclass_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbclass.LostFocus
         If Me.cmbcentre.Text <> "" And Me.cmbclass.Text <> "" Then
-            loadbatches(Me.cmbcentre.Text.Substring(0, 2), Me.cmbclass.Text)
+            loadbatches(Strings.Left(Me.cmbcentre.Text, 2), Me.cmbclass.Text)
         End If
     End Sub
     Private Sub loadbatches(ByVal centre, ByVal class1)
@@ -50,9 +50,10 @@ Public Class FinanceDNoteMega
         ' If any of the three boxes is blank, the click does nothing and shows no message.
         If Me.cmbbatch.Text <> "" And Me.cmbcentre.Text <> "" And Me.cmbclass.Text <> "" Then
 
+            Dim DdownsheetMEGA As repDemandNoteMegacosmBatchCode = Nothing
             Try
 
-                Dim DdownsheetMEGA As New repDemandNoteMegacosmBatchCode
+                DdownsheetMEGA = New repDemandNoteMegacosmBatchCode
                 DdownsheetMEGA.Refresh()
                 DdownsheetMEGA.DataSourceConnections.Item(0).SetConnection(IP, DB1, USER1, PASS1)
 
@@ -60,7 +61,7 @@ Public Class FinanceDNoteMega
                 DdownsheetMEGA.ParameterFields.Item("@studycentre").CurrentValues.Clear()
                 ' This uses the same two-character centre prefix as the batch lookup, so the
                 ' report and the batch list agree.
-                DdownsheetMEGA.ParameterFields.Item("@studycentre").CurrentValues.AddValue(Me.cmbcentre.Text.Substring(0, 2).ToString)
+                DdownsheetMEGA.ParameterFields.Item("@studycentre").CurrentValues.AddValue(Strings.Left(Me.cmbcentre.Text, 2))
 
 
                 DdownsheetMEGA.ParameterFields.Item("@Batchcode").AllowCustomValues = True
@@ -94,7 +95,12 @@ Public Class FinanceDNoteMega
                 ' Any failure in setup, export or opening the file lands here, so the cursor is
                 ' reset here too.
                 Me.Cursor = Cursors.Default
-                MsgBox("Report Error / Not Installed. Please Install correct verion of Crystral Report from http://downloads.example/CRpt/Creport_32.rar")
+                MsgBox(exp.Message & vbCrLf & vbCrLf & "Report Error / Not Installed. Please Install correct verion of Crystral Report from http://downloads.example/CRpt/Creport_32.rar")
+            Finally
+                If DdownsheetMEGA IsNot Nothing Then
+                    DdownsheetMEGA.Close()
+                    DdownsheetMEGA.Dispose()
+                End If
             End Try
         End If
     End Sub
