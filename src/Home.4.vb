@@ -53,7 +53,10 @@ Partial Public Class Home
         RegNo = Trim(RegNo)
         If Len(RegNo) = 19 Then
             Dim tdate As String = RegNo.ToString.Substring(9, 6)
-            Dim date1 As DateTime = DateTime.ParseExact(tdate, "ddMMyy", System.Globalization.CultureInfo.InvariantCulture)
+            Dim date1 As DateTime
+            If Not DateTime.TryParseExact(tdate, "ddMMyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, date1) Then
+                MsgBox("Invalid Registration Number") : Exit Sub
+            End If
             Dim dtconverted As DateTime = Convert.ToDateTime(date1)
             Dim tm As String = dtconverted.ToString("yyyy-MM-dd")
             If tm >= "2015-12-27" Then
@@ -80,12 +83,19 @@ Partial Public Class Home
                     .DestinationOptions = CrDiskFileDestinationOptions
                     .FormatOptions = CrFormatTypeOptions
                 End With
-                _rptDocument.Export()
-                Dim myProcess As New Process()
-                myProcess.StartInfo.FileName = fileFolderpath
-                myProcess.StartInfo.CreateNoWindow = True
-                myProcess.Start()
-                Me.Cursor = Cursors.Default
+                Try
+                    _rptDocument.Export()
+                    Dim myProcess As New Process()
+                    myProcess.StartInfo.FileName = fileFolderpath
+                    myProcess.StartInfo.CreateNoWindow = True
+                    myProcess.Start()
+                Catch ex As Exception
+                    MsgBox(ex.Message)
+                Finally
+                    _rptDocument.Close()
+                    _rptDocument.Dispose()
+                    Me.Cursor = Cursors.Default
+                End Try
             Else
                 MsgBox("This utility is available for the testdates beyond Sept 2016 only ")
             End If
@@ -126,13 +136,19 @@ Partial Public Class Home
                 .DestinationOptions = CrDiskFileDestinationOptions
                 .FormatOptions = CrFormatTypeOptions
             End With
-            _rptDocument.Export()
-            Dim myProcess As New Process()
-            myProcess.StartInfo.FileName = fileFolderpath
-            myProcess.StartInfo.CreateNoWindow = True
-            myProcess.Start()
-
-            Me.Cursor = Cursors.Default
+            Try
+                _rptDocument.Export()
+                Dim myProcess As New Process()
+                myProcess.StartInfo.FileName = fileFolderpath
+                myProcess.StartInfo.CreateNoWindow = True
+                myProcess.Start()
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            Finally
+                _rptDocument.Close()
+                _rptDocument.Dispose()
+                Me.Cursor = Cursors.Default
+            End Try
         End If
     End Sub
 
@@ -442,6 +458,7 @@ Partial Public Class Home
                 Catch ex As Exception
                     dt.Columns.Add("desc", Type.GetType("System.String"))
                     dt.Rows.Add("Error " & ex.ToString)
+                    MsgBox("Error " & ex.Message)
                 End Try
                 CloseConnection(cmd.Connection)
             End If
