@@ -134,7 +134,6 @@ Partial Public Class Home
             R.Show()
         Else
             MsgBox("Sorry! You don't have enough rights")
-            Close()
         End If
     End Sub
 
@@ -285,6 +284,7 @@ Partial Public Class Home
                 Catch ex As Exception
                     table.Columns.Add("desc", Type.GetType("System.String"))
                     table.Rows.Add("Error " & ex.ToString)
+                    MsgBox("Unable to display")
                 End Try
                 CloseConnection(sqlcmd2.Connection)
             End If

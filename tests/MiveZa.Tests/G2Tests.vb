@@ -117,6 +117,17 @@ Public Class G2Tests
     End Sub
 
     <Fact>
+    Public Sub RegistrationReversalWithoutTheRightKeepsHomeOpen()
+        OpenItem("RegistrationReversalToolStripMenuItem1", newHome:=True)
+        Try
+            Assert.Contains("Sorry! You don't have enough rights", Messages)
+            Assert.False(OpenedHome.IsDisposed)
+        Finally
+            OpenedHome.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MRegistrationCashIsRecordedAgainstItsRegistration()
         SignIn()
         Dim regno = Reg("Sita Ram", "8000000004", paymode:="Online")
