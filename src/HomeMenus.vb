@@ -337,9 +337,13 @@ Partial Public Class Home
     Private Sub PaymentsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PaymentsToolStripMenuItem.Click
         If InStr(SPLR, "XID") > 0 Then
             Try
-                ' The centre lookup sits inside the same Try as this Dispose. When Panel7 is empty
-                ' the Dispose throws, the lookup is skipped and CENTRES keeps its previous value.
+                ' The centre lookup runs after this Try, so it still runs when Panel7 is empty
+                ' and the Dispose throws.
                 Panel7.Controls(0).Dispose()
+            Catch ex As Exception
+
+            End Try
+            Try
                 Try
                     ' Reloads CENTRES for the XID right specifically before the payments export
                     ' opens.

@@ -316,6 +316,32 @@ Public Class JobsG4Tests
     End Sub
 
     <Fact>
+    Public Sub PaymentsDataOnAnEmptyHomeTakesTheCentresOfItsRight()
+        SignIn()
+        Exec("INSERT IGNORE INTO users (userid, username, password, actype, centres, rights) VALUES ('10065', 'Payments Clerk', SHA2('x', 256), 'L3', 'HY', 'XID')")
+        MiveZa.global1.DEFAULTUSER = "10065"
+        MiveZa.global1.SPLR = "XID"
+        OpenedHome = New MiveZa.Home()
+        OpenedHome.Show()
+        Pump()
+        Try
+            Dim mi As ToolStripItem = MenuItem(OpenedHome.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, "PaymentsToolStripMenuItem")
+            Dim up = mi
+            While up IsNot Nothing
+                up.Enabled = True
+                up = up.OwnerItem
+            End While
+            ' Panel7 hosts no screen, as after the screen it hosted is closed.
+            OpenedHome.Controls.Find("Panel7", True)(0).Controls.Clear()
+            mi.PerformClick()
+            Pump()
+            Assert.Equal("HY", MiveZa.global1.CENTRES)
+        Finally
+            OpenedHome.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SelectedNotJoinedExportsTheSelectedWhoDidNotEnrol()
         Dim joined = Student(result:="Selected")
         Dim regno = Unique("RS")
