@@ -59,7 +59,7 @@ Public Class Admin
         End If
         ' Only names containing ".xlsx" use the ACE provider. Everything else, including .xls,
         ' goes through Jet with Excel 8.0. HDR=YES takes the first row as column names.
-        If InStr(strfilename, ".xlsx") > 0 Then
+        If InStr(UCase(strfilename), UCase(".xlsx")) > 0 Then
             conn.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
                              "Data Source=" & strfilename & ";" & _
                              "Extended Properties=""Excel 12.0 Xml;HDR=YES"";"

@@ -57,7 +57,7 @@ Public Class ImportAdminBatch
             If conClientt.State = ConnectionState.Open Then conClientt.Close()
             ' Jet 4.0 has no 64-bit provider and cannot read .xlsx, so ACE is used for either
             ' case. Jet remains only for .xls on a 32-bit OS.
-            If InStr(txtFileName.Text, ".xlsx") > 0 Or strOS = "64" Then
+            If InStr(UCase(txtFileName.Text), UCase(".xlsx")) > 0 Or strOS = "64" Then
                 conClientt.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtFileName.Text & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
             Else
                 conClientt.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtFileName.Text & ";Extended Properties=""Excel 8.0;HDR=Yes"";"

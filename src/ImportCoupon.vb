@@ -25,7 +25,7 @@ Public Class ImportCoupon
         End With
         If conClientt.State = ConnectionState.Open Then conClientt.Close()
         'chek for xlsx file then make required changes to connection
-        If InStr(strfilename, ".xlsx") > 0 Then
+        If InStr(UCase(strfilename), UCase(".xlsx")) > 0 Then
             conClientt.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strfilename & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
         Else
             conClientt.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strfilename & ";Extended Properties=""Excel 8.0;HDR=Yes"""
@@ -47,15 +47,19 @@ Public Class ImportCoupon
         ' The name is tested again instead of using a flag: with no match, strSheetName holds the
         ' last table name, or stays empty when the workbook has none.
         If InStr(UCase(strSheetName), UCase("sheet1")) = 0 Then
+            conClientt.Close()
             MsgBox("Incorrect Sheet name.")
         Else
             Dim dttable As DataTable = New DataTable
             ' With HDR on, the first row becomes column names. No column mappings are added, so
             ' SqlBulkCopy matches dbo.tmpCoupon by column position.
-            Using da As New OleDb.OleDbDataAdapter(Convert.ToString("SELECT * FROM [") & strSheetName & "]", conClientt)
-                da.Fill(dttable)
-            End Using
-            conClientt.Close()
+            Try
+                Using da As New OleDb.OleDbDataAdapter(Convert.ToString("SELECT * FROM [") & strSheetName & "]", conClientt)
+                    da.Fill(dttable)
+                End Using
+            Finally
+                conClientt.Close()
+            End Try
             ' SqlBulkCopy Inserting datas from excel into Data Base
             Using con As SqlClient.SqlConnection = New SqlClient.SqlConnection(conString)
                 Using bulkCopy As SqlClient.SqlBulkCopy = New SqlClient.SqlBulkCopy(con)

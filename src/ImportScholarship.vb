@@ -24,7 +24,7 @@ Public Class ImportScholarship
             MsgBox("Please select your excel file")
             Exit Sub
         End If
-        If InStr(strfilename, ".xlsx") > 0 Then
+        If InStr(UCase(strfilename), UCase(".xlsx")) > 0 Then
             conClientt.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strfilename & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
         Else
             conClientt.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strfilename & ";Extended Properties=""Excel 8.0;HDR=Yes"""

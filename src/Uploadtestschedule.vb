@@ -32,7 +32,7 @@ Public Class Uploadtestschedule
         If conClientt.State = ConnectionState.Open Then conClientt.Close()
         ' Any name without ".xlsx" goes to the Jet 4.0 Excel 8.0 provider. HDR=YES reads the first
         ' row as column names.
-        If InStr(strfilename, ".xlsx") > 0 Then
+        If InStr(UCase(strfilename), UCase(".xlsx")) > 0 Then
             conClientt.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strfilename & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
         Else
             conClientt.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strfilename & ";Extended Properties=""Excel 8.0;HDR=Yes"""

@@ -275,7 +275,7 @@ Public Class batchdet
         End If
         ' A file name containing ".xlsx" uses the ACE provider, and anything else the Jet Excel
         ' 8.0 provider. HDR=YES treats the first sheet row as column headers, not data.
-        If InStr(path1, ".xlsx") > 0 Then
+        If InStr(UCase(path1), UCase(".xlsx")) > 0 Then
             cn.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + path1 + ";Persist Security Info=False;Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
         Else
             cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + path1 + ";Extended Properties=""Excel 8.0;HDR=Yes"""

@@ -120,7 +120,7 @@ End If
 
 ' A path containing ".xlsx" uses the ACE 12 provider; anything else goes through Jet 4.0 as Excel
 ' 8.0. HDR=YES makes the first sheet row the column names.
-If InStr(str, ".xlsx") > 0 Then
+If InStr(UCase(str), UCase(".xlsx")) > 0 Then
 cn2.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & str & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
 Else
 cn2.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & str & ";Extended Properties=""Excel 8.0;HDR=Yes"";"
