@@ -171,16 +171,15 @@ Public Class MISF1
                 dg.ReadOnly = True
                 dg.RowsDefaultCellStyle.BackColor = Color.FromArgb(240, 236, 247)
                 dg.AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(240, 247, 209)
-                Dim sum As Integer = 0
+                Dim sum As Decimal = 0
                 For i As Integer = 0 To dtExcelData.Rows.Count - 1
                     ' The grid is unbound, so rows are added one at a time by raising RowCount
                     ' before each cell is filled.
                     dg.RowCount = i + 1
                     dg.Item(0, i).Value = dtExcelData.Rows(i)(0)
                     dg.Item(1, i).Value = dtExcelData.Rows(i)(1)
-                    ' The sum is an Integer, so the total is kept as a whole number and must stay
-                    ' within 2,147,483,647. A DBNull amount cannot be added and throws to the
-                    ' Catch below.
+                    ' The sum is a Decimal, so fractional amounts are kept in the total. A DBNull
+                    ' amount cannot be added and throws to the Catch below.
                     sum = sum + dtExcelData.Rows(i)(1)
                 Next
                 Panel7.Controls.Add(dg)
@@ -191,21 +190,22 @@ Public Class MISF1
                 ' The backslash-escaped commas are literal characters, so digits fill the
                 ' placeholders from the right as groups of 3, 2, 2, 3 and 2. This gives Indian
                 ' digit grouping: 1234567 becomes ",,12,34,567" before trimming.
-                Dim G As String = sum.ToString("##\,###\,##\,##\,###")
+                Dim G As String = sum.ToString("##\,###\,##\,##\,##0")
                 ' Placeholders that receive no digits still leave their literal commas in front,
                 ' so leading commas are stripped. With the example above, ",,12,34,567" becomes
-                ' "12,34,567". A total of 0 fills no "#" placeholder and is left with no digits.
+                ' "12,34,567". A total of 0 fills only the final "0" placeholder and shows "0".
                 Dim curr As String = G.TrimStart(New Char() {","c})
 
                 Label1.Text = MISF.MISFOption & " [" & fdate & " to " & tdate & "] is " + curSymbol + curr + " __ " & dg.RowCount & " row(s)"
 
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 MsgBox(ex.ToString)
             End Try
         End If
     End Sub
     Private Sub dataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dg.CellClick
-        If e.ColumnIndex = 0 Then
+        If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 Then
             If MISF.MISFOption = "OTAT-Cash" Then
                 ' Stores the last two characters of the clicked REG_CENTRE value before MISFr is
                 ' created and shown.
@@ -249,7 +249,7 @@ Public Class MISF1
         dg.RowsDefaultCellStyle.BackColor = Color.FromArgb(240, 236, 247)
         dg.AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(240, 247, 209)
         dg.DataSource = dtExcelData
-        Dim sum As Integer = 0
+        Dim sum As Decimal = 0
         For i As Integer = 0 To dtExcelData.Rows.Count - 1
             ' The total is read from column index 12, so spf_EdforaSales must keep its amount in
             ' that position.
@@ -261,7 +261,7 @@ Public Class MISF1
 
         Dim culture As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CreateSpecificCulture("hi-IN")
         Dim curSymbol As String = culture.NumberFormat.CurrencySymbol
-        Dim G As String = sum.ToString("##\,###\,##\,##\,###")
+        Dim G As String = sum.ToString("##\,###\,##\,##\,##0")
         Dim curr As String = G.TrimStart(New Char() {","c})
 
         ' The label is built after the grid joins Panel7, so the grid has a binding context and
@@ -300,7 +300,7 @@ Public Class MISF1
         dg.RowsDefaultCellStyle.BackColor = Color.FromArgb(240, 236, 247)
         dg.AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(240, 247, 209)
         dg.DataSource = dtExcelData
-        Dim sum As Integer = 0
+        Dim sum As Decimal = 0
         For i As Integer = 0 To dtExcelData.Rows.Count - 1
             ' The total is read from column index 13, so spf_tabCollection must keep its amount in
             ' that position.
@@ -313,7 +313,7 @@ Public Class MISF1
 
         Dim culture As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CreateSpecificCulture("hi-IN")
         Dim curSymbol As String = culture.NumberFormat.CurrencySymbol
-        Dim G As String = sum.ToString("##\,###\,##\,##\,###")
+        Dim G As String = sum.ToString("##\,###\,##\,##\,##0")
         Dim curr As String = G.TrimStart(New Char() {","c})
 
         Label1.Text = MISF.MISFOption & " [" & td1 & " to " & td2 & "] is " + curSymbol + curr + " __ " & dg.RowCount & " row(s)"
