@@ -1,14 +1,13 @@
 Public Class MISFr
+    ' Declared As Object so the three report classes can share the same late-bound calls; a
+    ' misspelled member fails only at run time. Kept here so the report is released with the form.
+    Dim rptDoc As Object
 
     ''' <summary>
     ''' Picks one of three daily reports from MISF.MISFOption and loads it with the shared date
     ''' range; any other option value leaves the viewer empty.
     ''' </summary>
     Private Sub MISFr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Declared As Object so the three report classes can share the same late-bound calls; a
-        ' misspelled member fails only at run time.
-        Dim rptDoc As Object
-
         If MISF.MISFOption = "OTAT-NEFT" Then
             rptDoc = New F_NEFTDailyR
 
@@ -66,6 +65,13 @@ Public Class MISFr
             CrystalReportViewer1.ReportSource = rptDoc
             CrystalReportViewer1.Refresh()
             CrystalReportViewer1.Show()
+        End If
+    End Sub
+
+    Private Sub MISFr_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If rptDoc IsNot Nothing Then
+            rptDoc.Close()
+            rptDoc.Dispose()
         End If
     End Sub
 End Class
