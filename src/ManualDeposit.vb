@@ -66,9 +66,8 @@ Public Class ManualDeposit
         If dtb.Rows.Count > 0 Then
             If InStr(dtb.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(dtb.Rows(0).Item(0).ToString)
-                ' Leaving here skips adding the bank, mode, date, amount and number columns, so
-                ' the grid keeps only five columns.
-                Exit Sub
+                ' The bank column is still added, with no items, so the grid keeps all ten
+                ' columns.
             Else
                 c6.Items.Clear()
                 Dim i
@@ -123,10 +122,11 @@ Public Class ManualDeposit
                     Else
                         Try
                             ' Eight digits in ddMMyyyy form are also accepted. If parsing fails,
-                            ' the typed text stays in the cell and only a message is shown.
+                            ' the cell is cleared and a message is shown.
                             Dim date1 As Date = Date.ParseExact(dgschol1(7, rid).Value, "ddMMyyyy", CultureInfo.InvariantCulture)
                             dgschol1(7, rid).Value = Convert.ToDateTime(date1).ToString("yyyy-MM-dd")
                         Catch ex As Exception
+                            dgschol1(7, rid).Value = ""
                             MsgBox("Date format Error.")
                         End Try
                     End If
@@ -139,13 +139,13 @@ Public Class ManualDeposit
         Lrows.Text = dgschol1.RowCount & " Instrument(s)"
         If dgschol1.RowCount > 1 Then
             ' A new row copies company, category and bank from the first row. Company and category
-            ' are then locked for every row, so all instruments on one slip share them. The bank
-            ' column stays editable.
+            ' are then each locked for every row once the first row has it, so all instruments on one
+            ' slip share them. The bank column stays editable.
             dgschol1.Item(3, dgschol1.RowCount - 1).Value = dgschol1.Item(3, 0).Value
             dgschol1.Item(4, dgschol1.RowCount - 1).Value = dgschol1.Item(4, 0).Value
             dgschol1.Item(5, dgschol1.RowCount - 1).Value = dgschol1.Item(5, 0).Value
-            dgschol1.Columns(3).ReadOnly = True
-            dgschol1.Columns(4).ReadOnly = True
+            If Trim(dgschol1.Item(3, 0).Value & "") <> "" Then dgschol1.Columns(3).ReadOnly = True
+            If Trim(dgschol1.Item(4, 0).Value & "") <> "" Then dgschol1.Columns(4).ReadOnly = True
         End If
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -189,6 +189,12 @@ Public Class ManualDeposit
                     Exit Sub
                 End If
             Next
+        Next
+        For i = 0 To dgschol1.RowCount - 1
+            If (dgschol1.Item(3, i).Value = "Zaldedor" And dgschol1.Item(4, i).Value <> "Course Fee") Or (dgschol1.Item(3, i).Value = "SOLRENOR" And dgschol1.Item(4, i).Value = "Consultancy Fee") Then
+                MsgBox("Error in Company Account")
+                Exit Sub
+            End If
         Next
         Dim rr As MsgBoxResult
         rr = MsgBox("Deposit slip once generated can not be changed. Only selected instruments will be deposited. Do you want to continue? (Yes/No)", MsgBoxStyle.YesNo, "Warning")
@@ -315,6 +321,7 @@ Public Class ManualDeposit
 
             Next
         End If
+        If rr <> MsgBoxResult.Yes Then Exit Sub
         'Next print the Depositslip
         Dim ff As Eform1 = My.Forms.Eform1
         ' The viewer panel is widened to the full width of the first screen, and the splitter is

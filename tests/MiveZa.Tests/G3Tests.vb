@@ -266,6 +266,34 @@ Public Class G3Tests
     End Sub
 
     <Fact>
+    Public Sub ManualDepositSlipWithARowOfADisallowedCategorySavesNothing()
+        SignIn()
+        Dim slip = "M" & DateTime.Now.ToString("HHmmssfff")
+        Dim f As New MiveZa.ManualDeposit
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol1")
+        While grid.RowCount < 2
+            Find(Of Button)(f, "bend").PerformClick()
+        End While
+        For r = 0 To 1
+            Dim values() As String = {"", "G3MAN" & r, "Latha M", "SOLRENOR", If(r = 0, "Course Fee", "Consultancy Fee"), "Axis Bank", "DD", DateTime.Today.ToString("yyyy-MM-dd"), "6200", "33445" & r}
+            For c = 1 To 9
+                grid.Item(c, r).Value = values(c)
+            Next
+        Next
+        Find(Of TextBox)(f, "t_depodate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "tslip").Text = slip
+        Answer = "Yes"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Answer = "OK"
+        Pump()
+        f.Close()
+        Assert.Contains("Error in Company Account", Messages)
+        Assert.Equal("0", Query("SELECT COUNT(*) FROM depositslip WHERE slipno = @p0 AND centre = 'HY'", slip).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
     Public Sub BankMasterAddsTheAccount()
         SignIn()
         Dim acno = Unique("9180")
