@@ -1,5 +1,6 @@
 Public Class NameChange
     Public Shared ncway
+    Private lookedupregno As String = ""
     Private Sub NameChange_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
@@ -28,7 +29,9 @@ Public Class NameChange
                 Lfirstname.Text = dtcheck.Rows(0)(0).ToString
                 Lmidname.Text = dtcheck.Rows(0)(1).ToString
                 Llastname.Text = dtcheck.Rows(0)(2).ToString
+                lookedupregno = Trim(t_regno.Text)
             Else
+                lookedupregno = ""
                 MsgBox("Details not found", MsgBoxStyle.OkOnly)
 
             End If
@@ -39,6 +42,12 @@ Public Class NameChange
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' At least one new name must be filled in. Blank ones are still sent as empty strings.
         If Tfirstname.Text <> "" Or Tmidname.Text <> "" Or Tlastname.Text <> "" Then
+            ' The registration screen (escreen1) fills the number and names itself and locks the number
+            ' and Proceed, so only a number typed here must have been looked up.
+            If B_proceed.Enabled And (lookedupregno = "" Or Trim(t_regno.Text) <> lookedupregno) Then
+                MsgBox("Please click Proceed for this number first", MsgBoxStyle.OkOnly)
+                Exit Sub
+            End If
 
             Dim params(8) As SqlClient.SqlParameter
             params(0) = New SqlClient.SqlParameter("@centre", SqlDbType.VarChar, 10)
@@ -53,7 +62,7 @@ Public Class NameChange
 
             params(2) = New SqlClient.SqlParameter("@regno", SqlDbType.VarChar, 30)
             params(2).Direction = ParameterDirection.Input
-            params(2).Value = t_regno.Text
+            params(2).Value = Trim(t_regno.Text)
 
             params(3) = New SqlClient.SqlParameter("@oname1", SqlDbType.VarChar, 50)
             params(3).Direction = ParameterDirection.Input

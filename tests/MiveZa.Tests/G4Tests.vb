@@ -103,6 +103,26 @@ Public Class G4Tests
     End Sub
 
     <Fact>
+    Public Sub NameCorrectionRefusesANumberChangedAfterItsLookup()
+        SignInC001()
+        Dim stamp = DateTime.Now.ToString("ddHHmmssfffff")
+        Query("INSERT INTO registration (regno, candidatename, sname1, sname2, sname3, regcentre) VALUES (@p0, 'Ravi K Rao', 'Ravi', 'K', 'Rao', 'C001'), " &
+              "(@p1, 'Uma Devi', 'Uma', '', 'Devi', 'C001')", "2612G4" & stamp, "2612G5" & stamp)
+        Dim f As New MiveZa.NameChange
+        f.Show()
+        Find(Of TextBox)(f, "t_regno").Text = "2612G4" & stamp
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Pump()
+        Find(Of TextBox)(f, "t_regno").Text = "2612G5" & stamp
+        Find(Of TextBox)(f, "Tlastname").Text = "Raman"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Assert.Contains("Please click Proceed for this number first", Messages)
+        Assert.Equal(0, Query("SELECT oname3 FROM namechange WHERE regno = @p0", "2612G5" & stamp).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub CentreTransferRequestIsSavedAsRaised()
         SignInC001()
         Dim eno = Unique("G4")
