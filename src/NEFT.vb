@@ -4,7 +4,6 @@ Public Class NEFT
     ''' grid row index.
     ''' </summary>
     Dim dtr As New DataTable
-    Dim TxnAmount As String
     Private Sub NEFT_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The border panels are sized from the host panel of Eform1, so this form expects that
         ' panel to exist when it loads.
@@ -94,8 +93,6 @@ Public Class NEFT
             For j = 0 To dtr.Rows.Count - 1
                 dgschol.Rows.Add(1)
                 dgschol.Item(0, j).Value = dtr.Rows(j)("txn_amnt").ToString
-                ' After the loop this holds the amount of the last listed row only.
-                TxnAmount = dtr.Rows(j)("txn_amnt").ToString
                 dgschol.Item(1, j).Value = dtr.Rows(j)("txn_nmbr").ToString
             Next
         End If
@@ -136,12 +133,20 @@ Public Class NEFT
                 refcnt = 0
             Else
                 Dim msg As String = ""
+                Dim neftAmt As Double
+                If current_screen = "Transfer" Then
+                    neftAmt = transfer9.neft_amt
+                ElseIf current_screen = "Additional" Then
+                    neftAmt = Additional.neft_amt
+                Else
+                    neftAmt = feecalc5.neft_amt
+                End If
                 ' The row index is shared between the grid and dtr. This holds because grid rows
                 ' are added in dtr order and the reference row is always last.
                 If dtr.Rows(txnrow)("usedfor").ToString = "" Then
                     If dtr.Rows(txnrow)("usedforremark").ToString = "" Then
                         If dtr.Rows(txnrow)("revtremark").ToString = "" Then
-                            If Int(dtr.Rows(txnrow)("txn_amnt").ToString) = feecalc5.neft_amt Or Int(dtr.Rows(txnrow)("txn_amnt").ToString) = transfer9.neft_amt Or Int(dtr.Rows(txnrow)("txn_amnt").ToString) = Additional.neft_amt Then
+                            If Int(dtr.Rows(txnrow)("txn_amnt").ToString) = neftAmt Then
                                 msg = ""
                                 If current_screen = "Transfer" Then
                                     transfer9.neft_slno = dtr.Rows(txnrow)("slno")
@@ -159,9 +164,7 @@ Public Class NEFT
                                     neft_payment_found = 1
                                 End If
 
-                            ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) > feecalc5.neft_amt And Int(dtr.Rows(txnrow)("txn_amnt").ToString) - feecalc5.neft_amt <= 10 Or _
-                                   Int(dtr.Rows(txnrow)("txn_amnt").ToString) > transfer9.neft_amt And Int(dtr.Rows(txnrow)("txn_amnt").ToString) - transfer9.neft_amt <= 10 Or _
-                                   Int(dtr.Rows(txnrow)("txn_amnt").ToString) > Additional.neft_amt And Int(dtr.Rows(txnrow)("txn_amnt").ToString) - Additional.neft_amt <= 10 Then
+                            ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) > neftAmt And Int(dtr.Rows(txnrow)("txn_amnt").ToString) - neftAmt <= 10 Then
                                 msg = ""
                                 If current_screen = "Transfer" Then
                                     transfer9.neft_slno = dtr.Rows(txnrow)("slno")
@@ -177,9 +180,7 @@ Public Class NEFT
                                     feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
                                     neft_payment_found = 1
                                 End If
-                            ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) < feecalc5.neft_amt And feecalc5.neft_amt - Int(dtr.Rows(txnrow)("txn_amnt").ToString) <= 10 Or _
-                                   Int(dtr.Rows(txnrow)("txn_amnt").ToString) < transfer9.neft_amt And transfer9.neft_amt - Int(dtr.Rows(txnrow)("txn_amnt").ToString) <= 10 Or _
-                                   Int(dtr.Rows(txnrow)("txn_amnt").ToString) < Additional.neft_amt And Additional.neft_amt - Int(dtr.Rows(txnrow)("txn_amnt").ToString) <= 10 Then
+                            ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) < neftAmt And neftAmt - Int(dtr.Rows(txnrow)("txn_amnt").ToString) <= 10 Then
                                 msg = ""
                                 If current_screen = "Transfer" Then
                                     transfer9.neft_slno = dtr.Rows(txnrow)("slno")
@@ -195,11 +196,9 @@ Public Class NEFT
                                     feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
                                     neft_payment_found = 1
                                 End If
-                            ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) > feecalc5.neft_amt Or _
-                                   Int(dtr.Rows(txnrow)("txn_amnt").ToString) > transfer9.neft_amt Then
+                            ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) > neftAmt Then
                                 msg = "No matching Amount found! The amount available is " & Int(dtr.Rows(txnrow)("txn_amnt").ToString) & " Merge/Split the next due to match the exact amount transferred."
-                            ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) < feecalc5.neft_amt Or _
-                                Int(dtr.Rows(txnrow)("txn_amnt").ToString) < transfer9.neft_amt Then
+                            ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) < neftAmt Then
                                 msg = "No matching Amount found! The amount available is " & Int(dtr.Rows(txnrow)("txn_amnt").ToString) & " Use Split/Merge to match the exact amount transferred."
                             Else
                                 msg = "No matching Amount found! "
@@ -228,8 +227,22 @@ Public Class NEFT
                         Else
                             msg = "Reversal stamp found! Unable to use this transaction"
                         End If
-                    ElseIf dtr.Rows(txnrow)("usedforremark").ToString = current_regno And dtr.Rows(txnrow)("txn_amnt").ToString = TxnAmount Then
+                    ElseIf dtr.Rows(txnrow)("usedforremark").ToString = current_regno And Int(dtr.Rows(txnrow)("txn_amnt").ToString) = neftAmt Then
                         msg = ""
+                        If current_screen = "Transfer" Then
+                            transfer9.neft_slno = dtr.Rows(txnrow)("slno")
+                            transfer9.neft_date = dtr.Rows(txnrow)("recorddt")
+                            neft_payment_found = 1
+                        ElseIf current_screen = "Additional" Then
+                            Additional.Ainsno = dtr.Rows(txnrow)("slno")
+                            Dim d As Date = Convert.ToDateTime(dtr.Rows(txnrow)("recorddt"))
+                            Additional.Ainsdate = d.ToString("ddMMyyyy")
+                            neft_payment_found = 1
+                        Else
+                            feecalc5.neft_slno = dtr.Rows(txnrow)("slno")
+                            feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
+                            neft_payment_found = 1
+                        End If
                     Else
                         msg = "The amount transferred is " & Int(dtr.Rows(txnrow)("txn_amnt").ToString).ToString & " already reserved for " & dtr.Rows(txnrow)("usedforremark").ToString & " for the amount " & dtr.Rows(txnrow)("txn_amnt").ToString
 
@@ -256,13 +269,17 @@ Public Class NEFT
         End If
     End Sub
     ''' <summary>
-    ''' Cancel clears neft_payment_found. Any screen other than Transfer, including Additional, is
-    ''' returned through feecalc5, and only feecalc5's NEFT fields are reset.
+    ''' Cancel clears neft_payment_found. Additional is returned through its own screen and its
+    ''' amount is reset; any other screen except Transfer is returned through feecalc5. feecalc5's
+    ''' NEFT fields are always reset.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         neft_payment_found = 0
         If current_screen = "Transfer" Then
             transfer9.returnneft()
+        ElseIf current_screen = "Additional" Then
+            Additional.returnneft()
+            Additional.neft_amt = 0
         Else
             feecalc5.returnneft()
         End If

@@ -63,6 +63,40 @@ Public Class G3Tests
     End Sub
 
     <Fact>
+    Public Sub NeftRefusesACreditOfTheAmountLeftOnTheTransferScreen()
+        SignIn()
+        Dim regno = Unique("G3S")
+        Dim utr = Unique("UTR")
+        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 5000, @p0, @p1, @p2, NOW())",
+              regno, "1001" & regno, utr)
+        MiveZa.global1.current_regno = regno
+        MiveZa.global1.current_screen = "CollectDues"
+        MiveZa.feecalc5.neft_type = "fee"
+        MiveZa.feecalc5.neft_amt = 11800
+        MiveZa.feecalc5.rowval = 0
+        MiveZa.transfer9.neft_amt = 5000
+        Dim target As New DataGridView
+        For i = 0 To 10
+            target.Columns.Add("c" & i, "c" & i)
+        Next
+        target.Rows.Add()
+        MiveZa.global1.dg = target
+        Try
+            Dim f As New MiveZa.NEFT
+            f.Show()
+            Pump()
+            Find(Of DataGridView)(f, "dgschol").Item(2, 0).Value = True
+            Find(Of Button)(f, "Button2").PerformClick()
+            Pump()
+            f.Close()
+        Finally
+            MiveZa.transfer9.neft_amt = 0
+        End Try
+        Assert.Contains(Messages, Function(m) m.StartsWith("No matching Amount found!"))
+        Assert.Null(target.Item(8, 0).Value)
+    End Sub
+
+    <Fact>
     Public Sub DepositSlipPutsTheTickedInstrumentOnTheSlipAndShowsIt()
         SignIn()
         Dim insid = Unique("HY/G3/")
