@@ -7,8 +7,8 @@ Public Class NEFTCheck
     ''' </summary>
     Dim oldsum As Object = 0, newsum As Object = 0, oldslno As Object = 0, reqraised As Object = 0
     ''' <summary>
-    ''' inva is cleared on every account-cell edit and raised when that cell fails validation.
-    ''' Submit refuses while it is non-zero.
+    ''' inva counts split rows whose account cell failed validation at its latest edit, and is
+    ''' cleared when a new split grid is built. Submit refuses while it is non-zero.
     ''' </summary>
     Dim inva As Object = 0, selrow As Object = 0
     Sub New()
@@ -267,6 +267,7 @@ Public Class NEFTCheck
         End If
     End Sub
     Private Sub loaddetails(ByVal nrs)
+        inva = 0
         dgschol.Columns.Clear()
         dgschol.Rows.Clear()
 
@@ -404,8 +405,10 @@ Public Class NEFTCheck
             End If
         End If
         If e.ColumnIndex = 5 Then
-            ' Each edit starts from zero, so only the latest account edit's outcome is kept.
-            inva = 0
+            ' The cell's Tag marks a row counted in inva, so each edit first takes back that
+            ' row's own mark and only its latest outcome is kept.
+            If dgschol(5, e.RowIndex).Tag IsNot Nothing Then inva -= 1
+            dgschol(5, e.RowIndex).Tag = Nothing
             ' Reverse transfers skip validation. A No Transfer row skips it only when the account
             ' equals the raw search text, so after a search by UTR or another number, the
             ' prefilled account goes through the general check.
@@ -422,8 +425,8 @@ Public Class NEFTCheck
                 params(1).Direction = ParameterDirection.Input
                 params(1).Value = dgschol(5, e.RowIndex).Value
                 ' A differing four-character prefix counts as a category change. An account
-                ' shorter than four characters throws ArgumentOutOfRangeException here.
-                If dgschol(5, e.RowIndex).Value.ToString().Substring(0, 4) <> DataGridView1(10, selrow).Value.ToString().Substring(0, 4) Then
+                ' shorter than four characters is compared whole.
+                If Microsoft.VisualBasic.Left(dgschol(5, e.RowIndex).Value.ToString(), 4) <> Microsoft.VisualBasic.Left(DataGridView1(10, selrow).Value.ToString(), 4) Then
                     Button2.Enabled = False
                     MsgBox("Category change at this level is not permitted, Please redo")
                     Exit Sub
@@ -447,6 +450,7 @@ Public Class NEFTCheck
                 If dt3b.Rows.Count > 0 Then
                     If InStr(dt3b.Rows(0)(0).ToString(), "Invalid") > 0 Then
                         inva += 1
+                        dgschol(5, e.RowIndex).Tag = 1
                         MsgBox(dt3b.Rows(0)(0).ToString())
                         Exit Sub
                     End If
@@ -463,6 +467,7 @@ Public Class NEFTCheck
                 If dt3.Rows.Count > 0 Then
                     If InStr(dt3.Rows(0)(0).ToString(), "Invalid") > 0 Then
                         inva += 1
+                        dgschol(5, e.RowIndex).Tag = 1
                         MsgBox(dt3.Rows(0)(0).ToString())
                         Exit Sub
                     End If
@@ -478,8 +483,6 @@ Public Class NEFTCheck
             Exit Sub
         End If
         Dim reframe As Integer = 0
-        ' Disabled before the remaining checks, so a rejected attempt also leaves it disabled.
-        Button2.Enabled = False
         ' 8 is 3 from the search plus 5 from one Split click. A second Split click makes 13 and
         ' forces a new search.
         If reqraised <> 8 Then
@@ -499,16 +502,20 @@ Public Class NEFTCheck
                 MsgBox("Details column can't be empty")
                 Exit Sub
             End If
-            If Not IsNothing(dgschol(1, j)) Then
-                newsum = newsum + dgschol(1, j).Value
+            If dgschol(2, j).Value = "Trans. to same SID" AndAlso dgschol(5, j).Value = DataGridView1(10, selrow).Value Then
+                MsgBox("Please check the destination account number")
+                Exit Sub
             End If
-            If IsNothing(dgschol(5, j)) Then
+            If Not IsNothing(dgschol(1, j).Value) Then
+                newsum = newsum + Math.Round(Val(dgschol(1, j).Value), 0)
+            End If
+            If IsNothing(dgschol(5, j).Value) OrElse Trim(dgschol(5, j).Value.ToString()) = "" Then
                 i += 1
             End If
         Next
-        ' Both sums are late-bound Doubles built from cell text, so the split must match the
-        ' original exactly. For example, 10000 split as 6000 and 4000 passes. An empty amount cell
-        ' adds 0.
+        ' Both sums are Doubles built from cell text, each split amount rounded as it is stored,
+        ' so the split must match the original exactly. For example, 10000 split as 6000 and 4000
+        ' passes. An empty amount cell adds 0.
         If oldsum <> newsum Then
             MsgBox("Original amount is not matching with splitted amount.")
             Exit Sub
@@ -516,6 +523,8 @@ Public Class NEFTCheck
             MsgBox("Please provide A/c number in all rows.")
             Exit Sub
         End If
+        ' Disabled once the checks pass, so a rejected attempt can be corrected and resubmitted.
+        Button2.Enabled = False
 
         Dim parap(2) As SqlParameter
         parap(0) = New SqlParameter("@neftslno", SqlDbType.NVarChar, 20)
@@ -594,7 +603,7 @@ Public Class NEFTCheck
 
                     ' An Action set to the blank item stops here, after earlier rows are already
                     ' saved.
-                    If params(2).Value.ToString() <> "" And params(1).Value.ToString() <> "" Then
+                    If Convert.ToString(params(2).Value) <> "" And params(1).Value.ToString() <> "" Then
                         dt1 = New DataTable
                         dt1 = enrcheck("sp_insertneftmodifydetails", params)
                         If dt1.Rows.Count > 0 Then

@@ -107,7 +107,10 @@ Partial Public Class NEFTModification
         End If
 
         If e.ColumnIndex = 5 Then
-            inva = 0
+            ' The cell's Tag marks a row counted in inva, so each edit first takes back that
+            ' row's own mark and only its latest outcome is kept.
+            If dgschol.Item(5, e.RowIndex).Tag IsNot Nothing Then inva -= 1
+            dgschol.Item(5, e.RowIndex).Tag = Nothing
             Try
                 ' A reverse transfer skips every account check. So does "No Transfer Required"
                 ' when the value still equals t_neft.Text.
@@ -156,6 +159,7 @@ Partial Public Class NEFTModification
                         If dt3.Rows.Count > 0 Then
                             If (InStr(dt3.Rows(0)(0).ToString(), "Invalid") > 0) Then
                                 inva = inva + 1
+                                dgschol.Item(5, e.RowIndex).Tag = 1
                                 MsgBox(dt3.Rows(0)(0).ToString())
                                 Exit Sub
                             End If
@@ -174,6 +178,7 @@ Partial Public Class NEFTModification
                     If dt2.Rows.Count > 0 Then
                         If (InStr(dt2.Rows(0)(0).ToString(), "Invalid") > 0) Then
                             inva = inva + 1
+                            dgschol.Item(5, e.RowIndex).Tag = 1
                             MsgBox(dt2.Rows(0)(0).ToString())
                             Exit Sub
                         End If

@@ -36,7 +36,7 @@ Partial Public Class NEFTModification
         newsum = 0
         Dim chkNACANO As Integer = 0
         ' Column 3 must hold non-blank details and column 2 an action. Column 1 is added to
-        ' newsum.
+        ' newsum rounded as it is stored, so the stored amounts add up to the original.
         For i As Short = 0 To dgschol.Rows.Count - 1
             If IsDBNull(dgschol.Item(3, i).Value) Then
                 MsgBox("Details column can't be empty")
@@ -51,12 +51,12 @@ Partial Public Class NEFTModification
                 MsgBox("Action can't be empty. Select your action.")
                 Exit Sub
             ElseIf Not IsNothing(dgschol.Item(1, i)) Then
-                newsum = newsum + dgschol.Item(1, i).Value
+                newsum = newsum + Math.Round(Val(dgschol.Item(1, i).Value), 0)
             End If
 
-            ' Only a Nothing value is counted here. Blank text in column 5 is caught later, inside
-            ' the save loop.
-            If IsNothing(dgschol.Item(5, i).Value) Then
+            ' A blank account counts as missing too, such as the one an action's choice empties,
+            ' so the request is refused before anything is saved.
+            If IsNothing(dgschol.Item(5, i).Value) OrElse Trim(dgschol.Item(5, i).Value.ToString) = "" Then
                 chkNACANO = chkNACANO + 1
             End If
         Next
@@ -120,8 +120,8 @@ Partial Public Class NEFTModification
                 params1(3).Value = dgschol.Item(3, i).Value
                 params1(4) = New SqlParameter("@acno", SqlDbType.NVarChar, 50)
                 params1(4).Direction = ParameterDirection.Input
-                ' This check also rejects whitespace-only account numbers, which the first loop
-                ' let through. Earlier rows are already saved when it fires.
+                ' The first loop already refuses a missing or blank account, so this check does not
+                ' fire after earlier rows are saved.
                 If IsNothing(dgschol.Item(5, i).Value) Then
                     MsgBox("Please enter the account number.")
                     Exit Sub

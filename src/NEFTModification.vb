@@ -410,6 +410,7 @@ Partial Public Class NEFTModification
     ''' gets its columns but no rows.
     ''' </summary>
     Private Sub loaddetails(ByVal nrs)
+        inva = 0
         dgschol.Columns.Clear()
         dgschol.Rows.Clear()
 
