@@ -185,6 +185,11 @@ Partial Public Class NEFTModification
                     End If
                 End If
             Catch
+                ' An account too short for the checks above counts as invalid until it is edited.
+                inva = inva + 1
+                dgschol.Item(5, e.RowIndex).Tag = 1
+                MsgBox("Invalid account Number")
+                Exit Sub
             End Try
         End If
         ' This is reached whenever no check exits early. That includes edits to columns other than

@@ -348,6 +348,37 @@ Public Class G3Tests
     End Sub
 
     <Fact>
+    Public Sub NeftModificationRefusesADestinationTooShortToCheck()
+        SignIn()
+        Dim regno = Unique("G3M")
+        Dim utr = Unique("UTR")
+        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 7000, @p0, @p1, @p2, NOW())",
+              regno, "1001" & regno, utr)
+        Dim f As New MiveZa.NEFTModification
+        f.Show()
+        Pump()
+        Find(Of TextBox)(f, "t_neft").Text = "1001" & regno
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Find(Of DataGridView)(f, "DataGridView1").Item(0, 0).Value = True
+        Dim answer = AnswerInputBoxAsking("involve refund", "NO")
+        Find(Of Button)(f, "Button3").PerformClick()
+        answer.Stop()
+        Dim split = Find(Of DataGridView)(f, "dgschol")
+        Dim endEdit = GetType(DataGridView).GetMethod("OnCellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance)
+        split.Item(1, 0).Value = "7000"
+        split.Item(2, 0).Value = "Trans. to another student (No change in Category)"
+        split.Item(5, 0).Value = "12"
+        endEdit.Invoke(split, {New DataGridViewCellEventArgs(5, 0)})
+        split.Item(3, 0).Value = "Paid into the wrong account"
+        endEdit.Invoke(split, {New DataGridViewCellEventArgs(3, 0)})
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Assert.Contains("Invalid Account Number / transfer, Please check", Messages)
+        Assert.DoesNotContain(Messages, Function(m) m.StartsWith("Request Saved"))
+    End Sub
+
+    <Fact>
     Public Sub NeftModificationRaisesATransferThatTheAdminApproves()
         SignIn()
         Dim regno = Unique("G3M")
