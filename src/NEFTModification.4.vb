@@ -447,6 +447,21 @@ Partial Public Class NEFTModification
         cmdUpload.Enabled = True
     End Sub
     ''' <summary>
+    ''' Disables the path boxes and browse buttons that an action can enable, and removes their
+    ''' highlight, so only the documents of the newly chosen action are marked.
+    ''' </summary>
+    Private Sub ResetActionDocs()
+        For Each txt As Control In New Control() {txtNMF, txtSSCS, txtSSWS, txtPBS, txtHWRL, txtHTWS, txtHTCS, txtNADWS, txtNADCS, txtERWS, txtERCS, txtCCL, txtTabInvoice, txtManagementApproval}
+            txt.Enabled = False
+        Next
+        For Each btn As Button In New Button() {cmdBrowseNMF, cmdSSCS, cmdSSWS, cmdPBS, cmdHWRL, cmdHTWS, cmdHTCS, cmdNADWS, cmdNADCS, cmdERWS, cmdERCS, cmdCCL, cmdTabInvoice, cmdManagementApproval}
+            btn.Enabled = False
+            btn.ResetBackColor()
+            btn.UseVisualStyleBackColor = True
+            btn.ResetForeColor()
+        Next
+    End Sub
+    ''' <summary>
     ''' Loads the documents required by the chosen action, enables their path boxes and browse
     ''' buttons, and highlights them.
     ''' </summary>
@@ -455,6 +470,7 @@ Partial Public Class NEFTModification
         ' Clearing first stops file paths chosen under the previous action from carrying over to
         ' the new one.
         Call Panel11_Clear()
+        Call ResetActionDocs()
 
         ' The selected action text is kept in the form-level Category field and is also sent to
         ' the procedure as @Category.

@@ -351,10 +351,27 @@ Public Class NEFTModificationHistory
         cmdUpload.Enabled = True
     End Sub
 
+    ''' <summary>
+    ''' Disables the path boxes and browse buttons that an action can enable, and removes their
+    ''' highlight, so only the documents of the newly chosen action are marked.
+    ''' </summary>
+    Private Sub ResetActionDocs()
+        For Each txt As Control In New Control() {txtNMF, txtSSCS, txtSSWS, txtPBS, txtHWRL, txtHTWS, txtHTCS, txtNADWS, txtNADCS, txtERWS, txtERCS, txtCCL, txtTabInvoice, txtManagementApproval}
+            txt.Enabled = False
+        Next
+        For Each btn As Button In New Button() {cmdBrowseNMF, cmdSSCS, cmdSSWS, cmdPBS, cmdHWRL, cmdHTWS, cmdHTCS, cmdNADWS, cmdNADCS, cmdERWS, cmdERCS, cmdCCL, cmdTabInvoice, cmdManagementApproval}
+            btn.Enabled = False
+            btn.ResetBackColor()
+            btn.UseVisualStyleBackColor = True
+            btn.ResetForeColor()
+        Next
+    End Sub
+
     Private Sub cmbAction_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAction.SelectedIndexChanged
         ' Empties every path and shows the upload button before the new category's documents are
-        ' looked up.
+        ' looked up, and unmarks the documents of the action chosen before.
         Panel11_Clear()
+        ResetActionDocs()
         Category = cmbAction.Text.ToString
         Dim param(0) As SqlParameter
         param(0) = New SqlParameter("@Category", SqlDbType.NVarChar, 250)
