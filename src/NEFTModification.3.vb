@@ -477,7 +477,11 @@ Partial Public Class NEFTModification
             End If
 
         Catch exc As Exception
-            ' Errors from reading the file, FTP and saving all end here with an "Exc-4" prefix.
+            ' Errors from reading the file, FTP and saving all end here with an "Exc-4" prefix; an
+            ' upload cut off part way is aborted, which closes its stream and connection.
+            If fpftp IsNot Nothing Then
+                fpftp.Abort()
+            End If
             MsgBox("Exc-4" + exc.Message.ToString)
 
         End Try

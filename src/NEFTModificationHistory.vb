@@ -398,67 +398,67 @@ Public Class NEFTModificationHistory
                     txtSSCS.Enabled = True
                     cmdSSCS.Enabled = True
                     cmdSSCS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdSSCS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Sovereign screenshot of wrong student") Then
                     txtSSWS.Enabled = True
                     cmdSSWS.Enabled = True
                     cmdSSWS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdSSWS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Parents bank statement") Then
                     txtPBS.Enabled = True
                     cmdPBS.Enabled = True
                     cmdPBS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdPBS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Hand written request letter from parent") Then
                     txtHWRL.Enabled = True
                     cmdHWRL.Enabled = True
                     cmdHWRL.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdHWRL.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Hall ticket of wrong student") Then
                     txtHTWS.Enabled = True
                     cmdHTWS.Enabled = True
                     cmdHTWS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdHTWS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Hall ticket of correct student") Then
                     txtHTCS.Enabled = True
                     cmdHTCS.Enabled = True
                     cmdHTCS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdHTCS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("NEFT account details of wrong student") Then
                     txtNADWS.Enabled = True
                     cmdNADWS.Enabled = True
                     cmdNADWS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdNADWS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("NEFT account details of correct student") Then
                     txtNADCS.Enabled = True
                     cmdNADCS.Enabled = True
                     cmdNADCS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdNADCS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Enrollment report of wrong student") Then
                     txtERWS.Enabled = True
                     cmdERWS.Enabled = True
                     cmdERWS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdERWS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Enrollment report of correct student") Then
                     txtERCS.Enabled = True
                     cmdERCS.Enabled = True
                     cmdERCS.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdERCS.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Cancelled cheque leaf") Then
                     txtCCL.Enabled = True
                     cmdCCL.Enabled = True
                     cmdCCL.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdCCL.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Tab Invoice") Then
                     txtTabInvoice.Enabled = True
                     cmdTabInvoice.Enabled = True
                     cmdTabInvoice.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdTabInvoice.ForeColor = Color.White
                 ElseIf DT.Rows(i)(0).ToString.Contains("Management Approval") Then
                     txtManagementApproval.Enabled = True
                     cmdManagementApproval.Enabled = True
                     cmdManagementApproval.BackColor = Color.Red
-                    cmdBrowseNMF.ForeColor = Color.White
+                    cmdManagementApproval.ForeColor = Color.White
                 End If
             Next
         End If
@@ -1135,6 +1135,9 @@ Public Class NEFTModificationHistory
                 MsgBox("You have successfully uploaded the file : " + fcontent)
             End If
         Catch ex As Exception
+            If ftpreq IsNot Nothing Then
+                ftpreq.Abort()
+            End If
             MsgBox("Exc-4" & ex.Message.ToString())
         End Try
     End Sub
