@@ -110,7 +110,11 @@ Public Class NEFTRev
         If Val(say1) <= 0 Then
             Exit Sub
         End If
-        ' Clearing first keeps only one embedded screen in Panel10.
+        ' Clearing first keeps only one embedded screen in Panel10; the screen placed before is
+        ' disposed, while NEFTCheck's own Button2 and dgschol are only taken out as before.
+        For Each old As NEFTRev1 In NEFTCheck.Panel10.Controls.OfType(Of NEFTRev1)().ToList()
+            old.Dispose()
+        Next
         NEFTCheck.Panel10.Controls.Clear()
         Dim form As New NEFTRev1()
         ' A form must stop being top-level before it can be added to another control's Controls.
