@@ -19,7 +19,7 @@ Public Class NEFTRev1
         adjustscreen()
     End Sub
     ''' <summary>
-    ''' nrs is the number of payment rows. Columns are rebuilt on every call, and the click handler
+    ''' nrs is the number of payment rows. Columns are rebuilt on every call, and the Action handler
     ''' reads columns 2 and 4 by position, so keep this order.
     ''' </summary>
     Public Sub loaddetails(ByVal nrs)
@@ -45,7 +45,7 @@ Public Class NEFTRev1
         t2.Items.Add("Trans. to another student (No change in Category)")
         t2.Items.Add("Trans. to another student (Change in Category)")
         t2.Items.Add("Recommend for Reverse Transfer")
-        ' These texts must match the strings compared in dgschol_CellContentClick exactly; the
+        ' These texts must match the strings compared in dgschol_CellValueChanged exactly; the
         ' empty first item lets a row have no action.
         dgschol.Columns.Insert(2, t2)
 
@@ -102,7 +102,13 @@ Public Class NEFTRev1
         dgschol.Refresh()
     End Sub
 
-    Private Sub dgschol_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgschol.CellContentClick
+    Private Sub dgschol_CurrentCellDirtyStateChanged(sender As System.Object, e As System.EventArgs) Handles dgschol.CurrentCellDirtyStateChanged
+        If dgschol.IsCurrentCellDirty AndAlso dgschol.CurrentCell.ColumnIndex = 2 Then
+            dgschol.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        End If
+    End Sub
+
+    Private Sub dgschol_CellValueChanged(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgschol.CellValueChanged
         If e.ColumnIndex = 2 Then
             ' An unset cell also compares equal to "" here, so a row with no action keeps its
             ' Documents Required text.
@@ -114,10 +120,11 @@ Public Class NEFTRev1
                 dgschol.Item(4, e.RowIndex).Value = "Request from Student as per NEFT01"
             ElseIf dgschol.Item(2, e.RowIndex).Value = "Trans. to another Company" Then
                 dgschol.Item(4, e.RowIndex).Value = "Request from Student as per NEFT01"
-            ElseIf dgschol.Item(2, e.RowIndex).Value = "Trans. to another student (No change in Category)" Then
+            ElseIf dgschol.Item(2, e.RowIndex).Value = "Trans. to another student (No change in Category)" Or dgschol.Item(2, e.RowIndex).Value = "Trans. to another student (Change in Category)" Then
                 ' Column 4 wraps, so each line break shows as a separate line in the cell.
                 dgschol.Item(4, e.RowIndex).Value = "Request from Student/Parent as per NEFT02" & vbCr & vbCrLf & "Cancelled Cheque of the A/c from which the funds are transferred" & vbCrLf & "Copy of Bank statement showing the Debit"
-
+            ElseIf dgschol.Item(2, e.RowIndex).Value = "Recommend for Reverse Transfer" Then
+                dgschol.Item(4, e.RowIndex).Value = "Request from Student/Parent as per NEFT03" & vbCrLf & "Copy of Bank statement showing the Debit" & vbCrLf & "A cancelled cheque/Bank statement in which the A/c Holder name, A/c number and IFSC code are clearly visible."
             End If
         End If
     End Sub
