@@ -38,10 +38,14 @@ Public Class Paytm
             Dim parm(13) As SqlClient.SqlParameter
 
             Dim requestt As System.Net.WebRequest = System.Net.WebRequest.Create(My.Settings.PaytmUrl & "/oltp/HANDLER_INTERNAL/TXNSTATUS?JsonData={%22MID%22:%22YOUR_MERCHANT_ID%22,%22ORDERID%22:%22" & Trim(orderid) & "%22}")
-            Dim responses As System.Net.WebResponse = requestt.GetResponse()
-            Dim streams As Stream = responses.GetResponseStream()
-            Dim readers As New StreamReader(streams)
-            Dim responseStreams As String = readers.ReadToEnd()
+            Dim responseStreams As String
+            Using responses As System.Net.WebResponse = requestt.GetResponse()
+                Using streams As Stream = responses.GetResponseStream()
+                    Using readers As New StreamReader(streams)
+                        responseStreams = readers.ReadToEnd()
+                    End Using
+                End Using
+            End Using
             Dim txnresponse As String = responseStreams.ToString
             Dim params As New List(Of String)()
             Dim values As New List(Of String)()
@@ -53,14 +57,14 @@ Public Class Paytm
                 For p As Integer = 0 To Math.Min(words.Length, parm.Length) - 1
                     Dim vals As String = words(p).ToString
                     Dim delim() As Char = {":"}
-                    Dim vas() As String = vals.Split(delim)
+                    Dim vas() As String = vals.Split(delim, 2)
                     If vas.Length > 1 Then
                         ' The parameter name is the key with quotes and braces removed, and the
-                        ' value is the text after the first colon with quotes removed. For
+                        ' value is the text after the first colon with quotes and braces removed. For
                         ' example, {"TXNID":"123" becomes @TXNID = 123.
                         parm(p) = New SqlClient.SqlParameter("@" & Replace(Replace(Replace(vas(0).ToString, """", ""), "{", ""), "}", ""), SqlDbType.VarChar, 200)
                         parm(p).Direction = ParameterDirection.Input
-                        parm(p).Value = Replace(vas(1).ToString, """", "")
+                        parm(p).Value = Replace(Replace(vas(1).ToString, """", ""), "}", "")
                     End If
                 Next
 
@@ -76,7 +80,7 @@ Public Class Paytm
                     End If
                     ' This checks the ninth piece of the response for "Invalid" as well, after the
                     ' procedure's own result.
-                    If InStr(parm(8).Value, "Invalid") > 0 Then
+                    If parm(8) IsNot Nothing AndAlso InStr(parm(8).Value, "Invalid") > 0 Then
                         MsgBox(parm(8).Value)
                     Else
                         MsgBox("Pulled")

@@ -24,7 +24,7 @@ Public Class OutsideTests
     Public Sub PaytmPullStoresTheStatusThePaytmServerGives()
         Ui.SignIn()
         Dim orderid = "ORD" & DateTime.Now.Ticks.ToString()
-        File.AppendAllText(Path.Combine(Dir, "paytm-orders.tsv"), orderid & vbTab & "1500.00" & vbTab & "UPI" & vbLf)
+        File.AppendAllText(Path.Combine(Dir, "paytm-orders.tsv"), orderid & vbTab & "1500.00" & vbTab & "UPI" & vbTab & "2026-12-01 10:15:30.0" & vbLf)
         Dim f As New MiveZa.Paytm()
         f.Show() : Ui.Pump()
         Dim answer = AnswerInputBox("Pull Order ID", orderid)
@@ -32,13 +32,14 @@ Public Class OutsideTests
         Ui.Pump(500)
         answer.Stop() : f.Close()
         Assert.Contains("Pulled", Ui.Messages)
-        Using cn As New SqlConnection(MiveZa.global1.CNP), cmd As New SqlCommand("SELECT STATUS, TXNAMOUNT FROM paytmconfirmation WHERE ORDERID = @o", cn)
+        Using cn As New SqlConnection(MiveZa.global1.CNP), cmd As New SqlCommand("SELECT STATUS, TXNAMOUNT, TXNDATE FROM paytmconfirmation WHERE ORDERID = @o", cn)
             cmd.Parameters.AddWithValue("@o", orderid)
             cn.Open()
             Using r = cmd.ExecuteReader()
                 Assert.True(r.Read())
                 Assert.Equal("TXN_SUCCESS", r.GetString(0))
                 Assert.Equal("1500.00", r.GetString(1))
+                Assert.Equal("2026-12-01 10:15:30.0", r.GetString(2))
             End Using
         End Using
     End Sub
