@@ -26,6 +26,19 @@ Public Class RegCollection
         Call adjustscreen()
     End Sub
 
+    Private Sub RegCollection_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        Call ReleaseReport()
+    End Sub
+
+    Private Sub ReleaseReport()
+        Dim old As ReportDocument = TryCast(Me.CrystalReportViewer1.ReportSource, ReportDocument)
+        Me.CrystalReportViewer1.ReportSource = Nothing
+        If old IsNot Nothing Then
+            old.Close()
+            old.Dispose()
+        End If
+    End Sub
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
     End Sub
@@ -87,6 +100,7 @@ Public Class RegCollection
             Exit Sub
         End Try
 
+        Call ReleaseReport()
         rs = New RegCollectionRpt
         rs.Refresh()
         ' Only the first data source gets the shared connection settings.
