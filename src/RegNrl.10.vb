@@ -490,7 +490,7 @@ Partial Public Class RegNrl
 
                     Else
                         MsgBox("Please select the student status.")
-                        rbcash.Checked = False
+                        rbWallet.Checked = False
                         Exit Sub
                     End If
                     ' checktest returns "" when registration may proceed. Otherwise it returns the
