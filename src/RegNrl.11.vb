@@ -60,11 +60,12 @@ Partial Public Class RegNrl
                             Catch ex As Exception
                                 dtenrcheck.Columns.Add("desc", Type.GetType("System.String"))
                                 dtenrcheck.Rows.Add("Error " & ex.ToString)
+                                MsgBox("Error " & ex.Message) : rbCard.Checked = False
                             End Try
                             ' This runs whether Fill succeeded or the exception was caught.
                             CloseConnection(cmd.Connection)
                         Else
-                            MsgBox("Invalid mobile number")
+                            MsgBox("Invalid mobile number") : rbCard.Checked = False
 
                         End If
                     Else
