@@ -18,12 +18,12 @@ Partial Public Class RegNrl
 
         cmd.Connection = OpenConnection4()
         Try
-            ' If Fill fails, the table gets one "desc" column holding "Error " plus the exception
-            ' text. Callers read column 0, so the message lands where the data would be.
+            ' If Fill fails, the error is shown and the table gets an empty "desc" column with
+            ' no rows.
             adp.Fill(tdatatable)
         Catch ex As Exception
             tdatatable.Columns.Add("desc", Type.GetType("System.String"))
-            tdatatable.Rows.Add(New Object() {"Error " & ex.ToString})
+            MsgBox("Error " & ex.Message)
         End Try
         ' Runs whether Fill succeeded or failed, because the Catch does not rethrow.
         CloseConnection(cmd.Connection)
@@ -81,7 +81,7 @@ Partial Public Class RegNrl
             adp.Fill(tdatatable)
         Catch ex As Exception
             tdatatable.Columns.Add("desc", Type.GetType("System.String"))
-            tdatatable.Rows.Add(New Object() {"Error " & ex.ToString})
+            MsgBox("Error " & ex.Message)
         End Try
         CloseConnection(cmd.Connection)
         Return tdatatable
@@ -292,8 +292,7 @@ Partial Public Class RegNrl
             Dim MySource As AutoCompleteStringCollection = New AutoCompleteStringCollection()
             tcombolist = New List(Of String)
             tcombolist.Clear()
-            ' If the query fails, the "Error ..." row is added as a city suggestion like any other
-            ' row.
+            ' If the query fails, the error is shown and no city suggestions are added.
             dttable = loadschoolcity()
             If dttable.Rows.Count > 0 Then
                 For p As Object = 0 To dttable.Rows.Count - 1
@@ -357,7 +356,11 @@ Partial Public Class RegNrl
     Private Function checkinputs() As String
         checkinputs = ""
 
-        ' With neither radio button checked, v_sex stays False, the same value as female.
+        ' With neither radio button checked, the operator is asked for the gender.
+        If rbmale.Checked = False And rbfmale.Checked = False Then
+            checkinputs = "Please select gender."
+            Exit Function
+        End If
         v_sex = False
         If rbmale.Checked = True Then
             v_sex = True

@@ -269,6 +269,18 @@ Public Class G2Tests
     End Sub
 
     <Fact>
+    Public Sub NormalRegistrationWithNoGenderAsksForIt()
+        SignIn()
+        Dim f = FilledRegNrl(Schedule(4))
+        Find(Of RadioButton)(f, "rbfmale").Checked = False
+        Find(Of Button)(f, "printbutton").PerformClick()
+        Dim regno = Find(Of Control)(f, "tregnot").Text
+        f.Close()
+        Assert.Contains("Please select gender.", Messages)
+        Assert.Equal("", regno)
+    End Sub
+
+    <Fact>
     Public Sub NormalRegistrationEmailSavesTheRegistrationAndQueuesItsMail()
         SignIn()
         Dim f = FilledRegNrl(Schedule(4))
