@@ -188,6 +188,7 @@ Partial Public Class RegNrl
 
                         Else
                             MsgBox("Error in updating wallet details.")
+                            msg = "Error in updating wallet details."
                         End If
                     End If
                     ' The wallet id and balance are cleared on both the success and exception
@@ -196,6 +197,7 @@ Partial Public Class RegNrl
                     walid = ""
                 Catch ex As Exception
                     MsgBox("Error in updating Wallet table.")
+                    msg = "Error in updating Wallet table."
                     balamt = 0
                     walid = ""
                 End Try
@@ -582,11 +584,11 @@ Partial Public Class RegNrl
         objcmdgs.Parameters.Add(p(11))
 
         gds = New DataTable
-        ' The final message comes from this call whenever it returns a row.
+        ' The final message comes from this call whenever it returns a row and no earlier error was set.
         gds = sovereign.getsdatap("sp_insertpart1", objcmdgs)
 
 
-        If gds.Rows.Count > 0 Then
+        If gds.Rows.Count > 0 AndAlso msg = "" Then
             msg = gds.Rows(0)(0).ToString()
         End If
         inserttestdetails = msg
