@@ -321,8 +321,8 @@ Partial Public Class RegNrl
 
 
 
-            ' This runs whatever the result of the insert above. If both report errors, only this
-            ' message is returned, because it overwrites the earlier one.
+            ' This runs whatever the result of the insert above. If both report errors, this
+            ' message overwrites the earlier one.
             Dim paymentDetailss(3) As SqlClient.SqlParameter
             paymentDetailss(0) = New SqlClient.SqlParameter("@orderid", SqlDbType.NVarChar, 2000)
             paymentDetailss(0).Direction = ParameterDirection.Input
@@ -367,6 +367,7 @@ Partial Public Class RegNrl
             If InStr(err, " at ") > 0 Then
                 err = err.ToString.Substring(0, InStr(err, " at ") - 1)
             End If
+            inserttestdetailse = "Error in saving registration details." + err.ToString
         End If
     End Function
     ''' <summary>
