@@ -306,7 +306,7 @@ Partial Public Class RegNrl
                 End If
 
 
-                msg = "Error in saving primary communication details." + res.ToString
+                msg = "Error in saving school details." + res.ToString
 
             End If
         End If
