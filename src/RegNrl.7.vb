@@ -22,7 +22,7 @@ Partial Public Class RegNrl
         ena = New SqlParameter(0) {}
         ena(0) = New SqlParameter("@state", SqlDbType.NVarChar, 100)
         ena(0).Direction = ParameterDirection.Input
-        ena(0).Value = Trim(cmbstate.Text)
+        ena(0).Value = Trim(Split(cmbstate.Text, "::")(0))
         Dim dtstate As New DataTable
         dtstate = enrcheck("gst_getstatecode", ena)
 
@@ -30,7 +30,7 @@ Partial Public Class RegNrl
             If dtstate.Rows(0)(0).ToString <> "" Then
                 ' The combo text is rewritten as name::code, for example "StateName::" followed by
                 ' the code returned by gst_getstatecode. The state name alone is no longer kept.
-                cmbstate.Text = cmbstate.Text + "::" + dtstate.Rows(0)(0).ToString
+                cmbstate.Text = Split(cmbstate.Text, "::")(0) + "::" + dtstate.Rows(0)(0).ToString
             Else
                 MsgBox("Please enter  a valid statename")
                 Exit Sub
@@ -149,8 +149,10 @@ Partial Public Class RegNrl
             End If
         End If
 
-        ' School recommendation takes priority over zero fee. When neither is checked, t_remark is
-        ' not assigned here.
+        ' School recommendation takes priority over zero fee. When neither is checked, t_remark
+        ' keeps only the back-dated marker that cbbd_CheckedChanged adds.
+        t_remark = ""
+        If cbbd.Checked = True Then t_remark = ":Back Dated: "
         If cbschool.Checked = True Then
             t_remark = "School Reco"
         Else
@@ -167,11 +169,16 @@ Partial Public Class RegNrl
         ' The collected date is appended straight after the remark with no separator, as ten
         ' characters in yyyy-MM-dd form.
         If cbbd.Checked = True Then
-            Dim datez As Date = DateTime.ParseExact(Trim(tcollected.Text), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
+            Try
+                Dim datez As Date = DateTime.ParseExact(Trim(tcollected.Text), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
 
-            Dim datez2 As DateTime = System.Convert.ToDateTime(datez)
-            Dim datez3 As String = datez2.ToString("yyyy-MM-dd")
-            t_remark = t_remark + datez3.ToString()
+                Dim datez2 As DateTime = System.Convert.ToDateTime(datez)
+                Dim datez3 As String = datez2.ToString("yyyy-MM-dd")
+                t_remark = t_remark + datez3.ToString()
+            Catch ex As Exception
+                MsgBox("Invalid collected date")
+                Exit Sub
+            End Try
         End If
 
 
@@ -337,6 +344,7 @@ Partial Public Class RegNrl
                     MsgBox("Registration number generated, but Error in Saving. Unable to Print Hall ticket. " _
                            & "Please open a ticket in solrenor_azure with the Registration number or please cancel this registration (procedure provided at the bottom of this screen)" _
                             & dstq.Rows(0)(0).ToString)
+                    CloseConnection(cmd.Connection)
                     Exit Sub
                 End If
 
@@ -344,6 +352,9 @@ Partial Public Class RegNrl
         Catch ex As Exception
             dstq.Columns.Add("desc", Type.GetType("System.String"))
             dstq.Rows.Add("Error " & ex.ToString)
+            MsgBox("Registration number generated, but Error in Saving. Unable to Print Hall ticket. " & ex.Message)
+            CloseConnection(cmd.Connection)
+            Exit Sub
         End Try
 
         CloseConnection(cmd.Connection)
@@ -372,6 +383,7 @@ Partial Public Class RegNrl
                 ' stops the flow before the hall ticket is printed.
                 If InStr(dstp.Rows(0)(0).ToString, "3") > 0 Then
                     MsgBox("Online Account already exists, but inavalid due to multiple SIDs associated.")
+                    CloseConnection(cmd.Connection)
                     Exit Sub
                 End If
 
