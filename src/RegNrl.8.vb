@@ -29,14 +29,14 @@ Partial Public Class RegNrl
         Dim sqlparams(0) As SqlParameter
         sqlparams(0) = New SqlParameter("@state", SqlDbType.NVarChar, 100)
         sqlparams(0).Direction = ParameterDirection.Input
-        sqlparams(0).Value = Trim(cmbstate.Text)
+        sqlparams(0).Value = Trim(Split(cmbstate.Text, "::")(0))
         Dim dt = New DataTable
         dt = enrcheck("gst_getstatecode", sqlparams)
         If dt.Rows.Count > 0 Then
             If dt.Rows(0)(0).ToString <> "" Then
                 ' From here on the box holds the state name and its code joined by "::", as
                 ' returned in the first column of gst_getstatecode.
-                cmbstate.Text = cmbstate.Text + "::" + dt.Rows(0)(0).ToString
+                cmbstate.Text = Split(cmbstate.Text, "::")(0) + "::" + dt.Rows(0)(0).ToString
             Else
                 MsgBox("Please enter  a valid statename")
                 Exit Sub
@@ -82,7 +82,10 @@ Partial Public Class RegNrl
         Dim dob As Date
         ' The test date must be exactly eight digits in ddMMyyyy order, e.g. 05032024 is 5 March
         ' 2024.
-        dob = DateTime.ParseExact(Trim(stestdate.Text), "ddMMyyyy", CultureInfo.InvariantCulture)
+        If Not DateTime.TryParseExact(Trim(stestdate.Text), "ddMMyyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, dob) Then
+            MsgBox("Invalid Test Date")
+            Exit Sub
+        End If
         Dim sdate As String
         Dim newsdate As DateTime
         newsdate = Convert.ToDateTime(dob)
@@ -156,12 +159,17 @@ Partial Public Class RegNrl
         ' followed by "2024-03-05".
         If cbbd.Checked Then
             Dim coll As Date
-            coll = DateTime.ParseExact(Trim(tcollected.Text), "ddMMyyyy", CultureInfo.InvariantCulture)
+            If Not DateTime.TryParseExact(Trim(tcollected.Text), "ddMMyyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, coll) Then
+                MsgBox("Invalid collected date")
+                Exit Sub
+            End If
             Dim bdate As String
             Dim newdate As DateTime
             newdate = Convert.ToDateTime(coll)
             bdate = newdate.ToString("yyyy-MM-dd")
-            t_remark += bdate.ToString
+            If InStr(t_remark, bdate) = 0 Then
+                t_remark += bdate.ToString
+            End If
         End If
 
         '2. check inputs
@@ -325,6 +333,9 @@ Partial Public Class RegNrl
         Catch ex As Exception
             odt.Columns.Add("desc", Type.GetType("System.String"))
             odt.Rows.Add("Error " + ex.ToString)
+            CloseConnection(cmd.Connection)
+            MsgBox("Error in saving details to Registration. " + ex.Message)
+            Exit Sub
         End Try
         CloseConnection(cmd.Connection)
 
@@ -346,6 +357,7 @@ Partial Public Class RegNrl
                 ' email is queued and no SMS is sent.
                 If InStr(odt.Rows(0)(0).ToString, "3") > 0 Then
                     MsgBox("Online Account already exists, but inavalid due to multiple SIDs associated.")
+                    CloseConnection(cmd.Connection)
                     Exit Sub
                 End If
 
