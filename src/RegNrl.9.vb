@@ -119,9 +119,11 @@ Partial Public Class RegNrl
         Dim s1 As String = ""
         Dim s2 As String
 
-        ' Text must be a real ddMMyyyy date here. ParseExact throws on the placeholder or bad
-        ' input, and nothing in this function catches it.
-        dt2 = DateTime.ParseExact(Trim(stestdate.Text), "ddMMyyyy", CultureInfo.InvariantCulture)
+        ' Text must be a real ddMMyyyy date here. The placeholder or bad input is returned as a
+        ' message.
+        If Not DateTime.TryParseExact(Trim(stestdate.Text), "ddMMyyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, dt2) Then
+            Return "Invalid Test Date"
+        End If
         ' Stored procedures take the date as yyyy-MM-dd text, so ddMMyyyy input is reordered
         ' before the lookup.
         s2 = Convert.ToDateTime(dt2).ToString("yyyy-MM-dd")
@@ -234,9 +236,11 @@ Partial Public Class RegNrl
             param(2) = New SqlClient.SqlParameter("@cdate", SqlDbType.NVarChar, 10)
             param(2).Direction = ParameterDirection.Input
 
-            ' Both fields must hold valid ddMMyyyy dates; a placeholder or bad text makes
-            ' ParseExact throw.
-            str1 = DateTime.ParseExact(Trim(tcollected.Text), "ddMMyyyy", CultureInfo.InvariantCulture)
+            ' Both fields must hold valid ddMMyyyy dates; the test date is checked by the caller,
+            ' and a placeholder or bad collection date returns no fee rows.
+            If Not DateTime.TryParseExact(Trim(tcollected.Text), "ddMMyyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, str1) Then
+                Return ds
+            End If
             str2 = DateTime.ParseExact(Trim(stestdate.Text), "ddMMyyyy", CultureInfo.InvariantCulture)
             ' DateDiff is zero or more when the collection date is on or before the test date, so
             ' @cdate gets the earlier of the two dates.
@@ -577,6 +581,7 @@ Partial Public Class RegNrl
                 ' before v_tdate is updated, so the last accepted date is kept.
                 If str < Today And v_rtype <> "B" Then
                     MsgBox("Invalid test date.")
+                    stestdate.Text = "ddMMyyyy"
                     Exit Sub
                 End If
 
@@ -622,7 +627,7 @@ Partial Public Class RegNrl
                 v_fchanged = True
                 v_rtype = ""
                 testfee.Text = ""
-                t_remark = Replace(t_remark, ":Back Dated:", "")
+                t_remark = Replace(t_remark, ":Back Dated: ", "")
 
                 rbcash.Checked = False
                 rbdd.Checked = False
@@ -653,6 +658,7 @@ Partial Public Class RegNrl
                 ' before the fee is cleared.
                 If str >= Today Then
                     MsgBox("Collected date is Invalid")
+                    tcollected.Text = "ddMMyyyy"
                     Exit Sub
                 End If
 
