@@ -102,7 +102,9 @@ Partial Public Class RegNrlT
         ' Exactly one match fills the school ID from the second column, several matches open
         ' SchoolsN, and no match changes nothing.
         If dtr.Rows.Count > 0 Then
-            If dtr.Rows.Count = 1 Then
+            If InStr(dtr.Rows(0).Item(0).ToString, "Error") > 0 Then
+                MsgBox(dtr.Rows(0).Item(0).ToString)
+            ElseIf dtr.Rows.Count = 1 Then
                 txtSchID.Text = dtr.Rows(0).Item(1).ToString
             Else
                 SchoolsN.Show()
@@ -437,10 +439,12 @@ Partial Public Class RegNrlT
                     End If
                 Else
                     MsgBox("EC-3: Invalid Test date. Please check under Registration -> Check Schedule. Contact Corporate Admissions if test is closed are not available")
+                    btnRID.Enabled = False
                     Exit Sub
                 End If
             Catch ex As Exception
                 MsgBox("Invalid Test Date")
+                btnRID.Enabled = False
                 Exit Sub
             End Try
         End If
@@ -687,7 +691,7 @@ Partial Public Class RegNrlT
                 ElseIf optSID.Checked = True Or ((optMobile.Checked Or optEMail.Checked) And txtTempSID.Text <> "") Then
                     If optSID.Checked Then
                         MsgBox("Invalid SID. Please check your SID")
-                    ElseIf txtTempSID.Text = "" Then
+                    Else
                         MsgBox("Invalid SID. Please check your MobileNo / EMailID")
                     End If
 
