@@ -627,7 +627,7 @@ Partial Public Class RegNrlT
         ' The check applies only while the e-mail option is selected; other lookup keys are not
         ' validated here.
         If optEMail.Checked Then
-            Dim strRegex As String = "^[a-z][a-z|0-9|]*([_][a-z|0-9]+)*([.][a-z|0-9]+([_][a-z|0-9]+)*)?@[a-z][a-z|0-9|]*\.([a-z][a-z|0-9]*(\.[a-z][a-z|0-9]*)?)$"
+            Dim strRegex As String = "^[a-z][a-z0-9+-]*([_.][a-z0-9+-]+)*@[a-z][a-z0-9-]*(\.[a-z][a-z0-9-]*)+$"
             Dim re As Regex = New Regex(strRegex, RegexOptions.IgnoreCase)
             Dim m As Match = re.Match(txtStatus.Text.Trim)
             If m.Success Then
