@@ -120,9 +120,9 @@ Partial Public Class RegNrlT
                 e.SuppressKeyPress = True
             End If
 
-            ' The C key, the V key and Ctrl itself are always let through, so Ctrl+C and Ctrl+V
-            ' still work with the digit filter.
-            If e.KeyCode = Keys.C Or e.KeyCode = Keys.ControlKey Or e.KeyCode = Keys.V Then
+            ' Ctrl, and C or V while Ctrl is held, are let through, so Ctrl+C and Ctrl+V still
+            ' work with the digit filter.
+            If (e.Control AndAlso (e.KeyCode = Keys.C Or e.KeyCode = Keys.V)) Or e.KeyCode = Keys.ControlKey Then
                 e.SuppressKeyPress = False
             End If
         ElseIf optENo.Checked = True Then
@@ -131,7 +131,7 @@ Partial Public Class RegNrlT
                 e.SuppressKeyPress = True
             End If
 
-            If e.KeyCode = Keys.C Or e.KeyCode = Keys.ControlKey Or e.KeyCode = Keys.V Then
+            If (e.Control AndAlso (e.KeyCode = Keys.C Or e.KeyCode = Keys.V)) Or e.KeyCode = Keys.ControlKey Then
                 e.SuppressKeyPress = False
             End If
         ElseIf optMobile.Checked = True Then
@@ -140,7 +140,7 @@ Partial Public Class RegNrlT
                 e.SuppressKeyPress = True
             End If
 
-            If e.KeyCode = Keys.C Or e.KeyCode = Keys.ControlKey Or e.KeyCode = Keys.V Then
+            If (e.Control AndAlso (e.KeyCode = Keys.C Or e.KeyCode = Keys.V)) Or e.KeyCode = Keys.ControlKey Then
                 e.SuppressKeyPress = False
             End If
         End If

@@ -503,8 +503,8 @@ Partial Public Class RegNrlT
         ' key is swallowed.
         If IsNumeric(Chr(e.KeyCode)) = False And e.KeyCode <> Keys.Back _
             And e.KeyCode <> Keys.Delete And (e.KeyCode < 96 Or e.KeyCode > 105) Then e.SuppressKeyPress = True
-        ' C, V and Ctrl are let through again so Ctrl+C and Ctrl+V reach the box.
-        If e.KeyCode = Keys.C Or e.KeyCode = Keys.ControlKey Or e.KeyCode = Keys.V Then e.SuppressKeyPress = False
+        ' Ctrl, and C or V while Ctrl is held, are let through again so Ctrl+C and Ctrl+V reach the box.
+        If (e.Control AndAlso (e.KeyCode = Keys.C Or e.KeyCode = Keys.V)) Or e.KeyCode = Keys.ControlKey Then e.SuppressKeyPress = False
     End Sub
 
     Private Sub txtPrefMob_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtPrefMob.LostFocus
@@ -514,7 +514,7 @@ Partial Public Class RegNrlT
         ' Runs after a blank box gets its hint back, so leaving the box empty also shows the
         ' warning.
         If Len(txtPrefMob.Text) <> 10 Or Trim(txtPrefMob.Text) = "Preferred Mobile" Then
-            MsgBox("Enter a valid 10 digits mobile number", MsgBoxStyle.Information, MsgBoxStyle.YesNoCancel)
+            MsgBox("Enter a valid 10 digits mobile number", MsgBoxStyle.Information, Nothing)
         End If
     End Sub
 
