@@ -259,7 +259,7 @@ Partial Public Class RegNrlT
         End If
 
         Params(11) = New SqlParameter("@RegNoOrEno", SqlDbType.NVarChar, 30)
-        If optRNo.Checked = True Or (optENo.Enabled = True And Not String.IsNullOrEmpty(txtStatus.Text.ToString())) Then
+        If optRNo.Checked = True Or (optENo.Checked = True And Not String.IsNullOrEmpty(txtStatus.Text.ToString())) Then
             Params(11).Direction = ParameterDirection.Input
             Params(11).Value = txtStatus.Text.ToString()
         Else
@@ -291,7 +291,12 @@ Partial Public Class RegNrlT
             If chkBD.Checked = True And (txtBD.Text = "" Or txtBD.Text = "ddMMyyyy") Then MsgBox("Check your Back Date", MsgBoxStyle.Information) : txtBD.Focus() : Exit Sub
 
             Dim dtbl As New DataTable
-            dtbl = GenerateRID()
+            Try
+                dtbl = GenerateRID()
+            Catch ex As FormatException
+                MsgBox("Check your Test Date / Back Date", MsgBoxStyle.Information)
+                Exit Sub
+            End Try
             ' Inputs are locked before the result is read and are unlocked again only when an
             ' error comes back.
             If dtbl IsNot Nothing AndAlso dtbl.Rows.Count > 0 Then
