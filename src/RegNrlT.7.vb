@@ -450,6 +450,13 @@ line_Exit:
                 wallmode = ""
                 optWallet.Checked = False
             End If
+            If optWallet.Checked = False Then
+                optCash.Enabled = True
+                optPayTM.Enabled = True
+                optNeft.Enabled = True
+                optDD.Enabled = True
+                optCredit.Enabled = True
+            End If
         Else
             optCash.Enabled = True
             optDD.Enabled = True
