@@ -173,39 +173,42 @@ Public Class ReplacementMega
                 selins = dgschol.Item(1, i).Value
                 selcount = selcount + 1
                 amt_tobe1 = amt_tobe1 + dgschol.Item(10, i).Value
+                ' stax is the tax amount, so the tax check below compares each row's rate, stax as a
+                ' percent of Fee.
+                Dim srate = Math.Round(Val(dgschol.Item(5, i).Value) * 100 / Math.Max(Val(dgschol.Item(6, i).Value), 1))
                 ' Favour is matched case-insensitively as a substring, and the first match wins. A
                 ' favour matching none of these is counted in no group and passes the category
                 ' check below.
                 If InStr(UCase(dgschol.Item(2, i).Value), UCase("FL")) > 0 Then
                     selfee = selfee + 1
-                    ' The tax check keeps the first nonzero stax among ticked rows and counts
-                    ' later rows whose stax differs. Zero-stax rows seen before any taxed row are
-                    ' not counted, but one seen after is. For stax 0, 15, 15 the count stays 0;
+                    ' The tax check keeps the first nonzero rate among ticked rows and counts
+                    ' later rows whose rate differs. Zero-rate rows seen before any taxed row are
+                    ' not counted, but one seen after is. For rates 0, 15, 15 the count stays 0;
                     ' for 15, 0 it becomes 1.
-                    If s_tax1 = 0 And dgschol.Item(5, i).Value > 0 Then
-                        s_tax1 = dgschol.Item(5, i).Value
-                    ElseIf s_tax1 <> dgschol.Item(5, i).Value Then
+                    If s_tax1 = 0 And srate > 0 Then
+                        s_tax1 = srate
+                    ElseIf s_tax1 <> srate Then
                         stc = stc + 1
                     End If
                 ElseIf InStr(UCase(dgschol.Item(2, i).Value), UCase("dfora")) > 0 Then
                     selcio = selcio + 1
-                    If s_tax1 = 0 And dgschol.Item(5, i).Value > 0 Then
-                        s_tax1 = dgschol.Item(5, i).Value
-                    ElseIf s_tax1 <> dgschol.Item(5, i).Value Then
+                    If s_tax1 = 0 And srate > 0 Then
+                        s_tax1 = srate
+                    ElseIf s_tax1 <> srate Then
                         stc = stc + 1
                     End If
                 ElseIf InStr(UCase(dgschol.Item(2, i).Value), UCase("UQ")) > 0 Then
                     selsk = selsk + 1
-                    If s_tax1 = 0 And dgschol.Item(5, i).Value > 0 Then
-                        s_tax1 = dgschol.Item(5, i).Value
-                    ElseIf s_tax1 <> dgschol.Item(5, i).Value Then
+                    If s_tax1 = 0 And srate > 0 Then
+                        s_tax1 = srate
+                    ElseIf s_tax1 <> srate Then
                         stc = stc + 1
                     End If
                 ElseIf InStr(UCase(dgschol.Item(2, i).Value), UCase("found")) > 0 Then
                     selsb = selsb + 1
-                    If s_tax1 = 0 And dgschol.Item(5, i).Value > 0 Then
-                        s_tax1 = dgschol.Item(5, i).Value
-                    ElseIf s_tax1 <> dgschol.Item(5, i).Value Then
+                    If s_tax1 = 0 And srate > 0 Then
+                        s_tax1 = srate
+                    ElseIf s_tax1 <> srate Then
                         stc = stc + 1
                     End If
                 End If
@@ -272,6 +275,11 @@ Public Class ReplacementMega
                 Exit Sub
             End If
 
+        End If
+
+        If stc > 0 Then
+            MsgBox("Instruments with different tax rates can't be merged.")
+            Exit Sub
         End If
 
         ' Mixing DD and PDC needs confirmation, and declining unticks every row.
@@ -473,7 +481,7 @@ Public Class ReplacementMega
                 param1(2) = New SqlClient.SqlParameter("@feehead", SqlDbType.VarChar, 15)
                 param1(2).Direction = ParameterDirection.Input
                 ' Book categories are saved under fee head BS; all others under TF.
-                If InStr(dgschol.Item(1, selces).Value.ToString, "Book") > 0 Then
+                If InStr(UCase(dgschol.Item(1, selces).Value.ToString), UCase("Book")) > 0 Then
                     param1(2).Value = "BS"
                 Else
                     param1(2).Value = "TF"

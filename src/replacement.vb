@@ -177,50 +177,53 @@ Public Class replacement
                 b = b + 1
                 'amount eligible
                 amt_tobe1 = amt_tobe1 + Me.dgschol.Item(10, c).Value
+                ' stax is the tax amount, so the tax check below compares each row's rate, stax as a
+                ' percent of Fee.
+                Dim srate = Math.Round(Val(Me.dgschol.Item(5, c).Value) * 100 / Math.Max(Val(Me.dgschol.Item(6, c).Value), 1))
 
                 ' Favour groups are tested in the order FL, dfora, UQ, found, case-insensitively,
                 ' and the first match wins. A favour matching none of them is counted in no group,
                 ' so it never blocks a merge.
                 If InStr(UCase(Me.dgschol.Item(2, c).Value), UCase("FL")) > 0 Then
                     ucat = ucat + 1
-                    ' The first positive stax among the checked rows becomes the reference, and
-                    ' each later checked row with a different stax adds one to stc. A row with
-                    ' stax 0 that comes before any positive one neither sets the reference nor
+                    ' The first positive rate among the checked rows becomes the reference, and
+                    ' each later checked row with a different rate adds one to stc. A row with
+                    ' rate 0 that comes before any positive one neither sets the reference nor
                     ' counts.
-                    If chkcat = 0 And Me.dgschol.Item(5, c).Value > 0 Then
-                        chkcat = Me.dgschol.Item(5, c).Value
+                    If chkcat = 0 And srate > 0 Then
+                        chkcat = srate
                     Else
-                        If chkcat <> Me.dgschol.Item(5, c).Value Then
+                        If chkcat <> srate Then
                             stc = stc + 1
                         End If
                     End If
                 Else
                     If InStr(UCase(Me.dgschol.Item(2, c).Value), UCase("dfora")) > 0 Then
                         ffo = ffo + 1
-                        If chkcat = 0 And Me.dgschol.Item(5, c).Value > 0 Then
-                            chkcat = Me.dgschol.Item(5, c).Value
+                        If chkcat = 0 And srate > 0 Then
+                            chkcat = srate
                         Else
-                            If chkcat <> Me.dgschol.Item(5, c).Value Then
+                            If chkcat <> srate Then
                                 stc = stc + 1
                             End If
                         End If
                     Else
                         If InStr(UCase(Me.dgschol.Item(2, c).Value), UCase("UQ")) > 0 Then
                             uqp = uqp + 1
-                            If chkcat = 0 And Me.dgschol.Item(5, c).Value > 0 Then
-                                chkcat = Me.dgschol.Item(5, c).Value
+                            If chkcat = 0 And srate > 0 Then
+                                chkcat = srate
                             Else
-                                If chkcat <> Me.dgschol.Item(5, c).Value Then
+                                If chkcat <> srate Then
                                     stc = stc + 1
                                 End If
                             End If
                         Else
                             If InStr(UCase(Me.dgschol.Item(2, c).Value), UCase("found")) > 0 Then
                                 ffp = ffp + 1
-                                If chkcat = 0 And Me.dgschol.Item(5, c).Value > 0 Then
-                                    chkcat = Me.dgschol.Item(5, c).Value
+                                If chkcat = 0 And srate > 0 Then
+                                    chkcat = srate
                                 Else
-                                    If chkcat <> Me.dgschol.Item(5, c).Value Then
+                                    If chkcat <> srate Then
                                         stc = stc + 1
                                     End If
                                 End If
@@ -288,6 +291,10 @@ Public Class replacement
             End If
         End If
         '--------------------------------------------------------------------------------------------
+        If stc > 0 Then
+            MsgBox("Instruments with different tax rates can't be merged.")
+            Exit Sub
+        End If
         If dd > 0 And pdc > 0 Then
             ' Choosing No clears the selection, while Yes goes on with the mixed modes.
             Dim ans As MsgBoxResult = MsgBox("You are opting to merge DD and PDC which can be collected as DD only. Are you ok?", vbYesNo, "Mixed mode confirmation")

@@ -226,4 +226,34 @@ Public Class JobsG3bTests
         Assert.Equal("Replaced,Pending", Scalar("SELECT GROUP_CONCAT(status ORDER BY insid) FROM payments WHERE eno = @p0", eno))
     End Sub
 
+    ''' <summary>Elnotor replacement of a Mega student's FL instruments: an 18% one ticked with an untaxed one is refused, two
+    ''' 18% ones of other amounts go on to the splits.</summary>
+    <Fact>
+    Public Sub ElnotorReplacementMergesOneTaxRateOnly()
+        Dim eno = JobsG4Tests.Student()
+        Dim due = Today.AddDays(30)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
+             "VALUES (@p0, @p3, 'PDC', '434343', @p4, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 3, 0, 'Pending'), " &
+             "(@p1, @p3, 'PDC', '444444', @p5, 'HDFC Bank', 11800, 10000, 'HY', 'FEE FL DBS', 'Course Fee', 4, 0, 'Pending'), " &
+             "(@p2, @p3, 'PDC', '454545', @p5, 'HDFC Bank', 5000, 5000, 'HY', 'FEE FL DBS', 'Caution Deposit', 5, 0, 'Pending')",
+             eno & "/MEGA/1", eno & "/MEGA/2", eno & "/MEGA/3", eno, due, due.AddDays(1))
+        Dim enr = EditEnrolment(eno)
+        Click(enr, "ReplacementToolStripMenuItem1")
+        Dim mega = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.ReplacementMega)().Single()
+        Dim tick = Sub(amounts As String)
+                       For Each r As DataGridViewRow In Find(Of DataGridView)(mega, "dgschol").Rows
+                           r.Cells(0).Value = amounts.Split(" "c).Contains(CStr(r.Cells(10).Value))
+                       Next
+                   End Sub
+        Typed = Function(prompt) "0"
+        tick("5900 5000")
+        Find(Of Button)(mega, "Button5").PerformClick()
+        Assert.Contains("Instruments with different tax rates can't be merged.", Messages)
+        Typed = Function(prompt) "1"
+        tick("5900 11800")
+        Find(Of Button)(mega, "Button5").PerformClick()
+        Typed = Nothing
+        Assert.True(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1).Any(), String.Join(" | ", Messages))
+    End Sub
+
 End Class
