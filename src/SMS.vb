@@ -13,6 +13,7 @@ Imports ExcelExportJ
 Public Class SMS
 
     Private Sub Bproceed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bproceed.Click
+        Try
         Bproceed.Enabled = False
         Lstat.Text = "."
         Lurl.Text = ""
@@ -146,6 +147,9 @@ Public Class SMS
         If rtmsg.Text = "" Then
             MsgBox("SMS message can not be empty")
             Exit Sub
+        ElseIf Not IsValidmsg(rtmsg.Text) Then
+            MsgBox("Invalid character's found in Message")
+            Exit Sub
         Else
             parms1(0).Value = rtmsg.Text
         End If
@@ -200,6 +204,8 @@ Public Class SMS
                 docc.Load(mystr)
             Catch ex As Exception
                 MsgBox("Read Error " + ex.ToString)
+                myref.Close()
+                If mystr IsNot Nothing Then mystr.Close()
                 Exit Sub
             End Try
             Try
@@ -209,6 +215,8 @@ Public Class SMS
                 MsgBox(mg(0).ChildNodes.Item(0).InnerText.Trim())
             Catch ex As Exception
                 MsgBox("Msg Error " + ex.ToString)
+                myref.Close()
+                mystr.Close()
                 Exit Sub
             End Try
             Try
@@ -225,6 +233,12 @@ Public Class SMS
             MsgBox("Unkown status")
         End If
         Me.Cursor = Cursors.Default
+        Finally
+            If Not Me.IsDisposed Then
+                Bproceed.Enabled = True
+                Me.Cursor = Cursors.Default
+            End If
+        End Try
 
     End Sub
 

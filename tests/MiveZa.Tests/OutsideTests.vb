@@ -158,6 +158,20 @@ Public Class OutsideTests
     End Sub
 
     <Fact>
+    Public Sub SmsLeftWithoutAChoiceCanBeSubmittedAgain()
+        Ui.SignIn()
+        Dim f As New MiveZa.SMS()
+        f.Show() : Ui.Pump()
+        Try
+            Find(Of Button)(f, "Bproceed").PerformClick()
+            Assert.Equal({"Please click Promotional or Transactional"}, Ui.Messages)
+            Assert.True(Find(Of Button)(f, "Bproceed").Enabled)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SmsGetStatusShowsTheNumbersTheGatewayDelivered()
         Ui.SignIn()
         Dim mobiles = SendCampaign("Results are out " & DateTime.Now.Ticks)
