@@ -48,7 +48,7 @@ Public Class SMS2
 
             ' These are compared as strings, which matches date order because each field has fixed
             ' width with the year first.
-            If ids2 < ids Then
+            If ids2 <> "" And ids2 < ids Then
                 MsgBox("Invalid Date Range.")
                 Return
             End If
@@ -155,7 +155,7 @@ Public Class SMS2
                 End If
 
 
-                If ids = "" Then
+                If scd = "" Then
                     MsgBox("Schedule time Error")
                     Return
                 Else

@@ -172,6 +172,21 @@ Public Class OutsideTests
     End Sub
 
     <Fact>
+    Public Sub SmsCountTakesAFromDateWithNoToDate()
+        Ui.SignIn()
+        Dim f As New MiveZa.SMS2()
+        f.Show() : Ui.Pump()
+        Try
+            Find(Of TextBox)(f, "tdf").Text = DateTime.Today.ToString("ddMMyyyy")
+            Find(Of TextBox)(f, "tdt").Text = ""
+            Find(Of Button)(f, "Bproceed").PerformClick()
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal({"Please select the category!"}, Ui.Messages)
+    End Sub
+
+    <Fact>
     Public Sub SmsGetStatusShowsTheNumbersTheGatewayDelivered()
         Ui.SignIn()
         Dim mobiles = SendCampaign("Results are out " & DateTime.Now.Ticks)
