@@ -82,13 +82,15 @@ Public Class SchoolsN
 
     End Function
     Private Sub B_Proceed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_Proceed.Click
-        If dgschool.SelectedRows.Count = 1 Then
-            ' Acts only when exactly one row is selected; otherwise the dialog stays open.
+        Dim row As DataGridViewRow = If(dgschool.SelectedRows.Count = 1, dgschool.SelectedRows.Item(0), If(dgschool.SelectedRows.Count = 0, dgschool.CurrentRow, Nothing))
+        If row IsNot Nothing Then
+            ' Acts on the one selected row, or on the current cell's row when no row is selected;
+            ' otherwise the dialog stays open.
             ' Cells(1) is taken as the school ID, and Val turns non-numeric text into 0.
-            RegNrlT.txtSchID.Text = Val(dgschool.SelectedRows.Item(0).Cells(1).Value)
+            RegNrlT.txtSchID.Text = Val(row.Cells(1).Value)
             Try
                 ' Any exception here is ignored, so the dialog still closes once txtSchID is set.
-                tr.Text = Val(dgschool.SelectedRows.Item(0).Cells(1).Value)
+                tr.Text = Val(row.Cells(1).Value)
             Catch ex As Exception
 
             End Try
