@@ -30,6 +30,9 @@ Public Class ShowSched
                 vit = dtuitem.ToString("yyyy-MM-dd")
             Catch ex As Exception
                 MsgBox("Test Date Conversion Error.")
+                tprogram.Enabled = True
+                ttest.Enabled = True
+                tdate.Enabled = True
                 Exit Sub
             End Try
         End If
@@ -97,6 +100,9 @@ Public Class ShowSched
             End If
         Else
             MsgBox(" No Records Found")
+            tprogram.Enabled = True
+            ttest.Enabled = True
+            tdate.Enabled = True
         End If
         Cursor = Cursors.Default
 
