@@ -29,6 +29,7 @@ Public Class Studycentres
             Me.Cursor = Cursors.Default
         Catch ex As Exception
             Me.Cursor = Cursors.Default
+            MessageBox.Show("Study centres could not be loaded: " & ex.Message, "Study centres", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         If dt.Rows.Count > 0 Then
             dgtest.DataSource = dt
