@@ -60,7 +60,8 @@ Public Class Transferfee
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        ' No exit path below re-enables the button, so a second attempt needs the form reopened.
+        ' Input checks below re-enable the button on an early exit; other exit paths leave it
+        ' disabled, so a second save attempt after them needs the form reopened.
         Button2.Enabled = False
         Dim duedate As String = ""
 
@@ -72,10 +73,12 @@ Public Class Transferfee
                 duedate = Convert.ToDateTime(idate1).ToString("yyyy-MM-dd")
                 If idate1 > Today Then
                     MsgBox("DD/CDC date can't be for future date")
+                    Button2.Enabled = True
                     Exit Sub
                 End If
             Catch ex As Exception
                 MsgBox("Date Conversion Error.")
+                Button2.Enabled = True
                 Exit Sub
             End Try
         End If
@@ -211,6 +214,8 @@ Public Class Transferfee
                 MsgBox("Error in Insert, Feedetails not saved")
             End If
 
+        Else
+            Button2.Enabled = True
         End If
     End Sub
 End Class
