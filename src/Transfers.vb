@@ -16,8 +16,7 @@ Public Class Transfers
 
             Dim dt As New DataTable
             dt = global1.enrcheckcor("[sp_gettransdetails]", sarr)
-            ' With no matching row, the labels keep the previous lookup's values and nothing is
-            ' reported.
+            ' With no matching row, the labels are cleared and a message is shown.
             If dt.Rows.Count > 0 Then
                 ' Only the first row is shown if the procedure returns several.
                 Lname.Text = dt.Rows(0)("candidatename").ToString()
@@ -30,6 +29,18 @@ Public Class Transfers
                 Lmail.Text = dt.Rows(0)("candidatemailid").ToString()
                 Laddress.Text = dt.Rows(0)("address").ToString()
                 Lsex.Text = dt.Rows(0)("sex").ToString()
+            Else
+                Lname.Text = String.Empty
+                Lfname.Text = String.Empty
+                Lsid.Text = String.Empty
+                Ldob.Text = String.Empty
+                Lprogram.Text = String.Empty
+                Lbatch.Text = String.Empty
+                Lmobile.Text = String.Empty
+                Lmail.Text = String.Empty
+                Laddress.Text = String.Empty
+                Lsex.Text = String.Empty
+                MsgBox("No record found for this enrollment number.")
             End If
 
         Catch ex As Exception
