@@ -97,11 +97,15 @@ Public Class UPIConfirmation
         If txtDate.Text = "" Then
             txtDate.Text = "ddMMyyyy"
         End If
-        ' The hyphen marks text already reformatted below, so leaving the box again does not
-        ' re-parse it against ddMMyyyy.
-        If txtDate.Text <> "ddMMyyyy" And txtDate.Text.ToString.Contains("-") = False Then
+        ' Text already reformatted below carries hyphens and is read back against dd-MM-yyyy;
+        ' text that is not a valid date returns the box to the placeholder.
+        If txtDate.Text <> "ddMMyyyy" Then
 
-            Dim myDate As Date = Date.ParseExact(Trim(txtDate.Text), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
+            Dim myDate As Date
+            If Not Date.TryParseExact(Trim(txtDate.Text), New String() {"ddMMyyyy", "dd-MM-yyyy"}, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, myDate) Then
+                txtDate.Text = "ddMMyyyy"
+                Exit Sub
+            End If
 
             ' Example: "25032024" sets td to 25 March 2024 at midnight and shows "25-03-2024".
             td = Convert.ToDateTime(myDate).ToString("yyyy-MM-dd")

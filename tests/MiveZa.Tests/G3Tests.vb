@@ -215,6 +215,34 @@ Public Class G3Tests
     End Sub
 
     <Fact>
+    Public Sub UpiConfirmationStoresADateTypedWithHyphensAndSetsAnIncompleteDateBack()
+        SignIn()
+        Dim refno = Unique("UPI")
+        Dim account = "0272" & refno
+        Query("INSERT INTO neftdetails (category, centre, regno, accountno) VALUES ('UPI', 'HY', @p0, @p1)", refno, account)
+        Dim f As New MiveZa.UPIConfirmation
+        f.Show()
+        Pump()
+        Find(Of ComboBox)(f, "txtNeftAcNo").Text = account
+        Find(Of TextBox)(f, "txtAmt").Text = "1200"
+        Dim d = Find(Of TextBox)(f, "txtDate")
+        Dim lostFocus = GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance)
+        d.Text = "0503202"
+        lostFocus.Invoke(d, {EventArgs.Empty})
+        Assert.Equal("ddMMyyyy", d.Text)
+        Dim paid = DateTime.Today.AddDays(-3)
+        d.Text = paid.ToString("dd-MM-yyyy")
+        lostFocus.Invoke(d, {EventArgs.Empty})
+        Find(Of TextBox)(f, "txtSenderUPI").Text = "kiran@upi"
+        Find(Of TextBox)(f, "txtTxnRefNo").Text = refno
+        Find(Of Button)(f, "cmdProceed").PerformClick()
+        Pump()
+        f.Close()
+        Assert.True(Messages.Contains("UPI confirmation saved for " & refno), String.Join(" | ", Messages))
+        Assert.Equal(paid.ToString("yyyy-MM-dd"), Query("SELECT DATE_FORMAT(recorddt, '%Y-%m-%d') FROM neftdetails WHERE txnno = @p0", refno).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
     Public Sub NewCollectionSavesThePaymentsOfTheDues()
         SignIn()
         Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
