@@ -503,7 +503,7 @@ Partial Public Class RegNrl
         Dim dtr1 As DataTable
         dtr1 = New DataTable
         dtr1 = loadschoolid(city, fpin, snm)
-        If dtr1.Rows.Count > 0 Then
+        If dtr1.Rows.Count > 0 AndAlso dtr1.Columns.Count > 1 Then
             ' A single match fills schid from the second column. Several matches open SchoolsN so
             ' the user can choose.
             If dtr1.Rows.Count = 1 Then

@@ -17,7 +17,7 @@ Partial Public Class RegNrl
                 pinlst.Clear()
                 Dim p1 As New DataTable
 
-                p1 = loadschoolname1(Trim(FTSch.Text), Trim(FTSchN.Text))
+                p1 = loadschoolname1(Trim(FTSch.Text), If(Trim(FTSchN.Text) = "School name to search", "", Trim(FTSchN.Text)))
 
                 If p1.Rows.Count > 0 Then
                     For i1 = 0 To p1.Rows.Count - 1

@@ -101,7 +101,7 @@ Public Class Updatedetails
             If FTSch.Text <> "" And FTSch.Text <> "City to search" Then
                 pinlst.Clear()
                 Dim dt12 As New DataTable
-                dt12 = loadschoolname1(Trim(FTSch.Text), Trim(FTSchN.Text))
+                dt12 = loadschoolname1(Trim(FTSch.Text), If(Trim(FTSchN.Text) = "School name to search", "", Trim(FTSchN.Text)))
                 If dt12.Rows.Count > 0 Then
                     For i = 0 To dt12.Rows.Count - 1
                         pinlst.Add(dt12.Rows(i)(0).ToString)
@@ -363,7 +363,7 @@ Public Class Updatedetails
         Else
             dtg = New DataTable
             dtg = loadschoolid(ft, schpin, fts)
-            If dtg.Rows.Count > 0 Then
+            If dtg.Rows.Count > 0 AndAlso dtg.Columns.Count > 1 Then
                 ' A single match is written straight into schid. Several matches copy the filters
                 ' into RegNrl's search boxes and open SchoolsN so the user can pick one.
                 If dtg.Rows.Count = 1 Then
@@ -406,6 +406,7 @@ Public Class Updatedetails
             pastate(0).Direction = ParameterDirection.Input
             pastate(0).Value = Trim(cmbstate.Text)
             Dim dts As New DataTable
+            Dim mstate As String = cmbstate.Text
             ' The state must have a code in gst_getstatecode. A missing row or an empty code
             ' rejects the save.
             dts = enrcheck("gst_getstatecode", pastate)
@@ -413,7 +414,7 @@ Public Class Updatedetails
                 If dts.Rows(0)(0).ToString <> "" Then
                     ' The stored state is the name followed by "::" and the code. For example,
                     ' "Kerala" is sent as "Kerala::" followed by the returned code.
-                    cmbstate.Text = cmbstate.Text & "::" & dts.Rows(0)(0).ToString
+                    mstate = cmbstate.Text & "::" & dts.Rows(0)(0).ToString
                 Else
                     MsgBox("Please enter  a valid statename")
                     Exit Sub
@@ -527,7 +528,7 @@ Public Class Updatedetails
             param(11) = New SqlParameter("@mstate", SqlDbType.VarChar, 100)
             param(11).Direction = ParameterDirection.Input
             If Trim(cmbstate.Text) <> "" Then
-                param(11).Value = cmbstate.Text
+                param(11).Value = mstate
             Else
                 param(11).Value = DBNull.Value
             End If
