@@ -44,7 +44,7 @@ Public Class UpgADfee
         len = dg.RowCount
         ' Inserting at RowCount appends, so len is the new row's index.
         dg.Rows.Insert(len, 1)
-        ' Nothing here enables the button again, so the form adds one entry per opening.
+        ' Only a failed save enables the button again, so the form adds one entry per opening.
         bend.Enabled = False
         dg.Item(0, len).Value = cmbco.Text & " - " & cmbcat.Text
         dg.Item(1, len).Value = "Course Fee"
@@ -63,8 +63,12 @@ Public Class UpgADfee
         prm3(1).Value = tamount.Text
         Try
             dtu = enrcheck("[sp_updttranschol]", prm3)
+            ' enrcheck reports a failed call as a row whose first value contains "Error".
+            If InStr(dtu.Rows(0)(0).ToString, "Error") > 0 Then Throw New Exception(dtu.Rows(0)(0).ToString)
         Catch ex As Exception
-
+            dg.Rows.RemoveAt(len)
+            bend.Enabled = True
+            MsgBox("Amount could not be saved: " & ex.Message)
         End Try
     End Sub
 

@@ -387,6 +387,30 @@ Public Class G2Tests
     End Sub
 
     <Fact>
+    Public Sub AdditionalFeeThatIsNotSavedIsReportedAndLeftOutOfTheGrid()
+        SignIn()
+        Dim eno = Unique("T")
+        Query("INSERT INTO transferrequest (eno, status) VALUES (@p0, 'Approved')", eno)
+        Dim slno = Query("SELECT MAX(slno) FROM transferrequest WHERE eno = @p0", eno).Rows(0)(0).ToString()
+        MiveZa.global1.transrequest = slno
+        Dim dg As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 7}
+        MiveZa.global1.dg = dg
+        Dim f As New MiveZa.UpgADfee
+        f.Show()
+        Find(Of ComboBox)(f, "cmbco").Text = "FL"
+        Find(Of ComboBox)(f, "cmbcat").Text = "Additional"
+        Find(Of ComboBox)(f, "cmbmode").Text = "DD"
+        Find(Of TextBox)(f, "tamount").Text = "2000.50"
+        Find(Of TextBox)(f, "tinsdate").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of Button)(f, "bend").PerformClick()
+        Dim again = Find(Of Button)(f, "bend").Enabled
+        f.Close()
+        Assert.Equal(0, dg.RowCount)
+        Assert.True(again)
+        Assert.Contains(Messages, Function(m) m.StartsWith("Amount could not be saved"))
+    End Sub
+
+    <Fact>
     Public Sub FeeCalculatorConfirmsTheInstrumentsAndPrintsTheirFeeAdvice()
         SignIn()
         Dim regno = Reg("Arjun Das", "8000000006")
