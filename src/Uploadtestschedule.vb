@@ -54,16 +54,20 @@ Public Class Uploadtestschedule
         ' the match is tested again.
         If InStr(UCase(sheetname), UCase("Schedules")) = 0 Then
             MsgBox("Incorrect Sheet name.")
+            conClientt.Close()
             Exit Sub
         End If
 
 
         dt = New DataTable
-        Using bc = New OleDbDataAdapter(Convert.ToString("SELECT * FROM [") & sheetname & "]", conClientt)
+        Try
+            Using bc = New OleDbDataAdapter(Convert.ToString("SELECT * FROM [") & sheetname & "]", conClientt)
 
-            bc.Fill(dt)
-        End Using
-        conClientt.Close()
+                bc.Fill(dt)
+            End Using
+        Finally
+            conClientt.Close()
+        End Try
         Using sqlCon = New SqlConnection(conString)
             Using sqlBC = New SqlBulkCopy(sqlCon)
                 sqlBC.DestinationTableName = "dbo.schedules_temp"
