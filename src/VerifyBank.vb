@@ -89,6 +89,7 @@ Public Class VerifyBank
             For i = 0 To dt3.Rows.Count - 1
                 cltype.Items.Add(dt3.Rows(i).Item(0))
             Next
+            dataflags = ""
         End If
     End Sub
     Private Function fread(ByVal dt1, ByVal dt2, ByVal p) As DataTable
@@ -128,6 +129,7 @@ Public Class VerifyBank
             For i = 0 To dt3.Rows.Count - 1
                 cltype.Items.Add(dt3.Rows(i).Item(0))
             Next
+            dataflags = ""
         End If
     End Sub
 
@@ -154,6 +156,7 @@ Public Class VerifyBank
             For i = 0 To dt3.Rows.Count - 1
                 cltype.Items.Add(dt3.Rows(i).Item(0))
             Next
+            dataflags = ""
         End If
     End Sub
 
@@ -379,7 +382,7 @@ Public Class VerifyBank
             Dim COrow As Integer = 0
             ' Export runs the query again with the current control values, so the sheet can differ
             ' from what the grid shows.
-            If filters <> "" Then
+            If filters <> "" AndAlso Trim(teno.Text) <> "Enter Filter Value" Then
                 fvalue = Trim(teno.Text)
             Else
                 fvalue = ""
@@ -398,6 +401,7 @@ Public Class VerifyBank
             Dim ExcelGuid As New Guid("00024500-0000-0000-C000-000000000046")
             'Create the instance
             myapp = New Microsoft.Office.Interop.Excel.Application()
+            Try
             myWorkBook = myapp.Workbooks.Add()
 
             ' myapp.Cells writes to the active sheet, so the sheet is activated before any cell is
@@ -436,9 +440,6 @@ Public Class VerifyBank
                 For Each column As DataColumn In dt4.Columns
                     ctrlcol += 1
 
-                    If UCase(column.ColumnName.ToString) = "REGNO" Then
-                        dt4.Rows(i).Item(column.ColumnName) = "'" & dt4.Rows(i).Item(column.ColumnName)
-                    End If
                     ' The leading apostrophe makes Excel keep each value as text, so leading zeros
                     ' and long digit strings survive. Row 1 is the header, hence cnt + 1.
                     myapp.Cells(cnt + 1, ctrlcol) = "'" & dt4.Rows(i).Item(column.ColumnName)
@@ -449,10 +450,9 @@ Public Class VerifyBank
             If COrow = 1 Then
                 cnt = 0
                 ctrlcol = 0
-                ' This relies on the new workbook already having a second sheet, because none is
-                ' added. Activating it matters because myapp.Cells writes to whichever sheet is
-                ' active.
-                myWorkSheet = myapp.Sheets(2)
+                ' A new sheet is added after the existing ones. Activating it matters because
+                ' myapp.Cells writes to whichever sheet is active.
+                myWorkSheet = myWorkBook.Sheets.Add(After:=myWorkBook.Sheets(myWorkBook.Sheets.Count))
                 myWorkSheet.Activate()
 
                 For Each columnHeader In dt4.Columns
@@ -470,9 +470,6 @@ Public Class VerifyBank
                     ctrlcol = 0
                     For Each column As DataColumn In dt4.Columns
                         ctrlcol += 1
-                        If UCase(column.ColumnName.ToString) = "REGNO" Then
-                            dt4.Rows(i).Item(column.ColumnName) = "'" & dt4.Rows(i).Item(column.ColumnName)
-                        End If
                         myapp.Cells(cnt + 1, ctrlcol) = "'" & dt4.Rows(i).Item(column.ColumnName)
                     Next
                 Next
@@ -506,8 +503,18 @@ Public Class VerifyBank
                     myapp.Workbooks.Open(FileName)
                     myapp.Visible = True
 
+                Else
+                    myapp.DisplayAlerts = False
+                    myapp.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(myapp)
                 End If
             End With
+            Catch ex As Exception
+                myapp.DisplayAlerts = False
+                myapp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(myapp)
+                Throw
+            End Try
         End If
     End Sub
     Private Sub teno_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles teno.GotFocus

@@ -176,6 +176,8 @@ Public Class JobsG3bTests
         Exec("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, ains, match_status) " &
              "VALUES (@p0, 'HY', CURDATE(), '515151', 4700, '515151', 'Manual')", txn)
         Dim f = OpenItem("VerifyBankStmtToolStripMenuItem")
+        ' A filter field picked, its value box left at the placeholder.
+        Find(Of CheckedListBox)(f, "clfilter").SelectedIndex = 1
         Find(Of Button)(f, "Button10").PerformClick()
         Dim file = Path.GetTempPath() & txn & ".xlsx"
         Dim pick = AnswerFileDialog(file)
