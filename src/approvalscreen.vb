@@ -64,8 +64,8 @@ Public Class approvalscreen
                 ' for the payment check.
                 If InStr(dtbl1.Rows(0).Item(0).ToString, "Error:") > 0 Then MsgBox("Error in updating onlineapprove query " + dtbl1.Rows(0).Item(0).ToString) : Exit Sub
                 MsgBox("Success")
-                ' Success here returns without clearing or rebuilding the host panels.
-                Exit Sub
+                ' Success here skips the status update below and goes on to rebuild the host panels.
+                GoTo refreshpanels
             End If
         End If
 
@@ -83,13 +83,14 @@ Public Class approvalscreen
         Dim dtbl As DataTable
         dtbl = New DataTable
         dtbl = enrcheck("sp_updatefeecalct1", param2)
-        ' Failure is recognised only when the first value is empty or exactly "Error".
-        If dtbl.Rows(0).Item(0).ToString = "" Or dtbl.Rows(0).Item(0).ToString = "Error" Then
+        ' Failure is recognised when no row comes back or the first value is empty or exactly "Error".
+        If dtbl.Rows.Count = 0 OrElse dtbl.Rows(0).Item(0).ToString = "" OrElse dtbl.Rows(0).Item(0).ToString = "Error" Then
             MsgBox("Error in updating the status")
             Exit Sub
         End If
         ' The four host panels are cleared before fresh enrapp and enrapp1 forms are added, so
         ' earlier screens are not left stacked underneath.
+refreshpanels:
         clearpanel11()
         clearpanel12()
         clearpanel21()
@@ -244,13 +245,13 @@ Public Class approvalscreen
                 End If
             End If
         End If
-        Dim i As Integer = 0
+        Dim i As Double = 0
         Dim j As Integer = 0
         ' Column 5 must exist whenever the grid has rows. Val reads the leading number and gives 0
-        ' for blank text. Each step rounds to Integer, so 1000 + 250.5 becomes 1250 under banker's
-        ' rounding. An empty grid gives a total of 0.
+        ' for blank text. The sum is kept as Double, so 1000 + 250.5 gives 1250.5.
+        ' An empty grid gives a total of 0.
         For j = 0 To dgschol.RowCount - 1
-            i = CInt(i + Val(dgschol.Item(5, j).Value.ToString))
+            i = i + Val(dgschol.Item(5, j).Value.ToString)
         Next
         Label2.Text = "Total amount collected is " + i.ToString
 
@@ -308,7 +309,7 @@ Public Class approvalscreen
         Dim dtbl As DataTable
         dtbl = New DataTable
         dtbl = enrcheck("sp_updatefeecalct", param)
-        If dtbl.Rows(0).Item(0).ToString = "" Or dtbl.Rows(0).Item(0).ToString = "Error" Then
+        If dtbl.Rows.Count = 0 OrElse dtbl.Rows(0).Item(0).ToString = "" OrElse dtbl.Rows(0).Item(0).ToString = "Error" Then
             MsgBox("Error in updating the status")
             Exit Sub
         End If
