@@ -68,6 +68,7 @@ Public Class batchdet
                     tbatch.ReadOnly = False
                     treason.ReadOnly = True
                     bend.Enabled = False
+                    binsert.Enabled = True
                 Else
                     B_first.Enabled = False
                     B_next.Enabled = False
@@ -112,7 +113,7 @@ Public Class batchdet
         ' clearval also blanks Lcurrent, so each paging handler writes Lcurrent again after
         ' showval.
         clearval()
-        If (totcount > 0) Then
+        If (dtr1.Rows.Count > 0) Then
             currentcount = 0
             showval(currentcount)
             Lcurrent.Text = "Current Record " + (currentcount + 1).ToString
@@ -120,8 +121,8 @@ Public Class batchdet
     End Sub
 
     Private Sub B_previous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_previous.Click
-        clearval()
         If (currentcount > 0) Then
+            clearval()
             currentcount -= 1
             showval(currentcount)
             Lcurrent.Text = "Current Record " + (currentcount + 1).ToString
@@ -131,9 +132,9 @@ Public Class batchdet
     End Sub
 
     Private Sub B_next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_next.Click
-        clearval()
         ' Moving forward stops at totcount, the last row index.
         If currentcount >= 0 And currentcount < totcount Then
+            clearval()
             currentcount += 1
             showval(currentcount)
             Lcurrent.Text = "Current Record " + (currentcount + 1).ToString
@@ -144,7 +145,7 @@ Public Class batchdet
 
     Private Sub B_last_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_last.Click
         clearval()
-        If totcount > 0 Then
+        If dtr1.Rows.Count > 0 Then
             currentcount = totcount
             showval(currentcount)
             Lcurrent.Text = "Current Record " + (currentcount + 1).ToString
@@ -293,6 +294,7 @@ Public Class batchdet
         Next
         If InStr(UCase(sheetname), UCase("sheet1")) = 0 Then
             MsgBox("Incorrect Sheet name.")
+            cn.Close()
             Exit Sub
         End If
         Dim dttmp As New DataTable
@@ -312,11 +314,13 @@ Public Class batchdet
         ' Adds the user name as a final column, with single quotes doubled so the name stays one
         ' SQL literal. With no column mappings set, SqlBulkCopy matches columns by position, so
         ' sheet columns must follow the staging table's order, with the user column last.
-        Using DataAdapter As New OleDbDataAdapter(Convert.ToString("SELECT *,'" & Replace(DEFAULTUSER, "'", "''") & "' FROM [") & sheetname & "]", cn)
-            DataAdapter.Fill(DataTable)
-        End Using
-
-        cn.Close()
+        Try
+            Using DataAdapter As New OleDbDataAdapter(Convert.ToString("SELECT *,'" & Replace(DEFAULTUSER, "'", "''") & "' FROM [") & sheetname & "]", cn)
+                DataAdapter.Fill(DataTable)
+            End Using
+        Finally
+            cn.Close()
+        End Try
 
         Using connection212 As New System.Data.SqlClient.SqlConnection(CN1)
 
