@@ -43,7 +43,7 @@ Public Class canceldues
     End Sub
     Private Sub findsum()
         Dim x As Integer
-        Dim y As Integer
+        Dim y As Double
         y = 0
         lstat2.Text = ""
         For x = 0 To dgschol1.RowCount - 1
@@ -65,7 +65,7 @@ Public Class canceldues
     End Sub
     Private Sub findsumall()
         Dim x As Integer
-        Dim y As Integer
+        Dim y As Double
         y = 0
         lstat2.Text = ""
         For x = 0 To dgschol1.RowCount - 1
@@ -80,6 +80,7 @@ Public Class canceldues
         lstat2.Text = "Total Amount " & y.ToString
     End Sub
     Private Sub dgschol1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgschol1.CellContentClick
+        dgschol1.CommitEdit(DataGridViewDataErrorContexts.Commit)
         findsum()
     End Sub
 
