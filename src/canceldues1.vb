@@ -379,7 +379,7 @@ Public Class canceldues1
                     param(11).Value = dg1.Item(12, i).Value
                     param(12) = New SqlClient.SqlParameter("@requser", SqlDbType.NVarChar, 25)
                     param(12).Direction = ParameterDirection.Input
-                    param(12).Value = DEFAULTUSER
+                    param(12).Value = DEFAULTUSER.Split("-")(0)
                     param(13) = New SqlClient.SqlParameter("@reqremark", SqlDbType.NVarChar, 250)
                     param(13).Direction = ParameterDirection.Input
                     param(13).Value = "Auto-" & cmbreason.Text
