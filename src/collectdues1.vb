@@ -2,11 +2,14 @@ Imports System.Data.SqlClient
 
 Public Class collectdues1
 
+    Private clearprevfailed As Boolean
+
     ''' <summary>
     ''' Removes any split already saved for current_regno. An error row is shown to the user and
-    ''' nothing else happens here.
+    ''' recorded in clearprevfailed.
     ''' </summary>
     Private Sub clearprev()
+        clearprevfailed = False
         Dim sqlparams(0) As System.Data.SqlClient.SqlParameter
         sqlparams(0) = New System.Data.SqlClient.SqlParameter("@eno", SqlDbType.VarChar, 25)
         sqlparams(0).Direction = ParameterDirection.Input
@@ -16,6 +19,7 @@ Public Class collectdues1
         If dt.Rows.Count > 0 Then
             If InStr(dt.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(dt.Rows(0).Item(0).ToString)
+                clearprevfailed = True
                 Exit Sub
             Else
             End If
@@ -96,6 +100,7 @@ Public Class collectdues1
         ' Runs only once every row has passed the blank check, so the earlier split is never
         ' removed for a grid that is incomplete.
         clearprev()
+        If clearprevfailed Then Exit Sub
         For a = 0 To dgschol.RowCount - 1
             Dim sqlparams(3) As System.Data.SqlClient.SqlParameter
             sqlparams(0) = New System.Data.SqlClient.SqlParameter("@eno", SqlDbType.VarChar, 25)

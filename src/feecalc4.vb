@@ -1,11 +1,13 @@
 Public Class feecalc4
 
+    Private clearprevfailed As Boolean
 
     ''' <summary>
     ''' Deletes the saved splits for current_regno and shows any error message the procedure
-    ''' returns.
+    ''' returns, recorded in clearprevfailed.
     ''' </summary>
     Private Sub clearprev()
+        clearprevfailed = False
         Dim p(0) As SqlClient.SqlParameter
         p(0) = New SqlClient.SqlParameter("@eno", SqlDbType.VarChar, 25)
         p(0).Direction = ParameterDirection.Input
@@ -16,6 +18,7 @@ Public Class feecalc4
             ' A first cell containing "Error" is how these procedures report failure.
             If InStr(dt.Rows(0)(0).ToString, "Error") > 0 Then
                 MsgBox(dt.Rows(0)(0).ToString)
+                clearprevfailed = True
                 Return
             End If
         End If
@@ -113,6 +116,7 @@ Public Class feecalc4
         ' Earlier splits for current_regno are removed before the rows are inserted, so saving
         ' again replaces the split set instead of adding to it.
         clearprev()
+        If clearprevfailed Then Return
         For i = 0 To dgschol.RowCount - 1
 
             Dim p(3) As SqlClient.SqlParameter

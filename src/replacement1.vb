@@ -5,7 +5,9 @@ Public Class replacement1
     ''' Count of rows that updatesplit1 appends, used afterwards to mark them.
     ''' </summary>
     Dim rows = 0
+    Private clearprevfailed As Boolean
     Private Sub clearprev()
+        clearprevfailed = False
         Dim param(0) As SqlParameter
         param(0) = New SqlParameter("@eno", SqlDbType.VarChar, 25)
         param(0).Direction = ParameterDirection.Input
@@ -16,6 +18,7 @@ Public Class replacement1
             ' Stored procedures report failure as text containing "Error" in the first cell.
             If InStr(dtt.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(dtt.Rows(0).Item(0).ToString)
+                clearprevfailed = True
             Else
             End If
         Else
@@ -130,9 +133,9 @@ Public Class replacement1
         If amt_tobe1 <> amt_tobe2 Then
             MsgBox("Amount before replacement and after replacement MISMATCH")
         Else
-            ' Runs once before any insert. A failure there only shows a message, and the inserts
-            ' still go ahead.
+            ' Runs once before any insert. A failure there shows a message and stops the inserts.
             clearprev()
+            If clearprevfailed Then Exit Sub
             For iof As Int32 = 0 To dgschol1.RowCount - 1
                 Dim param(3) As SqlParameter
                 param(0) = New SqlParameter("@eno", SqlDbType.VarChar, 25)
