@@ -40,10 +40,10 @@ Public Class eApplication
         Dim eappno As String
         ' InputBox returns "" on Cancel, and a blank ID closes the form.
         eappno = InputBox("Enter the eRegistration ID.", "e Registration ID")
-        ' The buttons are enabled before the lookup. They rely on parameters(0) and parameters(6)
-        ' being filled later in this method.
-        Button2.Enabled = True
-        Button3.Enabled = True
+        ' The buttons stay disabled until the lookup below has filled parameters(0) and
+        ' parameters(6).
+        Button2.Enabled = False
+        Button3.Enabled = False
         parameters(6) = New System.Data.SqlClient.SqlParameter
 
         Dim tempstring As String
@@ -109,8 +109,11 @@ Public Class eApplication
             Catch ex As Exception
                 dt.Columns.Add("desc", System.Type.GetType("System.String"))
                 dt.Rows.Add("Error " + ex.ToString)
+                MsgBox("Error in finding eApplication details. " + ex.Message)
+                Exit Sub
+            Finally
+                CloseConnection(cmd.Connection)
             End Try
-            CloseConnection(cmd.Connection)
             '''''''''''''''''''''''''''''''''''''''''''' end check in eApps
 
             '''''''''''''''''''''''''''''
@@ -169,6 +172,8 @@ Public Class eApplication
             date1 = DateTime.ParseExact(Trim(stestdate.Text), "ddMMyyyy", CultureInfo.InvariantCulture)
             tempdate = Convert.ToDateTime(date1).ToString("yyyy-MM-dd")
             parameters(4).Value = tempdate
+            Button2.Enabled = True
+            Button3.Enabled = True
 
         Else
             Me.Close()
@@ -453,8 +458,11 @@ Public Class eApplication
             Catch ex As Exception
                 dt.Columns.Add("desc", System.Type.GetType("System.String"))
                 dt.Rows.Add("Error " + ex.ToString)
+                MsgBox("Registration number generated, but Error in Saving. Unable to Print Hall ticket. " + ex.Message)
+                Exit Sub
+            Finally
+                CloseConnection(cmd.Connection)
             End Try
-            CloseConnection(cmd.Connection)
             TextBox3.Text = "Please make a note of the Registration Number" + "   " + regno.ToString
             ' Printing is disabled only after the registration is saved. A failure before this
             ' point leaves the button active, and the next click generates new numbers.
@@ -702,8 +710,11 @@ Public Class eApplication
             Catch ex As Exception
                 dt.Columns.Add("desc", System.Type.GetType("System.String"))
                 dt.Rows.Add("Error " + ex.ToString)
+                MsgBox("Registration number generated, but Error in Saving. Unable to send mail. " + ex.Message)
+                Exit Sub
+            Finally
+                CloseConnection(cmd.Connection)
             End Try
-            CloseConnection(cmd.Connection)
 
             dt = New DataTable
             Dim params4(4) As SqlClient.SqlParameter
@@ -743,16 +754,19 @@ Public Class eApplication
             da1 = New SqlClient.SqlDataAdapter(cmd)
             cmd.Connection = OpenConnection4()
 
-            ' An exception from the queue insert is only recorded in dt. The success message below
-            ' is shown either way.
+            ' An exception from the queue insert is recorded in dt and stops before the success
+            ' message below.
             Try
                 da1.Fill(dt)
 
             Catch ex As Exception
                 dt.Columns.Add("desc", System.Type.GetType("System.String"))
                 dt.Rows.Add("Error " + ex.ToString)
+                MsgBox("Registration number " + regno.ToString + " saved, but error in queueing the Hall ticket email. " + ex.Message)
+                Exit Sub
+            Finally
+                CloseConnection(cmd.Connection)
             End Try
-            CloseConnection(cmd.Connection)
             TextBox3.Text = "Please make a note of the Registration Number" + "   " + regno.ToString
             Button2.Enabled = False
             MsgBox("Hallticket will be emailed within 24 hrs.")

@@ -109,4 +109,25 @@ Public Class JobsG1bTests
         End Try
     End Sub
 
+    ''' <summary>An eApplication with an incomplete previous attempt (flag RR) stops the load, and neither register button
+    ''' is left to click.</summary>
+    <Fact>
+    Public Sub EApplicationWithAnIncompleteAttemptLeavesNothingToRegister()
+        Ui.SignIn()
+        Dim app = Unique("EA")
+        Exec("INSERT INTO eapplications (eappsno, username, programcode, testcentre, testdate, scheduleid, flag) VALUES (@p0, @p0, '1001', '101', '2027-01-10', 1, 'RR')", app)
+        Dim answer = AnswerInputBox("e Registration ID", app)
+        Dim f As New MiveZa.eApplication
+        Try
+            f.Show()
+            Ui.Pump()
+            Assert.Contains("Incomplete previous attempt found.", Messages)
+            Assert.False(Find(Of Button)(f, "Button2").Enabled)
+            Assert.False(Find(Of Button)(f, "Button3").Enabled)
+        Finally
+            answer.Stop()
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
