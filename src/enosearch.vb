@@ -80,8 +80,8 @@ Public Class enosearch
     End Sub
 
     Private Sub B_first_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_first.Click
-        clearval()
-        If totcount > 0 Then
+        If dtr.Rows.Count > 0 Then
+            clearval()
             currentcount = 0
             showval(currentcount)
             Lcurrent.Text = "Current Record " + (currentcount + 1).ToString
@@ -89,8 +89,8 @@ Public Class enosearch
     End Sub
 
     Private Sub B_previous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_previous.Click
-        clearval()
         If currentcount > 0 Then
+            clearval()
             currentcount = currentcount - 1
             showval(currentcount)
             Lcurrent.Text = "Current Record " + (currentcount + 1).ToString
@@ -100,9 +100,9 @@ Public Class enosearch
     End Sub
 
     Private Sub B_next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_next.Click
-        clearval()
         ' Keeps the index within 0..totcount so showval never reads past the last row.
         If currentcount >= 0 And currentcount < totcount Then
+            clearval()
             currentcount = currentcount + 1
             showval(currentcount)
             Lcurrent.Text = "Current Record " + (currentcount + 1).ToString
@@ -112,8 +112,8 @@ Public Class enosearch
     End Sub
 
     Private Sub B_last_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_last.Click
-        clearval()
-        If totcount > 0 Then
+        If dtr.Rows.Count > 0 Then
+            clearval()
             currentcount = totcount
             showval(currentcount)
             Lcurrent.Text = "Current Record " + (currentcount + 1).ToString
