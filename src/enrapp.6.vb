@@ -33,10 +33,11 @@ Partial Public Class enrapp
         ' A4 with margins of 5 left, 5 right, 25 top and 5 bottom, in points.
         Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 5, 5, 25, 5)
         Dim writer As Object
+        Dim fs As FileStream
         Try
             ' This fails while another program holds the previous PDF open, which is the case the
             ' message below describes.
-            Dim fs As New FileStream(ack, FileMode.Create, FileAccess.Write)
+            fs = New FileStream(ack, FileMode.Create, FileAccess.Write)
             writer = PdfWriter.GetInstance(doc, fs)
         Catch ex As Exception
             MsgBox("Error in opening file for writing. Please close pdf file if it is already open.")
@@ -100,7 +101,7 @@ Partial Public Class enrapp
             ds.Tables.Add(New DataTable())
             Try
                 ' CopyToDataTable throws when the filter matches no rows. A student with no FF
-                ' dues therefore goes straight to the empty Catch and gets no FF page, and the
+                ' dues therefore goes straight to the Catch and gets no FF page, and the
                 ' Rows.Count test below never sees zero. Rows are ordered by feehead1 within the
                 ' company.
                 duet = dp.Select("cn = 'FF'", "cn, feehead1").CopyToDataTable()
@@ -170,10 +171,9 @@ Partial Public Class enrapp
                     If dp1.Rows.Count > 0 Then
                         Dim ds7 As New DataSet()
                         ds7.Tables.Add(New DataTable())
-                        ' This also throws when FF has no payment rows. Because it is in the same
-                        ' Try, the dues and payments tables for this page are then not drawn
-                        ' either.
-                        payt = dp1.Select("cn = 'FF'").CopyToDataTable
+                        ' When FF has no payment rows, one blank row stands in for them so the
+                        ' dues table for this page is still drawn.
+                        payt = companypays(dp1, "FF")
                         If payt.Rows.Count > 0 Then
                             paycnt = payt.Rows.Count - 1
                             ' Removes the row left from an earlier company, so the table holds
@@ -218,7 +218,9 @@ Partial Public Class enrapp
 
                 End If
             Catch ex As Exception
-
+                If dp.Select("cn = 'FF'").Length > 0 Then
+                    MsgBox("Error in preparing the FF page of the report: " & ex.Message)
+                End If
             End Try
             ds = New DataSet()
 
@@ -274,7 +276,7 @@ Partial Public Class enrapp
                     If dp1.Rows.Count > 0 Then
                         Dim ds7 As New DataSet()
                         ds7.Tables.Add(New DataTable())
-                        payt = dp1.Select("cn = 'SU'").CopyToDataTable
+                        payt = companypays(dp1, "SU")
                         If payt.Rows.Count > 0 Then
                             paycnt = payt.Rows.Count - 1
                             table.FlushContent()
@@ -309,6 +311,7 @@ Partial Public Class enrapp
                     fillduepay(doc, writer, duet, duecnt, paycnt, payt)
                 End If
             Catch ex As Exception
+                If dp.Select("cn = 'SU'").Length > 0 Then MsgBox("Error in preparing the SU page of the report: " & ex.Message)
             End Try
             ds = New DataSet()
 
@@ -364,7 +367,7 @@ Partial Public Class enrapp
                     If dp1.Rows.Count > 0 Then
                         Dim ds7 As New DataSet()
                         ds7.Tables.Add(New DataTable())
-                        payt = dp1.Select("cn = 'HC'").CopyToDataTable
+                        payt = companypays(dp1, "HC")
                         If payt.Rows.Count > 0 Then
                             paycnt = payt.Rows.Count - 1
                             table.FlushContent()
@@ -396,6 +399,7 @@ Partial Public Class enrapp
                     End If
                 End If
             Catch ex As Exception
+                If dp.Select("cn = 'HC'").Length > 0 Then MsgBox("Error in preparing the HC page of the report: " & ex.Message)
             End Try
             ds = New DataSet()
 
@@ -450,7 +454,7 @@ Partial Public Class enrapp
                     If dp1.Rows.Count > 0 Then
                         Dim ds7 As New DataSet()
                         ds7.Tables.Add(New DataTable())
-                        payt = dp1.Select("cn = 'RC'").CopyToDataTable
+                        payt = companypays(dp1, "RC")
 
                         If payt.Rows.Count > 0 Then
                             paycnt = payt.Rows.Count - 1
@@ -483,6 +487,7 @@ Partial Public Class enrapp
                     End If
                 End If
             Catch ex As Exception
+                If dp.Select("cn = 'RC'").Length > 0 Then MsgBox("Error in preparing the RC page of the report: " & ex.Message)
             End Try
             ds = New DataSet()
 
@@ -538,7 +543,7 @@ Partial Public Class enrapp
                     If dp1.Rows.Count > 0 Then
                         Dim ds7 As New DataSet()
                         ds7.Tables.Add(New DataTable())
-                        payt = dp1.Select("cn = 'UQ'").CopyToDataTable
+                        payt = companypays(dp1, "UQ")
 
                         If payt.Rows.Count > 0 Then
                             paycnt = payt.Rows.Count - 1
@@ -571,7 +576,7 @@ Partial Public Class enrapp
                     End If
                 End If
             Catch ex As Exception
-
+                If dp.Select("cn = 'UQ'").Length > 0 Then MsgBox("Error in preparing the UQ page of the report: " & ex.Message)
             End Try
             ds = New DataSet()
 
@@ -627,7 +632,7 @@ Partial Public Class enrapp
                     If dp1.Rows.Count > 0 Then
                         Dim ds7 As New DataSet()
                         ds7.Tables.Add(New DataTable())
-                        payt = dp1.Select("cn = 'FL'").CopyToDataTable
+                        payt = companypays(dp1, "FL")
 
                         If payt.Rows.Count > 0 Then
                             paycnt = payt.Rows.Count - 1
@@ -661,11 +666,18 @@ Partial Public Class enrapp
                     End If
                 End If
             Catch ex As Exception
-
+                If dp.Select("cn = 'FL'").Length > 0 Then MsgBox("Error in preparing the FL page of the report: " & ex.Message)
             End Try
         End If
 
 
+        ' A document never opened cannot be closed; its empty file is removed instead.
+        If Not doc.IsOpen Then
+            fs.Close()
+            File.Delete(ack)
+            MsgBox("No dues found for this enrolment number. The report was not created.")
+            Exit Sub
+        End If
         ' Close must come before the file is opened, because it finishes writing the PDF and
         ' releases the file stream.
         doc.Close()
@@ -678,5 +690,15 @@ Partial Public Class enrapp
         ppp.Start()
 
     End Sub
+
+    ''' <summary>
+    ''' The payment rows of company cn, or one blank row (the total line fillduepay draws) when it has none.
+    ''' </summary>
+    Private Function companypays(ByVal dp1 As DataTable, ByVal cn As String) As DataTable
+        Dim rows() As DataRow = dp1.Select("cn = '" & cn & "'")
+        If rows.Length > 0 Then Return rows.CopyToDataTable
+        companypays = dp1.Clone
+        companypays.Rows.Add(companypays.NewRow)
+    End Function
 
 End Class
