@@ -92,7 +92,7 @@ Partial Public Class enrapp
         Dim param(0) As SqlParameter
         param(0) = New SqlParameter("@regno", SqlDbType.NVarChar, 20)
         param(0).Direction = ParameterDirection.Input
-        param(0).Value = "1001010972812140020"
+        param(0).Value = current_regno
         Dim tmptable = New DataTable
 
         ' The procedure reports failure as a first cell containing "Error". The text is shown and
@@ -113,7 +113,7 @@ Partial Public Class enrapp
         feeplan.DefaultCell.Border = 0
         addphrase1(feeplan, "  ", True)
         addphrase(feeplan, "Name of the student", True)
-        addphrase(feeplan, tmptable.Rows(0)(0).ToString, False)
+        addphrase(feeplan, If(tmptable.Rows.Count > 0, tmptable.Rows(0)(0).ToString, ""), False)
         outerTable.addCell(feeplan)
     End Sub
 
@@ -158,12 +158,13 @@ Partial Public Class enrapp
 
         ' Open connection.
         conn.Open()
-
-        ' Execute query.
-        cmd.ExecuteNonQuery()
-
-        ' Close connection.
-        conn.Close()
+        Try
+            ' Execute query.
+            cmd.ExecuteNonQuery()
+        Finally
+            ' Close connection.
+            conn.Close()
+        End Try
     End Sub
 
     Friend Sub createEcontract(ByVal enn)
@@ -253,10 +254,21 @@ Partial Public Class enrapp
 
                 End If
             Catch ex As Exception
+                If document.IsOpen() Then
+                    MsgBox(ex.Message)
+                    fs.Close()
+                    Exit Sub
+                End If
             End Try
         End If
 
 
+        If Not document.IsOpen() Then
+            fs.Close()
+            File.Delete(filenamepath)
+            MsgBox("Error in finding dues records.")
+            Exit Sub
+        End If
         document.Close()
         Dim P_PDF_Downloader As New Process
         P_PDF_Downloader.StartInfo.FileName = filenamepath

@@ -104,6 +104,20 @@ Public Class ProcedureTests
     End Sub
 
     <Fact>
+    Public Sub EContractOfAnEnrolmentWithoutFLDuesWritesNoDocument()
+        Dim eno = NewEnrolment("")
+        Due(eno, "TF", "Tuition Fee", 5000, "2026-06-01", "MP")
+        Dim enr = OpenEnrolment(eno, eno)
+        Try
+            Click(enr, "EContractToolStripMenuItem")
+        Finally
+            Shell().Close()
+        End Try
+        Assert.False(File.Exists(Temp & eno & "_Econtract.pdf"))
+        Assert.Contains("Error in finding dues records.", Messages)
+    End Sub
+
+    <Fact>
     Public Sub ElnotorDemandNoteShowsTheBooksDuesOfTheEnrolment()
         Dim eno = NewEnrolment("")
         Due(eno, "BK", "Books", 5000, "2026-06-01", "BS")
