@@ -195,7 +195,7 @@ Partial Public Class enrapp
         ' Border 1 is Rectangle.TOP, so only a rule along the top edge is drawn.
         cell.Border = 1
         cell.PaddingBottom = 5.0F
-        cell.VerticalAlignment = Element.ALIGN_CENTER
+        cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cell.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         table1.AddCell(cell)
         Dim ph1 = New Phrase(header1(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
@@ -204,7 +204,7 @@ Partial Public Class enrapp
         pc11.HorizontalAlignment = Element.ALIGN_CENTER
         pc11.Border = 1
         pc11.PaddingBottom = 5.0F
-        pc11.VerticalAlignment = Element.ALIGN_CENTER
+        pc11.VerticalAlignment = Element.ALIGN_MIDDLE
         pc11.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         cell2 = New PdfPCell(pc11)
         cell2.Colspan = 2
@@ -220,7 +220,7 @@ Partial Public Class enrapp
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = 1
         cell.PaddingBottom = 5.0F
-        cell.VerticalAlignment = Element.ALIGN_CENTER
+        cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cell.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         table1.AddCell(cell)
         ph1 = New Phrase(header1(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
@@ -228,7 +228,7 @@ Partial Public Class enrapp
         pc11.HorizontalAlignment = Element.ALIGN_CENTER
         pc11.Border = 1
         pc11.PaddingBottom = 5.0F
-        pc11.VerticalAlignment = Element.ALIGN_CENTER
+        pc11.VerticalAlignment = Element.ALIGN_MIDDLE
         pc11.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         cell2 = New PdfPCell(pc11)
         cell2.Colspan = 2
@@ -248,14 +248,14 @@ Partial Public Class enrapp
             cell.Border = 1
             cell.PaddingBottom = 5.0F
             cell.Colspan = 2
-            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.VerticalAlignment = Element.ALIGN_MIDDLE
             table1.AddCell(cell)
             ph1 = New Phrase(header(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
             pc11 = New PdfPCell(ph1)
             pc11.HorizontalAlignment = Element.ALIGN_CENTER
             pc11.Border = 1
             pc11.PaddingBottom = 5.0F
-            pc11.VerticalAlignment = Element.ALIGN_CENTER
+            pc11.VerticalAlignment = Element.ALIGN_MIDDLE
             cell2 = New PdfPCell(pc11)
             cell2.HorizontalAlignment = Element.ALIGN_LEFT
 
@@ -272,7 +272,7 @@ Partial Public Class enrapp
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = 1
         cell.PaddingBottom = 5.0F
-        cell.VerticalAlignment = Element.ALIGN_CENTER
+        cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cell.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         table1.AddCell(cell)
         ph1 = New Phrase(header1(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
@@ -280,7 +280,7 @@ Partial Public Class enrapp
         pc11.HorizontalAlignment = Element.ALIGN_CENTER
         pc11.Border = 1
         pc11.PaddingBottom = 5.0F
-        pc11.VerticalAlignment = Element.ALIGN_CENTER
+        pc11.VerticalAlignment = Element.ALIGN_MIDDLE
         pc11.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         cell2 = New PdfPCell(pc11)
         cell2.Colspan = 2
@@ -312,14 +312,14 @@ Partial Public Class enrapp
             cell.Border = 1
             cell.PaddingBottom = 5.0F
             cell.Colspan = 2
-            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.VerticalAlignment = Element.ALIGN_MIDDLE
             table1.AddCell(cell)
             ph1 = New Phrase(header(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
             pc11 = New PdfPCell(ph1)
             pc11.HorizontalAlignment = Element.ALIGN_CENTER
             pc11.Border = 1
             pc11.PaddingBottom = 5.0F
-            pc11.VerticalAlignment = Element.ALIGN_CENTER
+            pc11.VerticalAlignment = Element.ALIGN_MIDDLE
             cell2 = New PdfPCell(pc11)
             cell2.HorizontalAlignment = Element.ALIGN_LEFT
 
@@ -336,7 +336,7 @@ Partial Public Class enrapp
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = 1
         cell.PaddingBottom = 5.0F
-        cell.VerticalAlignment = Element.ALIGN_CENTER
+        cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cell.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         table1.AddCell(cell)
         ph1 = New Phrase(header1(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
@@ -344,7 +344,7 @@ Partial Public Class enrapp
         pc11.HorizontalAlignment = Element.ALIGN_CENTER
         pc11.Border = 1
         pc11.PaddingBottom = 5.0F
-        pc11.VerticalAlignment = Element.ALIGN_CENTER
+        pc11.VerticalAlignment = Element.ALIGN_MIDDLE
         pc11.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         cell2 = New PdfPCell(pc11)
         cell2.Colspan = 2
@@ -394,14 +394,14 @@ Partial Public Class enrapp
             cell.PaddingBottom = 5.0F
             cell.Colspan = 2
             cell.BorderWidthBottom = 0.5F
-            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.VerticalAlignment = Element.ALIGN_MIDDLE
             table1.AddCell(cell)
             ph1 = New Phrase(header(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
             pc11 = New PdfPCell(ph1)
             pc11.HorizontalAlignment = Element.ALIGN_CENTER
             pc11.Border = 1
             pc11.PaddingBottom = 5.0F
-            pc11.VerticalAlignment = Element.ALIGN_CENTER
+            pc11.VerticalAlignment = Element.ALIGN_MIDDLE
             cell2 = New PdfPCell(pc11)
             cell2.HorizontalAlignment = Element.ALIGN_LEFT
             cell2.BorderWidthBottom = 0.5F
@@ -510,7 +510,7 @@ Partial Public Class enrapp
                 cell3.Border = 1
                 cell3.PaddingBottom = 5.0F
                 cell3.BorderWidthBottom = 0.5
-                cell3.VerticalAlignment = Element.ALIGN_CENTER
+                cell3.VerticalAlignment = Element.ALIGN_MIDDLE
                 table2.AddCell(cell3)
 
             Next
@@ -583,7 +583,7 @@ Partial Public Class enrapp
                         cell3.Border = 0
                         cell3.PaddingBottom = 5.0F
                         cell3.Colspan = 2
-                        cell3.VerticalAlignment = Element.ALIGN_CENTER
+                        cell3.VerticalAlignment = Element.ALIGN_MIDDLE
                         table2.AddCell(cell3)
 
                         If i Mod 2 = 0 Then
@@ -601,7 +601,7 @@ Partial Public Class enrapp
                         cell3.Border = 0
                         cell3.PaddingBottom = 5.0F
                         cell3.Colspan = 1
-                        cell3.VerticalAlignment = Element.ALIGN_CENTER
+                        cell3.VerticalAlignment = Element.ALIGN_MIDDLE
                         table2.AddCell(cell3)
 
                         sph = New Phrase("", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
@@ -610,7 +610,7 @@ Partial Public Class enrapp
                         cell3.Border = 0
                         cell3.PaddingBottom = 5.0F
                         cell3.Colspan = 3
-                        cell3.VerticalAlignment = Element.ALIGN_CENTER
+                        cell3.VerticalAlignment = Element.ALIGN_MIDDLE
                         table2.AddCell(cell3)
 
                     Next
@@ -679,10 +679,10 @@ Partial Public Class enrapp
                             table2.AddCell(cell2)
                             programname = "Installment : " & dt22.Rows(j)(9).ToString()
                         End If
-                        ' Detail rows print columns from 0 up to the number of entries header2
-                        ' holds. That is six while it holds the column headings, and five once a
-                        ' SUM row has replaced it with the totals labels.
-                        For i = 0 To header2.Length - 1
+                        ' Detail rows print columns from 0 up to the number of entries width
+                        ' holds, one cell for each of the six schedule columns, whether or not a
+                        ' SUM row has replaced header2 with the totals labels.
+                        For i = 0 To width.Length - 1
                             ' Column 0, the fee head, aligns left and the amount columns align
                             ' right.
                             Dim pn1 As New Phrase(dt22.Rows(j)(i).ToString(), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
@@ -869,7 +869,7 @@ Partial Public Class enrapp
                 End Try
             End If
             If rf <> "" Then
-                headerb = "Exit Option - This Program gives student an option of leaving this course after the completion of class X curriculum provided a written communication is submitted to the SOLRENOR Study center on or before " & rf & " and an acknowledgement is received from SOLRENOR office with the seal and signature of the center Head. In such a case SOLRENOR will not present Any PDC on or after dated  and will return these PDCs to the Parent / legal guardian within 180 days of the due date of the Information i.e. " & rf & ". In the event such an intimation is not received by the SOLRENOR Office by " & rf & ", it will be automatically considered that the parent/Legal Guardian wants student to complete the Full term of this course and all PDCs will be payable by the Parent / Legal Guardian. SOLRENOR will not receive any exit intimation after the due date i.e. " & rf & " under any circumstances."
+                headerb = "Exit Option - This Program gives student an option of leaving this course after the completion of class X curriculum provided a written communication is submitted to the SOLRENOR Study center on or before " & rf & " and an acknowledgement is received from SOLRENOR office with the seal and signature of the center Head. In such a case SOLRENOR will not present Any PDC on or after dated " & rf & " and will return these PDCs to the Parent / legal guardian within 180 days of the due date of the Information i.e. " & rf & ". In the event such an intimation is not received by the SOLRENOR Office by " & rf & ", it will be automatically considered that the parent/Legal Guardian wants student to complete the Full term of this course and all PDCs will be payable by the Parent / Legal Guardian. SOLRENOR will not receive any exit intimation after the due date i.e. " & rf & " under any circumstances."
                 pc11 = New PdfPCell(New Phrase("h", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
                 pc11.Border = 0
                 pc11.BorderWidth = 0
@@ -1090,7 +1090,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
         spc.Border = 0
-        spc.MinimumHeight = 100
+        pc.MinimumHeight = 100
         pc.HorizontalAlignment = 0
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
         VehicleTable.AddCell(pc)

@@ -198,7 +198,7 @@ Partial Public Class enrscr1
         pcell.HorizontalAlignment = 3
         pcell.Border = PdfPCell.TOP_BORDER
         pcell.PaddingBottom = 5
-        pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+        pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         pcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         table1.AddCell(pcell)
         phs = New Phrase(sanss(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -206,7 +206,7 @@ Partial Public Class enrscr1
         mcell.HorizontalAlignment = 1
         mcell.Border = PdfPCell.TOP_BORDER
         mcell.PaddingBottom = 5
-        mcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+        mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         mcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         bmc1 = New PdfPCell(mcell)
         bmc1.Colspan = 2
@@ -224,7 +224,7 @@ Partial Public Class enrscr1
         pcell.HorizontalAlignment = 3
         pcell.Border = PdfPCell.TOP_BORDER
         pcell.PaddingBottom = 5
-        pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+        pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         pcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         table1.AddCell(pcell)
         phs = New Phrase(sanss(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -232,7 +232,7 @@ Partial Public Class enrscr1
         mcell.HorizontalAlignment = 1
         mcell.Border = PdfPCell.TOP_BORDER
         mcell.PaddingBottom = 5
-        mcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+        mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         mcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         bmc1 = New PdfPCell(mcell)
         bmc1.Colspan = 2
@@ -254,14 +254,14 @@ Partial Public Class enrscr1
             pcell.Border = PdfPCell.TOP_BORDER
             pcell.PaddingBottom = 5
             pcell.Colspan = 2
-            pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+            pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             table1.AddCell(pcell)
             phs = New Phrase(sanssp(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
             mcell = New PdfPCell(phs)
             mcell.HorizontalAlignment = 1
             mcell.Border = PdfPCell.TOP_BORDER
             mcell.PaddingBottom = 5
-            mcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+            mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             bmc1 = New PdfPCell(mcell)
             bmc1.HorizontalAlignment = 0
             table1.AddCell(bmc1)
@@ -276,7 +276,7 @@ Partial Public Class enrscr1
         pcell.HorizontalAlignment = 3
         pcell.Border = PdfPCell.TOP_BORDER
         pcell.PaddingBottom = 5
-        pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+        pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         pcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         table1.AddCell(pcell)
         phs = New Phrase(sanss(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -284,7 +284,7 @@ Partial Public Class enrscr1
         mcell.HorizontalAlignment = 1
         mcell.Border = PdfPCell.TOP_BORDER
         mcell.PaddingBottom = 5
-        mcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+        mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         mcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         bmc1 = New PdfPCell(mcell)
         bmc1.Colspan = 2
@@ -322,14 +322,14 @@ Partial Public Class enrscr1
             pcell.Border = PdfPCell.TOP_BORDER
             pcell.PaddingBottom = 5
             pcell.Colspan = 2
-            pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+            pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             table1.AddCell(pcell)
             phs = New Phrase(sanssp(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
             mcell = New PdfPCell(phs)
             mcell.HorizontalAlignment = 1
             mcell.Border = PdfPCell.TOP_BORDER
             mcell.PaddingBottom = 5
-            mcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+            mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             bmc1 = New PdfPCell(mcell)
             bmc1.HorizontalAlignment = 0
             table1.AddCell(bmc1)
@@ -344,7 +344,7 @@ Partial Public Class enrscr1
         pcell.HorizontalAlignment = 3
         pcell.Border = PdfPCell.TOP_BORDER
         pcell.PaddingBottom = 5
-        pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+        pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         pcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         table1.AddCell(pcell)
         phs = New Phrase(sanss(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -352,7 +352,7 @@ Partial Public Class enrscr1
         mcell.HorizontalAlignment = 1
         mcell.Border = PdfPCell.TOP_BORDER
         mcell.PaddingBottom = 5
-        mcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+        mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         mcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         bmc1 = New PdfPCell(mcell)
         bmc1.Colspan = 2
@@ -415,14 +415,14 @@ Partial Public Class enrscr1
             pcell.Colspan = 2
 
             pcell.BorderWidthBottom = 0.5
-            pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+            pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             table1.AddCell(pcell)
             phs = New Phrase(sanssp(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
             mcell = New PdfPCell(phs)
             mcell.HorizontalAlignment = 1
             mcell.Border = PdfPCell.TOP_BORDER
             mcell.PaddingBottom = 5
-            mcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+            mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             bmc1 = New PdfPCell(mcell)
             bmc1.HorizontalAlignment = 0
             bmc1.BorderWidthBottom = 0.5
@@ -540,7 +540,7 @@ Partial Public Class enrscr1
                 pcell.Border = PdfPCell.TOP_BORDER
                 pcell.PaddingBottom = 5
                 pcell.BorderWidthBottom = 0.5
-                pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+                pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
                 table1.AddCell(pcell)
             Next
             currsession = ""
@@ -621,7 +621,7 @@ Partial Public Class enrscr1
                         pcell.Border = PdfPCell.NO_BORDER
                         pcell.PaddingBottom = 5
                         pcell.Colspan = 2
-                        pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+                        pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
                         table1.AddCell(pcell)
 
 
@@ -641,7 +641,7 @@ Partial Public Class enrscr1
                         pcell.Border = PdfPCell.NO_BORDER
                         pcell.PaddingBottom = 5
                         pcell.Colspan = 1
-                        pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+                        pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
                         table1.AddCell(pcell)
                         phrase = New Phrase("", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                         pcell = New PdfPCell(phrase)
@@ -650,7 +650,7 @@ Partial Public Class enrscr1
                         pcell.PaddingBottom = 5
 
                         pcell.Colspan = 3
-                        pcell.VerticalAlignment = PdfPCell.ALIGN_CENTER
+                        pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
                         table1.AddCell(pcell)
                     Next
                     ' The totals block is written and flushed at once, so it appears at this point

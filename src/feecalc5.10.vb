@@ -212,7 +212,7 @@ Partial Public Class feecalc5
         ' Border 1 is iText's top border only, so each row is separated by a single rule above it.
         sp1.Border = 1
         sp1.PaddingBottom = 5
-        sp1.VerticalAlignment = Element.ALIGN_CENTER
+        sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext2.AddCell(sp1)
 
@@ -223,7 +223,7 @@ Partial Public Class feecalc5
         celltext21.HorizontalAlignment = 1
         celltext21.Border = 1
         celltext21.PaddingBottom = 5
-        celltext21.VerticalAlignment = Element.ALIGN_CENTER
+        celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         ' The copy spans the two wider columns, so together with the serial cell the header row
         ' fills all three columns.
@@ -244,7 +244,7 @@ Partial Public Class feecalc5
         sp1.HorizontalAlignment = 3
         sp1.Border = 1
         sp1.PaddingBottom = 5
-        sp1.VerticalAlignment = Element.ALIGN_CENTER
+        sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext2.AddCell(sp1)
 
@@ -255,7 +255,7 @@ Partial Public Class feecalc5
         celltext21.HorizontalAlignment = 1
         celltext21.Border = 1
         celltext21.PaddingBottom = 5
-        celltext21.VerticalAlignment = Element.ALIGN_CENTER
+        celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext31 = New PdfPCell(celltext21)
         celltext31.Colspan = 2
@@ -281,7 +281,7 @@ Partial Public Class feecalc5
             sp1.Border = 1
             sp1.PaddingBottom = 5
             sp1.Colspan = 2
-            sp1.VerticalAlignment = Element.ALIGN_CENTER
+            sp1.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext2.AddCell(sp1)
 
             phrase1 = New Phrase(sparr(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
@@ -291,7 +291,7 @@ Partial Public Class feecalc5
             celltext21.HorizontalAlignment = 1
             celltext21.Border = 1
             celltext21.PaddingBottom = 5
-            celltext21.VerticalAlignment = Element.ALIGN_CENTER
+            celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
             celltext31.HorizontalAlignment = 0
             celltext2.AddCell(celltext31)
@@ -312,7 +312,7 @@ Partial Public Class feecalc5
         sp1.HorizontalAlignment = 3
         sp1.Border = 1
         sp1.PaddingBottom = 5
-        sp1.VerticalAlignment = Element.ALIGN_CENTER
+        sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext2.AddCell(sp1)
 
@@ -323,7 +323,7 @@ Partial Public Class feecalc5
         celltext21.HorizontalAlignment = 1
         celltext21.Border = 1
         celltext21.PaddingBottom = 5
-        celltext21.VerticalAlignment = Element.ALIGN_CENTER
+        celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext31 = New PdfPCell(celltext21)
         celltext31.Colspan = 2
@@ -365,7 +365,7 @@ Partial Public Class feecalc5
             sp1.Border = 1
             sp1.PaddingBottom = 5
             sp1.Colspan = 2
-            sp1.VerticalAlignment = Element.ALIGN_CENTER
+            sp1.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext2.AddCell(sp1)
 
             phrase1 = New Phrase(sparr(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
@@ -375,7 +375,7 @@ Partial Public Class feecalc5
             celltext21.HorizontalAlignment = 1
             celltext21.Border = 1
             celltext21.PaddingBottom = 5
-            celltext21.VerticalAlignment = Element.ALIGN_CENTER
+            celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
             celltext31.HorizontalAlignment = 0
             celltext2.AddCell(celltext31)
@@ -394,7 +394,7 @@ Partial Public Class feecalc5
         sp1.HorizontalAlignment = 3
         sp1.Border = 1
         sp1.PaddingBottom = 5
-        sp1.VerticalAlignment = Element.ALIGN_CENTER
+        sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext2.AddCell(sp1)
 
@@ -405,7 +405,7 @@ Partial Public Class feecalc5
         celltext21.HorizontalAlignment = 1
         celltext21.Border = 1
         celltext21.PaddingBottom = 5
-        celltext21.VerticalAlignment = Element.ALIGN_CENTER
+        celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext31 = New PdfPCell(celltext21)
         celltext31.Colspan = 2
@@ -467,7 +467,7 @@ Partial Public Class feecalc5
             ' the section closes with a line.
             sp1.BorderWidthBottom = 0.5
 
-            sp1.VerticalAlignment = Element.ALIGN_CENTER
+            sp1.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext2.AddCell(sp1)
 
             phrase1 = New Phrase(sparr(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
@@ -477,7 +477,7 @@ Partial Public Class feecalc5
             celltext21.HorizontalAlignment = 1
             celltext21.Border = 1
             celltext21.PaddingBottom = 5
-            celltext21.VerticalAlignment = Element.ALIGN_CENTER
+            celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
             celltext31.HorizontalAlignment = 0
             celltext31.BorderWidthBottom = 0.5
@@ -602,7 +602,7 @@ Partial Public Class feecalc5
                 sp1.Border = 1
                 sp1.PaddingBottom = 5
                 sp1.BorderWidthBottom = 0.5
-                sp1.VerticalAlignment = Element.ALIGN_CENTER
+                sp1.VerticalAlignment = Element.ALIGN_MIDDLE
                 celltext2.AddCell(sp1)
 
 
@@ -677,7 +677,7 @@ Partial Public Class feecalc5
                         sp1.Border = 0
                         sp1.PaddingBottom = 5
                         sp1.Colspan = 2
-                        sp1.VerticalAlignment = Element.ALIGN_CENTER
+                        sp1.VerticalAlignment = Element.ALIGN_MIDDLE
                         celltext2.AddCell(sp1)
                         If j Mod 2 = 0 Then
                             ' CInt needs a numeric value in each of columns 1 to 5, so a blank or
@@ -697,7 +697,7 @@ Partial Public Class feecalc5
                         celltext21.Border = 0
                         celltext21.PaddingBottom = 5
                         celltext21.Colspan = 1
-                        celltext21.VerticalAlignment = Element.ALIGN_CENTER
+                        celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
                         celltext2.AddCell(celltext21)
                         phrase1 = New Phrase("", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
 
@@ -707,7 +707,7 @@ Partial Public Class feecalc5
                         celltext21.Border = 0
                         celltext21.PaddingBottom = 5
                         celltext21.Colspan = 3
-                        celltext21.VerticalAlignment = Element.ALIGN_CENTER
+                        celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
                         celltext2.AddCell(celltext21)
                     Next
                     ' The totals are written and flushed at once, so they appear wherever the SUM
@@ -1023,8 +1023,8 @@ Partial Public Class feecalc5
 
             If str3 <> "" Then
 
-                ' The single date str3 is repeated four times in the clause.
-                sparr3 = {"Exit Option - This Program gives student an option of leaving this course after the completion of class X curriculum provided a written communication is submitted to the SOLRENOR Study center on or before ", str3, " and an acknowledgement is received from SOLRENOR office with the seal and signature of the center Head. In such a case SOLRENOR will not present Any PDC on or after dated  and will return these PDCs to the Parent / legal guardian within 180 days of the due date of the Information i.e. ", str3, ". In the event such an intimation is not received by the SOLRENOR Office by ", str3, ", it will be automatically considered that the parent/Legal Guardian wants student to complete the Full term of this course and all PDCs will be payable by the Parent / Legal Guardian. SOLRENOR will not receive any exit intimation after the due date i.e. ", str3, " under any circumstances."}
+                ' The single date str3 is repeated five times in the clause.
+                sparr3 = {"Exit Option - This Program gives student an option of leaving this course after the completion of class X curriculum provided a written communication is submitted to the SOLRENOR Study center on or before ", str3, " and an acknowledgement is received from SOLRENOR office with the seal and signature of the center Head. In such a case SOLRENOR will not present Any PDC on or after dated ", str3, " and will return these PDCs to the Parent / legal guardian within 180 days of the due date of the Information i.e. ", str3, ". In the event such an intimation is not received by the SOLRENOR Office by ", str3, ", it will be automatically considered that the parent/Legal Guardian wants student to complete the Full term of this course and all PDCs will be payable by the Parent / Legal Guardian. SOLRENOR will not receive any exit intimation after the due date i.e. ", str3, " under any circumstances."}
                 paragraph1 = String.Concat(sparr3)
 
                 phrase1 = New Phrase("h", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))

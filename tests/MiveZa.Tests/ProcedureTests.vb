@@ -101,6 +101,11 @@ Public Class ProcedureTests
         Assert.Matches("Gross Fee \(Without Scholarship\) INR +87,500", text)
         Assert.Matches("Total fees Payable INR +82,600", text)
         Assert.Contains("on or Before 31 Mar 2027", text)
+
+        ' exit option 2: the clause names the date from which the PDCs are not presented
+        Dim two = NewEnrolment("2")
+        Due(two, "TF", "Tuition Fee", 40000, "2026-06-01", "FL", 20, "2027-03-31")
+        Assert.Matches("on\s+or\s+after\s+dated\s+31\s+Mar\s+2027\s+and\s+will\s+return", Document(two, "EContractToolStripMenuItem", two & "_Econtract.pdf"))
     End Sub
 
     <Fact>
