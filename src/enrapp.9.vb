@@ -33,17 +33,17 @@ Partial Public Class enrapp
             .DefaultCell.BorderWidth = 0
             ph = New Phrase(ca, FontFactory.GetFont("calibri", 5, 0, iTextSharp.text.Color.BLACK))
             pc = New PdfPCell(ph)
-            pc.HorizontalAlignment = 5
+            pc.HorizontalAlignment = Element.ALIGN_CENTER
             pc.Border = 1
             pc.BorderWidthTop = 0.05
-            pc.VerticalAlignment = 1
+            pc.VerticalAlignment = Element.ALIGN_MIDDLE
             table.AddCell(pc)
             ph = New Phrase("Page " & pagecnt.ToString, FontFactory.GetFont("calibri", 5, 0, iTextSharp.text.Color.BLACK))
             pc = New PdfPCell(ph)
-            pc.HorizontalAlignment = 5
+            pc.HorizontalAlignment = Element.ALIGN_CENTER
             pc.Border = 1
             pc.BorderWidthTop = 0.05
-            pc.VerticalAlignment = 1
+            pc.VerticalAlignment = Element.ALIGN_MIDDLE
             table.AddCell(pc)
             Try
                 ' Rows 0 to -1 means all rows. Its top-left corner is at (20, 20), so the table
