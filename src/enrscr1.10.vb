@@ -93,6 +93,7 @@ Partial Public Class enrscr1
                 ' That text is shown and no sheet is written.
                 If InStr(dt.Rows(0).Item(0).ToString, "Error") > 0 Then
                     MsgBox(dt.Rows(0).Item(0).ToString)
+                    doc.Close()
                     Exit Sub
                 End If
                 ' Column 9 is converted to Integer and must hold a whole number. It decides
@@ -239,6 +240,7 @@ Partial Public Class enrscr1
                     ' file.
                     Dim img = imgPath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     photoImage.Save(img)
+                    photoImage.Dispose()
                     Dim photo = iTextSharp.text.Image.GetInstance(img)
                     Dim photoCell = New PdfPCell(photo, True)
                     photoCell.Padding = 5
@@ -253,9 +255,8 @@ Partial Public Class enrscr1
                     tt.AddCell(photoCell)
                     tbl.DefaultCell.Border = 0
                     tbl.DefaultCell.BorderWidth = 0
-                    ' tbb reaches the page only here or in the placeholder branch below. If
-                    ' neither photo loads, tbl stays empty and the whole details grid is left off
-                    ' the sheet.
+                    ' tbb reaches the page here or in the placeholder branch below. If
+                    ' neither photo loads, that branch adds the details grid without a photo.
                     tbl.AddCell(tbb)
                     tbl.AddCell(tt)
                 End Using
@@ -278,6 +279,7 @@ Partial Public Class enrscr1
 
                         Dim img = imgPath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                         photoImage.Save(img)
+                        photoImage.Dispose()
 
                         Dim photo = iTextSharp.text.Image.GetInstance(img)
                         Dim photoCell = New PdfPCell(photo, True)
@@ -298,6 +300,10 @@ Partial Public Class enrscr1
 
                     End Using
                 Catch ex As Exception
+                    tbl.DefaultCell.Border = 0
+                    tbl.DefaultCell.BorderWidth = 0
+                    tbl.AddCell(tbb)
+                    tbl.AddCell("")
                 End Try
             End If
 
