@@ -171,10 +171,11 @@ Partial Public Class enrscr1
             cell.Colspan = 3
             cell.HorizontalAlignment = 3
             table.AddCell(cell)
+        Else
+            Exit Sub
         End If
-        ' When sp_getenoreport returns no rows, the opening paragraph is skipped. Later sections
-        ' read dt.Rows(0) without a check, though, so at least one row is needed for the method to
-        ' finish.
+        ' When sp_getenoreport returns no rows, the method leaves before the header table is
+        ' added, as in the error case, since later sections read dt.Rows(0).
         doc1.Add(table)
         ' FlushContent drops the rows already written. table receives new rows in section 2 and is
         ' added again, and without this flush these header lines would print twice.
