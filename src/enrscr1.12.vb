@@ -29,18 +29,18 @@ Partial Public Class enrscr1
 
         phra_header = New Phrase(CStr(ca), FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell_header = New PdfPCell(phra_header)
-        cell_header.HorizontalAlignment = Element.ALIGN_MIDDLE
+        cell_header.HorizontalAlignment = Element.ALIGN_CENTER
         cell_header.Border = 1
         cell_header.BorderWidthTop = 0.05
-        cell_header.VerticalAlignment = Element.ALIGN_CENTER
+        cell_header.VerticalAlignment = Element.ALIGN_MIDDLE
         tab_header.AddCell(cell_header)
 
         phra_header = New Phrase("Page " + pagecnt.ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell_header = New PdfPCell(phra_header)
-        cell_header.HorizontalAlignment = Element.ALIGN_MIDDLE
+        cell_header.HorizontalAlignment = Element.ALIGN_CENTER
         cell_header.Border = 1
         cell_header.BorderWidthTop = 0.05
-        cell_header.VerticalAlignment = Element.ALIGN_CENTER
+        cell_header.VerticalAlignment = Element.ALIGN_MIDDLE
         tab_header.AddCell(cell_header)
         Try
             ' Any error drawing the footer is swallowed and the page is written without it.
