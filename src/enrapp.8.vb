@@ -694,7 +694,7 @@ Partial Public Class enrapp
 
                             Else
                                 cel2.HorizontalAlignment = Element.ALIGN_RIGHT
-                                p11.PaddingRight = 5.0F
+                                cel2.PaddingRight = 5.0F
                             End If
                             table2.AddCell(cel2)
 
@@ -820,9 +820,9 @@ Partial Public Class enrapp
 
             dtrefund = enrcheck("sp_getrefunddate", pr)
             Dim rf As String = ""
-            ' The refund date is read only when the fee schedule had rows. A missing row or a
-            ' non-date value is caught by the Try, which leaves rf empty so clause h is omitted.
-            If (dt22.Rows.Count > 0) Then
+            ' The refund date is read only when the procedure returned a row. A non-date value
+            ' is caught by the Try, which leaves rf empty so clause h is omitted.
+            If (dtrefund.Rows.Count > 0) Then
                 Try
                     rf = Convert.ToDateTime(dtrefund.Rows(0)(0)).ToString("dd MMM yyyy")
                 Catch ex1 As Exception
@@ -861,7 +861,7 @@ Partial Public Class enrapp
 
             dtrefund = enrcheck("sp_getrefunddate", pr)
             Dim rf As String = ""
-            If (dt22.Rows.Count > 0) Then
+            If (dtrefund.Rows.Count > 0) Then
                 Try
                     rf = Convert.ToDateTime(dtrefund.Rows(0)(0)).ToString("dd MMM yyyy")
                 Catch ex1 As Exception

@@ -732,11 +732,9 @@ Partial Public Class enrscr1
                         table1.AddCell(bmc1)
                         currsession = "Installment : " + dtz.Rows(tt2)(9).ToString
                     End If
-                    ' Detail rows take their cell count from sanss.Length and print dtz columns 0
-                    ' to Length-1 without formatting. With the six headings set before the loop,
-                    ' that is six cells, one full row. Rows stay aligned only while sanss still
-                    ' holds six entries, and the SUM branch reassigns it to five labels.
-                    For bt As Short = 0 To sanss.Length - 1
+                    ' Detail rows print dtz columns 0 to 5 without formatting, one cell for each
+                    ' of the six columns of Widths, whatever labels sanss holds after a SUM row.
+                    For bt As Short = 0 To Widths.Length - 1
 
                         phs = New Phrase(dtz.Rows(tt2)(bt).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
                         mcell = New PdfPCell(phs)
@@ -748,7 +746,7 @@ Partial Public Class enrscr1
                             bmc1.HorizontalAlignment = 0
                         Else
                             bmc1.HorizontalAlignment = 2
-                            mcell.PaddingRight = 5
+                            bmc1.PaddingRight = 5
                         End If
                         table1.AddCell(bmc1)
                     Next
@@ -1134,7 +1132,7 @@ Partial Public Class enrscr1
 
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
-        pcell.MinimumHeight = 100.0F
+        cell.MinimumHeight = 100.0F
         cell.HorizontalAlignment = 0
         cell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
 

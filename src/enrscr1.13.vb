@@ -726,9 +726,9 @@ Partial Public Class enrscr1
                         table.AddCell(cparti)
                         abc = "Installment : " & dtfee.Rows(c).Item(9).ToString
                     End If
-                    ' The bound is stall10.Length. That is six while stall10 holds the header
-                    ' labels, and five once a SUM row has replaced it with the summary labels.
-                    For rows As Int16 = 0 To stall10.Length - 1 Step 1
+                    ' The bound is cwidth.Length, the six fee columns, whatever labels stall10
+                    ' holds after a SUM row.
+                    For rows As Int16 = 0 To cwidth.Length - 1 Step 1
 
                         fphead2 = New Phrase(dtfee.Rows(c).Item(rows).ToString, FontFactory.GetFont("calibri", 8, 0, New Color(196, 23, 27)))
                         fradd = New PdfPCell(fphead2)
@@ -738,7 +738,7 @@ Partial Public Class enrscr1
                             cparti.HorizontalAlignment = 0
                         Else
                             cparti.HorizontalAlignment = 2
-                            fradd.PaddingRight = 5
+                            cparti.PaddingRight = 5
                         End If
                         table.AddCell(cparti)
 
@@ -872,7 +872,7 @@ Partial Public Class enrscr1
             dte = New DataTable
             dte = enrcheck("sp_getrefunddate", sparr)
             Dim newd1 As String = ""
-            If dtfee.Rows.Count > 0 Then
+            If dte.Rows.Count > 0 Then
                 ' Any failure while reading or converting the refund date is caught and leaves
                 ' newd1 empty, which drops item h altogether.
                 Try
@@ -915,7 +915,7 @@ Partial Public Class enrscr1
             dte = New DataTable
             dte = enrcheck("sp_getrefunddate", sparr)
             Dim newd1 As String = ""
-            If dtfee.Rows.Count > 0 Then
+            If dte.Rows.Count > 0 Then
                 Try
                     newd1 = Convert.ToDateTime(dte.Rows(0).Item(0)).ToString("dd MMM yyyy")
                 Catch ex As Exception
@@ -1151,7 +1151,7 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
         cell.Border = 0
-        cell.MinimumHeight = 100
+        cell1.MinimumHeight = 100
         cell1.HorizontalAlignment = 0
         cell1.VerticalAlignment = 5
         invoicetable.AddCell(cell1)

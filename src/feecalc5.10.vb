@@ -793,9 +793,9 @@ Partial Public Class feecalc5
                         celltext2.AddCell(sp1)
                         str4 = "Installment : " + dt4.Rows(i)(9).ToString
                     End If
-                    ' Result columns 0 to sparr1.Length - 1 are printed in order, with the fee
-                    ' head left-aligned and the amounts right-aligned.
-                    For j = 0 To sparr1.Length - 1
+                    ' Result columns 0 to 5, one for each of the six widths, are printed in
+                    ' order, with the fee head left-aligned and the amounts right-aligned.
+                    For j = 0 To widths.Length - 1
 
 
                         phrase1 = New Phrase(dt4.Rows(i)(j).ToString, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
@@ -810,7 +810,7 @@ Partial Public Class feecalc5
                             sp1.HorizontalAlignment = 2
 
 
-                            cell2.PaddingRight = 5
+                            sp1.PaddingRight = 5
                         End If
                         celltext2.AddCell(sp1)
                     Next
@@ -954,9 +954,9 @@ Partial Public Class feecalc5
             dt2 = enrcheck("sp_getrefunddate_pre", sqlparam)
             msg1 = ""
 
-            ' The guard checks the fee rows, not dt2. An empty dt2, a null date or an unparsable
-            ' date all end in the Catch, leaving msg1 empty so the clause is left out.
-            If dt4.Rows.Count > 0 Then
+            ' A null date or an unparsable date ends in the Catch, leaving msg1 empty so the
+            ' clause is left out.
+            If dt2.Rows.Count > 0 Then
                 Try
                     tempdate = Convert.ToDateTime(dt2.Rows(0)(0))
                     ' The month abbreviation follows the current culture.
@@ -1010,7 +1010,7 @@ Partial Public Class feecalc5
             Dim str3 As String = ""
             ' As in the iqty 3 branch, any failure to read a date leaves str3 empty and omits the
             ' clause.
-            If dt4.Rows.Count > 0 Then
+            If dt3.Rows.Count > 0 Then
                 Try
                     tempdate = Convert.ToDateTime(dt3.Rows(0)(0))
                     str3 = tempdate.ToString("dd MMM yyyy")
@@ -1291,7 +1291,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
-        cell1.MinimumHeight = 100
+        sp1.MinimumHeight = 100
         sp1.HorizontalAlignment = 0
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         text1.AddCell(sp1)
