@@ -83,6 +83,9 @@ Partial Public Class enrapp
                 pic1.Image = Drawing.Image.FromStream(iDataByte1)
                 Dim p As Drawing.Image = pic1.Image
                 p.Save(path)
+                p.Dispose()
+                iDataByte1.Dispose()
+                pic1.Dispose()
             End If
 
             pic = iTextSharp.text.Image.GetInstance(path)

@@ -79,6 +79,9 @@ Partial Public Class enrscr1
                 ImgUsers.Image = System.Drawing.Image.FromStream(blobStream)
                 image = ImgUsers.Image
                 image.Save(photofile)
+                image.Dispose()
+                blobStream.Dispose()
+                ImgUsers.Dispose()
             End If
 
             Dim Logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(photofile)

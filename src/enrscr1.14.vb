@@ -19,17 +19,17 @@ Partial Public Class enrscr1
         cb.DefaultCell.BorderWidth = 0
         Dim ph1 As New Phrase(ca, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Dim cell As New PdfPCell(ph1)
-        cell.HorizontalAlignment = 5
+        cell.HorizontalAlignment = 1
         cell.Border = 1
         cell.BorderWidthTop = 0.05
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = 5
         cb.AddCell(cell)
         ph1 = New Phrase("Page " & pagecnt.ToString(), FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ph1)
-        cell.HorizontalAlignment = 5
+        cell.HorizontalAlignment = 1
         cell.Border = 1
         cell.BorderWidthTop = 0.05
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = 5
         cb.AddCell(cell)
         Try
             ' Rows 0 to -1 writes every row, with the table's top edge at 20 points above the page
@@ -63,6 +63,9 @@ Partial Public Class enrscr1
                 pb.Image = System.Drawing.Image.FromStream(ms)
                 img1 = pb.Image
                 img1.Save(logopath)
+                img1.Dispose()
+                ms.Dispose()
+                pb.Dispose()
             End If
             'logo in left
             Dim logo1 As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(logopath)
