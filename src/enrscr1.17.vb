@@ -109,6 +109,7 @@ Partial Public Class enrscr1
         If dtd1.Rows.Count > 0 Then
             recnocnt1 = dtd1.Rows.Count - 1
         Else
+            fileStr.Close()
             MsgBox("Error in finding payments.")
             Exit Sub
         End If
@@ -120,6 +121,7 @@ Partial Public Class enrscr1
         dtbdue = enrcheck("sp_getduesold", sqlParam1)
         If dtbdue.Rows.Count > 0 Then
         Else
+            fileStr.Close()
             MsgBox("Error in finding old Dues.")
             Exit Sub
         End If
@@ -230,7 +232,7 @@ Partial Public Class enrscr1
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
                             cell.Border = 0
-                            cell.VerticalAlignment = Element.ALIGN_CENTER
+                            cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
                                 firstTable.WriteSelectedRows(0, -1, 400, 798, writer.DirectContent)
@@ -312,7 +314,7 @@ Partial Public Class enrscr1
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
                             cell.Border = 0
-                            cell.VerticalAlignment = Element.ALIGN_CENTER
+                            cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
                                 firstTable.WriteSelectedRows(0, -1, 400, 798, writer.DirectContent)
@@ -389,7 +391,7 @@ Partial Public Class enrscr1
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
                             cell.Border = 0
-                            cell.VerticalAlignment = Element.ALIGN_CENTER
+                            cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
                                 firstTable.WriteSelectedRows(0, -1, 400, 798, writer.DirectContent)
@@ -467,7 +469,7 @@ Partial Public Class enrscr1
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
                             cell.Border = 0
-                            cell.VerticalAlignment = Element.ALIGN_CENTER
+                            cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
                                 firstTable.WriteSelectedRows(0, -1, 400, 798, writer.DirectContent)
@@ -546,7 +548,7 @@ Partial Public Class enrscr1
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
                             cell.Border = 0
-                            cell.VerticalAlignment = Element.ALIGN_CENTER
+                            cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
                                 firstTable.WriteSelectedRows(0, -1, 400, 798, writer.DirectContent)
@@ -625,7 +627,7 @@ Partial Public Class enrscr1
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
                             cell.Border = 0
-                            cell.VerticalAlignment = Element.ALIGN_CENTER
+                            cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
                                 firstTable.WriteSelectedRows(0, -1, 400, 798, writer.DirectContent)
@@ -707,7 +709,7 @@ Partial Public Class enrscr1
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
                             cell.Border = 0
-                            cell.VerticalAlignment = Element.ALIGN_CENTER
+                            cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
                                 firstTable.WriteSelectedRows(0, -1, 400, 798, writer.DirectContent)
@@ -735,9 +737,13 @@ Partial Public Class enrscr1
         End If
 
         ' Closing writes the finished PDF before the viewer is launched; if no company page was
-        ' ever opened, the document is not closed here.
+        ' ever opened, the file stream is closed and no viewer is launched.
         If doc.IsOpen Then
             doc.Close()
+        Else
+            fileStr.Close()
+            MsgBox("Error in finding dues records.")
+            Exit Sub
         End If
         Dim proc As New Process
         ' Starting a process with the file name opens it in the program associated with .pdf
