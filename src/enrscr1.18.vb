@@ -295,7 +295,7 @@ Partial Public Class enrscr1
         ds4.FormBorderStyle = Windows.Forms.FormBorderStyle.None
         ds4.Dock = DockStyle.Fill
         ds4.Show()
-        dg1 = ds4.dgschol1  ' make sure correct datagrid is mentioned.
+        dg = ds4.dgschol1  ' make sure correct datagrid is mentioned.
     End Sub
 
     Private Sub ReplacementsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReplacementsToolStripMenuItem1.Click
