@@ -42,8 +42,9 @@ Partial Public Class enrscr1
             ' Dues item.
             If InStr(dt.Rows(0)(0).ToString, "Approved") > 0 Then
 
+                Dim CRViewer As canceldueAckRpt = Nothing
                 Try
-                    Dim CRViewer As New canceldueAckRpt
+                    CRViewer = New canceldueAckRpt
                     CRViewer.Refresh()
                     ' The report's first data source is pointed at the configured server and
                     ' database before the export, so it reads from the same database as the rest
@@ -82,6 +83,11 @@ Partial Public Class enrscr1
                     MyProcess.Start()
                 Catch ex As Exception
                     MsgBox("Report Error / Not Installed. Please Install correct verion of Crystral Report from http://www.reportsetup.example/downloads/CRpt/Creport_32.rar")
+                Finally
+                    If CRViewer IsNot Nothing Then
+                        CRViewer.Close()
+                        CRViewer.Dispose()
+                    End If
                 End Try
             End If
         Else
@@ -126,7 +132,10 @@ Partial Public Class enrscr1
                     param1(2).Value = DEFAULTUSER
                     Try
                         dt1 = enrcheck("sp_blacklist", param1)
-
+                        If dt1.Rows.Count = 0 OrElse InStr(dt1.Rows(0)(0).ToString, "Error") > 0 Then
+                            MsgBox("Error! Please try again")
+                            Exit Sub
+                        End If
                         MsgBox("Successfully Blacklisted")
                     Catch ex As Exception
                         MsgBox("Error! Please try again")
@@ -152,7 +161,10 @@ Partial Public Class enrscr1
                     param2(2).Value = DEFAULTUSER
                     Try
                         dt2 = enrcheck("sp_blacklist", param2)
-
+                        If dt2.Rows.Count = 0 OrElse InStr(dt2.Rows(0)(0).ToString, "Error") > 0 Then
+                            MsgBox("Error! Please try again")
+                            Exit Sub
+                        End If
                         MsgBox("Successfully Reverted from Blacklist")
                     Catch ex As Exception
                         MsgBox("Error! Please try again")
