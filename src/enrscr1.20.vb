@@ -27,7 +27,7 @@ Partial Public Class enrscr1
         Dim fn As String
         ' The timestamp gives each run its own file name in the temp folder, so an earlier report
         ' still open in a viewer is not overwritten.
-        fn = Now.ToString("ddMMyyhhmmss")
+        fn = Now.ToString("ddMMyyHHmmss")
         current_regno = enn
         Dim logopath As String
         logopath = Path.GetTempPath()
@@ -42,10 +42,11 @@ Partial Public Class enrscr1
 
         Dim writer As Object
         ' For performing stream open in try catch block
+        Dim documentStream As FileStream = Nothing
         Try
             ' FileMode.Create replaces an existing file and fails if another process holds it
             ' open, which is the case the message covers.
-            Dim documentStream As New FileStream(targetFile, FileMode.Create, FileAccess.Write)
+            documentStream = New FileStream(targetFile, FileMode.Create, FileAccess.Write)
             writer = PdfWriter.GetInstance(doc, documentStream)
         Catch ex As Exception
             MsgBox("Error in opening file for writing. Please close pdf file if it is already open.")
@@ -84,9 +85,8 @@ Partial Public Class enrscr1
         dt2 = enrcheck("sp_getpayreport_Zaldedor", para)
         If dt2.Rows.Count > 0 Then
 
-            ' When the first cell of the first payment row reads "100", pccount is set to 39, so
-            ' the payment table is skipped at the check below, and 39 still falls into the
-            ' branches for 40 or fewer.
+            ' When the first cell of the first payment row reads "100", the payment table is
+            ' skipped at the check below, and pccount 39 falls into the branches for 40 or fewer.
             If dt2.Rows(0).Item(0).ToString() = "100" Then
                 pccount = 39
             Else
@@ -95,6 +95,7 @@ Partial Public Class enrscr1
 
         Else
             MsgBox("Error in finding payments.")
+            documentStream.Close()
             Return
         End If
 
@@ -187,12 +188,17 @@ Partial Public Class enrscr1
                     pdfContentByte.RestoreState()
 
                     pftp.SpacingBefore = 350
-                    If dt2.Rows.Count > 0 And Not pccount = 39 Then
+                    If dt2.Rows.Count > 0 And Not dt2.Rows(0).Item(0).ToString() = "100" Then
 
                         Dim ds1 As New DataSet
                         ds1.Tables.Add(New DataTable)
 
-                        dtpays = dt2.Select("cn = 'MP'").CopyToDataTable
+                        Dim mpPays As DataRow() = dt2.Select("cn = 'MP'")
+                        If mpPays.Length > 0 Then
+                            dtpays = mpPays.CopyToDataTable
+                        Else
+                            pccount = -1
+                        End If
 
                         If dtpays.Rows.Count > 0 Then
                             pccount = dtpays.Rows.Count - 1
@@ -224,11 +230,18 @@ Partial Public Class enrscr1
                 End If
 
             Catch ex As Exception
-
+                MsgBox("Error in creating report: " & ex.Message)
+                Try
+                    If doc.IsOpen Then doc.Close()
+                Catch
+                End Try
+                documentStream.Close()
+                Return
             End Try
 
         Else
             MsgBox("Error in finding dues records.")
+            documentStream.Close()
             Return
         End If
 
