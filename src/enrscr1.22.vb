@@ -36,7 +36,7 @@ Partial Public Class enrscr1
         Dim pdth2 As Single
         ' A time-stamped name gives each run a new file, so an earlier acknowledgement still open
         ' in a viewer does not block this one.
-        FILE_NAME = Now.ToString("ddMMyyhhmmss")
+        FILE_NAME = Now.ToString("ddMMyyHHmmss")
         ' The queries and the barcode read current_regno, so it must be set from enn before any of
         ' them run.
         current_regno = enn
@@ -137,6 +137,7 @@ Partial Public Class enrscr1
 
         Else
             MsgBox("Error in finding payments.")
+            fs.Close()
             Exit Sub
         End If
         param(0) = New SqlParameter("@eno", SqlDbType.NVarChar, 25)
@@ -217,7 +218,7 @@ Partial Public Class enrscr1
                         .RestoreState()
                     End With
 
-                    If dtydues.Rows.Count > 0 And stcount <> 39 Then
+                    If dtydues.Rows.Count > 0 AndAlso dtydues.Rows(0)(0).ToString <> "100" Then
                         Dim ds2dtyd As New DataSet
                         ds2dtyd.Tables.Add(New DataTable)
                         ' Same rule as the dues filter: with no 'BS' payment rows CopyToDataTable
@@ -256,12 +257,15 @@ Partial Public Class enrscr1
 
                 End If
             Catch ex As Exception
-
+                MsgBox("Error in creating acknowledgement: " & ex.Message)
+                fs.Close()
+                Exit Sub
             End Try
 
 
         Else
             MsgBox("Error in finding dues records.")
+            fs.Close()
             Exit Sub
         End If
 

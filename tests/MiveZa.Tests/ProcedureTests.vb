@@ -154,6 +154,21 @@ Public Class ProcedureTests
         Assert.Matches("771302 +HDFC BANK +5,900", text)
     End Sub
 
+    ''' <summary>39 payments and their total make 40 rows, whose last index 39 is also the no-payment marker.</summary>
+    <Theory>
+    <InlineData("ElnotorToolStripMenuItem1", "_Ack_Megacosm_", "BS")>
+    <InlineData("ZALDEDORToolStripMenuItem", "_Ack_Zaldedor_", "MP")>
+    Public Sub ReportPrintsThePaymentsWhenTheyAreFortyRows(item As String, name As String, favour As String)
+        Dim eno = NewEnrolment("")
+        Due(eno, "BK", "Books", 5000, "2026-06-01", favour)
+        For n = 1 To 39
+            Paid(eno, (771400 + n).ToString(), 100, favour)
+        Next
+        Dim text = Document(eno, item, eno & name & "*.pdf")
+        Assert.Matches("771401 +HDFC BANK +100", text)
+        Assert.Matches("Total +3,900", text)
+    End Sub
+
     <Fact>
     Public Sub LockdownReportsLeaveOutTheCancelledDues()
         Dim eno = NewEnrolment("")
