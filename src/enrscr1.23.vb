@@ -192,10 +192,10 @@ Partial Public Class enrscr1
         params(0).Direction = ParameterDirection.Input
         ' The study-centre code from column 6 becomes the @sc lookup key. It is also the prefix of
         ' d(12), shown as "code-name". With no name row, d(12) stays Nothing and prints empty.
-        params(0).Value = dt.Rows(0)(6).ToString
+        If dt.Rows.Count > 0 Then params(0).Value = dt.Rows(0)(6).ToString
 
         cscdt = New DataTable
-        cscdt = enrcheck("sp_getscnamef", params)
+        If dt.Rows.Count > 0 Then cscdt = enrcheck("sp_getscnamef", params)
 
         Dim scc As String = ""
 
@@ -291,8 +291,8 @@ Partial Public Class enrscr1
         img = photopath & current_regno & ".jpg"
 
         ' A cached <regno>.jpg in the temp folder is used as it is, without a database lookup. The
-        ' two branches below write that file, so every later report for this student on this
-        ' machine reuses whatever was first saved there.
+        ' stored-photo branch below writes that file, so every later report for this student on
+        ' this machine reuses it.
         If System.IO.File.Exists(img) = False Then
             Dim con As New SqlConnection("Server=sqlserver.example;Database=StudentDb;User ID=<db-user>;Password=<db-password>;Trusted_connection=false;")
             Dim cmd As SqlCommand = New SqlCommand("select photo from  userpersonaldetails where  username in (select username from  usermaster where  sid in (select sid from  registration where regno=@regno))", con)
@@ -307,7 +307,8 @@ Partial Public Class enrscr1
             If Not image Is Nothing Then
                 Using mstream As New System.IO.MemoryStream(image, 0, image.Length)
                     mstream.Write(image, 0, image.Length)
-                    Dim image1 As System.Drawing.Image = System.Drawing.Image.FromStream(mstream, True)
+                    Dim savepath As Object
+                    Using image1 As System.Drawing.Image = System.Drawing.Image.FromStream(mstream, True)
 
 
                     Dim photopath1 As String
@@ -316,10 +317,9 @@ Partial Public Class enrscr1
                     photopath1 = Replace(photopath1, "file:\", "")
 
 
-                    Dim savepath As Object
-
                     savepath = photopath1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     image1.Save(savepath)
+                    End Using
 
                     Dim ImgX = iTextSharp.text.Image.GetInstance(savepath)
 
@@ -368,7 +368,7 @@ Partial Public Class enrscr1
                         photopath11 = Replace(photopath11, "file:\", "")
 
                         Dim savepath1 As Object
-                        savepath1 = photopath11 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
+                        savepath1 = photopath11 & IO.Path.DirectorySeparatorChar & "dummy.jpg"
                         image11.Save(savepath1)
                         Dim ImgX1 = iTextSharp.text.Image.GetInstance(savepath1)
 
@@ -398,6 +398,10 @@ Partial Public Class enrscr1
 
                     End Using
                 Catch ex As Exception
+                    pt1.DefaultCell.Border = Rectangle.NO_BORDER
+                    pt1.DefaultCell.BorderWidth = 0
+                    pt1.AddCell(pt)
+                    pt1.AddCell("")
 
                 End Try
 
