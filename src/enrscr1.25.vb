@@ -35,8 +35,8 @@ Partial Public Class enrscr1
         Dim params(0) As SqlParameter
         Dim tableNa As String
         Dim tab, tab_duesnew As DataTable
-        ' The timestamp keeps each run's file name distinct. "hh" is the 12-hour clock.
-        fileNam = Now.ToString("ddMMyyhhmmss")
+        ' The timestamp keeps each run's file name distinct. "HH" is the 24-hour clock.
+        fileNam = Now.ToString("ddMMyyHHmmss")
         ' current_regno is a field, so the enrolment number stays set after this method ends. It
         ' feeds every stored-procedure call and the barcode.
         current_regno = enn
@@ -53,11 +53,12 @@ Partial Public Class enrscr1
         ' Margins are left 5, right 5, top 25 and bottom 5 points. The larger top margin leaves
         ' room for the logo and barcode drawn at y = 805.
         pdfDoc = New Document(PageSize.A4, 5.0F, 5.0F, 25.0F, 5.0F)
+        Dim fileStream As FileStream
         Try
             ' The path combines enn, "_Ack_Lock_" and the timestamp, and FileMode.Create
             ' overwrites any file with the same name. If the file cannot be opened, the user is
             ' told and nothing else runs.
-            Dim fileStream As New FileStream(tempPat & enn & "_Ack_Lock_" & fileNam & ".pdf", FileMode.Create, FileAccess.Write)
+            fileStream = New FileStream(tempPat & enn & "_Ack_Lock_" & fileNam & ".pdf", FileMode.Create, FileAccess.Write)
             writerNew = PdfWriter.GetInstance(pdfDoc, fileStream)
 
 
@@ -104,6 +105,7 @@ Partial Public Class enrscr1
         Else
             ' With no payment rows the method stops before the document is opened. The file
             ' created above is left on disk.
+            fileStream.Close()
             MsgBox("Error in finding payments.")
             Exit Sub
         End If
@@ -565,10 +567,10 @@ Partial Public Class enrscr1
                     cb5.SetGState(gState5)
                     cb5.AddImage(jpg)
                     cb5.RestoreState()
-                    ' When tot is 39 this block is skipped, so tot and tab1 keep the values left
+                    ' When the first payment row carries the "100" marker this block is skipped, so tot and tab1 keep the values left
                     ' by the last company block that found payments, or the 39 set from the "100"
                     ' marker.
-                    If tab.Rows.Count > 0 And tot <> 39 Then
+                    If tab.Rows.Count > 0 And tab.Rows(0)(0).ToString <> "100" Then
                         Dim ds1 As New DataSet
                         Dim tabl1 As DataTable
                         ds1.Tables.Add(New DataTable)
@@ -607,6 +609,7 @@ Partial Public Class enrscr1
 
         Else
             ' With no dues rows the document was never opened and no page was written.
+            fileStream.Close()
             MsgBox("Error in finding dues records.")
             Exit Sub
         End If
