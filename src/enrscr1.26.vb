@@ -27,13 +27,14 @@ Partial Public Class enrscr1
         Dim rst As System.Data.DataTable
         Dim rst4 As DataTable
         Dim pays_row_ind As Integer = 0
-        Dim filenam = Now.ToString("ddMMyyhhmmss")
+        Dim no_pays As Boolean = False
+        Dim filenam = Now.ToString("ddMMyyHHmmss")
         ' Current_regno is set here because the queries and the barcode below all read it.
         current_regno = enn
         Dim stPath As String = System.IO.Path.GetTempPath()
         stPath = Replace(stPath, "file:\", "")
         ' The name is the enrolment number, "_Ack_Zaldedor_LD_" and a 12-digit time stamp with
-        ' a 12-hour clock. Two builds in the same second share one file.
+        ' a 24-hour clock. Two builds in the same second share one file.
         strfilename = stPath & enn & "_Ack_Zaldedor_LD_" & filenam & ".pdf"
         Dim PDFDoc = New Document(PageSize.A4, 5.0F, 5.0F, 25.0F, 5.0F)
         Dim PDFW As Object
@@ -80,11 +81,13 @@ Partial Public Class enrscr1
         If rst4.Rows.Count > 0 Then
             If rst4.Rows(0).Item(0).ToString = "100" Then
                 pays_row_ind = 39
+                no_pays = True
             Else
                 pays_row_ind = rst4.Rows.Count - 1
             End If
         Else
             MsgBox("Error in finding payments.")
+            fs.Close()
             Exit Sub
         End If
 
@@ -179,7 +182,7 @@ Partial Public Class enrscr1
                     pdfContent.RestoreState()
 
                     table1.SpacingBefore = 350
-                    If rst4.Rows.Count > 0 And pays_row_ind <> 39 Then
+                    If rst4.Rows.Count > 0 And Not no_pays Then
                         Dim dt3 As New DataSet
                         dt3.Tables.Add(New DataTable)
                         ' Throws when no payment has cn = 'MP', which also lands in the outer
@@ -211,10 +214,13 @@ Partial Public Class enrscr1
                 End If
 
             Catch ex As Exception
-
+                MsgBox("Error in creating acknowledgement: " & ex.Message)
+                If PDFDoc.IsOpen() Then PDFDoc.Close() Else fs.Close()
+                Exit Sub
             End Try
         Else
             MsgBox("Error in finding dues records.")
+            fs.Close()
             Exit Sub
         End If
 

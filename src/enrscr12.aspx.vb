@@ -160,8 +160,8 @@ Partial Public Class enrscr1
 
 
         ' Adds one blank cell for each count that paycont exceeds duecont. For example, duecont 3
-        ' and paycont 7 give 4 blank cells. When paycont is 39, no padding is added.
-        If duecont < paycont And paycont <> 39 Then
+        ' and paycont 7 give 4 blank cells. With no payment rows in dt, no padding is added.
+        If duecont < paycont And dt.Rows.Count > 0 Then
             For n As Short = 1 To paycont - duecont
                 phs = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 cellr = New PdfPCell(phs)
@@ -199,8 +199,8 @@ Partial Public Class enrscr1
             .SpacingAfter = 5
         End With
 
-        ' When paycont is 39, the payment table is left with no rows at all.
-        If paycont <> 39 Then
+        ' With no payment rows in dt, the payment table is left with no rows at all.
+        If dt.Rows.Count > 0 Then
             ft10 = New String() {"S.No", "Mode", "Dated", "DD/Chq. No", "Bank", "Amount"}
             For i = 0 To ft10.Length - 1
                 fhs10 = New Phrase(ft10(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
