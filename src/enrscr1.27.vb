@@ -20,7 +20,7 @@ Partial Public Class enrscr1
 
         ' The timestamp makes a new file name on each run, so a copy still open in a viewer does
         ' not block writing.
-        Dim timeStamp As String = Now.ToString("ddMMyyhhmmss")
+        Dim timeStamp As String = Now.ToString("ddMMyyHHmmss")
         current_regno = enn
         Dim tmpDir As String = System.IO.Path.GetTempPath
         tmpDir = Replace(tmpDir, "file:\", "")
@@ -28,9 +28,10 @@ Partial Public Class enrscr1
 
         Dim _document As New Document(PageSize.A4, 5.0F, 5.0F, 25.0F, 5.0F)
         Dim pdfWrt As Object
+        Dim fstr As FileStream = Nothing
         Try
             ' FileMode.Create overwrites an existing file. A locked file ends the routine here.
-            Dim fstr As New FileStream(fileName, FileMode.Create, FileAccess.Write)
+            fstr = New FileStream(fileName, FileMode.Create, FileAccess.Write)
             pdfWrt = PdfWriter.GetInstance(_document, fstr)
         Catch ex As Exception
             MsgBox("Error in opening file for writing. Please close pdf file if it is already open.")
@@ -69,8 +70,8 @@ Partial Public Class enrscr1
         Dim paystab As New DataTable
         paystab = enrcheck("sp_getpayreport_Megacosm", param_enrs)
         If paystab.Rows.Count > 0 Then
-            ' A first cell of "100" sets the count to 39. That value skips the payment block below
-            ' and still falls in the range handled by fillduepay.
+            ' A first cell of "100" skips the payment block below, and the count 39 falls in the
+            ' range handled by fillduepay.
             If paystab.Rows(0)(0).ToString = "100" Then
                 pay_tabtime = 39
             Else
@@ -78,6 +79,7 @@ Partial Public Class enrscr1
             End If
         Else
             MsgBox("Error in finding payments.")
+            fstr.Close()
             Exit Sub
         End If
 
@@ -92,8 +94,8 @@ Partial Public Class enrscr1
             Dim ds_duepays As New DataSet
             ds_duepays.Tables.Add(New DataTable)
             Try
-                ' CopyToDataTable throws when no row matches 'BS'. The outer Catch then leaves the
-                ' page without dues or payment tables.
+                ' CopyToDataTable throws when no row matches 'BS'. The outer Catch then reports the
+                ' error and ends the routine, as the document is not yet open.
                 headed_tab = contractstab.Select("cn = 'BS'", "cn, feehead1").CopyToDataTable
 
                 If headed_tab.Rows.Count > 0 Then
@@ -161,7 +163,7 @@ Partial Public Class enrscr1
                     canu.AddImage(jpg)
                     canu.RestoreState()
 
-                    If paystab.Rows.Count > 0 And pay_tabtime <> 39 Then
+                    If paystab.Rows.Count > 0 And paystab.Rows(0)(0).ToString <> "100" Then
                         Dim ds_pays As New DataSet
                         ds_pays.Tables.Add(New DataTable)
                         ' This also throws when no payment row matches 'BS'. That exception skips
@@ -177,6 +179,7 @@ Partial Public Class enrscr1
                             pdfTable.FlushContent()
                             pdfTable.SetTotalWidth(New Single() {540.0F})
                             pdfTable.LockedWidth = True
+                            pdfTable.AddCell(cell)
                             Try
                                 ' The table is written at x = 400, y = 798, and any failure is
                                 ' ignored.
@@ -199,10 +202,15 @@ Partial Public Class enrscr1
                     End If
                 End If
             Catch ex As Exception
-
+                MsgBox("Error in preparing report. " & ex.Message)
+                If Not _document.IsOpen Then
+                    fstr.Close()
+                    Exit Sub
+                End If
             End Try
         Else
             MsgBox("Error in finding dues records.")
+            fstr.Close()
             Exit Sub
         End If
         ' The document must be closed so the file is complete before it is opened with the default
