@@ -311,12 +311,12 @@ Partial Public Class enrscr1
         pCell.HorizontalAlignment = 2
         t1.AddCell(pCell)
         Dim l1 As Integer = 0
-        ' l1 is the absolute difference between the due and payment counts, so the gap is filled
-        ' whichever side is longer.
+        ' l1 is how far the due count exceeds the payment count, so only a shorter payments side
+        ' is padded.
         If duecont > paycont Then
             l1 = duecont - paycont
         Else
-            l1 = paycont - duecont
+            l1 = 0
         End If
         ' Each blank cell spans all six columns, so it is one full row. The loop runs from 0, so a
         ' difference of 3 adds four blank rows.
