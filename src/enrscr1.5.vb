@@ -14,8 +14,8 @@ Partial Public Class enrscr1
         Dim cell As PdfPCell
         Dim phrase As New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
         cell = New PdfPCell(phrase)
-        Dim textTable12 As New PdfPTable(1)
-        textTable12.SetTotalWidth(New Single() {100, 0})
+        Dim textTable12 As New PdfPTable(3)
+        textTable12.SetTotalWidth(New Single() {1, 1, 1})
         textTable12.WidthPercentage = 100
         textTable12.SpacingBefore = 5
         textTable12.SpacingAfter = 5
