@@ -129,9 +129,10 @@ Partial Public Class enrscr1
             Next
         End If
         ' Pads the dues side when payments run longer. Each blank cell fills one of the two
-        ' columns, so a difference of 4 adds two blank rows.
+        ' columns, so a difference of 4 adds two blank rows; an odd difference is rounded up so
+        ' the last row is complete.
         If duecont < paycont Then
-            For l As Short = 1 To (paycont - duecont)
+            For l As Short = 1 To (paycont - duecont) + (paycont - duecont) Mod 2
                 phr = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 pCell = New PdfPCell(phr)
                 pCell.Border = 0

@@ -143,11 +143,11 @@ Partial Public Class enrscr1
 
             Next
         End If
-        ' The count is in cells, not rows, and table2 has two columns. For example, paycont 5 and
-        ' duecont 2 add 3 blank cells, about one and a half rows.
-        If duecont < paycont And paycont <> 39 Then
+        ' The count is in cells, not rows, and table2 has two columns. An odd count is rounded up
+        ' so the last row is complete. For example, paycont 5 and duecont 2 add 4 blank cells.
+        If duecont < paycont And dt.Rows.Count > 0 Then
             Dim E As Int16
-            For E = 1 To paycont - duecont : ph = New Phrase(" ", FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.BLUE))
+            For E = 1 To paycont - duecont + (paycont - duecont) Mod 2 : ph = New Phrase(" ", FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.BLUE))
                 le = New PdfPCell(ph)
                 le.Border = 0
                 le.BorderWidth = 0
@@ -275,9 +275,9 @@ Partial Public Class enrscr1
         table3.SpacingBefore = 5
         table3.SpacingAfter = 5
 
-        ' When paycont is 39, the payments table is left empty, and the trailing fee padding above
-        ' is skipped too.
-        If paycont <> 39 Then
+        ' With no payment rows in dt, the payments table is left empty, and the trailing fee
+        ' padding above is skipped too.
+        If dt.Rows.Count > 0 Then
             arr = {"S.No", "Mode", "Dated", "DD/Chq. No", "Bank", "Amount"}
             For i As Object = 0 To arr.Length - 1
                 ph = New Phrase(arr(i), FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.DARK_GRAY))

@@ -159,10 +159,11 @@ Partial Public Class enrscr1
         End If
 
 
-        ' Adds one blank cell for each count that paycont exceeds duecont. For example, duecont 3
-        ' and paycont 7 give 4 blank cells. With no payment rows in dt, no padding is added.
+        ' Adds one blank cell for each count that paycont exceeds duecont, rounded up to even so the
+        ' last row is complete. For example, duecont 3 and paycont 8 give 6 blank cells. With no
+        ' payment rows in dt, no padding is added.
         If duecont < paycont And dt.Rows.Count > 0 Then
-            For n As Short = 1 To paycont - duecont
+            For n As Short = 1 To paycont - duecont + (paycont - duecont) Mod 2
                 phs = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 cellr = New PdfPCell(phs)
                 cellr.Border = 0
