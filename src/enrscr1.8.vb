@@ -31,7 +31,7 @@ Partial Public Class enrscr1
         ' The timestamp makes each run's file name different, so an acknowledgement still open in
         ' a viewer is not overwritten. The name takes the form enn_Ack_ followed by 12 digits and
         ' .pdf.
-        fname = Now.ToString("ddMMyyhhmmss")
+        fname = Now.ToString("ddMMyyHHmmss")
 
         ' All queries and the barcode below read current_regno, and it keeps this value after the
         ' method returns.
@@ -44,10 +44,11 @@ Partial Public Class enrscr1
         path1 = tempfolder & enn & "_" & "Ack_" & fname & ".pdf"
         pdfdocument = New Document(PageSize.A4, 5.0F, 5.0F, 25.0F, 5.0F)
         Dim writer
+        Dim stream As FileStream = Nothing
         Try
             ' FileMode.Create replaces an existing file. If the file cannot be opened, for example
             ' because it is locked, the method stops before any database work.
-            Dim stream As New FileStream(path1, FileMode.Create, FileAccess.Write)
+            stream = New FileStream(path1, FileMode.Create, FileAccess.Write)
             writer = PdfWriter.GetInstance(pdfdocument, stream)
         Catch exioe As Exception
             MsgBox("Error in opening file for writing. Please close pdf file if it is already open.")
@@ -80,12 +81,13 @@ Partial Public Class enrscr1
         Dim da1 As New DataTable
         da1 = enrcheck("sp_getpayreport", pms)
         If da1.Rows.Count > 0 Then
-            ' A first column of "100" sets ss to 39. The FL section checks for 39 and then skips
-            ' its own payment lookup. Otherwise ss is the last row index, so 12 payment rows give
+            ' A first column of "100" sets ss to 39. The FL section checks for this marker and then
+            ' skips its own payment lookup. Otherwise ss is the last row index, so 12 payment rows give
             ' 11.
             If da1.Rows(0).Item(0).ToString = "100" Then ss = 39 Else ss = da1.Rows.Count - 1
         Else
             MsgBox("Error in finding payments.")
+            stream.Close()
             Exit Sub
         End If
 
@@ -483,10 +485,9 @@ Partial Public Class enrscr1
                     over.AddImage(imgcol)
                     over.RestoreState()
 
-                    ' ss is 39 after the "100" marker, or when the previous company had exactly 40
-                    ' payment rows. In either case this page reuses dt and ss left by the earlier
+                    ' After the "100" marker this page reuses dt and ss left by the earlier
                     ' section.
-                    If da1.Rows.Count > 0 And ss <> 39 Then
+                    If da1.Rows.Count > 0 AndAlso da1.Rows(0).Item(0).ToString <> "100" Then
                         Dim ds1 As New DataSet
                         ds1.Tables.Add(New DataTable)
                         dt = da1.Select("cn = 'FL'").CopyToDataTable
@@ -527,6 +528,13 @@ Partial Public Class enrscr1
 
 
         Else
+            MsgBox("Error in finding dues records.")
+            stream.Close()
+            Exit Sub
+        End If
+
+        If Not pdfdocument.IsOpen Then
+            stream.Close()
             MsgBox("Error in finding dues records.")
             Exit Sub
         End If
