@@ -199,8 +199,9 @@ Partial Public Class enrscr1
         objpara(0) = New SqlClient.SqlParameter()
         objpara(0) = New SqlClient.SqlParameter("@sc", SqlDbType.NVarChar, 20)
         objpara(0).Direction = ParameterDirection.Input
-        ' This reads the first enrollment row again, so it relies on sp_getenoreport having
-        ' returned a row.
+        ' This reads the first enrollment row again. With no row from sp_getenoreport the
+        ' method stops here.
+        If mdt1.Rows.Count = 0 Then Exit Sub
         objpara(0).Value = mdt1.Rows(0)(6).ToString
 
         Dim sq As String = ""
@@ -371,6 +372,7 @@ Partial Public Class enrscr1
                     Dim mimg As Object
                     img = tempImgLoc1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
                     image.Save(img)
+                    image.Dispose()
                     mimg = iTextSharp.text.Image.GetInstance(img)
                     Dim Celltble1 As PdfPCell = New PdfPCell(mimg, True)
                     Celltble1.Padding = 2
@@ -389,15 +391,15 @@ Partial Public Class enrscr1
                     ' wrapper cells would get borders.
                     mtblmain1.DefaultCell.Border = 0
                     mtblmain1.DefaultCell.BorderWidth = 0
-                    ' The part-1 details table enters the outer table only together with a photo,
-                    ' here and in the two other photo branches. When no image loads at all,
-                    ' mtblmain1 stays empty and the details are not printed.
+                    ' The part-1 details table enters the outer table together with a photo, here
+                    ' and in the two other photo branches. When no image loads at all, it is
+                    ' added with an empty photo cell.
                     mtblmain1.AddCell(table)
                     mtblmain1.AddCell(table1)
                 End Using
             Else
-                ' The fallback image comes from the 'dummy' user's row and is saved under this
-                ' student's file name. Later prints then take the placeholder from the cache.
+                ' The fallback image comes from the 'dummy' user's row and is saved as dummy.jpg,
+                ' so it does not take the place of this student's cached photo.
                 cmd = New SqlClient.SqlCommand("select photo from  userpersonaldetails where  username='dummy'", cn1)
                 cmd.Connection = OpenConnection()
                 data = Nothing
@@ -411,8 +413,9 @@ Partial Public Class enrscr1
                         tempImgLoc1 = Replace(tempImgLoc1, "file:\", "")
                         Dim img As Object
                         Dim mimg As Object
-                        img = tempImgLoc1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
+                        img = tempImgLoc1 & IO.Path.DirectorySeparatorChar & "dummy.jpg"
                         image.Save(img)
+                        image.Dispose()
                         mimg = iTextSharp.text.Image.GetInstance(img)
                         Dim Celltble1 As PdfPCell = New PdfPCell(mimg, True)
                         Celltble1.Padding = 2
@@ -432,6 +435,10 @@ Partial Public Class enrscr1
                         mtblmain1.AddCell(table1)
                     End Using
                 Catch ex As Exception
+                    mtblmain1.DefaultCell.Border = 0
+                    mtblmain1.DefaultCell.BorderWidth = 0
+                    mtblmain1.AddCell(table)
+                    mtblmain1.AddCell("")
                 End Try
             End If
         Else
@@ -517,6 +524,9 @@ Partial Public Class enrscr1
 
         End If
 
+        Dim receiverTable As New PdfPTable(w3)
+        receiverTable.TotalWidth = 540
+        receiverTable.LockedWidth = True
         For i = 0 To 2
             mphrase = New Phrase(HeaderArray(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             cell = New PdfPCell(mphrase)
@@ -527,7 +537,7 @@ Partial Public Class enrscr1
             cell.BorderWidthRight = 0
             cell.BorderWidthTop = 0
             cell.BorderWidthBottom = 0
-            mtblmain.AddCell(cell)
+            receiverTable.AddCell(cell)
 
             mphrase = New Phrase(StudDetailsArray(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
             cell = New PdfPCell(mphrase)
@@ -538,11 +548,11 @@ Partial Public Class enrscr1
             cell.BorderWidthRight = 0
             cell.BorderWidthTop = 0
             cell.BorderWidthBottom = 0
-            mtblmain.AddCell(cell)
+            receiverTable.AddCell(cell)
         Next
 
 
-        doc1.add(mtblmain)
+        doc1.add(receiverTable)
         mtblmain.FlushContent()
         mtblmain.FlushContent()
 
