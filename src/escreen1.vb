@@ -646,6 +646,8 @@ Public Class escreen1
         ' Checks run only for a code of exactly four characters. This matches the four-character
         ' prefixes filldetails loads into cmbprog.
         If cmbprog.Text <> "" And cmbprog.Text.Length = 4 Then
+            e_error = Replace(Replace(e_error, "ESNF,", ""), "FPNF,", "")
+            e_exception = Replace(e_exception, "ABNA,", "")
             validstudy = 0
             abatch_result = 0
             For i = 0 To cmbprog.Items.Count - 1
@@ -829,10 +831,11 @@ Public Class escreen1
                     ElseIf tab_status = "No TAB" Then
 
                     Else
-                        ' The status text must contain "@" here. Substring keeps the text from the
-                        ' "@" onward, so "abc@xyz" gives "@xyz". Without an "@", InStr returns 0
-                        ' and Substring(-1) throws, and this handler has no catch.
-                        TAB_option = result3.Rows(0)(0).ToString.Substring(InStr(result3.Rows(0)(0).ToString, "@") - 1)
+                        ' Substring keeps the text from the "@" onward, so "abc@xyz" gives
+                        ' "@xyz". Without an "@", TAB_option keeps its previous value.
+                        If InStr(result3.Rows(0)(0).ToString, "@") > 0 Then
+                            TAB_option = result3.Rows(0)(0).ToString.Substring(InStr(result3.Rows(0)(0).ToString, "@") - 1)
+                        End If
                         MsgBox(result3.Rows(0)(0).ToString)
                     End If
                 Else
@@ -929,7 +932,7 @@ Public Class escreen1
                     Exit Sub
                 Else
                     Dim user1() As String
-                    user1 = cmbstudy.SelectedText.ToString.Split("-")
+                    user1 = cmbstudy.Text.ToString.Split("-")
                     If user1.Length > 0 Then
                         If user1(0).ToString <> "" Then
                             If InStr(t1.Rows(0)(0).ToString, user1(0)) > 0 Or t1.Rows(0)(0).ToString = "*" Then
@@ -937,7 +940,7 @@ Public Class escreen1
                                     'ok
                                 Else
                                     Dim user2() As String
-                                    user2 = cmbprog.SelectedText.ToString.Split("-")
+                                    user2 = cmbprog.Text.ToString.Split("-")
                                     If user2.Length > 0 Then
                                         If InStr(t1.Rows(0)(1).ToString, user2(0)) > 0 Or t1.Rows(0)(1).ToString = "*" Then
                                         Else
