@@ -165,8 +165,8 @@ Public Class escreen4
         If ds.Rows.Count > 0 Then
             For ik As Int16 = 0 To ds.Rows.Count - 1
                 cmbbatch.Items.Add(ds.Rows(ik)(0).ToString())
-                e_exception = e_exception & "ABA" & ","
             Next
+            e_exception = e_exception & "ABA" & ","
         Else
             e_exception = e_exception & "ABNA" & ","
         End If
@@ -174,7 +174,7 @@ Public Class escreen4
 
     Private Sub cmbbatch_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbbatch.SelectedIndexChanged
         Label6.Text = ""
-        If cmbbatch.SelectedText <> "" Then
+        If cmbbatch.Text <> "" Then
 
             Dim val As SqlParameter()
             val = {New SqlParameter("@centre", SqlDbType.NVarChar, 10), New SqlParameter("@program", SqlDbType.NVarChar, 10), New SqlParameter("@batch", SqlDbType.NVarChar, 250)}
@@ -183,7 +183,7 @@ Public Class escreen4
             val(1).Direction = ParameterDirection.Input
             val(1).Value = tprogram.Text
             val(2).Direction = ParameterDirection.Input
-            val(2).Value = cmbay.Text.Substring(2, 2)
+            val(2).Value = cmbbatch.Text
             Dim ds As New DataTable
             ds = enrcheck("sp_getbatchcount", val)
             If ds.Rows.Count > 0 Then
