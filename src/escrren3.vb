@@ -154,9 +154,9 @@ Public Class escrren3
             MsgBox("Please select the Academic year begining.")
         Else
             If cmbreason.Text = "" Then
-                ' Only a selected text containing "$" adds the part after its first "$" to
-                ' e_exception. Any other text, including tagged plans, adds FP1NO to e_error.
-                Dim fpArr() As String = cmbfp.Text.Split("$")
+                ' Only a selected text containing "#" adds the part after its first "#" to
+                ' e_exception. Any other text adds FP1NO to e_error.
+                Dim fpArr() As String = cmbfp.Text.Split("#")
                 If fpArr.Length > 1 Then
                     e_exception = e_exception & fpArr(1) & ","
                     tremark.Text = e_error
@@ -182,10 +182,16 @@ Public Class escrren3
             ' remark.
             tremark.Text = e_error
 
+            ' A regno that is not 19 characters long stops here, before any entry is saved, the
+            ' tablet check and printing.
+            If Not Len(tregno.Text) = 19 Then
+                MsgBox("Invalid Regno Length. Can't proceed.")
+                Exit Sub
+            End If
+
             Dim regControlStatus As Integer
-            ' A status of -1 or 1 stops here. A status of 0 saves the pending entry now, before
-            ' the regno length check below. Values other than -1, 0 and 1 continue without saving
-            ' an entry.
+            ' A status of -1 or 1 stops here. A status of 0 saves the pending entry now. Values
+            ' other than -1, 0 and 1 continue without saving an entry.
             regControlStatus = checkpreviouspendingentry(Trim(tregno.Text))
 
             If regControlStatus = -1 Then
@@ -196,13 +202,6 @@ Public Class escrren3
 
             ElseIf regControlStatus = 1 Then
                 MsgBox("Pending request already raised.")
-                Exit Sub
-            End If
-
-            ' This check runs after a possible save. A regno that is not 19 characters long stops
-            ' before the tablet check and printing.
-            If Not Len(tregno.Text) = 19 Then
-                MsgBox("Invalid Regno Length. Can't proceed.")
                 Exit Sub
             End If
 
@@ -1003,7 +1002,7 @@ Public Class escrren3
                                 ' the listed sums. Each listed sum contains the Test or
                                 ' Scholarship value 2, so for those sums the ETM row was already
                                 ' inserted above.
-                                If InStr(e_error, "TRNF") > 0 And (Not regErrCount = 2 And Not regErrCount = 3 And Not regErrCount = 6 And Not regErrCount = 7 And Not regErrCount = 10) Then
+                                If InStr(e_error, "TRNF") > 0 And (Not regErrCount = 2 And Not regErrCount = 3 And Not regErrCount = 6 And Not regErrCount = 7 And Not regErrCount = 10 And Not regErrCount = 11 And Not regErrCount = 14 And Not regErrCount = 15) Then
                                     endTrack = endTrack + 1
                                     p4(0) = New SqlParameter("@statusid", SqlDbType.BigInt)
                                     p4(0).Direction = ParameterDirection.Input
@@ -1016,7 +1015,7 @@ Public Class escrren3
                                 End If
                                 ' Same rule for FPNF and the EFM row. Every listed sum contains
                                 ' the Feeplan value 4.
-                                If InStr(e_error, "FPNF") > 0 And (Not regErrCount = 4 And Not regErrCount = 5 And Not regErrCount = 6 And Not regErrCount = 7 And Not regErrCount = 12) Then
+                                If InStr(e_error, "FPNF") > 0 And (Not regErrCount = 4 And Not regErrCount = 5 And Not regErrCount = 6 And Not regErrCount = 7 And Not regErrCount = 12 And Not regErrCount = 13 And Not regErrCount = 14 And Not regErrCount = 15) Then
                                     endTrack = endTrack + 1
                                     p4(0) = New SqlParameter("@statusid", SqlDbType.BigInt)
                                     p4(0).Direction = ParameterDirection.Input
