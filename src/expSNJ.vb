@@ -78,7 +78,11 @@ Public Class expSNJ
 
 
             ' Counts whole days from From to To. A 365-day span passes and 366 is rejected. A To
-            ' date before From gives a negative count, which passes this check.
+            ' date before From gives a negative count, which is rejected here.
+            If DateDiff(DateInterval.Day, Convert.ToDateTime(Date1), Convert.ToDateTime(Date2)) < 0 Then
+                MsgBox("To Date cannot be earlier than From Date.")
+                Exit Sub
+            End If
             If DateDiff(DateInterval.Day, Convert.ToDateTime(Date1), Convert.ToDateTime(Date2)) > 365 Then
 
 
@@ -100,6 +104,9 @@ Public Class expSNJ
                     MsgBox("Server Error")
                 Else
                     Dim m As String = DisplayData(dt, "ExportSNJ")
+                    If m = "Fail" Then
+                        MsgBox("The exported file could not be opened.")
+                    End If
                 End If
             Else
                 MsgBox("No data is available for the requested parameters")
