@@ -98,6 +98,10 @@ Public Class ExportEnrCor
                 ' This counts calendar days. The 1st to the 31st of a month gives 30 and passes,
                 ' while the 1st to the 1st of the next month after a 31-day month gives 31 and is
                 ' rejected.
+                If DateDiff(DateInterval.Day, Convert.ToDateTime(tdate1), Convert.ToDateTime(tdate2)) < 0 Then
+                    MsgBox("To Date cannot be earlier than From Date.")
+                    Exit Function
+                End If
                 If DateDiff(DateInterval.Day, Convert.ToDateTime(tdate1), Convert.ToDateTime(tdate2)) > 30 Then
                     MsgBox("The max data allowed to export is 30 days.")
                     Exit Function

@@ -93,6 +93,10 @@ Public Class ExportFeedetailsCor
                 ' DateDiff counts day boundaries crossed, so the 1st to the 31st of a month gives
                 ' 30 and is accepted, while the 1st to the 2nd of the next month gives more and is
                 ' refused.
+                If DateDiff(DateInterval.Day, Convert.ToDateTime(formattedFromDate), Convert.ToDateTime(formattedToDate)) < 0 Then
+                    MsgBox("To Date cannot be earlier than From Date.")
+                    Exit Function
+                End If
                 If DateDiff(DateInterval.Day, Convert.ToDateTime(formattedFromDate), Convert.ToDateTime(formattedToDate)) > 30 Then
                     MsgBox("The max data allowed to export is 30 days.")
                     Exit Function

@@ -79,6 +79,10 @@ Public Class ExportNEFTModifyDetails
                 End Try
             End If
 
+            If (DateDiff(DateInterval.Day, Convert.ToDateTime(date1), Convert.ToDateTime(date2))) < 0 Then
+                MsgBox("To Date cannot be earlier than From Date.")
+                Exit Sub
+            End If
             'Check for exceeding 30 days
             If (DateDiff(DateInterval.Day, Convert.ToDateTime(date1), Convert.ToDateTime(date2))) > 30 Then
                 ' The difference is counted in whole days, so a 31-day span between the two dates

@@ -60,8 +60,10 @@ Public Class ExportRegCor
                 End If
                 ' DateDiff counts whole days from the From date to the To date, so a range from
                 ' the 1st to the 31st of a month is a difference of 30 and is allowed. A To date
-                ' earlier than the From date gives a negative count and passes this check.
-                If (DateDiff(DateInterval.Day, Convert.ToDateTime(s_date1), Convert.ToDateTime(s_date2))) > 30 Then
+                ' earlier than the From date gives a negative count and is rejected.
+                If (DateDiff(DateInterval.Day, Convert.ToDateTime(s_date1), Convert.ToDateTime(s_date2))) < 0 Then
+                    MsgBox("To Date cannot be earlier than From Date.")
+                ElseIf (DateDiff(DateInterval.Day, Convert.ToDateTime(s_date1), Convert.ToDateTime(s_date2))) > 30 Then
                     MsgBox("The max data allowed to export is 30 days.")
                 Else
                     Try
@@ -293,6 +295,10 @@ Public Class ExportRegCor
                         MsgBox("To Date Conversion Error.")
                         Exit Sub
                     End Try
+                End If
+                If (DateDiff(DateInterval.Day, Convert.ToDateTime(s_date1), Convert.ToDateTime(s_date2))) < 0 Then
+                    MsgBox("To Date cannot be earlier than From Date.")
+                    Exit Sub
                 End If
                 If (DateDiff(DateInterval.Day, Convert.ToDateTime(s_date1), Convert.ToDateTime(s_date2))) > 30 Then
                     MsgBox("The max data allowed to export is 30 days.")

@@ -92,6 +92,10 @@ Public Class ExportValidation
 
             ' This counts whole calendar days from start to end, so a span of 30 is accepted and
             ' 31 is rejected.
+            If (DateDiff(DateInterval.Day, Convert.ToDateTime(start_date), Convert.ToDateTime(end_date)) < 0) Then
+                MsgBox("To Date cannot be earlier than From Date.")
+                Exit Function
+            End If
             If (DateDiff(DateInterval.Day, Convert.ToDateTime(start_date), Convert.ToDateTime(end_date)) > 30) Then
                 MsgBox("The max data allowed to export is 30 days.")
                 Exit Function

@@ -82,7 +82,11 @@ Public Class expdues
             Else
                 ' The 30-day cap applies only to dues. DateDiff counts day boundaries, so the 1st
                 ' to the 31st gives 30 and passes. A to-date before the from-date gives a negative
-                ' value and also passes.
+                ' value and is rejected.
+                If DateDiff(DateInterval.Day, Convert.ToDateTime((mydat)), Convert.ToDateTime((enddat))) < 0 Then
+                    MsgBox("To Date cannot be earlier than From Date.")
+                    Exit Function
+                End If
                 If DateDiff(DateInterval.Day, Convert.ToDateTime((mydat)), Convert.ToDateTime((enddat))) > 30 Then
                     MsgBox("The max data allowed to export is 30 days.")
                     Exit Function
