@@ -53,6 +53,7 @@ Public Class expenr
                 If dt.Rows.Count > 0 Then
                     If dt.Rows(0).Item(0).ToString.Contains("Error") Then
                         MsgBox("Error: unable to get data for your request parameters", MsgBoxStyle.Information)
+                        Exit Sub
                     End If
                     dss.Tables.Add(dt)
                     Call ExportDataToExcel(dss)
@@ -69,6 +70,7 @@ Public Class expenr
                 If dt.Rows.Count > 0 Then
                     If dt.Rows(0).Item(0).ToString.Contains("Error") Then
                         MsgBox("Error: unable to get data for your request parameters", MsgBoxStyle.Information)
+                        Exit Sub
                     End If
                     dss.Tables.Add(dt)
                     Call ExportDataToExcel(dss)
