@@ -45,6 +45,7 @@ Public Class exportbounce
             If dt.Rows.Count > 0 Then
                 PlsWaitListBox.Visible = True
                 PlsWaitListBox.Items.Add("Please Wait .... ")
+                ds.Tables.Clear()
                 ds.Tables.Add(dt)
                 ExportDataToExcel(ds, "ExpBouncedData")
                 PlsWaitListBox.Visible = False

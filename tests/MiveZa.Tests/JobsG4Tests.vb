@@ -170,6 +170,12 @@ Public Class JobsG4Tests
         Go(f, "B_proceed")
         Dim bounced = Row(Sheet("ExpBouncedData.xlsx"), "insid", eno & "B1")
         Assert.Equal("7000", bounced("recovered").Split("."c)(0))
+
+        ' a second download on the same screen exports what it finds then, not the first table
+        Payment(eno, eno & "B3", "PDC", 3000, status:="Bounced")
+        Clear("ExpBouncedData.xlsx")
+        Go(f, "B_proceed")
+        Row(Sheet("ExpBouncedData.xlsx"), "insid", eno & "B3")
     End Sub
 
     <Fact>
