@@ -91,9 +91,9 @@ Public Class exportdues
         Dim FilePath As String
         Dim strFilePath As String
         Dim strCurrentdateTime As String
-        ' Hour on the 12-hour clock then seconds, with no minutes: 5 March 2024 at 14:07:09 gives
-        ' "0503240209".
-        strCurrentdateTime = Now.ToString("ddMMyyhhss")
+        ' Hour on the 24-hour clock, minutes then seconds: 5 March 2024 at 14:07:09 gives
+        ' "050324140709".
+        strCurrentdateTime = Now.ToString("ddMMyyHHmmss")
 
         Me.Cursor = Cursors.WaitCursor
         Try
