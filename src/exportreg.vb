@@ -67,6 +67,7 @@ Public Class exportreg
                     If dts.Rows.Count > 0 Then
                         If dts.Rows(0)(0).ToString.Contains("Error") Then
                             MsgBox("Error: unable to get data for your request parameters", MsgBoxStyle.Information)
+                            Exit Sub
                         End If
                         ' A new DataSet is made on every click, so each export wraps only this
                         ' request's table.
@@ -81,6 +82,7 @@ Public Class exportreg
 
 
             Catch ex As Exception
+                MsgBox("Exc:" + ex.Message.ToString())
             End Try
         End If
     End Sub
