@@ -21,8 +21,9 @@ Public Class exportresult
             ' Reset first so the elapsed time covers only this run.
             stopwatch.Reset()
             stopwatch.Start()
-            getSqlData()
-            PlsWaitListBox.Items.Add("Export is Over " & stopwatch.Elapsed.ToString())
+            If CBool(getSqlData()) Then
+                PlsWaitListBox.Items.Add("Export is Over " & stopwatch.Elapsed.ToString())
+            End If
             stopwatch.Reset()
         Catch ex As Exception
             MsgBox("Fill Table Error")
@@ -81,6 +82,7 @@ Public Class exportresult
                 End If
                 ds.Tables.Add(dt)
                 ExportDataToExcel(ds)
+                getSqlData = True
             Else
                 MsgBox("No data is available for the requested parameters")
                 Exit Try
