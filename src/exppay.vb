@@ -21,8 +21,9 @@ Public Class exppay
             Me.PlsWaitListBox.Items.Add("Please Wait .... " & stopwatch.Elapsed.ToString())
             stopwatch.Reset()
             stopwatch.Start()
-            Call getSqlData()
-            Me.PlsWaitListBox.Items.Add("Export is Over " & stopwatch.Elapsed.ToString())
+            If CBool(getSqlData()) Then
+                Me.PlsWaitListBox.Items.Add("Export is Over " & stopwatch.Elapsed.ToString())
+            End If
             stopwatch.Reset()
 
         Catch ex As Exception
@@ -51,7 +52,7 @@ Public Class exppay
                     sdate = dt1c.ToString("yyyy-MM-dd")
                 Catch ex As Exception
                     MsgBox("From Date Conversion Error.")
-                    Exit Function
+                    Return False
                 End Try
             End If
             If (Not Trim(t_date2.Text) = "") Then
@@ -61,7 +62,7 @@ Public Class exppay
                     edate = dt1c.ToString("yyyy-MM-dd")
                 Catch ex As Exception
                     MsgBox("To Date Conversion Error.")
-                    Exit Function
+                    Return False
                 End Try
             End If
 
@@ -77,6 +78,7 @@ Public Class exppay
                 If dt1.Rows.Count > 0 Then
                     myds.Tables.Add(dt1)
                     ExportDataToExcel(myds)
+                    getSqlData = True
 
                 Else
                     ' Undoes the wait cursor set above before the message.
@@ -89,6 +91,7 @@ Public Class exppay
                 If dt1.Rows.Count > 0 Then
                     myds.Tables.Add(dt1)
                     ExportDataToExcel(myds)
+                    getSqlData = True
                 Else
                     MsgBox("No data is available for your request parameters", MsgBoxStyle.Information)
                     Exit Function
@@ -96,7 +99,9 @@ Public Class exppay
             End If
 
         Catch ex As Exception
-            MsgBox("Fill Table Error")
+            Cursor = System.Windows.Forms.Cursors.Default
+            MsgBox("Fill Table Error: " & ex.Message)
+            Return False
         End Try
 
     End Function
