@@ -179,6 +179,7 @@ Public Class expstr
 
             Catch ex As Exception
                 MsgBox("Fill Table Error")
+                Cursor = Cursors.Default
                 Exit Function
             End Try
         End If
@@ -284,6 +285,7 @@ Public Class expstr
 
             Catch ex As Exception
                 MsgBox("Fill Table Error")
+                Cursor = Cursors.Default
                 Exit Function
             End Try
         End If
