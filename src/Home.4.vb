@@ -83,25 +83,33 @@ Partial Public Class Home
                     .DestinationOptions = CrDiskFileDestinationOptions
                     .FormatOptions = CrFormatTypeOptions
                 End With
-                Try
-                    _rptDocument.Export()
-                    Dim myProcess As New Process()
-                    myProcess.StartInfo.FileName = fileFolderpath
-                    myProcess.StartInfo.CreateNoWindow = True
-                    myProcess.Start()
-                Catch ex As Exception
-                    MsgBox(ex.Message)
-                Finally
-                    _rptDocument.Close()
-                    _rptDocument.Dispose()
-                    Me.Cursor = Cursors.Default
-                End Try
+                exportopen(_rptDocument, fileFolderpath)
             Else
                 MsgBox("This utility is available for the testdates beyond Sept 2016 only ")
             End If
         Else
             MsgBox("Invalid length")
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Exports the report to the file and opens it; an export error is shown, and the report is
+    ''' released and the cursor set back either way.
+    ''' </summary>
+    Private Sub exportopen(ByVal rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal fileFolderpath As String)
+        Try
+            rpt.Export()
+            Dim myProcess As New Process()
+            myProcess.StartInfo.FileName = fileFolderpath
+            myProcess.StartInfo.CreateNoWindow = True
+            myProcess.Start()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            rpt.Close()
+            rpt.Dispose()
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Sub PrintFeecalcSheetToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PrintFeecalcSheetToolStripMenuItem.Click
@@ -136,19 +144,7 @@ Partial Public Class Home
                 .DestinationOptions = CrDiskFileDestinationOptions
                 .FormatOptions = CrFormatTypeOptions
             End With
-            Try
-                _rptDocument.Export()
-                Dim myProcess As New Process()
-                myProcess.StartInfo.FileName = fileFolderpath
-                myProcess.StartInfo.CreateNoWindow = True
-                myProcess.Start()
-            Catch ex As Exception
-                MsgBox(ex.Message)
-            Finally
-                _rptDocument.Close()
-                _rptDocument.Dispose()
-                Me.Cursor = Cursors.Default
-            End Try
+            exportopen(_rptDocument, fileFolderpath)
         End If
     End Sub
 

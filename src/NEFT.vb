@@ -105,6 +105,26 @@ Public Class NEFT
         dgschol.Item(1, New_Row).ReadOnly = False
 
     End Sub
+    ''' <summary>
+    ''' Records the transaction of dtr row txnrow as the NEFT payment of the current screen.
+    ''' </summary>
+    Private Sub usetxn(ByVal txnrow As Integer)
+        If current_screen = "Transfer" Then
+            transfer9.neft_slno = dtr.Rows(txnrow)("slno")
+            transfer9.neft_date = dtr.Rows(txnrow)("recorddt")
+            neft_payment_found = 1
+        ElseIf current_screen = "Additional" Then
+            Additional.Ainsno = dtr.Rows(txnrow)("slno")
+            Dim d As Date = Convert.ToDateTime(dtr.Rows(txnrow)("recorddt"))
+            ' Stored as day, month and four-digit year with no separators.
+            Additional.Ainsdate = d.ToString("ddMMyyyy")
+            neft_payment_found = 1
+        Else
+            feecalc5.neft_slno = dtr.Rows(txnrow)("slno")
+            feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
+            neft_payment_found = 1
+        End If
+    End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim i As Integer = 0
         Dim j As Integer
@@ -148,54 +168,14 @@ Public Class NEFT
                         If dtr.Rows(txnrow)("revtremark").ToString = "" Then
                             If Int(dtr.Rows(txnrow)("txn_amnt").ToString) = neftAmt Then
                                 msg = ""
-                                If current_screen = "Transfer" Then
-                                    transfer9.neft_slno = dtr.Rows(txnrow)("slno")
-                                    transfer9.neft_date = dtr.Rows(txnrow)("recorddt")
-                                    neft_payment_found = 1
-                                ElseIf current_screen = "Additional" Then
-                                    Additional.Ainsno = dtr.Rows(txnrow)("slno")
-                                    Dim d As Date = Convert.ToDateTime(dtr.Rows(txnrow)("recorddt"))
-                                    ' Stored as day, month and four-digit year with no separators.
-                                    Additional.Ainsdate = d.ToString("ddMMyyyy")
-                                    neft_payment_found = 1
-                                Else
-                                    feecalc5.neft_slno = dtr.Rows(txnrow)("slno")
-                                    feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
-                                    neft_payment_found = 1
-                                End If
+                                usetxn(txnrow)
 
                             ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) > neftAmt And Int(dtr.Rows(txnrow)("txn_amnt").ToString) - neftAmt <= 10 Then
                                 msg = ""
-                                If current_screen = "Transfer" Then
-                                    transfer9.neft_slno = dtr.Rows(txnrow)("slno")
-                                    transfer9.neft_date = dtr.Rows(txnrow)("recorddt")
-                                    neft_payment_found = 1
-                                ElseIf current_screen = "Additional" Then
-                                    Additional.Ainsno = dtr.Rows(txnrow)("slno")
-                                    Dim d As Date = Convert.ToDateTime(dtr.Rows(txnrow)("recorddt"))
-                                    Additional.Ainsdate = d.ToString("ddMMyyyy")
-                                    neft_payment_found = 1
-                                Else
-                                    feecalc5.neft_slno = dtr.Rows(txnrow)("slno")
-                                    feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
-                                    neft_payment_found = 1
-                                End If
+                                usetxn(txnrow)
                             ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) < neftAmt And neftAmt - Int(dtr.Rows(txnrow)("txn_amnt").ToString) <= 10 Then
                                 msg = ""
-                                If current_screen = "Transfer" Then
-                                    transfer9.neft_slno = dtr.Rows(txnrow)("slno")
-                                    transfer9.neft_date = dtr.Rows(txnrow)("recorddt")
-                                    neft_payment_found = 1
-                                ElseIf current_screen = "Additional" Then
-                                    Additional.Ainsno = dtr.Rows(txnrow)("slno")
-                                    Dim d As Date = Convert.ToDateTime(dtr.Rows(txnrow)("recorddt"))
-                                    Additional.Ainsdate = d.ToString("ddMMyyyy")
-                                    neft_payment_found = 1
-                                Else
-                                    feecalc5.neft_slno = dtr.Rows(txnrow)("slno")
-                                    feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
-                                    neft_payment_found = 1
-                                End If
+                                usetxn(txnrow)
                             ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) > neftAmt Then
                                 msg = "No matching Amount found! The amount available is " & Int(dtr.Rows(txnrow)("txn_amnt").ToString) & " Merge/Split the next due to match the exact amount transferred."
                             ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) < neftAmt Then
@@ -209,40 +189,14 @@ Public Class NEFT
                             msg = "A reversal of " & (Int(dtr.Rows(txnrow)("txn_amnt").ToString) - Int(dtr.Rows(txnrow)("usedforamount").ToString)) & " is carried-out [" & dtr.Rows(txnrow)("revtremark").ToString & "]"
                         ElseIf Int(dtr.Rows(txnrow)("txn_amnt").ToString) > 0 Or Int(dtr.Rows(txnrow)("usedforamount").ToString) > 0 Then
                             msg = ""
-                            If current_screen = "Transfer" Then
-                                transfer9.neft_slno = dtr.Rows(txnrow)("slno")
-                                transfer9.neft_date = dtr.Rows(txnrow)("recorddt")
-                                neft_payment_found = 1
-                            ElseIf current_screen = "Additional" Then
-                                Additional.Ainsno = dtr.Rows(txnrow)("slno")
-                                Dim d As Date = Convert.ToDateTime(dtr.Rows(txnrow)("recorddt"))
-                                Additional.Ainsdate = d.ToString("ddMMyyyy")
-                                neft_payment_found = 1
-                            Else
-                                feecalc5.neft_slno = dtr.Rows(txnrow)("slno")
-                                feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
-                                neft_payment_found = 1
-                            End If
+                            usetxn(txnrow)
 
                         Else
                             msg = "Reversal stamp found! Unable to use this transaction"
                         End If
                     ElseIf dtr.Rows(txnrow)("usedforremark").ToString = current_regno And Int(dtr.Rows(txnrow)("txn_amnt").ToString) = neftAmt Then
                         msg = ""
-                        If current_screen = "Transfer" Then
-                            transfer9.neft_slno = dtr.Rows(txnrow)("slno")
-                            transfer9.neft_date = dtr.Rows(txnrow)("recorddt")
-                            neft_payment_found = 1
-                        ElseIf current_screen = "Additional" Then
-                            Additional.Ainsno = dtr.Rows(txnrow)("slno")
-                            Dim d As Date = Convert.ToDateTime(dtr.Rows(txnrow)("recorddt"))
-                            Additional.Ainsdate = d.ToString("ddMMyyyy")
-                            neft_payment_found = 1
-                        Else
-                            feecalc5.neft_slno = dtr.Rows(txnrow)("slno")
-                            feecalc5.neft_date = dtr.Rows(txnrow)("recorddt")
-                            neft_payment_found = 1
-                        End If
+                        usetxn(txnrow)
                     Else
                         msg = "The amount transferred is " & Int(dtr.Rows(txnrow)("txn_amnt").ToString).ToString & " already reserved for " & dtr.Rows(txnrow)("usedforremark").ToString & " for the amount " & dtr.Rows(txnrow)("txn_amnt").ToString
 

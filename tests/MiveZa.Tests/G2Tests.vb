@@ -362,20 +362,30 @@ Public Class G2Tests
         Assert.Equal("Total amount (WO tax) 86000", MiveZa.global1.lfp.Text)
     End Sub
 
-    <Fact>
-    Public Sub AdditionalFeeOfATransferIsAddedToTheGridAndTheRequest()
+    ''' <summary>
+    ''' UpgADfee on a new approved transfer request (slno), adding to the grid dg, with an FL Additional fee
+    ''' by DD chosen.
+    ''' </summary>
+    Private Shared Function AdditionalFeeScreen(dg As DataGridView, ByRef slno As String) As MiveZa.UpgADfee
         SignIn()
         Dim eno = Unique("T")
         Query("INSERT INTO transferrequest (eno, status) VALUES (@p0, 'Approved')", eno)
-        Dim slno = Query("SELECT MAX(slno) FROM transferrequest WHERE eno = @p0", eno).Rows(0)(0).ToString()
+        slno = Query("SELECT MAX(slno) FROM transferrequest WHERE eno = @p0", eno).Rows(0)(0).ToString()
         MiveZa.global1.transrequest = slno
-        Dim dg As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 7}
         MiveZa.global1.dg = dg
         Dim f As New MiveZa.UpgADfee
         f.Show()
         Find(Of ComboBox)(f, "cmbco").Text = "FL"
         Find(Of ComboBox)(f, "cmbcat").Text = "Additional"
         Find(Of ComboBox)(f, "cmbmode").Text = "DD"
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub AdditionalFeeOfATransferIsAddedToTheGridAndTheRequest()
+        Dim slno As String = Nothing
+        Dim dg As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 7}
+        Dim f = AdditionalFeeScreen(dg, slno)
         Find(Of Control)(f, "lfhead").Text = "AD"
         Find(Of TextBox)(f, "tamount").Text = "2000"
         Find(Of TextBox)(f, "tinsdate").Text = DateTime.Today.ToString("ddMMyyyy")
@@ -388,18 +398,9 @@ Public Class G2Tests
 
     <Fact>
     Public Sub AdditionalFeeThatIsNotSavedIsReportedAndLeftOutOfTheGrid()
-        SignIn()
-        Dim eno = Unique("T")
-        Query("INSERT INTO transferrequest (eno, status) VALUES (@p0, 'Approved')", eno)
-        Dim slno = Query("SELECT MAX(slno) FROM transferrequest WHERE eno = @p0", eno).Rows(0)(0).ToString()
-        MiveZa.global1.transrequest = slno
+        Dim slno As String = Nothing
         Dim dg As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 7}
-        MiveZa.global1.dg = dg
-        Dim f As New MiveZa.UpgADfee
-        f.Show()
-        Find(Of ComboBox)(f, "cmbco").Text = "FL"
-        Find(Of ComboBox)(f, "cmbcat").Text = "Additional"
-        Find(Of ComboBox)(f, "cmbmode").Text = "DD"
+        Dim f = AdditionalFeeScreen(dg, slno)
         Find(Of TextBox)(f, "tamount").Text = "2000.50"
         Find(Of TextBox)(f, "tinsdate").Text = DateTime.Today.ToString("ddMMyyyy")
         Find(Of Button)(f, "bend").PerformClick()

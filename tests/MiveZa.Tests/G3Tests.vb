@@ -30,14 +30,10 @@ Public Class G3Tests
         Assert.Equal("PDC", saved.Rows(1)("mode").ToString())
     End Sub
 
-    <Fact>
-    Public Sub NeftPicksTheStudentsCreditForTheDueBeingPaid()
-        SignIn()
-        Dim regno = Unique("G3N")
-        Dim utr = Unique("UTR")
-        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 11800, @p0, @p1, @p2, NOW())",
-              regno, "1001" & regno, utr)
-        Dim slno = Query("SELECT slno FROM neftdetails WHERE txnno = @p0", utr).Rows(0)(0).ToString()
+    ''' <summary>
+    ''' Collect Dues asking the NEFT screen for a fee of 11800 of regno, its row 0 in the returned grid.
+    ''' </summary>
+    Private Shared Function FeeDueOnNeft(regno As String) As DataGridView
         MiveZa.global1.current_regno = regno
         MiveZa.global1.current_screen = "CollectDues"
         MiveZa.feecalc5.neft_type = "fee"
@@ -49,6 +45,18 @@ Public Class G3Tests
         Next
         target.Rows.Add()
         MiveZa.global1.dg = target
+        Return target
+    End Function
+
+    <Fact>
+    Public Sub NeftPicksTheStudentsCreditForTheDueBeingPaid()
+        SignIn()
+        Dim regno = Unique("G3N")
+        Dim utr = Unique("UTR")
+        Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 11800, @p0, @p1, @p2, NOW())",
+              regno, "1001" & regno, utr)
+        Dim slno = Query("SELECT slno FROM neftdetails WHERE txnno = @p0", utr).Rows(0)(0).ToString()
+        Dim target = FeeDueOnNeft(regno)
         Dim f As New MiveZa.NEFT
         f.Show()
         Pump()
@@ -69,18 +77,8 @@ Public Class G3Tests
         Dim utr = Unique("UTR")
         Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 5000, @p0, @p1, @p2, NOW())",
               regno, "1001" & regno, utr)
-        MiveZa.global1.current_regno = regno
-        MiveZa.global1.current_screen = "CollectDues"
-        MiveZa.feecalc5.neft_type = "fee"
-        MiveZa.feecalc5.neft_amt = 11800
-        MiveZa.feecalc5.rowval = 0
+        Dim target = FeeDueOnNeft(regno)
         MiveZa.transfer9.neft_amt = 5000
-        Dim target As New DataGridView
-        For i = 0 To 10
-            target.Columns.Add("c" & i, "c" & i)
-        Next
-        target.Rows.Add()
-        MiveZa.global1.dg = target
         Try
             Dim f As New MiveZa.NEFT
             f.Show()
@@ -174,15 +172,21 @@ Public Class G3Tests
         Assert.Equal("Cancelled", Query("SELECT status FROM dues WHERE eno = @p0 AND clubid = 2", eno).Rows(0)(0).ToString())
     End Sub
 
-    <Fact>
-    Public Sub UpiConfirmationRecordsTheCreditAndMapsItToAStudent()
+    ''' <summary>UPIConfirmation shown after signing in, with a UPI credit's account (regno refno) awaiting it.</summary>
+    Private Shared Function UpiConfirmationOfAnAccount(refno As String, account As String) As MiveZa.UPIConfirmation
         SignIn()
-        Dim refno = Unique("UPI")
-        Dim account = "0272" & refno
         Query("INSERT INTO neftdetails (category, centre, regno, accountno) VALUES ('UPI', 'HY', @p0, @p1)", refno, account)
         Dim f As New MiveZa.UPIConfirmation
         f.Show()
         Pump()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub UpiConfirmationRecordsTheCreditAndMapsItToAStudent()
+        Dim refno = Unique("UPI")
+        Dim account = "0272" & refno
+        Dim f = UpiConfirmationOfAnAccount(refno, account)
         Dim accounts = Find(Of ComboBox)(f, "txtNeftAcNo")
         Assert.Contains(account, accounts.Items.Cast(Of Object).Select(Function(o) o.ToString()))
         accounts.Text = account
@@ -216,13 +220,9 @@ Public Class G3Tests
 
     <Fact>
     Public Sub UpiConfirmationStoresADateTypedWithHyphensAndSetsAnIncompleteDateBack()
-        SignIn()
         Dim refno = Unique("UPI")
         Dim account = "0272" & refno
-        Query("INSERT INTO neftdetails (category, centre, regno, accountno) VALUES ('UPI', 'HY', @p0, @p1)", refno, account)
-        Dim f As New MiveZa.UPIConfirmation
-        f.Show()
-        Pump()
+        Dim f = UpiConfirmationOfAnAccount(refno, account)
         Find(Of ComboBox)(f, "txtNeftAcNo").Text = account
         Find(Of TextBox)(f, "txtAmt").Text = "1200"
         Dim d = Find(Of TextBox)(f, "txtDate")
@@ -499,13 +499,22 @@ Public Class G3Tests
         Assert.Equal("Anil K Kumaran", Query("SELECT candidatename FROM registration WHERE regno = @p0", regno).Rows(0)(0).ToString())
     End Sub
 
-    <Fact>
-    Public Sub TaxDifferenceIsCollectedForTheCompany()
+    ''' <summary>
+    ''' Signs in at HY and enrols with dues, paid by a DD (insid eno/suffix, number insno) of 11200 for a due of
+    ''' 10000 taxed at 12 %: its tax difference is left to collect. Returns the enrolment number.
+    ''' </summary>
+    Private Shared Function EnrolWithTaxDue(suffix As String, insno As String) As String
         SignIn()
         Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
-              "VALUES (@p0, @p1, 'DD', '123123', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T1", eno)
+              "VALUES (@p0, @p1, 'DD', @p2, CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/" & suffix, eno, insno)
+        Return eno
+    End Function
+
+    <Fact>
+    Public Sub TaxDifferenceIsCollectedForTheCompany()
+        Dim eno = EnrolWithTaxDue("T1", "123123")
         Dim f As New MiveZa.strcoll
         f.Show()
         Pump()
@@ -587,6 +596,16 @@ Public Class G3Tests
         Assert.Equal("5900.00", now.Rows(0)("amount").ToString())
     End Sub
 
+    ''' <summary>Bcollect shown, with today as both its From and To dates.</summary>
+    Private Shared Function BankReconciliationOfToday() As MiveZa.Bcollect
+        Dim f As New MiveZa.Bcollect
+        f.Show()
+        Pump()
+        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Return f
+    End Function
+
     <Fact>
     Public Sub BankReconciliationImportsAMissingNeft()
         SignIn()
@@ -595,11 +614,7 @@ Public Class G3Tests
         Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno) VALUES ('Course Fee', 'HY', 9000, @p0, @p1)", regno, "1001" & regno)
         Query("INSERT INTO neftrequests (Req_id, Appl_user_id, Req_dtls, Stts_flg, Corp_code, Err_cd, Err_desc, Req_dt_time, Amount, Infosenton, accountno, utr) " &
               "VALUES (@p0, 'AXIS', 'credit', 'F', '1001', 'E12', 'Timeout', NOW(), 9000, NOW(), @p1, @p2)", req, "1001" & regno, "U" & req)
-        Dim f As New MiveZa.Bcollect
-        f.Show()
-        Pump()
-        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
-        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Dim f = BankReconciliationOfToday()
         Find(Of Button)(f, "Button4").PerformClick()
         Pump()
         Dim grid = Find(Of DataGridView)(f, "DataGridView1")
@@ -621,11 +636,7 @@ Public Class G3Tests
         Dim req = Unique("REQ")
         Query("INSERT INTO neftrequests (Req_id, Appl_user_id, Req_dtls, Stts_flg, Corp_code, Err_cd, Err_desc, Req_dt_time, Amount, Infosenton, accountno, utr) " &
               "VALUES (@p0, 'AXIS', 'credit', 'F', '1001', 'E12', 'Timeout', NOW(), 9000, NOW(), @p1, @p2)", req, "1001" & req, "U" & req)
-        Dim f As New MiveZa.Bcollect
-        f.Show()
-        Pump()
-        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
-        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Dim f = BankReconciliationOfToday()
         Find(Of Button)(f, "Button2").PerformClick()
         Find(Of Button)(f, "Button4").PerformClick()
         Pump()
@@ -639,11 +650,7 @@ Public Class G3Tests
     <Fact>
     Public Sub BankReconciliationDownloadWaitsForAView()
         SignIn()
-        Dim f As New MiveZa.Bcollect
-        f.Show()
-        Pump()
-        Find(Of TextBox)(f, "t_date1").Text = DateTime.Today.ToString("ddMMyyyy")
-        Find(Of TextBox)(f, "t_date2").Text = DateTime.Today.ToString("ddMMyyyy")
+        Dim f = BankReconciliationOfToday()
         Find(Of Button)(f, "B_proceed").PerformClick()
         Dim open = Find(Of Button)(f, "Button3").Enabled
         f.Close()
@@ -731,11 +738,7 @@ Public Class G3Tests
 
     <Fact>
     Public Sub TaxDifferenceInstrumentwiseSavesARowWithNoModeChosen()
-        SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
-        MiveZa.global1.current_centre = "HY"
-        Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
-              "VALUES (@p0, @p1, 'DD', '141414', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T4", eno)
+        Dim eno = EnrolWithTaxDue("T4", "141414")
         Dim f As New MiveZa.CollectTaxDiffInstwise
         f.Show()
         Pump()
