@@ -34,7 +34,7 @@ Public Class feecalc2
 
         ' Clear the shared results so heads, values and type from an earlier run do not carry into
         ' this one.
-        schol_head = "" : schol_per = "" : schol_type = ""
+        schol_head = "" : schol_per = "" : schol_type = "" : SiblingENo = ""
         rb_applyA.Checked = True
 
     End Sub
@@ -66,6 +66,12 @@ Public Class feecalc2
                         Exit Sub
                     End If
 
+                    For Each v As String In myvalues
+                        If Not IsNumeric(v) Then
+                            MsgBox("Values must be numbers separated by commas.")
+                            Exit Sub
+                        End If
+                    Next
                     Dim i, j, lastrow, k As Integer
                     lastrow = 0
 
@@ -80,7 +86,7 @@ Public Class feecalc2
 
                             ' This is an exact match on the fee head, unlike Button4, which
                             ' matches by substring.
-                            If dg.Item(4, i).Value.ToString = myheads(j) And Val(dg.Item(5, i).Value.ToString) <> 0 Then
+                            If dg.Item(4, i).Value.ToString = myheads(j) And Val(dg.Item(5, i).Value.ToString) > 0 Then
                                 dg.Rows.Insert(lastrow, 1)
                                 'do , copy old value and mail code
                                 For k = 0 To dg.ColumnCount - 1
@@ -102,6 +108,10 @@ Public Class feecalc2
                                                 counter = counter + 1
                                             Else
                                                 MsgBox("Invalid amount ...")
+                                                dg.Rows.RemoveAt(lastrow)
+                                                If counter > 0 Then
+                                                    enr_STATUS = enr_STATUS + "OSA"
+                                                End If
                                                 Exit Sub
                                             End If
                                         End If
@@ -210,8 +220,11 @@ Public Class feecalc2
 
                     Catch ex As Exception
                         SiblingENo = ""
+                        Button4.Enabled = False
+                        MsgBox("Error " & ex.Message)
                         dtsib.Columns.Add("desc", Type.GetType("System.String"))
                         dtsib.Rows.Add(New Object() {"Error " & ex.ToString})
+                        Exit Sub
                     Finally
                         ' Finally also runs on the Exit Sub inside Try, so the connection is
                         ' closed on every path.
@@ -225,6 +238,7 @@ Public Class feecalc2
                 End If
             Else
                 Button4.Enabled = True
+                SiblingENo = ""
             End If
 
             Dim myPara(1) As SqlClient.SqlParameter
