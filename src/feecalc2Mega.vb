@@ -61,6 +61,7 @@ Public Class feecalc2Mega
                     jcol = 0
                     insRow = 0
                     insRow = dg.RowCount
+                    Dim iFirstIns As Integer = insRow
                     For jcol = 0 To sfeehead.Length - 1
                         ' The bound is read once per head, so rows added for an earlier head are
                         ' scanned too, since they carry the copied head name in column 4. The last
@@ -85,6 +86,10 @@ Public Class feecalc2Mega
                                                 iScholapplied = iScholapplied + 1
                                             Else
                                                 MsgBox("Invalid amount ...")
+                                                Dim iDel As Integer
+                                                For iDel = insRow To iFirstIns Step -1
+                                                    dg.Rows.RemoveAt(iDel)
+                                                Next
                                                 Exit Sub
                                             End If
                                         End If
@@ -152,7 +157,7 @@ Public Class feecalc2Mega
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
-        If ComboBox1.SelectedItem.ToString <> "" Then
+        If ComboBox1.SelectedItem IsNot Nothing AndAlso ComboBox1.SelectedItem.ToString <> "" Then
             Dim param(1) As SqlParameter
             param(0) = New SqlParameter("@scholtype", SqlDbType.VarChar, 50)
             param(0).Direction = ParameterDirection.Input
@@ -244,15 +249,16 @@ Public Class feecalc2Mega
         iScholhead = 0
         Dim dgrows As Integer = 0
         dgrows = dg.RowCount
+        Dim iOrigRows As Integer = dgrows
 
         ' schol_head ends with an added comma, so the last split part is always empty and skipped.
         ' Example: "TUI,LIB" becomes "TUI,LIB,", splits into three parts, and only heads 0 and 1
         ' are used.
         For iScholhead = 0 To lsfeehead.Length - 2
 
-            ' The bound is read when this loop starts, so for later heads it also covers rows
-            ' added for earlier heads, and those rows get discounted too.
-            For irow = 0 To dg.RowCount - 1
+            ' The bound is the row count before any rows were added, so rows added for earlier
+            ' heads are not discounted again.
+            For irow = 0 To iOrigRows - 1
                 dg.Rows.Insert(dgrows, 1)
                 For icol = 0 To dg.ColumnCount - 1
                     If icol = 1 Or icol = 2 Or icol = 4 Or icol = 5 Or icol = 6 Then
