@@ -401,7 +401,8 @@ Partial Public Class feecalc5
     End Function
 
     ''' <summary>
-    ''' The result table, including any error row, is dropped, so callers get no outcome.
+    ''' An error row is shown to the user; otherwise the result table is dropped, so callers get
+    ''' no outcome.
     ''' </summary>
     Private Sub NEFT_updatefindmahindra(ByVal accno As String, ByVal eno As String)
         Dim dtablem As New DataTable
@@ -426,6 +427,11 @@ Partial Public Class feecalc5
             dtablem.Rows.Add("Error " & r.ToString)
         End Try
         CloseConnection(cmnd4.Connection)
+        If dtablem.Rows.Count > 0 Then
+            If InStr(dtablem.Rows(0)(0).ToString, "Error") > 0 Then
+                MsgBox(dtablem.Rows(0)(0).ToString)
+            End If
+        End If
 
     End Sub
 
