@@ -19,7 +19,7 @@ Partial Public Class feecalc5
                         cnt = 0
                         ' A blank amount counts as a problem, and Val gives 0 for it, so the due
                         ' comparison below also fails unless the amount due is 5 or less.
-                        If IsDBNull(Me.dgschol1.Item(5, row).Value) = True Or Me.dgschol1.Item(5, row).Value.ToString = "" Then
+                        If IsDBNull(Me.dgschol1.Item(5, row).Value) = True OrElse Convert.ToString(Me.dgschol1.Item(5, row).Value) = "" Then
                             cnt = cnt + 1
                         End If
                         ' Paid amount (col 5) may differ from the amount due (col 1) by at most 5
@@ -66,8 +66,8 @@ Partial Public Class feecalc5
                 Case 6
                     If current_exitplancode <> "APPROVAL" And current_exitplancode <> "OPTIONAL" Then       ' ----------------- Final check for Mode
                         cnt = 0
-                        If (IsDBNull(Me.dgschol1.Item(6, row).Value)) Or (Me.dgschol1.Item(6, row).Value = "") Then
-                            If Me.dgschol1.Item(6, row).Value = "Wallet" Then
+                        If (IsDBNull(Me.dgschol1.Item(6, row).Value)) OrElse (Me.dgschol1.Item(6, row).Value = "") Then
+                            If Convert.ToString(Me.dgschol1.Item(6, row).Value) = "Wallet" Then
                             Else
                                 cnt = cnt + 1
                             End If
@@ -107,7 +107,7 @@ Partial Public Class feecalc5
                         cnt = 0
                         ' For approval and optional plans a blank mode is accepted; only a filled
                         ' mode is compared against the due mode.
-                        If (IsDBNull(Me.dgschol1.Item(6, row).Value) = False) And (Me.dgschol1.Item(6, row).Value <> "") Then
+                        If (IsDBNull(Me.dgschol1.Item(6, row).Value) = False) AndAlso (Me.dgschol1.Item(6, row).Value <> "") Then
                             If Me.dgschol1.Item(6, row).Value.ToString = Me.dgschol1.Item(2, row).Value.ToString Then
 
                             Else
@@ -142,7 +142,7 @@ Partial Public Class feecalc5
                     If current_exitplancode <> "APPROVAL" And current_exitplancode <> "OPTIONAL" Then          '----------------- Final check for Instrument Date
                         cnt = 0
                         ' The instrument date is required for normal plans.
-                        If IsDBNull(Me.dgschol1.Item(7, row).Value) = True Or (Me.dgschol1.Item(7, row).Value = "") Then
+                        If IsDBNull(Me.dgschol1.Item(7, row).Value) = True OrElse (Me.dgschol1.Item(7, row).Value = "") Then
                             cnt = cnt + 1
                         End If
                         If (Me.dgschol1.Item(7, row).Value.ToString <> "") Then
@@ -165,7 +165,7 @@ Partial Public Class feecalc5
                         cnt = 0
                         ' For approval and optional plans a blank date is skipped; a filled date
                         ' must also pass the range check below.
-                        If (IsDBNull(Me.dgschol1.Item(7, row).Value) = False) And (Me.dgschol1.Item(7, row).Value <> "") Then
+                        If (IsDBNull(Me.dgschol1.Item(7, row).Value) = False) AndAlso (Me.dgschol1.Item(7, row).Value <> "") Then
                             If (Me.dgschol1.Item(7, row).Value.ToString <> "") Then
                                 If Not IsDate(Me.dgschol1.Item(7, row).Value) Then
                                     dgschol1.Rows(row).HeaderCell.Style.BackColor = Color.DarkRed
@@ -208,6 +208,7 @@ Partial Public Class feecalc5
 
                                     End If
                                 Catch ex As Exception
+                                    cnt = cnt + 1
                                     MsgBox("Date format Error.")
                                 End Try
                             End If
@@ -233,11 +234,13 @@ Partial Public Class feecalc5
                                 Dim lenval As Integer
                                 lenval = Len((Me.dgschol1.Item(8, row).Value.ToString))
                                 Me.dgschol1.Item(8, row).Value = (Me.dgschol1.Item(8, row).Value.ToString).Substring(lenval - 6)
+                                If Not IsNumeric((Me.dgschol1.Item(8, row).Value.ToString)) Then cnt = cnt + 1
                             ElseIf Len((Me.dgschol1.Item(8, row).Value.ToString)) < 6 Then
                                 Me.dgschol1.Item(8, row).Value = Microsoft.VisualBasic.Right("00000" & Trim(Me.dgschol1.Item(8, row).Value.ToString), 6)
+                                If Not IsNumeric((Me.dgschol1.Item(8, row).Value.ToString)) Then cnt = cnt + 1
                             Else
-                                ' Only a value that was already 6 characters long is tested as
-                                ' numeric.
+                                ' A value that was already 6 characters long is tested as
+                                ' numeric here; the others are tested after being reshaped.
                                 If Len((Me.dgschol1.Item(8, row).Value.ToString)) = 0 Then
                                     cnt = cnt + 1
                                 ElseIf Not IsNumeric((Me.dgschol1.Item(8, row).Value.ToString)) Then
@@ -271,7 +274,7 @@ Partial Public Class feecalc5
                         End If
                     End If
                 Case 9
-                    If current_exitplancode <> "APPROVAL" Or current_exitplancode <> "OPTIONAL" Then          '----------------- Final check Drawn
+                    If current_exitplancode <> "APPROVAL" And current_exitplancode <> "OPTIONAL" Then          '----------------- Final check Drawn
                         cnt = 0
                         ' Drawn-from is needed once an instrument number is present, except when
                         ' the mode is Wallet.
@@ -296,7 +299,7 @@ Partial Public Class feecalc5
                     If current_exitplancode <> "APPROVAL" And current_exitplancode <> "OPTIONAL" Then          '----------------- Final check for Clearing type
                         cnt = 0
                         ' The clearing type is required for normal plans.
-                        If IsDBNull(Me.dgschol1.Item(10, row).Value) = True Or Me.dgschol1.Item(10, row).Value = "" Then
+                        If IsDBNull(Me.dgschol1.Item(10, row).Value) = True OrElse Me.dgschol1.Item(10, row).Value = "" Then
                             cnt = cnt + 1
                         End If
                         If cnt <> 0 Then
