@@ -63,7 +63,7 @@ Partial Public Class feecalc5
         Else
             For rowIndex = 0 To dgschol1.RowCount - 1
                 If Not (IsDBNull(dgschol1.Item(7, rowIndex).Value)) _
-                And dgschol1.Item(7, rowIndex).Value <> "" Then
+                AndAlso dgschol1.Item(7, rowIndex).Value <> "" Then
                     modex = UCase(Trim(dgschol1.Item(6, rowIndex).Value))
                     Select Case modex
                         Case "DD", "CDC", "NEFT"
@@ -115,7 +115,11 @@ Partial Public Class feecalc5
         sda = New SqlClient.SqlDataAdapter("SELECT * FROM fn_tobecollected1(@fpc)", cnx)
         sda.SelectCommand.CommandType = CommandType.Text
         sda.SelectCommand.Parameters.AddWithValue("@fpc", Convert.ToString(fpc))
-        sda.Fill(dt)
+        Try
+            sda.Fill(dt)
+        Finally
+            cnx.Close()
+        End Try
         fpv = ""
         Dim dr As DataRow
         For Each dr In dt.Rows
@@ -144,7 +148,11 @@ Partial Public Class feecalc5
                 sda3.SelectCommand.CommandType = CommandType.Text
                 sda3.SelectCommand.Parameters.AddWithValue("@eno", Convert.ToString(global1.current_regno))
                 sda3.SelectCommand.Parameters.AddWithValue("@feeplancode", Convert.ToString(fpc))
-                sda3.Fill(dt3)
+                Try
+                    sda3.Fill(dt3)
+                Finally
+                    cnx3.Close()
+                End Try
                 ' A plan with no approval record is treated as must-collect.
                 If dt3.Rows.Count = 0 Then
                     fsq1 = 8
