@@ -149,8 +149,8 @@ Partial Public Class feecalc5
                 For j As Integer = i + 1 To dgschol1.Rows.Count - 1
                     ' Empty instrument numbers are not compared here, so blank rows left by
                     ' partial collection do not raise duplicate prompts.
-                    If Not IsDBNull(dgschol1.Item(8, i).Value) And Not String.IsNullOrEmpty(dgschol1.Item(8, i).Value) Then
-                        If (dgschol1.Item(8, i).Value = dgschol1.Item(8, j).Value) Then
+                    If Not IsDBNull(dgschol1.Item(8, i).Value) AndAlso Not String.IsNullOrEmpty(dgschol1.Item(8, i).Value) Then
+                        If Not IsDBNull(dgschol1.Item(8, j).Value) AndAlso (dgschol1.Item(8, i).Value = dgschol1.Item(8, j).Value) Then
                             Dim ans As String
                             ans = InputBox("The Instrument Number is already found. Do you want to Continue", "Suspected Duplicate")
                             If UCase(Trim(ans)) = "YES" Then
@@ -165,8 +165,8 @@ Partial Public Class feecalc5
         End If
         If current_screen = "Createfeecalc5" Or current_screen = "CollectDues" Then
             Try
-                ' Stored payments for this key are deleted before the save. Its error is only
-                ' displayed and does not stop the save.
+                ' Stored payments for this key are deleted before the save. Its error is shown and
+                ' stops the save.
                 deletepaymentsn()
                 Dim temp1 As String
                 ' An empty result means the save succeeded; anything else is an error text.
@@ -327,7 +327,7 @@ Partial Public Class feecalc5
             If (obds.Rows.Count > 0) Then
                 If InStr(obds.Rows(0).Item(0).ToString, "Error") > 0 Then
                     MsgBox(obds.Rows(0).Item(0).ToString)
-                    Exit Sub
+                    Throw New Exception(obds.Rows(0).Item(0).ToString)
                 End If
             End If
         Next
@@ -365,6 +365,7 @@ Partial Public Class feecalc5
         If (objds.Rows.Count > 0) Then
             If InStr(objds.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(objds.Rows(0).Item(0).ToString)
+                Throw New Exception(objds.Rows(0).Item(0).ToString)
             End If
         End If
     End Sub
