@@ -7591,21 +7591,24 @@ BEGIN
     END IF;
 END $$
 
--- NEFT receipt used for a collection: col 0 "Error..." or "OK", col 2 / 3 the details of a refusal.
+-- NEFT receipt used for a collection: col 0 "Error..." or "OK", col 2 / 3 the details of a refusal. As on the NEFT
+-- screen, the amount may differ by up to 10, and a receipt already marked for this student may be marked again (a
+-- save tried once more).
 DROP PROCEDURE IF EXISTS NEFT_update_usedforremark $$
 CREATE PROCEDURE NEFT_update_usedforremark(IN regno VARCHAR(50), IN amt BIGINT, IN slno BIGINT)
 BEGIN
     DECLARE a BIGINT;
     DECLARE rec INT;
-    SELECT n.amount, n.received INTO a, rec FROM neftdetails n WHERE n.slno = slno;
+    DECLARE u VARCHAR(200);
+    SELECT n.amount, n.received, IFNULL(n.usedforremark, '') INTO a, rec, u FROM neftdetails n WHERE n.slno = slno;
     IF a IS NULL THEN
         SELECT 'Error' AS result, slno AS slno, 'NEFT not found' AS reason, CAST(slno AS CHAR) AS detail;
-    ELSEIF rec = 1 THEN
+    ELSEIF rec = 1 AND u <> regno THEN
         SELECT 'Error' AS result, slno AS slno, 'NEFT already used' AS reason, CAST(slno AS CHAR) AS detail;
-    ELSEIF a <> amt THEN
+    ELSEIF ABS(a - amt) > 10 THEN
         SELECT 'Error' AS result, slno AS slno, 'Amount mismatch' AS reason, CONCAT(a, ' <> ', amt) AS detail;
     ELSE
-        UPDATE neftdetails n SET n.received = 1 WHERE n.slno = slno;
+        UPDATE neftdetails n SET n.received = 1, n.usedforremark = regno WHERE n.slno = slno;
         SELECT 'OK' AS result, slno AS slno, '' AS reason, regno AS detail;
     END IF;
 END $$

@@ -48,7 +48,8 @@ Partial Public Class feecalc5
 
     End Function
     ''' <summary>
-    ''' Calls sp_insertpaymentsn once for each grid row whose amount (column 5) is filled. A failing
+    ''' Calls sp_insertpaymentsn once for each grid row whose amount (column 5) is filled, except a
+    ''' NEFT row whose transfer could not be marked as used. A failing
     ''' row does not stop later rows. Only the last error message is returned, and "" means none was
     ''' reported.
     ''' </summary>
@@ -81,7 +82,11 @@ Partial Public Class feecalc5
                             ' that function reads it rather than taking it as an argument. Column
                             ' 8, the instrument number, is passed as the serial number.
                             neft_amt = CInt(dgschol1.Item(5, index).Value)
-                            updateusedforremark(dgschol1.Item(8, index).Value)
+                            Dim neftmsg As String = updateusedforremark(dgschol1.Item(8, index).Value)
+                            If InStr(neftmsg, "Error") > 0 Then
+                                msg = neftmsg
+                                Continue For
+                            End If
 
                         Else
                             sqlprm1(1).Value = dgschol1.Item(6, index).Value
@@ -252,9 +257,10 @@ Partial Public Class feecalc5
         tempdocument = System.IO.Path.GetTempPath
         ' Strips a "file:\" prefix, if present, so the path can be used as a plain disk file name.
         tempdocument = Replace(tempdocument, "file:\", "")
-        ' The file is named after the register number, so each export for the same student targets
-        ' the same path.
-        diskOpts.DiskFileName = tempdocument & current_regno & ".pdf"
+        ' The file is named after the register number and the export time, so a PDF still open in a
+        ' viewer does not share its path with a new export.
+        Dim pdfpath As String = tempdocument & current_regno & "_" & DateTime.Now.Ticks.ToString & ".pdf"
+        diskOpts.DiskFileName = pdfpath
 
         exportOpts = report1.ExportOptions
 
@@ -267,7 +273,7 @@ Partial Public Class feecalc5
 
         report1.Export()
         Dim p As New System.Diagnostics.Process
-        p.StartInfo.FileName = tempdocument & current_regno & ".pdf"
+        p.StartInfo.FileName = pdfpath
         p.StartInfo.CreateNoWindow = True
         ' Starting a file name with the default shell execution in .NET Framework opens the PDF in
         ' whatever viewer is associated with .pdf files.
