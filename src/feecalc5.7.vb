@@ -114,6 +114,7 @@ Partial Public Class feecalc5
         If dscheck.Rows.Count > 0 Then
             If InStr(dscheck.Rows(0)(0).ToString(), "Error") > 0 Then
                 MsgBox(dscheck.Rows(0)(0).ToString())
+                fs.Close()
                 Exit Sub
             End If
             ' Column 9 decides later whether the balance schedule is printed; only the value 3
@@ -124,6 +125,10 @@ Partial Public Class feecalc5
             studdet(2) = dscheck.Rows(0)(2).ToString()
             studdet(3) = dscheck.Rows(0)(3).ToString()
             studdet(4) = dscheck.Rows(0)(4).ToString()
+        Else
+            MsgBox("No fee details found for " & current_regno)
+            fs.Close()
+            Exit Sub
         End If
         prms(0) = New SqlParameter()
         prms(0) = New SqlParameter("@sc", SqlDbType.NVarChar, 20)
@@ -238,17 +243,19 @@ Partial Public Class feecalc5
                         oClass = iTextSharp.text.Image.GetInstance(photoPath)
                     Catch ex As Exception
                     End Try
-                    Dim Phr_photo As New PdfPCell(oClass, True)
-                    Phr_photo.Padding = 5.0
-                    Phr_photo.Colspan = 8
-                    Phr_photo.Border = 0
-                    Phr_photo.BorderWidth = 0.0F
-                    Phr_photo.BorderWidthLeft = 0.0F
-                    Phr_photo.BorderWidthRight = 0.0F
-                    Phr_photo.BorderWidthTop = 0.0F
-                    Phr_photo.BorderWidthBottom = 0.0F
-                    Phr_photo.HorizontalAlignment = Element.ALIGN_CENTER
-                    titletab.AddCell(Phr_photo)
+                    If Not oClass Is Nothing Then
+                        Dim Phr_photo As New PdfPCell(oClass, True)
+                        Phr_photo.Padding = 5.0
+                        Phr_photo.Colspan = 8
+                        Phr_photo.Border = 0
+                        Phr_photo.BorderWidth = 0.0F
+                        Phr_photo.BorderWidthLeft = 0.0F
+                        Phr_photo.BorderWidthRight = 0.0F
+                        Phr_photo.BorderWidthTop = 0.0F
+                        Phr_photo.BorderWidthBottom = 0.0F
+                        Phr_photo.HorizontalAlignment = Element.ALIGN_CENTER
+                        titletab.AddCell(Phr_photo)
+                    End If
                     gff.DefaultCell.Border = 0
                     gff.DefaultCell.BorderWidth = 0.0F
                     gff.AddCell(tit)
@@ -257,8 +264,8 @@ Partial Public Class feecalc5
             End If
         Else
             ' With no stored photo, the photo of the user named 'dummy' is used instead. Any
-            ' failure in this branch is swallowed, and gff is then added to the document without
-            ' cells.
+            ' failure in this branch is swallowed, and the details are then added to gff without
+            ' a photo.
             cmd = New SqlCommand("select photo from [solrenor_azure].[dbo].userpersonaldetails where  username='dummy'", SqlConnection1)
             cmd.Connection = OpenConnection()
             bytBLOBData = Nothing
@@ -291,6 +298,10 @@ Partial Public Class feecalc5
                     gff.AddCell(titletab)
                 End Using
             Catch ex As Exception
+                gff.DefaultCell.Border = 0
+                gff.DefaultCell.BorderWidth = 0.0F
+                gff.AddCell(tit)
+                gff.AddCell(titletab)
             End Try
         End If
 
