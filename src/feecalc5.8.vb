@@ -81,7 +81,7 @@ Partial Public Class feecalc5
     End Sub
     ''' <summary>
     ''' Adds a three-column row holding the current student's name to outerTable, or shows the
-    ''' database error and adds nothing.
+    ''' database error and adds nothing. Adds nothing when no fee record is returned.
     ''' </summary>
     Private Sub buildNestedTables(ByVal outerTable)
         Dim innerTable As iTextSharp.text.pdf.PdfPTable
@@ -104,6 +104,8 @@ Partial Public Class feecalc5
                 MsgBox(tuitionmisct.Rows(0).Item(0).ToString)
                 Exit Sub
             End If
+        Else
+            Exit Sub
         End If
         innerTable = New iTextSharp.text.pdf.PdfPTable(3)
         ' With LockedWidth these are absolute point widths totalling 385 (10 + 95 + 280), not
