@@ -39,11 +39,12 @@ Partial Public Class feecalc5
 
         'Adding PdfTable to the document
         Dim pdfWrt
+        Dim fileStream As System.IO.FileStream = Nothing
 
         Try
             ' FileMode.Create overwrites an earlier contract. It fails while a viewer still holds
             ' that file open, which the message below reports.
-            Dim fileStream As New System.IO.FileStream(filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+            fileStream = New System.IO.FileStream(filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
             pdfWrt = PdfWriter.GetInstance(Doc, fileStream)
         Catch ex As Exception
             MsgBox("Error in opening file for writing. Please close pdf file if it is already open.")
@@ -92,6 +93,7 @@ Partial Public Class feecalc5
             nop = dspayrep.Rows.Count - 1
         Else
             MsgBox("Error in finding payment details.")
+            fileStream.Close()
             Exit Sub
         End If
         'payment report ends
@@ -146,11 +148,16 @@ Partial Public Class feecalc5
 
                 End If
             Catch exrec3 As Exception
-
+                If Doc.IsOpen = True Then
+                    MsgBox("Error in creating fee plan page: " & exrec3.Message)
+                    fileStream.Close()
+                    Exit Sub
+                End If
             End Try
 
         Else
             MsgBox("Error in finding dues record")
+            fileStream.Close()
             Exit Sub
         End If
 
