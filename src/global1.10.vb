@@ -37,10 +37,11 @@ Partial Module global1
 
         Dim pdfdoc As New Document(PageSize.A4, 5.0F, 5.0F, 25.0F, 5.0F)
         Dim writer As Object
+        Dim ap As FileStream = Nothing
         Try
             ' FileMode.Create empties an existing file, and it fails while a viewer still holds
             ' the last letter open.
-            Dim ap As New FileStream(f, FileMode.Create, FileAccess.Write)
+            ap = New FileStream(f, FileMode.Create, FileAccess.Write)
             writer = PdfWriter.GetInstance(pdfdoc, ap)
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -71,6 +72,11 @@ Partial Module global1
             '*** Error Condition in Procedure
             If InStr(g.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(g.Rows(0).Item(0).ToString)
+                Try
+                    pdfdoc.Close()
+                Catch einner As Exception
+                End Try
+                ap.Close()
                 Exit Sub
             Else
                 e1 = g.Rows(0).Item(0).ToString
@@ -99,7 +105,9 @@ Partial Module global1
         Try
             pdfdoc.Close()
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
+            ap.Close()
+            Exit Sub
         End Try
 
         Dim prc As New Process()
