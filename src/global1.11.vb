@@ -139,7 +139,7 @@ Partial Module global1
 
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -148,7 +148,7 @@ Partial Module global1
 
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -161,7 +161,7 @@ Partial Module global1
                 phrase2.Add(New Chunk("", font2))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -175,7 +175,7 @@ Partial Module global1
                 phrase2.Add(New Chunk(eno.ToString, font2))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -190,7 +190,7 @@ Partial Module global1
                 phrase2.Add(New Chunk(batch.ToString, font2))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -199,7 +199,7 @@ Partial Module global1
 
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -207,7 +207,7 @@ Partial Module global1
                 phrase2 = New Phrase("Dear Parent", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -216,7 +216,7 @@ Partial Module global1
 
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -238,7 +238,7 @@ Partial Module global1
                 phrase2.Add(New Chunk("Subject :-    Outstanding amount payable towards Course fee of your ward studying in " & cou & " due to revision in Service tax. ", f))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -247,7 +247,7 @@ Partial Module global1
 
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 tableOne.AddCell(cell1)
@@ -491,7 +491,7 @@ Partial Module global1
                 phrase2 = New Phrase("Total Revised Service Tax payable as on " & Convert.ToDateTime(Today).ToString("dd MMM yyyy") & "  is  INR " & ct.ToString & "/-.", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 TableA.AddCell(cell1)
@@ -527,7 +527,7 @@ Partial Module global1
                 phrase2 = New Phrase("Amount already paid towards revised service tax is  INR " & ex.ToString & "/-.", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 TableA.AddCell(cell1)
@@ -540,7 +540,7 @@ Partial Module global1
                     phrase2 = New Phrase("Balance Available is  INR " & (ex - ct).ToString & "/-.", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
@@ -551,7 +551,7 @@ Partial Module global1
                     phrase2 = New Phrase("Balance payable is  INR " & (ct - ex).ToString & "/-.", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
@@ -559,7 +559,7 @@ Partial Module global1
                     phrase2 = New Phrase("You have 2 options to pay this revised service tax.", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
@@ -567,21 +567,21 @@ Partial Module global1
                     phrase2 = New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
                     phrase2 = New Phrase("Option 1 (Recommended)", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
                     phrase2 = New Phrase("Please transfer this amount of INR " & (ct - ex).ToString & "/- through NEFT ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
@@ -607,42 +607,42 @@ Partial Module global1
                     phrase2 = New Phrase("Total Revised Service Tax payable (To be paid as NEFT Now)", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("– INR " & (ct - ex).ToString & "/-", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Name of the Beneficiary ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- " & company, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("A/c No" & vbTab, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- " & Trim(com2.ToString), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
@@ -651,14 +651,14 @@ Partial Module global1
                     phrase2 = New Phrase("IFSC Code", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- UTIB0CCH274", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
@@ -667,14 +667,14 @@ Partial Module global1
                     phrase2 = New Phrase("Bank and Branch Name ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- Axis Bank Mumbai Branch", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
@@ -682,7 +682,7 @@ Partial Module global1
                     phrase2 = New Phrase("Please use only NEFT as a transfer mode even if you are transferring this money from an Axis Bank A/c. Never Use IMPS / Cash Deposit / Within Bank Transfer. Kindly Execute this NEFT within 7 days of the date of issue of this letter. Your acknowledgement will be sent to your registered mail ID / Mobile No. ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     cell1.Colspan = 2
@@ -690,7 +690,7 @@ Partial Module global1
                     phrase2 = New Phrase("For any further clarifications, you can contact to your " & cou & " Study Centre. ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     cell1.Colspan = 2
@@ -702,7 +702,7 @@ Partial Module global1
                     phrase2 = New Phrase("We anticipate your cooperation in complying the same on or before " & Convert.ToDateTime(DateAdd(DateInterval.Day, 7, Today)).ToString("dd MMM yyyy") & " positively. ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     cell1.Colspan = 2
@@ -710,7 +710,7 @@ Partial Module global1
                     phrase2 = New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     cell1.Colspan = 2
@@ -731,7 +731,7 @@ Partial Module global1
                     phrase2 = New Phrase("Option 2", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
@@ -739,7 +739,7 @@ Partial Module global1
                     phrase2 = New Phrase("You can submit a single cheque of this amount along with this letter at your studycentre. ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
@@ -761,35 +761,35 @@ Partial Module global1
                     phrase2 = New Phrase("Total Revised Service Tax payable (To be paid as a single Cheque Now)", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("– INR " & (ct - ex).ToString & "/-", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Cheque to be issued in favour of ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- " & company, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Cheque to be issued dated ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
@@ -798,14 +798,14 @@ Partial Module global1
                     phrase2 = New Phrase("- " & Convert.ToDateTime(Today).ToString("dd MMM yyyy"), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Kindly deposit this instrument to your " & cou & " Study center on or before " & Convert.ToDateTime(DateAdd(DateInterval.Day, 7, Today)).ToString("dd MMM yyyy"), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     cell1.Colspan = 2
@@ -813,7 +813,7 @@ Partial Module global1
                     phrase2 = New Phrase("Note: Please do write Student’s Name and Enrolment No. on the backside of cheque(s).", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     cell1.Colspan = 2
@@ -834,7 +834,7 @@ Partial Module global1
                     phrase2 = New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     TableA.AddCell(cell1)
@@ -843,7 +843,7 @@ Partial Module global1
                 phrase2 = New Phrase("Warm Regards, ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 cell1.Colspan = 2
@@ -852,7 +852,7 @@ Partial Module global1
                 phrase2 = New Phrase(" ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 cell1.Colspan = 2
@@ -861,7 +861,7 @@ Partial Module global1
                 phrase2 = New Phrase(cou & " Team ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 cell1.Colspan = 2
@@ -869,7 +869,7 @@ Partial Module global1
                 phrase2 = New Phrase("* If you witness any error in this calculation. Please contact the study centre where your ward is studying.", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 cell1.FixedHeight = 150
                 cell1 = New PdfPCell(phrase2)
-                cell1.VerticalAlignment = Element.ALIGN_CENTER
+                cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
                 cell1.Border = 0
                 cell1.Colspan = 2
@@ -880,7 +880,7 @@ Partial Module global1
                     phrase2 = New Phrase("**  As you have opted for an Exit Option you can submit 2 cheques instead of one and in the event you prefere to exercise your Exit Option at a later stage the second cheque will be cancelled and returned to you as per the terms of Exit Option in the Enrollment Contract. Cheque 1 for INR " & st & "/- Dated " & companyadds1 & " and cheque 2 for INR " & exem & "/- Dated " & resdate, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
-                    cell1.VerticalAlignment = Element.ALIGN_CENTER
+                    cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
                     cell1.Border = 0
                     cell1.Colspan = 2
@@ -928,6 +928,9 @@ Partial Module global1
                         ' encoder exists for it, so the ".png" name does not fix the format.
                         ' iTextSharp's GetInstance detects the type from the file content.
                         img2.Save(img)
+                        img2.Dispose()
+                        pic.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = Nothing
 
@@ -958,6 +961,9 @@ Partial Module global1
                         pic.Image = System.Drawing.Image.FromStream(ms)
                         Dim img2 As System.Drawing.Image = pic.Image
                         img2.Save(img)
+                        img2.Dispose()
+                        pic.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = Nothing
 
