@@ -16,16 +16,16 @@ Partial Module global1
 		table.DefaultCell.BorderWidth = 0
 		Dim cell As PdfPCell
 		cell = New PdfPCell(New Phrase(ca, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK)))
-		cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_MIDDLE
+		cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
 		cell.Border = iTextSharp.text.Rectangle.TOP_BORDER
 		cell.BorderWidthTop = 0.05
-		cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
+		cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_MIDDLE
 		table.AddCell(cell)
 		cell = New PdfPCell(New Phrase(" ", FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK)))
-		cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_MIDDLE
+		cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
 		cell.Border = iTextSharp.text.Rectangle.TOP_BORDER
 		cell.BorderWidthTop = 0.05
-		cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
+		cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_MIDDLE
 		table.AddCell(cell)
 		Try
 			' Writes every row (0 to -1) at absolute x=20, y=20 on the current page; any failure
@@ -64,9 +64,8 @@ Partial Module global1
 							While InStr(EnrollmentNo, "\") > 0
 								EnrollmentNo = Replace(EnrollmentNo, EnrollmentNo.Substring(0, InStr(EnrollmentNo, "\")), "", 1, 1)
 							End While
-							' Drops the last four characters, so a three-letter extension is
-							' assumed: "12345.jpg" becomes "12345".
-							EnrollmentNo = EnrollmentNo.Substring(0, EnrollmentNo.Length - 4)
+							' Drops the extension, whatever its length: "12345.jpg" becomes "12345".
+							EnrollmentNo = Path.GetFileNameWithoutExtension(EnrollmentNo)
 
 							.Parameters.AddWithValue("@enrollmentno", EnrollmentNo)
 							.ExecuteNonQuery()
@@ -163,28 +162,29 @@ Partial Module global1
 	End Function
 	Sub readfromurl()
 
-		Dim reader As New XmlTextReader("http://localhost/api.xml")
-		' Stops the reader from fetching external DTDs or entities.
-		reader.XmlResolver = Nothing
-		While reader.Read()
-			Select Case reader.NodeType
-				Case XmlNodeType.Element
-					Console.Write("<" + reader.Name)
-					While reader.MoveToNextAttribute()
-						Console.Write(" " & reader.Name & "='" & reader.Value & "'")
-					End While
-					Console.Write(">")
-					Console.WriteLine(">")
-					Exit Select
-				Case XmlNodeType.Text
-					Console.WriteLine(reader.Value)
-					Exit Select
-				Case XmlNodeType.EndElement
-					Console.Write("</" + reader.Name)
-					Console.WriteLine(">")
-					Exit Select
-			End Select
-		End While
+		Using reader As New XmlTextReader("http://localhost/api.xml")
+			' Stops the reader from fetching external DTDs or entities.
+			reader.XmlResolver = Nothing
+			While reader.Read()
+				Select Case reader.NodeType
+					Case XmlNodeType.Element
+						Console.Write("<" + reader.Name)
+						While reader.MoveToNextAttribute()
+							Console.Write(" " & reader.Name & "='" & reader.Value & "'")
+						End While
+						Console.Write(">")
+						Console.WriteLine()
+						Exit Select
+					Case XmlNodeType.Text
+						Console.WriteLine(reader.Value)
+						Exit Select
+					Case XmlNodeType.EndElement
+						Console.Write("</" + reader.Name)
+						Console.WriteLine(">")
+						Exit Select
+				End Select
+			End While
+		End Using
 	End Sub
 	Public NotInheritable Class FTPSettings
 		''' <summary>

@@ -203,7 +203,7 @@ Public Class OutsideTests
         End Try
         Dim status = shown.ToString()
         For Each m In mobiles
-            Assert.Matches(m & "\s*</to>\s*<status>>\s*DELIVERED", status)
+            Assert.Matches(m & "\s*</to>\s*<status>\s*DELIVERED", status)
         Next
     End Sub
 
