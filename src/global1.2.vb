@@ -141,23 +141,23 @@ Partial Module global1
     End Function
     Public Sub clearpanel11()
         ' Controls.Remove detaches the control but does not dispose it.
-        For Each control As Control In Eform1.SplitContainer1.Panel1.Controls
-            Eform1.SplitContainer1.Panel1.Controls.Remove(control)
+        For i As Integer = Eform1.SplitContainer1.Panel1.Controls.Count - 1 To 0 Step -1
+            Eform1.SplitContainer1.Panel1.Controls.Remove(Eform1.SplitContainer1.Panel1.Controls(i))
         Next
     End Sub
     Public Sub clearpanel12()
-        For Each control As Control In Eform1.SplitContainer1.Panel2.Controls
-            Eform1.SplitContainer1.Panel2.Controls.Remove(control)
+        For i As Integer = Eform1.SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
+            Eform1.SplitContainer1.Panel2.Controls.Remove(Eform1.SplitContainer1.Panel2.Controls(i))
         Next
     End Sub
     Public Sub clearpanel21()
-        For Each control As Control In Eform1.SplitContainer2.Panel1.Controls
-            Eform1.SplitContainer2.Panel1.Controls.Remove(control)
+        For i As Integer = Eform1.SplitContainer2.Panel1.Controls.Count - 1 To 0 Step -1
+            Eform1.SplitContainer2.Panel1.Controls.Remove(Eform1.SplitContainer2.Panel1.Controls(i))
         Next
     End Sub
     Public Sub clearpanel22()
-        For Each control As Control In Eform1.SplitContainer2.Panel2.Controls
-            Eform1.SplitContainer2.Panel2.Controls.Remove(control)
+        For i As Integer = Eform1.SplitContainer2.Panel2.Controls.Count - 1 To 0 Step -1
+            Eform1.SplitContainer2.Panel2.Controls.Remove(Eform1.SplitContainer2.Panel2.Controls(i))
         Next
     End Sub
     Public Function enrcheck3N(ByVal spname) As DataTable
@@ -347,9 +347,9 @@ Partial Module global1
         Catch ex As Exception
             data.Columns.Add("desc", System.Type.GetType("System.String"))
             data.Rows.Add("Error " & ex.ToString)
-            Call CloseConnection(cmd.Connection)
         Finally
         End Try
+        Call CloseConnection(cmd.Connection)
         Return data
     End Function
     Public Function enrcheckRS(ByVal spname As Object, ByRef param() As Object) As DataTable
@@ -368,9 +368,9 @@ Partial Module global1
         Catch ex As Exception
             data.Columns.Add("desc", System.Type.GetType("System.String"))
             data.Rows.Add("Error " & ex.ToString)
-            Call CloseConnection(cmd.Connection)
         Finally
         End Try
+        Call CloseConnection(cmd.Connection)
         Return data
     End Function
     Public Function enrcheckRA(ByVal spname As Object, ByRef param() As Object) As DataTable
@@ -389,9 +389,9 @@ Partial Module global1
         Catch ex As Exception
             data.Columns.Add("desc", System.Type.GetType("System.String"))
             data.Rows.Add("Error " & ex.ToString)
-            Call CloseConnection(cmd.Connection)
         Finally
         End Try
+        Call CloseConnection(cmd.Connection)
         Return data
     End Function
 End Module
