@@ -37,6 +37,7 @@ Partial Module global1
             dt.Rows.Add("Error " & ex.ToString)
             CloseConnection(cmd.Connection)
         End Try
+        CloseConnection(cmd.Connection)
         Return dt
     End Function
 
@@ -58,6 +59,7 @@ Partial Module global1
             dt.Rows.Add("Error " & ex.ToString)
             CloseConnection(cmd.Connection)
         End Try
+        CloseConnection(cmd.Connection)
         Return dt
     End Function
 
@@ -79,6 +81,7 @@ Partial Module global1
             dt.Rows.Add("Error " & ex.ToString)
             CloseConnection(cmd.Connection)
         End Try
+        CloseConnection(cmd.Connection)
         Return dt
     End Function
 
@@ -101,6 +104,7 @@ Partial Module global1
             CloseConnection(cmd.Connection)
             cmd.Dispose()
         End Try
+        CloseConnection(cmd.Connection)
         Return dt
     End Function
 
