@@ -418,11 +418,12 @@ Partial Module global1
             End Try
 
 
-            ' Any exception from UnRar is discarded, so the user sees no message when unpacking
-            ' fails.
+            ' Any exception from UnRar is reported in a message box, so the user sees when
+            ' unpacking fails.
             Try
                 UnRar(from_backup_file, local_file)
             Catch ex As Exception
+                MsgBox("Unrar Error" + ex.ToString)
             End Try
 
         Catch ex As Exception
@@ -438,12 +439,14 @@ Partial Module global1
 
         Dim reqFTP As System.Net.FtpWebRequest = Nothing
         Dim ftpStream As System.IO.Stream = Nothing
+        Dim outputStream As System.IO.FileStream = Nothing
+        Dim response As System.Net.FtpWebResponse = Nothing
 
         Try
 
             ' FileMode.Create truncates an existing file of the same name. filePath from
             ' GetTempPath already ends in a backslash, and Windows accepts the doubled separator.
-            Dim outputStream As New System.IO.FileStream(filePath + "\" + fileName, System.IO.FileMode.Create)
+            outputStream = New System.IO.FileStream(filePath + "\" + fileName, System.IO.FileMode.Create)
 
             ' fileName serves both as the path under the FTP root and as the local file name.
             reqFTP = CType(System.Net.FtpWebRequest.Create(New System.Uri("ftp://" + FTPSettings.IP + "/" + fileName)), System.Net.FtpWebRequest)
@@ -454,7 +457,7 @@ Partial Module global1
             reqFTP.UseBinary = True
             reqFTP.Credentials = New System.Net.NetworkCredential(FTPSettings.UserID, FTPSettings.Password)
 
-            Dim response As System.Net.FtpWebResponse = CType(reqFTP.GetResponse(), System.Net.FtpWebResponse)
+            response = CType(reqFTP.GetResponse(), System.Net.FtpWebResponse)
             ftpStream = response.GetResponseStream()
             Dim cl As Long = response.ContentLength
             Dim bufferSize As Integer = 2048
@@ -477,6 +480,12 @@ Partial Module global1
             If Not ftpStream Is Nothing Then
                 ftpStream.Close()
                 ftpStream.Dispose()
+            End If
+            If Not outputStream Is Nothing Then
+                outputStream.Close()
+            End If
+            If Not response Is Nothing Then
+                response.Close()
             End If
 
             ' Only the message text is kept. The original exception type and stack trace do not
