@@ -72,6 +72,11 @@ Partial Module global1
             ' data, so it is shown and the sub ends.
             If InStr(prdt.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(prdt.Rows(0).Item(0).ToString)
+                Try
+                    doc.Close()
+                Catch ex As Exception
+                End Try
+                st.Close()
                 Exit Sub
             Else
                 strycode = prdt.Rows(0).Item(0).ToString
@@ -108,6 +113,8 @@ Partial Module global1
         Try
             doc.Close()
         Catch ex As Exception
+            MsgBox(ex.ToString)
+            Exit Sub
         End Try
         Dim p As Process = New Process()
         ' Setting the PDF path as FileName opens it in the program associated with .pdf files.
