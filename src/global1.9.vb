@@ -152,9 +152,9 @@ Partial Module global1
             phrase = New iTextSharp.text.Phrase(10, "                Received with thanks from Mr./Ms.", FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             phrase.Add(New Chunk(name.ToString, ft))
             phrase.Add(New Chunk(" Enrollment Number (", ft1))
-            ' The text uses current_eno, not the eno parameter, and so does the instrument lookup
-            ' further down. It must be set before the call, because ToString on Nothing throws.
-            phrase.Add(New Chunk(current_eno.ToString, ft))
+            ' The text uses the eno parameter, and so does the instrument lookup further down. It
+            ' must not be Nothing, because ToString on Nothing throws.
+            phrase.Add(New Chunk(eno.ToString, ft))
             phrase.Add(New Chunk("), S/o Mr/Ms.", ft1))
             phrase.Add(New Chunk(fname.ToString, ft))
             phrase.Add(New Chunk(" a sum of Rs. ", ft1))
@@ -212,7 +212,7 @@ Partial Module global1
             ReDim prm(1)
             prm(0) = New SqlParameter("@eno", SqlDbType.NVarChar, 20)
             prm(0).Direction = ParameterDirection.Input
-            prm(0).Value = current_eno
+            prm(0).Value = eno
             prm(1) = New SqlParameter("@insid", SqlDbType.NVarChar, 200)
             prm(1).Direction = ParameterDirection.Input
             prm(1).Value = ins
@@ -349,6 +349,9 @@ Partial Module global1
                     ' so this ".png" file may hold other image bytes. iTextSharp's GetInstance
                     ' detects the format from the file header, not the extension.
                     bmp.Save(ln)
+                    bmp.Dispose()
+                    pic.Dispose()
+                    ms.Dispose()
                 End If
                 Dim logo1 As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(ln)
                 ' The logo is drawn at 30% of its natural size, so an image 200 units wide ends up
@@ -376,6 +379,9 @@ Partial Module global1
                     pic.Image = System.Drawing.Image.FromStream(ms)
                     Dim bmp As System.Drawing.Image = pic.Image
                     bmp.Save(ln)
+                    bmp.Dispose()
+                    pic.Dispose()
+                    ms.Dispose()
                 End If
                 Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(ln)
                 logo.ScalePercent(30)
@@ -399,6 +405,9 @@ Partial Module global1
                     pic.Image = System.Drawing.Image.FromStream(ms)
                     Dim bmp As System.Drawing.Image = pic.Image
                     bmp.Save(ln)
+                    bmp.Dispose()
+                    pic.Dispose()
+                    ms.Dispose()
                 End If
                 Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(ln)
                 logo.ScalePercent(30)
@@ -422,6 +431,9 @@ Partial Module global1
                     pic.Image = System.Drawing.Image.FromStream(ms)
                     Dim bmp As System.Drawing.Image = pic.Image
                     bmp.Save(ln)
+                    bmp.Dispose()
+                    pic.Dispose()
+                    ms.Dispose()
                 End If
                 Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(ln)
                 logo.ScalePercent(30)
@@ -445,6 +457,9 @@ Partial Module global1
                     pic.Image = System.Drawing.Image.FromStream(ms)
                     Dim bmp As System.Drawing.Image = pic.Image
                     bmp.Save(ln)
+                    bmp.Dispose()
+                    pic.Dispose()
+                    ms.Dispose()
                 End If
                 Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(ln)
                 logo.ScalePercent(30)
