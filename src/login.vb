@@ -86,7 +86,7 @@ Public Class login
 
                     key = Registry.LocalMachine.OpenSubKey("Software\Sovereign")
                     Dim gty As Object
-                    gty = key.GetValue("Centre")
+                    If key IsNot Nothing Then gty = key.GetValue("Centre")
 
                     If Err.Number <> 0 Then
                         gty = ""
@@ -96,7 +96,9 @@ Public Class login
                     If gty <> "" Then
                         cmd.Parameters.Clear()
                         STRNO = key.GetValue("strno")
-                        If Not IsNumeric(STRNO.ToString().Substring(0, 2)) Then
+                        Dim strnoText As String = If(STRNO Is Nothing, "", STRNO.ToString())
+                        If strnoText.Length < 2 OrElse Not IsNumeric(strnoText.Substring(0, 2)) Then
+                            key.Close()
                             Try
                                 key = Registry.LocalMachine.OpenSubKey("Software\Sovereign", True)
                             Catch ex As Exception
@@ -114,11 +116,13 @@ Public Class login
                                 STRNO = key.GetValue("strno")
                             Else
                                 MsgBox("Error in getting GSTR number")
+                                key.Close()
                                 Exit Sub
                             End If
                         End If
                         DEFAULTRCCODE = gty
                     End If
+                    If key IsNot Nothing Then key.Close()
 
                     If DEFAULTRCCODE = "" Then
                         MsgBox("Unable to find proper installation of Sovereing.")
@@ -341,7 +345,7 @@ Public Class login
             key = Registry.LocalMachine.OpenSubKey("Software\Sovereign")
             Dim gty As String
             gty = ""
-            gty = key.GetValue("Centre")
+            If key IsNot Nothing Then gty = key.GetValue("Centre")
 
             If Err.Number <> 0 And gty <> "61" And gty <> "30" Then
                 gty = ""
@@ -351,7 +355,9 @@ Public Class login
             If gty <> "" Then
                 cmd.Parameters.Clear()
                 STRNO = key.GetValue("strno")
-                If Not IsNumeric(STRNO.ToString().Substring(0, 2)) Then
+                Dim strnoText As String = If(STRNO Is Nothing, "", STRNO.ToString())
+                If strnoText.Length < 2 OrElse Not IsNumeric(strnoText.Substring(0, 2)) Then
+                    key.Close()
                     Try
                         key = Registry.LocalMachine.OpenSubKey("Software\Sovereign", True)
                     Catch ex As Exception
@@ -369,11 +375,13 @@ Public Class login
                         STRNO = key.GetValue("strno")
                     Else
                         MsgBox("Error in getting GSTR number")
+                        key.Close()
                         Exit Sub
                     End If
                 End If
                 DEFAULTRCCODE = gty
             End If
+            If key IsNot Nothing Then key.Close()
 
             If DEFAULTRCCODE = "" Then
                 MsgBox("Unable to find proper installation of Sovereign2012, please open a ticket.")
