@@ -64,7 +64,7 @@ Public Class mreg
                 MsgBox(ds.Rows(0).Item(0).ToString)
             End If
         Else
-            MsgBox(ds.Rows(0).Item(0).ToString)
+            MsgBox("No record found")
 
         End If
     End Sub
