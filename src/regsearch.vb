@@ -83,7 +83,7 @@ Public Class regsearch
 
     Private Sub B_first_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_first.Click
         clearval()
-        If totcount > 0 Then
+        If dtr.Rows.Count > 0 Then
             currentcount = 0
             showval(currentcount)
             Lcurrent.Text = "Current Record " & (currentcount + 1).ToString
@@ -91,8 +91,8 @@ Public Class regsearch
     End Sub
 
     Private Sub B_previous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_previous.Click
-        clearval()
         If currentcount > 0 Then
+            clearval()
             currentcount = currentcount - 1
             showval(currentcount)
             Lcurrent.Text = "Current Record " & (currentcount + 1).ToString
@@ -102,9 +102,9 @@ Public Class regsearch
     End Sub
 
     Private Sub B_next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_next.Click
-        clearval()
         ' Stops at totcount, so the index never passes the last row.
         If currentcount >= 0 And currentcount < totcount Then
+            clearval()
             currentcount = currentcount + 1
             showval(currentcount)
             Lcurrent.Text = "Current Record " & (currentcount + 1).ToString
@@ -115,7 +115,7 @@ Public Class regsearch
 
     Private Sub B_last_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_last.Click
         clearval()
-        If totcount > 0 Then
+        If dtr.Rows.Count > 0 Then
             currentcount = totcount
             showval(currentcount)
             Lcurrent.Text = "Current Record " & (currentcount + 1).ToString
