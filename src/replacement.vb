@@ -550,8 +550,10 @@ Public Class replacement
                 sqlpl(10).Direction = ParameterDirection.Input
                 If Me.dgschol.Item(7, adjacc).Value = Nothing Then
                     sqlpl(10).Value = System.DBNull.Value
+                ElseIf IsDate(Me.dgschol.Item(7, adjacc).Value) Then
+                    sqlpl(10).Value = Convert.ToDateTime(Me.dgschol.Item(7, adjacc).Value.ToString).ToString("yyyy-MM-dd")
                 Else
-                    sqlpl(10).Value = Convert.ToDateTime(Me.dgschol.Item(3, adjacc).Value.ToString).ToString("yyyy-MM-dd")
+                    sqlpl(10).Value = Me.dgschol.Item(7, adjacc).Value
                 End If
                 sqlpl(11) = New SqlClient.SqlParameter("@clubid", SqlDbType.VarChar, 50)
                 sqlpl(11).Direction = ParameterDirection.Input
