@@ -20,7 +20,7 @@ Public Class replacement2
     Public Shared neft_date As Date
     Dim pagecnt = 0
     Dim fpath As Object = ""
-    Dim mins = 0
+    Dim delfail As Boolean = False
 
     ''' <summary>
     ''' Builds the 16 grid columns, fills the bank list from sp_getbank, copies the ticked dues from
@@ -311,7 +311,6 @@ Public Class replacement2
                 lstat3.Text = "Total amount collected " + x.ToString
             Case 6   ''mode
                 If dgschol1(6, rowval).Value = "Prepaid" Then
-                    mins = 1
                     Dim parampp(1) As SqlParameter
                     parampp(0) = New SqlParameter("@eno", SqlDbType.VarChar, 20)
                     parampp(0).Direction = ParameterDirection.Input
@@ -375,11 +374,9 @@ Public Class replacement2
                     nt.Dock = DockStyle.Fill
                     nt.Show()
                 Else
-                    ' mins is one flag for the whole form, not per row. After any Prepaid lookup,
-                    ' the next change on any row to another mode clears that row's amount, date,
-                    ' number, bank and split id.
-                    If mins = 1 Then
-                        mins = 0
+                    ' A row whose cells were locked by a Prepaid lookup has its amount, date,
+                    ' number, bank and split id cleared when it changes to another mode.
+                    If dgschol1(5, rowval).ReadOnly Then
                         dgschol1(5, rowval).Value = Nothing ''amt entered on inst
                         dgschol1(7, rowval).Value = Nothing ''date 
                         dgschol1(8, rowval).Value = Nothing ''ins _no
@@ -435,6 +432,7 @@ Public Class replacement2
         ' checkvalidity lets each single row differ by up to 5.
         If ts <> ti Then
             MsgBox("Amount mismatch, Can't Proceed.")
+            Button2.Enabled = True
             Exit Sub
 
         End If
@@ -445,6 +443,7 @@ Public Class replacement2
         arr = checkvalidity()
         If arr <> "0" Then
             MsgBox(arr)
+            Button2.Enabled = True
             Exit Sub
         End If
         arr = checkvalidity2()
@@ -453,25 +452,28 @@ Public Class replacement2
         Select Case arr
             Case 0
             Case 1
-                MsgBox("DD/CDC can't be for future date.") : Exit Sub
+                MsgBox("DD/CDC can't be for future date.") : Button2.Enabled = True : Exit Sub
             Case 2
-                MsgBox("DD/CDC can't be older than 60 days.") : Exit Sub
+                MsgBox("DD/CDC can't be older than 60 days.") : Button2.Enabled = True : Exit Sub
             Case 3
-                MsgBox("PDC can't be for older date.") : Exit Sub
+                MsgBox("PDC can't be for older date.") : Button2.Enabled = True : Exit Sub
             Case 4
-                MsgBox("PDC can't be prior than 4 years.") : Exit Sub
+                MsgBox("PDC can't be prior than 4 years.") : Button2.Enabled = True : Exit Sub
             Case 5
-                MsgBox("Mode is not recognisable.") : Exit Sub
+                MsgBox("Mode is not recognisable.") : Button2.Enabled = True : Exit Sub
         End Select
 
         Try
             ' Stored payments for current_eno are removed before the rows are inserted again.
-            ' deletepaymentsn only shows an error row and returns nothing, so the save below runs
-            ' whether or not the delete reported an error.
+            ' If the delete reports an error, deletepaymentsn sets delfail and the save below is
+            ' not run.
+            delfail = False
             deletepaymentsn()
+            If delfail Then Button2.Enabled = True : Exit Sub
             Dim ps As String = savepaymentsn()
             If ps <> "" Then
                 MsgBox(ps)
+                Button2.Enabled = True
                 Exit Sub
             End If
             MsgBox("Successfully Replaced! " + vbCrLf + "Check VIEW - REPLACEMENTS for acknowledgements" + vbCrLf + "For Elnotor replacements, acknowledgements will be available under ELNOTOR – REPLACEMENT ACK")
@@ -486,8 +488,8 @@ Public Class replacement2
     End Sub
 
     ''' <summary>
-    ''' Any first result cell containing "Error" is shown to the user, but nothing is returned to
-    ''' the caller.
+    ''' Any first result cell containing "Error" is shown to the user and sets delfail for the
+    ''' caller.
     ''' </summary>
     Private Sub deletepaymentsn()
 
@@ -501,6 +503,7 @@ Public Class replacement2
         If dtdpkn.Rows.Count > 0 Then
             If InStr(dtdpkn.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(dtdpkn.Rows(0).Item(0).ToString)
+                delfail = True
                 Exit Sub
             Else
 
@@ -694,7 +697,7 @@ Public Class replacement2
                 Select Case c
                     Case 5 'Amt entered on Inst
                         trow = 0
-                        If IsDBNull(dgschol1.Item(5, i).Value) Or dgschol1.Item(5, i).Value.ToString = "" Then
+                        If IsDBNull(dgschol1.Item(5, i).Value) OrElse Convert.ToString(dgschol1.Item(5, i).Value) = "" Then
                             trow = trow + 1
                         End If
                         ' The amount must be within 5 of Fee + Tax in either direction. For 1000,
@@ -751,10 +754,10 @@ Public Class replacement2
                         End If
                     Case 7
                         trow = 0
-                        If IsDBNull(dgschol1.Item(7, i).Value) Or dgschol1.Item(7, i).Value = "" Then
+                        If IsDBNull(dgschol1.Item(7, i).Value) OrElse dgschol1.Item(7, i).Value = "" Then
                             trow = trow + 1
                         End If
-                        If dgschol1.Item(7, i).Value.ToString <> "" Then
+                        If Convert.ToString(dgschol1.Item(7, i).Value) <> "" Then
 
                             If Not IsDate(dgschol1.Item(7, i).Value) Then
 
@@ -772,14 +775,15 @@ Public Class replacement2
                         End If
                     Case 8
                         trow = 0
-                        If IsDBNull(dgschol1.Item(8, i).Value) Or dgschol1.Item(8, i).Value.ToString = "" Then
+                        If IsDBNull(dgschol1.Item(8, i).Value) Or Convert.ToString(dgschol1.Item(8, i).Value) = "" Then
                             trow = trow + 1
 
                         End If
-                        If dgschol1.Item(8, i).Value.ToString <> "" Then
+                        If Convert.ToString(dgschol1.Item(8, i).Value) <> "" Then
                             ' The instrument number is made exactly six characters: "12345678"
-                            ' keeps "345678", and "123" becomes "000123". Only a value that is
-                            ' already six characters long is checked to be numeric.
+                            ' keeps "345678", and "123" becomes "000123". A value that is not
+                            ' numeric fails, whatever its length.
+                            If Not IsNumeric(dgschol1.Item(8, i).Value.ToString) Then trow = trow + 1
                             If Len(dgschol1.Item(8, i).Value.ToString) > 6 Then
                                 Dim len1 = Len(dgschol1.Item(8, i).Value.ToString)
                                 dgschol1.Item(8, i).Value = dgschol1.Item(8, i).Value.ToString.Substring(len1 - 6)
