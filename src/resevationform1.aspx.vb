@@ -155,6 +155,10 @@ Partial Public Class enrscr1
         End If
 
 
+        If (ds_enr.Rows.Count = 0) Then
+            Exit Sub
+        End If
+
         param(0) = New SqlParameter()
         param(0) = New SqlParameter("@sc", SqlDbType.NVarChar, 20)
         param(0).Direction = ParameterDirection.Input
@@ -308,10 +312,12 @@ Partial Public Class enrscr1
             sqlcmd1.Connection = OpenConnection()
             Dim fileData1() As Byte = Nothing
             Dim img1 As System.Drawing.Image
+            Dim photoQueryFailed As Boolean = False
             Try
                 ' A failed query leaves fileData1 Nothing, which leads to the fallback photo.
                 fileData1 = sqlcmd1.ExecuteScalar
             Catch ex As Exception
+                photoQueryFailed = True
             End Try
             If fileData1 IsNot Nothing Then
                 Dim ms As New MemoryStream(fileData1, 0, fileData1.Length)
@@ -354,14 +360,14 @@ Partial Public Class enrscr1
                 End Try
             Else
                 ' The fallback photo of user 'dummy' is saved under this student's regno. Later
-                ' prints then reuse it as the cached photo.
+                ' prints then reuse it as the cached photo, unless the student's query failed.
                 sqlcmd1 = New SqlCommand("select photo from  userpersonaldetails where  username='dummy'", sqlConn)
                 sqlcmd1.Connection = OpenConnection()
                 fileData1 = Nothing
                 Try
                     fileData1 = sqlcmd1.ExecuteScalar
-                    ' Any failure here, including no row for 'dummy', is swallowed by the outer
-                    ' Catch.
+                    ' Any failure here, including no row for 'dummy', is handled by the outer
+                    ' Catch, which adds the grid without a photo.
                     Dim ms As New MemoryStream(fileData1, 0, fileData1.Length)
 
                     Try
@@ -373,6 +379,7 @@ Partial Public Class enrscr1
                         photoPath = Replace(photoPath, "file:\", "")
                         Dim enrphoto As Object
                         enrphoto = photoPath & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
+                        If photoQueryFailed Then enrphoto = photoPath & IO.Path.DirectorySeparatorChar & "dummy.jpg"
 
                         img1.Save(enrphoto)
                         Dim img2 = iTextSharp.text.Image.GetInstance(enrphoto)
@@ -398,7 +405,10 @@ Partial Public Class enrscr1
                         End If
                     End Try
                 Catch ex As Exception
-
+                    whole.DefaultCell.Border = Rectangle.NO_BORDER
+                    whole.DefaultCell.BorderWidth = 0
+                    whole.AddCell(x)
+                    whole.AddCell("")
                 End Try
 
             End If
@@ -423,8 +433,8 @@ Partial Public Class enrscr1
             whole.AddCell(tmain)
         End If
 
-        ' whole holds cells only when one photo branch completes. Otherwise the grid and photo are
-        ' both absent from the page.
+        ' whole holds the grid and photo when one photo branch completes. When the fallback photo
+        ' fails, it holds the grid alone.
         doc1.Add(whole)
         ' The title and Part 1 band were already added, so clearing the rows frees the table for
         ' the next band.
