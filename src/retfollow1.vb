@@ -2,10 +2,10 @@ Imports System.Data.SqlClient
 Public Class retfollow1
     Dim dtx As DataTable
     ''' <summary>
-    ''' Both counters are Int16. A table with more than 32768 rows overflows when totcount is
-    ''' assigned on load.
+    ''' Both counters are Integer, so they can hold the last row index of any table loaded
+    ''' here.
     ''' </summary>
-    Dim totcount, currentcount As Int16
+    Dim totcount, currentcount As Integer
     Private Sub retfollow1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' With no rows the navigation buttons stay disabled, because loaddetails reads row cr
         ' directly and has nothing to read.
