@@ -93,7 +93,7 @@ Partial Class showwallet
         '
         Me.Label11.Font = New System.Drawing.Font("Calibri", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label11.ForeColor = System.Drawing.Color.Green
-        Me.Label11.Location = New System.Drawing.Point(12, 106)
+        Me.Label11.Location = New System.Drawing.Point(12, 133)
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(103, 17)
         Me.Label11.TabIndex = 184
@@ -144,7 +144,7 @@ Partial Class showwallet
         '
         Me.Label3.Font = New System.Drawing.Font("Calibri", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.ForeColor = System.Drawing.Color.Green
-        Me.Label3.Location = New System.Drawing.Point(12, 133)
+        Me.Label3.Location = New System.Drawing.Point(12, 106)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(104, 17)
         Me.Label3.TabIndex = 181
