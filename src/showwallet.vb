@@ -14,11 +14,12 @@ Public Class showwallet
 
         Try
             With global1.dg
+                ' Parsed with the current culture before any column is written; if parsing fails,
+                ' the Catch reports it and leaves the dialog open.
+                Dim insdate As String = Convert.ToDateTime(tinsdate.Text).ToString("yyyy-MM-dd")
                 .Item(5, global1.REPORTNUMBER).Value = treq.Text
                 .Item(6, global1.REPORTNUMBER).Value = "Wallet"
-                ' Parsed with the current culture; if parsing fails, the Catch leaves the dialog
-                ' open with columns 5 and 6 already written.
-                .Item(7, global1.REPORTNUMBER).Value = Convert.ToDateTime(tinsdate.Text).ToString("yyyy-MM-dd")
+                .Item(7, global1.REPORTNUMBER).Value = insdate
                 .Item(8, global1.REPORTNUMBER).Value = twc.Text
                 .Item(10, global1.REPORTNUMBER).Value = "Local"
 
@@ -31,6 +32,7 @@ Public Class showwallet
                 Me.Close()
             End With
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
