@@ -55,8 +55,6 @@ Public Class strcoll
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim msg As String
-        Dim dt As DataTable
-        Dim prm(0) As SqlParameter
         Dim sdate As String = ""
         If tdate.Text <> "" Then
             Try
@@ -92,20 +90,6 @@ Public Class strcoll
                 Exit Sub
             End If
 
-            prm(0) = New SqlParameter("@eno", SqlDbType.VarChar, 25)
-            prm(0).Direction = ParameterDirection.Input
-            prm(0).Value = current_eno
-            dt = New DataTable
-            ' This runs before savepaymentsn, so the insert always follows it. If it returns a row
-            ' containing "Error", nothing is saved.
-            dt = enrcheck("sp_deletepaymentsn", prm)
-            If dt.Rows.Count > 0 Then
-                If InStr(dt.Rows(0)(0).ToString(), "Error") > 0 Then
-                    MsgBox(dt.Rows(0)(0).ToString())
-                    Exit Sub
-                End If
-            End If
-
             msg = savepaymentsn()
             If msg <> "" Then
                 MsgBox(msg)
@@ -127,7 +111,7 @@ Public Class strcoll
         Dim pp(0) As SqlParameter
         Dim dt As DataTable
         Dim pr(10) As SqlParameter
-        If tdate.Text <> "ddMMyyyy" Then
+        If tdate.Text <> "" Then
             Try
                 Dim tidate As DateTime = DateTime.ParseExact(Trim(tdate.Text), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
                 Dim mydate As DateTime = Convert.ToDateTime(tidate)
@@ -183,6 +167,22 @@ Public Class strcoll
 
         If Trim(tamt.Text) = "" Then
             msg = "Please enter the amount"
+        End If
+
+        If msg = "" Then
+            Dim prd(0) As SqlParameter
+            prd(0) = New SqlParameter("@eno", SqlDbType.VarChar, 25)
+            prd(0).Direction = ParameterDirection.Input
+            prd(0).Value = current_eno
+            dt = New DataTable
+            ' This runs only after all checks pass, so the insert always follows it. If it returns
+            ' a row containing "Error", nothing is saved.
+            dt = enrcheck("sp_deletepaymentsn", prd)
+            If dt.Rows.Count > 0 Then
+                If InStr(dt.Rows(0)(0).ToString(), "Error") > 0 Then
+                    msg = dt.Rows(0)(0).ToString()
+                End If
+            End If
         End If
 
         If msg = "" Then
@@ -267,8 +267,9 @@ Public Class strcoll
                     dt = enrcheck("spn_strdetail2n", prm)
                 End If
 
+                tbal.Text = ""
                 If dt.Rows.Count > 0 Then
-                    ' A zero, negative or non-numeric result leaves the balance already shown.
+                    ' A zero, negative or non-numeric result leaves the balance empty.
                     If Val(dt.Rows(0)(0).ToString()) > 0 Then
                         tbal.Text = dt.Rows(0)(0).ToString()
                     End If
