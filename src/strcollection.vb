@@ -92,9 +92,9 @@ Public Class strcollection
             ' they are skipped.
             If (dgschol.Item(0, i).Value = True) Then
                 valcount = valcount + 1
-                ' A rate of 0 means no rate has been seen yet, so the first nonzero rate becomes
-                ' the reference and later rows are compared against it.
-                If rate_ = 0 Then
+                ' The first ticked row's rate becomes the reference and later rows are compared
+                ' against it.
+                If valcount = 1 Then
                     rate_ = dgschol.Item(3, i).Value
                 Else
                     If rate_ <> dgschol.Item(3, i).Value Then
@@ -119,9 +119,8 @@ Public Class strcollection
             MsgBox("Please select multiple instruments to merge / instruments of same tax rate to merge / instruments belonging to same company to merge.")
             Exit Sub
         End If
-        ' Amounts are summed into an Int16, so the total is a whole number and must stay within
-        ' 32767.
-        Dim sum4 As Int16
+        ' Amounts are summed into a Double, so fractions are kept in the total.
+        Dim sum4 As Double
         ' Starts ten years ahead so that any earlier ticked date replaces it. The merged row takes
         ' the earliest date.
         Dim dateview1 As Date = DateAdd(DateInterval.Year, 10, Today)
@@ -169,7 +168,7 @@ Public Class strcollection
         Dim valcount As Integer = 0
         Dim valcount1 As Integer = 0
         Dim rate_ As Double = 0.0
-        Dim sum4 As Int16
+        Dim sum4 As Double
         sum4 = 0
         Dim dateview1 As Date = DateAdd(DateInterval.Year, 10, Today)
         cmb1.Items.Clear()
@@ -183,7 +182,7 @@ Public Class strcollection
                 If dateview1 > dgschol.Item(1, i).Value Then
                     dateview1 = dgschol.Item(1, i).Value
                 End If
-                If rate_ = 0 Then
+                If valcount = 1 Then
                     rate_ = dgschol.Item(3, i).Value
                 Else
                     If rate_ <> dgschol.Item(3, i).Value Then
