@@ -144,6 +144,7 @@ Public Class strcollection2
 
             If InStr(dtbank.Rows(0)(0).ToString(), "Error") > 0 Then
                 MsgBox(dtbank.Rows(0)(0).ToString())
+                Button2.Enabled = False
 
                 ' Leaves Load before column 9 onward and the data row are added.
                 Exit Sub
@@ -574,7 +575,7 @@ Public Class strcollection2
                         cerror = 0
                         ' A cell never edited holds Nothing, which compares equal to "" under late
                         ' binding, so an empty amount is reported here.
-                        If Not IsDBNull(dgschol1.Item(5, i).Value) And (dgschol1.Item(5, i).Value) <> "" Then
+                        If Not IsDBNull(dgschol1.Item(5, i).Value) AndAlso (dgschol1.Item(5, i).Value) <> "" Then
 
                             ' The entered amount may differ from the due amount in column 1 by at
                             ' most 5 either way. With 1000 due, 995 to 1005 pass and 994 or 1006
@@ -611,7 +612,7 @@ Public Class strcollection2
                         cerror = 0
 
 
-                        If Not IsDBNull(dgschol1.Item(6, i).Value) And (dgschol1.Item(6, i).Value) <> "" Then
+                        If Not IsDBNull(dgschol1.Item(6, i).Value) AndAlso (dgschol1.Item(6, i).Value) <> "" Then
 
 
                             ' Column 2 is always "PDC" on this form, so only the last ElseIf
@@ -664,7 +665,7 @@ Public Class strcollection2
                         cerror = 0
 
 
-                        If Not IsDBNull(dgschol1.Item(7, i).Value) And (dgschol1.Item(7, i).Value) <> "" Then
+                        If Not IsDBNull(dgschol1.Item(7, i).Value) AndAlso (dgschol1.Item(7, i).Value) <> "" Then
 
 
 
@@ -713,6 +714,7 @@ Public Class strcollection2
                                     Dim lenpos As Integer = Len(dgschol1.Item(8, i).Value.ToString())
 
                                     dgschol1.Item(8, i).Value = dgschol1.Item(8, i).Value.ToString().Substring(lenpos - 6)
+                                    If Not IsNumeric(dgschol1.Item(8, i).Value.ToString()) Then cerror += 1
 
                                 Else
 
