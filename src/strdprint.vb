@@ -59,8 +59,9 @@ Partial Public Class strdprint
         ' All three choices are required; otherwise the click does nothing.
         If cmbbatch.Text <> "" And cmbcentre.Text <> "" And cmbclass.Text <> "" Then
 
+            Dim Report As Strd = Nothing
             Try
-                Dim Report As New Strd
+                Report = New Strd
                 Report.Refresh()
                 Report.DataSourceConnections.Item(0).SetConnection(IP, DB1, USER1, PASS1)
                 Report.RecordSelectionFormula = "{strdt1.studycentre} = '" + cmbcentre.Text.Substring(0, 2) + "' and {strdt1.batchcode} ='" + cmbbatch.Text + "'"
@@ -91,8 +92,14 @@ Partial Public Class strdprint
                 p1.Start()
 
             Catch ex As Exception
-                MsgBox("Report Error / Not Installed. " + "Please Install correct verion of Crystral Report from http://www.downloads-portal.example/downloads/CRpt/Creport_32.rar")
+                MsgBox("Report Error / Not Installed. " + ex.Message + " " + "Please Install correct verion of Crystral Report from http://www.downloads-portal.example/downloads/CRpt/Creport_32.rar")
                 Exit Sub
+            Finally
+                Me.Cursor = Cursors.Default
+                If Report IsNot Nothing Then
+                    Report.Close()
+                    Report.Dispose()
+                End If
             End Try
 
 
