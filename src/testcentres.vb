@@ -43,6 +43,7 @@ Public Class testcentres
             System.Diagnostics.Process.Start(filen)
         Catch ex As Exception
             error_info = "Error"
+            MessageBox.Show(ex.Message, error_info, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
