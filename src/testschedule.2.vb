@@ -65,7 +65,7 @@ Partial Public Class testschedule
                             Case 1, 3, 4, 5, 6, 7, 8, 9, 10, 11
                                 ' Column 12 sums columns 3–11 and column 13 is column 1 minus that
                                 ' sum, e.g. 40 - 35 = 5, shown green.
-                                board.Item(12, totstrgth).Value = Val(board.Item(3, totstrgth).Value) + Val(board.Item(4, totstrgth).Value) + Val(board.Item(5, totstrgth).Value) + Val(board.Item(6, totstrgth).Value) + Val(board.Item(7, totstrgth).Value) + Val(board.Item(8, totstrgth).Value) + Val(board.Item(9, totstrgth).Value) + Val(board.Item(10, totstrgth).Value + Val(board.Item(11, totstrgth).Value))
+                                board.Item(12, totstrgth).Value = Val(board.Item(3, totstrgth).Value) + Val(board.Item(4, totstrgth).Value) + Val(board.Item(5, totstrgth).Value) + Val(board.Item(6, totstrgth).Value) + Val(board.Item(7, totstrgth).Value) + Val(board.Item(8, totstrgth).Value) + Val(board.Item(9, totstrgth).Value) + Val(board.Item(10, totstrgth).Value) + Val(board.Item(11, totstrgth).Value)
                                 board.Item(13, totstrgth).Value = Val(board.Item(1, totstrgth).Value) - Val(board.Item(12, totstrgth).Value)
                                 If Val(board.Item(13, totstrgth).Value) > 0 Then
                                     board.Item(13, totstrgth).Style.ForeColor = Color.Green
@@ -93,6 +93,8 @@ Partial Public Class testschedule
                                     Else
                                         board.Item((enrstudk - 1), totstrgth).Style.ForeColor = Color.Red
                                     End If
+                                    ' Status column 10 holds the row 2 total of columns 1–9.
+                                    dgstatus.Item(10, 2).Value = Val(dgstatus.Item(1, 2).Value) + Val(dgstatus.Item(2, 2).Value) + Val(dgstatus.Item(3, 2).Value) + Val(dgstatus.Item(4, 2).Value) + Val(dgstatus.Item(5, 2).Value) + Val(dgstatus.Item(6, 2).Value) + Val(dgstatus.Item(7, 2).Value) + Val(dgstatus.Item(8, 2).Value) + Val(dgstatus.Item(9, 2).Value)
                                     ' Status row 3 is the remainder: row 0 minus rows 1 and 2, for
                                     ' every column from 1.
                                     For x = 1 To dgstatus.Columns.Count - 1
@@ -100,8 +102,6 @@ Partial Public Class testschedule
                                         dgstatus.Item(x, 3).Value = Val(dgstatus.Item(x, 0).Value) - (Val(dgstatus.Item(x, 1).Value) + Val(dgstatus.Item(x, 2).Value))
 
                                     Next
-                                    ' Status column 10 holds the row 2 total of columns 1–9.
-                                    dgstatus.Item(10, 2).Value = Val(dgstatus.Item(1, 2).Value) + Val(dgstatus.Item(2, 2).Value) + Val(dgstatus.Item(3, 2).Value) + Val(dgstatus.Item(4, 2).Value) + Val(dgstatus.Item(5, 2).Value) + Val(dgstatus.Item(6, 2).Value) + Val(dgstatus.Item(7, 2).Value) + Val(dgstatus.Item(8, 2).Value) + Val(dgstatus.Item(9, 2).Value)
 
                                 End If
                         End Select
