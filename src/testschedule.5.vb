@@ -21,7 +21,7 @@ Partial Public Class testschedule
                 ' Digits and non-digits are split apart wherever they occur. The prefix is every
                 ' non-digit character and len1 is the digit count, so "AB0123" gives prefix "AB",
                 ' number 123 and width 4.
-                roll1 = Int32.Parse(System.Text.RegularExpressions.Regex.Replace(Me.board(16, d).Value.ToString, "[^\d]", ""))
+                Int32.TryParse(System.Text.RegularExpressions.Regex.Replace(Me.board(16, d).Value.ToString, "[^\d]", ""), roll1)
                 strrno1 = System.Text.RegularExpressions.Regex.Replace(Me.board(16, d).Value.ToString, "[\d]", "")
                 len1 = len1 - strrno1.ToString.Length
             End If
@@ -29,7 +29,7 @@ Partial Public Class testschedule
         If IsNothing(Me.board(17, d).Value) = False Then
             If Me.board(17, d).Value <> "" Then
                 len2 = Me.board(17, d).Value.ToString.Length
-                roll2 = Int32.Parse(System.Text.RegularExpressions.Regex.Replace(Me.board(17, d).Value.ToString, "[^\d]", ""))
+                Int32.TryParse(System.Text.RegularExpressions.Regex.Replace(Me.board(17, d).Value.ToString, "[^\d]", ""), roll2)
                 strrno2 = System.Text.RegularExpressions.Regex.Replace(Me.board(17, d).Value.ToString, "[\d]", "")
                 len2 = len2 - strrno2.ToString.Length
             End If
@@ -70,12 +70,12 @@ Partial Public Class testschedule
                     Else
                         Me.board(col, d).Style.ForeColor = Color.Red
                     End If
+                    ' Row 2 of column 10 holds the sum of status columns 1 to 9.
+                    Me.dgstatus.Item(10, 2).Value = Val(Me.dgstatus.Item(1, 2).Value) + Val(Me.dgstatus.Item(2, 2).Value) + Val(Me.dgstatus.Item(3, 2).Value) + Val(Me.dgstatus.Item(4, 2).Value) + Val(Me.dgstatus.Item(5, 2).Value) + Val(Me.dgstatus.Item(6, 2).Value) + Val(Me.dgstatus.Item(7, 2).Value) + Val(Me.dgstatus.Item(8, 2).Value) + Val(Me.dgstatus.Item(9, 2).Value)
                     For i = 1 To dgstatus.Columns.Count - 1
                         ' Row 3 is the remainder: row 0 less rows 1 and 2.
                         Me.dgstatus.Item(i, 3).Value = Val(Me.dgstatus.Item(i, 0).Value) - (Val(Me.dgstatus.Item(i, 1).Value) + Val(Me.dgstatus.Item(i, 2).Value))
                     Next
-                    ' Row 2 of column 10 holds the sum of status columns 1 to 9.
-                    Me.dgstatus.Item(10, 2).Value = Val(Me.dgstatus.Item(1, 2).Value) + Val(Me.dgstatus.Item(2, 2).Value) + Val(Me.dgstatus.Item(3, 2).Value) + Val(Me.dgstatus.Item(4, 2).Value) + Val(Me.dgstatus.Item(5, 2).Value) + Val(Me.dgstatus.Item(6, 2).Value) + Val(Me.dgstatus.Item(7, 2).Value) + Val(Me.dgstatus.Item(8, 2).Value) + Val(Me.dgstatus.Item(9, 2).Value)
                 End If
             ' Reached when column 16 or 17 is edited. Both series were parsed above, so either
             ' seed changing renumbers both.
@@ -176,8 +176,8 @@ Partial Public Class testschedule
     ''' group inside the home panel.
     ''' </summary>
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        Dim dt As Date = Convert.ToDateTime(Me.cmbtdate.Text)
-        If (dt.ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "") Then
+        Dim dt As Date
+        If (Date.TryParse(Me.cmbtdate.Text, dt) And cmbtest.Text.ToString.Length >= 3) Then
             viewrepl.current_testdate = Convert.ToDateTime(Me.cmbtdate.Text).ToString("yyyy-MM-dd")
             viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
             viewrepl.TestName = cmbTestName.Text.ToString
@@ -209,8 +209,8 @@ Partial Public Class testschedule
     ''' Same as the consolidated sheet, with report number 3 for the main door sheets.
     ''' </summary>
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        Dim dt As Date = Convert.ToDateTime(Me.cmbtdate.Text)
-        If (dt.ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "") Then
+        Dim dt As Date
+        If (Date.TryParse(Me.cmbtdate.Text, dt) And cmbtest.Text.ToString.Length >= 3) Then
             viewrepl.current_testdate = Convert.ToDateTime(Me.cmbtdate.Text).ToString("yyyy-MM-dd")
             viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
             viewrepl.TestName = cmbTestName.Text.ToString
@@ -238,8 +238,8 @@ Partial Public Class testschedule
     ''' Same pattern, with report number 4 for the room door sheets.
     ''' </summary>
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        Dim dt As Date = Convert.ToDateTime(Me.cmbtdate.Text)
-        If (dt.ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "") Then
+        Dim dt As Date
+        If (Date.TryParse(Me.cmbtdate.Text, dt) And cmbtest.Text.ToString.Length >= 3) Then
             viewrepl.current_testdate = Convert.ToDateTime(Me.cmbtdate.Text).ToString("yyyy-MM-dd")
             viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
             viewrepl.TestName = cmbTestName.Text.ToString
@@ -268,8 +268,8 @@ Partial Public Class testschedule
     ''' Same pattern, with report number 5 for the seat labels.
     ''' </summary>
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
-        Dim dt As Date = Convert.ToDateTime(Me.cmbtdate.Text)
-        If (dt.ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "") Then
+        Dim dt As Date
+        If (Date.TryParse(Me.cmbtdate.Text, dt) And cmbtest.Text.ToString.Length >= 3) Then
             viewrepl.current_testdate = Convert.ToDateTime(Me.cmbtdate.Text).ToString("yyyy-MM-dd")
             viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
             viewrepl.TestName = cmbTestName.Text.ToString
@@ -298,8 +298,8 @@ Partial Public Class testschedule
     ''' Same pattern, with report number 6 for the control sheet.
     ''' </summary>
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-        Dim dt As Date = Convert.ToDateTime(Me.cmbtdate.Text)
-        If (dt.ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "") Then
+        Dim dt As Date
+        If (Date.TryParse(Me.cmbtdate.Text, dt) And cmbtest.Text.ToString.Length >= 3) Then
             viewrepl.current_testdate = Convert.ToDateTime(Me.cmbtdate.Text).ToString("yyyy-MM-dd")
             viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
             viewrepl.TestName = cmbTestName.Text.ToString
