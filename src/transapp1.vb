@@ -299,6 +299,7 @@ Public Class transapp1
                     Tgen.Show()
                 End If
             Catch ex As Exception
+                MsgBox("Error in getting data")
             End Try
         End If
     End Sub
