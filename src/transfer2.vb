@@ -50,6 +50,7 @@ Public Class transfer2
             System.Diagnostics.Process.Start(path)
         Catch ex As Exception
             path = "Error"
+            MsgBox("Unable to open the download link." & vbCrLf & ex.Message)
         End Try
     End Sub
 
