@@ -20,10 +20,11 @@ Public Class transfer7
                 MsgBox(dt1.Rows(0).Item(0).ToString())
                 Exit Sub
             Else
-                ' When no dues come back, movedues is not called and the grid keeps whatever
-                ' columns it already has.
                 movedues(dgcons, dt1)
             End If
+        Else
+            ' No dues came back; movedues still gives the grid its columns for the upgrade rows.
+            movedues(dgcons, dt1)
         End If
         moveup(dgcons, dg)
     End Sub
