@@ -3,6 +3,7 @@ Public Class transfer8
     Dim max_clubid = 0
     Dim max_splitid = 0
     Dim xitins = 0
+    Dim duesfailed As Boolean = False
     ''' <summary>
     ''' sp_finalisetransfer1 reports failure only as text containing "Error" in the first cell of
     ''' the first row. Any other result, including an empty table, counts as success.
@@ -20,6 +21,7 @@ Public Class transfer8
         If dt.Rows.Count > 0 Then
             If InStr(dt.Rows(0)(0).ToString, "Error") > 0 Then
                 MsgBox(dt.Rows(0)(0).ToString)
+                duesfailed = True
                 Exit Sub
             End If
         End If
@@ -119,6 +121,7 @@ Public Class transfer8
             If dt.Rows.Count > 0 Then
                 If InStr(dt.Rows(0)(0).ToString, "Error") > 0 Then
                     MsgBox(dt.Rows(0)(0).ToString)
+                    duesfailed = True
                     Exit Sub
                 End If
             End If
@@ -289,8 +292,11 @@ Public Class transfer8
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' The order matters: sp_finalisetransfer1 runs first, then one sp_insertduesm per row.
+        duesfailed = False
         deleteduesm()
+        If duesfailed Then Exit Sub
         saveduesm()
+        If duesfailed Then Exit Sub
 
         ' The next step reads this grid through the shared dg, so it is set before this form's
         ' panel is cleared.
@@ -316,6 +322,7 @@ Public Class transfer8
     ''' tested first.
     ''' </summary>
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        current_regno = current_eno
         Dim rowcount1 As Integer = 0
         Dim cnt3 As Integer = 0
         Dim cnt4 As Integer = 0
@@ -457,7 +464,7 @@ Public Class transfer8
                 Dim prm(2) As SqlParameter
                 prm(0) = New SqlParameter("@eno", SqlDbType.VarChar, 25)
                 prm(0).Direction = ParameterDirection.Input
-                ' @eno comes from current_regno, which Button5_Click sets from current_eno. If
+                ' @eno comes from current_regno, which Button6_Click sets from current_eno. If
                 ' sp_updateclubid reports an error, rows already handled are gone from the grid
                 ' and the rest stay checked.
                 prm(0).Value = current_regno
