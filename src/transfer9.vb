@@ -417,7 +417,7 @@ Public Class transfer9
                     dgschol1(5, rowval).ReadOnly = False
                     dgschol1(7, rowval).ReadOnly = False
                     dgschol1(8, rowval).ReadOnly = False
-                    dgschol1(8, rowval).ReadOnly = False
+                    dgschol1(9, rowval).ReadOnly = False
                 End If
             Case 7
                 ' Under late binding Nothing equals "", so an unset cell is skipped as well as an
@@ -637,12 +637,13 @@ Public Class transfer9
             Button2.Enabled = False
             Try
                 ' Existing payments for current_eno are deleted before the rows are inserted
-                ' again. An error from the delete is shown but does not stop the save.
+                ' again. An error from the delete is shown and stops the save.
                 deletepaymentsn()
                 Dim retr As String = savepaymentsn()
                 ' savepaymentsn returns "" on success, or the text of the last failed insert.
                 If retr <> "" Then
                     MsgBox(retr)
+                    Button2.Enabled = True
                     Exit Sub
                 End If
                 Dim params(0) As SqlParameter
@@ -656,6 +657,7 @@ Public Class transfer9
                 dt = enrcheck("sp_generateinsid", params)
                 If dt.Rows.Count > 0 Then
                     MsgBox("Error in generating Instrument ID")
+                    Button2.Enabled = True
                     Exit Sub
                 End If
                 ' Each call gets a new SqlParameter, because ADO.NET will not add a parameter that
@@ -669,6 +671,7 @@ Public Class transfer9
                 dt = enrcheck("sp_generatereceiptidt", params)
                 If dt.Rows.Count > 0 Then
                     MsgBox("Error in generating receipt ID")
+                    Button2.Enabled = True
                     Exit Sub
                 End If
 
@@ -683,6 +686,7 @@ Public Class transfer9
                 If dt.Rows.Count > 0 Then
                     If InStr(dt.Rows(0).Item(0).ToString, "Error") > 0 Then
                         MsgBox(dt.Rows(0).Item(0).ToString)
+                        Button2.Enabled = True
                         Exit Sub
                     End If
                     MsgBox("Successfully Finalised.")
@@ -690,6 +694,7 @@ Public Class transfer9
 
             Catch ex As Exception
                 MsgBox("Error in submission")
+                Button2.Enabled = True
                 Exit Sub
             End Try
         End If
@@ -928,13 +933,14 @@ Public Class transfer9
                             If dgschol1.Item(j, i).Value.ToString <> "" Then
                                 ' Instrument numbers are forced to six characters and written
                                 ' back. "12345678" keeps its last six, "345678", and "123" is
-                                ' zero-padded to "000123". IsNumeric is applied only when the
-                                ' entry is already six characters long.
+                                ' zero-padded to "000123". The six characters must be numeric.
                                 If Len(dgschol1.Item(j, i).Value.ToString) > 6 Then
                                     Dim xvar As Integer = Len(dgschol1.Item(j, i).Value.ToString)
                                     dgschol1.Item(j, i).Value = dgschol1.Item(j, i).Value.ToString.Substring(xvar - 6)
+                                    If Not IsNumeric(dgschol1.Item(j, i).Value.ToString) Then errs = errs + 1
                                 ElseIf Len(dgschol1.Item(j, i).Value.ToString) < 6 Then
                                     dgschol1.Item(j, i).Value = Microsoft.VisualBasic.Right("00000" + Trim(dgschol1.Item(j, i).Value.ToString), 6)
+                                    If Not IsNumeric(dgschol1.Item(j, i).Value.ToString) Then errs = errs + 1
                                 ElseIf Len(dgschol1.Item(j, i).Value.ToString) = 0 Then
                                     errs = errs + 1
                                 ElseIf (Not (IsNumeric(dgschol1.Item(j, i).Value.ToString))) Then
@@ -946,17 +952,19 @@ Public Class transfer9
                                 check = "check Instrument No. in Row = " + (i + 1).ToString + ", col= " + j.ToString
                                 Return check
                             End If
-                        ElseIf current_exitplancode <> "APPROVAL" And current_exitplancode <> "OPTIONAL" And Not IsNothing(dgschol1.Item(j, i).Value) Then
+                        ElseIf Not IsNothing(dgschol1.Item(j, i).Value) AndAlso dgschol1.Item(j, i).Value.ToString <> "" Then
                             errs = 0
-                            If (IsDBNull(dgschol1.Item(j, i).Value)) Or (dgschol1.Item(5, i).Value.ToString = "") Then
+                            If (IsDBNull(dgschol1.Item(j, i).Value)) Or (Convert.ToString(dgschol1.Item(5, i).Value) = "") Then
                                 errs = errs + 1
                             End If
                             If dgschol1.Item(j, i).Value.ToString <> "" Then
                                 If Len(dgschol1.Item(j, i).Value.ToString) > 6 Then
                                     Dim xvar As Integer = Len(dgschol1.Item(j, i).Value.ToString)
                                     dgschol1.Item(j, i).Value = dgschol1.Item(j, i).Value.ToString.Substring(xvar - 6)
+                                    If Not IsNumeric(dgschol1.Item(j, i).Value.ToString) Then errs = errs + 1
                                 ElseIf (Len(dgschol1.Item(j, i).Value.ToString) <> 6) Then
                                     dgschol1.Item(j, i).Value = Microsoft.VisualBasic.Right("00000" + Trim(dgschol1.Item(j, i).Value.ToString), 6)
+                                    If Not IsNumeric(dgschol1.Item(j, i).Value.ToString) Then errs = errs + 1
                                 ElseIf (Not (IsNumeric(dgschol1.Item(j, i).Value.ToString))) Then
                                     errs = errs + 1
                                 End If
@@ -970,7 +978,7 @@ Public Class transfer9
 
 
                     Case 9 'drawn from
-                        If current_exitplancode <> "APPROVAL" Or current_exitplancode <> "OPTIONAL" Then
+                        If current_exitplancode <> "APPROVAL" And current_exitplancode <> "OPTIONAL" Then
                             errs = 0
                             ' Drawn from is required once an instrument number is present, except
                             ' for Wallet rows.
@@ -1113,8 +1121,8 @@ Public Class transfer9
         Return k
     End Function
     ''' <summary>
-    ''' Removes the stored payments for current_eno. An "Error" row is shown but not returned, so
-    ''' the caller continues.
+    ''' Removes the stored payments for current_eno. An "Error" row is shown and raised as an
+    ''' exception, so the caller stops.
     ''' </summary>
     Private Sub deletepaymentsn()
         Dim params(0) As SqlParameter
@@ -1126,6 +1134,7 @@ Public Class transfer9
         If dt.Rows.Count > 0 Then
             If InStr(dt.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(dt.Rows(0).Item(0).ToString)
+                Throw New Exception(dt.Rows(0).Item(0).ToString)
             Else
 
             End If
@@ -1165,7 +1174,7 @@ Public Class transfer9
                 ret = "Error:" + dt.Rows(0).Item(2).ToString + " :: " + dt.Rows(0).Item(3).ToString
             End If
         Else
-            ret = dt.Rows(0).Item(0).ToString
+            ret = "Error"
         End If
 
 
@@ -1195,7 +1204,8 @@ Public Class transfer9
                         ' neft_amt is Shared and is overwritten with this row's amount before the
                         ' NEFT record is updated.
                         neft_amt = dgschol1.Item(5, i).Value
-                        updateusedforremark(dgschol1.Item(8, i).Value)
+                        Dim uret As String = updateusedforremark(dgschol1.Item(8, i).Value)
+                        If uret <> "" Then mainmessage = uret
 
                     Else
                         params2(1).Value = dgschol1.Item(6, i).Value
