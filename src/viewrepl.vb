@@ -13,6 +13,9 @@ Public Class viewrepl
     Public TestName As String = "" '' alcode or test code 
     Public Mode As String = ""
 
+    ' The report bound at load, closed and disposed with the form.
+    Private loadedReport As CrystalDecisions.CrystalReports.Engine.ReportDocument
+
     ''' <summary>
     ''' Sizes the margin panels from the first entry of Screen.AllScreens, whatever monitor the form
     ''' opens on. The Double result is rounded into the Integer size, so a 768 x 1366 screen gives
@@ -60,9 +63,9 @@ Public Class viewrepl
     ''' </summary>
     Private Sub viewrepl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         adjustscreen()
-        ' If REPORTNUMBER is outside 1 to 9, no case matches and the viewer gets this empty
+        ' If REPORTNUMBER is outside 1 to 9, Case Else gives the viewer an empty
         ' ReportDocument.
-        Dim myReportDocument As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Dim myReportDocument As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Select Case REPORTNUMBER
             Case 1 'receipt  upload pic group
                 myReportDocument = New replacereceipt
@@ -242,11 +245,22 @@ Public Class viewrepl
                 myReportDocument.ParameterFields.Item("@Mode").AllowCustomValues = True
                 myReportDocument.ParameterFields.Item("@Mode").CurrentValues.Clear()
                 myReportDocument.ParameterFields.Item("@Mode").CurrentValues.AddValue(Mode)
+            Case Else
+                myReportDocument = New CrystalDecisions.CrystalReports.Engine.ReportDocument
         End Select
+        loadedReport = myReportDocument
         ' Every parameter already has a value when the source is assigned, so the viewer does not
         ' need to prompt for them.
         CrystalReportViewer1.ReportSource = myReportDocument
         CrystalReportViewer1.Refresh()
         CrystalReportViewer1.Show()
+    End Sub
+
+    Private Sub viewrepl_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If loadedReport IsNot Nothing Then
+            loadedReport.Close()
+            loadedReport.Dispose()
+            loadedReport = Nothing
+        End If
     End Sub
 End Class
