@@ -6,11 +6,10 @@ Partial Public Class testschedule
     Inherits System.Windows.Forms.Form
 
 	Private Sub Button14_Click(sender As System.Object, e As System.EventArgs) Handles Button14.Click
-		Dim m As Date = Convert.ToDateTime(cmbtdate.Text)
-		' Convert.ToDateTime throws on empty or unparseable text before this test runs.
-		' Substring(0, 3) throws if the centre text is under three characters, and those three
-		' characters are the centre code.
-		If m.ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "" Then
+		Dim m As Date
+		' An empty or unparseable date, or a centre text under three characters, skips the click;
+		' those three characters are the centre code.
+		If Date.TryParse(cmbtdate.Text, m) And cmbtest.Text.ToString.Length >= 3 Then
 			viewrepl.current_testdate = Convert.ToDateTime(cmbtdate.Text).ToString("yyyy-MM-dd")
 			viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
 			viewrepl.TestName = cmbTestName.Text.ToString
@@ -39,8 +38,8 @@ Partial Public Class testschedule
 
 	Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
 
-		Dim m As Date = Convert.ToDateTime(cmbtdate.Text)
-		If m.ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "" Then
+		Dim m As Date
+		If Date.TryParse(cmbtdate.Text, m) And cmbtest.Text.ToString.Length >= 3 Then
 			viewrepl.current_testdate = Convert.ToDateTime(cmbtdate.Text).ToString("yyyy-MM-dd")
 			viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
 			viewrepl.TestName = cmbTestName.Text.ToString
@@ -64,8 +63,8 @@ Partial Public Class testschedule
 
 	Private Sub Button12_Click(sender As System.Object, e As System.EventArgs) Handles Button12.Click
 
-		Dim m As Date = Convert.ToDateTime(cmbtdate.Text)
-		If m.ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "" Then
+		Dim m As Date
+		If Date.TryParse(cmbtdate.Text, m) And cmbtest.Text.ToString.Length >= 3 Then
 			viewrepl.current_testdate = Convert.ToDateTime(cmbtdate.Text).ToString("yyyy-MM-dd")
 			viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
 			viewrepl.TestName = cmbTestName.Text.ToString
@@ -88,7 +87,8 @@ Partial Public Class testschedule
 	End Sub
 
 Private Sub Button13_Click(sender As System.Object, e As System.EventArgs) Handles Button13.Click
-If Convert.ToDateTime(cmbtdate.Text).ToString("yyyy-MM-dd") <> "" And cmbtest.Text.ToString.Substring(0, 3) <> "" Then
+Dim m As Date
+If Date.TryParse(cmbtdate.Text, m) And cmbtest.Text.ToString.Length >= 3 Then
 viewrepl.current_testdate = Convert.ToDateTime(cmbtdate.Text).ToString("yyyy-MM-dd")
 viewrepl.current_testcentre = cmbtest.Text.ToString.Substring(0, 3)
 scheduleSMS.TopLevel = False
@@ -118,10 +118,12 @@ If cn2.State = ConnectionState.Open Then
 cn2.Close()
 End If
 
-' A path containing ".xlsx" uses the ACE 12 provider; anything else goes through Jet 4.0 as Excel
-' 8.0. HDR=YES makes the first sheet row the column names.
+' A path containing ".xlsx" or ".xlsm" uses the ACE 12 provider; anything else goes through Jet 4.0
+' as Excel 8.0. HDR=YES makes the first sheet row the column names.
 If InStr(UCase(str), UCase(".xlsx")) > 0 Then
 cn2.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & str & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
+ElseIf InStr(UCase(str), UCase(".xlsm")) > 0 Then
+cn2.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & str & ";Extended Properties=""Excel 12.0 Macro;HDR=YES"";"
 Else
 cn2.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & str & ";Extended Properties=""Excel 8.0;HDR=Yes"";"
 End If
@@ -139,6 +141,7 @@ End If
 Next
 If InStr(UCase(myschema_str), UCase("xpschedule")) = 0 Then
 MsgBox("Incorrect Sheet name.")
+cn2.Close()
 Exit Sub
 End If
 
@@ -167,7 +170,11 @@ cmd_str = Convert.ToString("SELECT * FROM [") & myschema_str & "]"
 Dim da As New OleDbDataAdapter(cmd_str, cn2)
 
 Using da
+Try
 da.Fill(m_dt)
+Finally
+cn2.Close()
+End Try
 For i = 0 To m_dt.Rows.Count - 1
 ' Every row's centre and importing user are overwritten with the session defaults, whatever the
 ' sheet held.
@@ -296,6 +303,7 @@ Private Sub Button15_Click(sender As System.Object, e As System.EventArgs) Handl
 		' Needs at least one result row; an empty table throws on Rows(0).
 		If InStr(dtresults.Rows(0).Item(0).ToString(), "Error") > 0 Then
 			MsgBox("Error in creating Report, Please try again.")
+			Me.Cursor = Cursors.Default
 			Exit Sub
 		End If
 		' Ends every running Excel process, one per pass. CloseAllResidentExcels returns True only
@@ -373,6 +381,7 @@ Private Sub Button15_Click(sender As System.Object, e As System.EventArgs) Handl
 
 			End Try
 		End With
+		Me.Cursor = Cursors.Default
 	End If
 End Sub
 
