@@ -134,6 +134,8 @@ Partial Public Class enrscr1
             strValue(17) = DTTP.Rows(0)(10).ToString
             ' This removes that exact run of separators from the mailing address.
             strValue(18) = Replace(DTTP.Rows(0)(16).ToString, " /  /  /  / ", "")
+        Else
+            Exit Sub
         End If
         SQLParamP(0) = New SqlParameter
         SQLParamP(0) = New SqlParameter("@sc", SqlDbType.NVarChar, 20)
@@ -264,13 +266,14 @@ Partial Public Class enrscr1
             cmd.Connection = OpenConnection()
 
             Dim imagebytes As Byte() = Nothing
+            Dim photoQueryFailed As Boolean = False
 
             ' A failed query or cast leaves imagebytes Nothing, which sends the code to the
             ' placeholder photo.
             Try
                 imagebytes = DirectCast(cmd.ExecuteScalar, Byte())
             Catch ex As Exception
-
+                photoQueryFailed = True
             End Try
             If Not imagebytes Is Nothing Then
                 Using stream As New MemoryStream(imagebytes, 0, imagebytes.Length)
@@ -306,22 +309,21 @@ Partial Public Class enrscr1
                         .BorderWidth = 0
                     End With
 
-                    ' mT1 and mT2 reach mT3 only inside the photo branches; if neither the student
-                    ' photo nor the placeholder loads, mT3 stays empty and the details grid does
-                    ' not print.
+                    ' mT1 and mT2 reach mT3 inside the photo branches; if neither the student
+                    ' photo nor the placeholder loads, mT3 gets mT1 alone.
                     mT3.AddCell(mT1)
                     mT3.AddCell(mT2)
                 End Using
             Else
 
                 ' The placeholder photo is saved under this student's regno, so later runs read it
-                ' from the cache as if it were the student's own.
+                ' from the cache as if it were the student's own, unless the student's query failed.
                 cmd = New SqlCommand("select photo from [solrenor_azure].[dbo].userpersonaldetails where  username='dummy'", conn)
                 cmd.Connection = OpenConnection()
                 imagebytes = Nothing
 
-                ' Any failure here is swallowed, including no placeholder row, where imagebytes is
-                ' Nothing and reading its Length throws.
+                ' Any failure here, including no placeholder row, where imagebytes is Nothing and
+                ' reading its Length throws, leaves the details grid without a photo.
                 Try
                     imagebytes = DirectCast(cmd.ExecuteScalar, Byte())
 
@@ -331,6 +333,7 @@ Partial Public Class enrscr1
                         Dim fname1 As String = Path.GetTempPath()
                         fname1 = Replace(fname1, "file:\", "")
                         Dim tx1 As Object = fname1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
+                        If photoQueryFailed Then tx1 = fname1 & IO.Path.DirectorySeparatorChar & "dummy.jpg"
                         image.Save(tx1)
 
                         Dim mCP2 As New PdfPCell(iTextSharp.text.Image.GetInstance(tx1), True)
@@ -357,7 +360,12 @@ Partial Public Class enrscr1
                         mT3.AddCell(mT2)
                     End Using
                 Catch ex As Exception
-
+                    With mT3.DefaultCell
+                        .Border = 0
+                        .BorderWidth = 0
+                    End With
+                    mT3.AddCell(mT1)
+                    mT3.AddCell("")
                 End Try
             End If
 
