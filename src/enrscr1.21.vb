@@ -130,13 +130,13 @@ Partial Public Class enrscr1
             ' Only the exact run " /  /  /  / " is removed from the address; other spacing is
             ' kept.
             enrcheck1(13) = Replace(tempdt.Rows(0)(16).ToString, " /  /  /  / ", "")
+        Else
+            Exit Sub
         End If
         ' get studycentre name
         param2(0) = New SqlParameter
         param2(0) = New SqlParameter("@sc", SqlDbType.NVarChar, 20)
         param2(0).Direction = ParameterDirection.Input
-        ' This reads the report row outside the row-count check above, so if the report returned
-        ' no rows, Rows(0) throws here.
         param2(0).Value = tempdt.Rows(0)(6).ToString
         tempdt1 = New DataTable
         tempdt1 = global1.enrcheck("sp_getscnamef", param2)
@@ -239,12 +239,13 @@ Partial Public Class enrscr1
 
             cm.Connection = OpenConnection()
             Dim bimage() As Byte = Nothing
+            Dim photoQueryFailed As Boolean = False
             Try
                 ' A failed or empty query leaves bimage as Nothing, which selects the placeholder
                 ' branch below.
                 bimage = cm.ExecuteScalar
             Catch ex As Exception
-
+                photoQueryFailed = True
             End Try
 
             If Not bimage Is Nothing Then
@@ -276,8 +277,8 @@ Partial Public Class enrscr1
                     wt.DefaultCell.Border = 0
                     wt.DefaultCell.BorderWidth = 0
                     ' Details and photo share one row of wt, 450 points on the left and 80 on the
-                    ' right. Each branch adds both itself, so wt only gets the details when a
-                    ' photo cell was built.
+                    ' right. Each branch adds both itself; when no photo cell can be built, wt gets
+                    ' the details alone.
                     wt.AddCell(table2)
                     wt.AddCell(t2)
                 Finally
@@ -289,8 +290,8 @@ Partial Public Class enrscr1
                 cm = New SqlCommand("select photo from  userpersonaldetails where  username='dummy'", cn)
                 cm.Connection = OpenConnection()
                 bimage = Nothing
-                ' Any failure in this branch is swallowed before wt gets its cells, so wt stays
-                ' empty and the student details table is left off the page along with the photo.
+                ' Any failure in this branch leaves the student details table on the page without
+                ' a photo.
                 Try
                     bimage = cm.ExecuteScalar
                     Dim mstream As New System.IO.MemoryStream(bimage, 0, bimage.Length)
@@ -301,8 +302,9 @@ Partial Public Class enrscr1
                         temppath1 = Replace(temppath1, "file:\", "")
                         ' The placeholder is saved under this student's own number, so later runs
                         ' find that file at the exists check and never query for the real photo
-                        ' again while it remains.
+                        ' again while it remains, unless the student's query failed.
                         Dim fl1 As Object = temppath1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
+                        If photoQueryFailed Then fl1 = temppath1 & IO.Path.DirectorySeparatorChar & "dummy.jpg"
 
                         fi.Save(fl1)
                         cell1 = New PdfPCell(iTextSharp.text.Image.GetInstance(fl1), True)
@@ -328,7 +330,10 @@ Partial Public Class enrscr1
                         End If
                     End Try
                 Catch ex As Exception
-
+                    wt.DefaultCell.Border = 0
+                    wt.DefaultCell.BorderWidth = 0
+                    wt.AddCell(table2)
+                    wt.AddCell("")
                 End Try
             End If
 
