@@ -74,7 +74,7 @@ Partial Public Class enrapp
 
         Dim rdt As New DataTable
         rdt = enrcheck("sp_getenoreport", param)
-        ' If the procedure returns no row, every detailvalue entry stays Nothing.
+        ' If the procedure returns no row, the page stops after the header table, as on an error.
         If rdt.Rows.Count > 0 Then
             ' An error is reported as text in the first cell. Only the header table, already added
             ' to doc1, remains in the document.
@@ -117,6 +117,8 @@ Partial Public Class enrapp
                 detailvalue(17) = rdt.Rows(0)(10).ToString
                 detailvalue(18) = rdt.Rows(0)(16).ToString
             End If
+        Else
+            Exit Sub
         End If
 
 
@@ -231,12 +233,13 @@ Partial Public Class enrapp
             cmd.Connection = OpenConnection()
             Dim img As Byte()
             img = Nothing
+            Dim photoQueryFailed As Boolean = False
             ' A failed query, no row or a NULL photo leaves img as Nothing, which sends the code
             ' to the placeholder branch.
             Try
                 img = cmd.ExecuteScalar
             Catch ex As Exception
-
+                photoQueryFailed = True
             End Try
 
             If Not img Is Nothing Then
@@ -265,8 +268,8 @@ Partial Public Class enrapp
 
                     ltrtbl12.AddCell(tmpcell)
 
-                    ' The details grid is added to ltrtbl1 only together with a photo, in each of
-                    ' the three branches.
+                    ' The details grid is added to ltrtbl1 together with a photo, in each of the
+                    ' three branches, or alone when the placeholder fails.
                     ltrtbl1.DefaultCell.Border = 0
                     ltrtbl1.DefaultCell.BorderWidth = 0
                     ltrtbl1.AddCell(ltrtbl11)
@@ -275,12 +278,13 @@ Partial Public Class enrapp
 
             Else
                 ' The placeholder photo belongs to user 'dummy' but is cached under this student's
-                ' regno. Later prints keep showing it until the temp file is removed.
+                ' regno, unless the student's query failed. Later prints keep showing it until the
+                ' temp file is removed.
                 cmd = New System.Data.SqlClient.SqlCommand("select photo from [solrenor_azure].[dbo].userpersonaldetails where  username='dummy'", connection)
                 cmd.Connection = OpenConnection()
                 img = Nothing
-                ' If the placeholder also fails, nothing is added to ltrtbl1, so neither the
-                ' details grid nor a photo appears.
+                ' If the placeholder also fails, the details grid is added to ltrtbl1 without a
+                ' photo.
                 Try
                     img = cmd.ExecuteScalar
                     Using ms As New System.IO.MemoryStream(img, 0, img.Length)
@@ -289,6 +293,7 @@ Partial Public Class enrapp
                         Dim imgpath1 As String = System.IO.Path.GetTempPath()
                         imgpath1 = Replace(imgpath1, "file:\", "")
                         imgfile = imgpath1 & IO.Path.DirectorySeparatorChar & current_regno & ".jpg"
+                        If photoQueryFailed Then imgfile = imgpath1 & IO.Path.DirectorySeparatorChar & "dummy.jpg"
                         image.Save(imgfile)
                         Dim intergraph1 As iTextSharp.text.Image = DirectCast(iTextSharp.text.Image.GetInstance(imgfile), iTextSharp.text.Image)
 
@@ -312,7 +317,10 @@ Partial Public Class enrapp
                         ltrtbl1.AddCell(ltrtbl12)
                     End Using
                 Catch ex As Exception
-
+                    ltrtbl1.DefaultCell.Border = 0
+                    ltrtbl1.DefaultCell.BorderWidth = 0
+                    ltrtbl1.AddCell(ltrtbl11)
+                    ltrtbl1.AddCell("")
                 End Try
 
             End If
