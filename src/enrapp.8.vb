@@ -80,9 +80,9 @@ Partial Public Class enrapp
 
         dt = enrcheck("sp_getenoreport", pr)
         Dim lat As Integer = 0
-        ' Everything after this block still reads dt.Rows(0) directly, so sp_getenoreport must
-        ' return at least one row for the contract to build. Every dt column number used below
-        ' follows that procedure's result order.
+        ' Everything after this block reads dt.Rows(0) directly, so with no row the method leaves
+        ' here, as in the error case. Every dt column number used below follows that procedure's
+        ' result order.
         If (dt.Rows.Count > 0) Then
             ' sp_getenoreport reports failure as a row whose first column contains "Error". The
             ' message is shown and the method returns before the title table is added, so nothing
@@ -162,6 +162,8 @@ Partial Public Class enrapp
             pc.Colspan = 3
             pc.HorizontalAlignment = 3
             VehicleTable.AddCell(pc)
+        Else
+            Exit Sub
         End If
 
         ' Each block is added to the document and then flushed. Without FlushContent, the next
