@@ -958,6 +958,7 @@ Public Class feecalc3
         If rst.Rows.Count > 0 Then
             If InStr(rst.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(rst.Rows(0).Item(0).ToString)
+                s1.Close()
                 Exit Sub
             Else
                 ' itut comes from column 9 of sp_getfeecalcdet. When it is 3, the balance table is
@@ -969,11 +970,14 @@ Public Class feecalc3
                 slistt(3) = rst.Rows(0).Item(3).ToString
                 slistt(4) = rst.Rows(0).Item(4).ToString
             End If
+        Else
+            MsgBox("No fee details found for " & current_regno)
+            s1.Close()
+            Exit Sub
         End If
         paramXYZ(0) = New SqlClient.SqlParameter()
 
-        ' rst.Rows(0) is read here and further down without a check, so sp_getfeecalcdet must
-        ' return a row or this method throws.
+        ' rst.Rows(0) is read here and further down, which the check above guarantees exists.
         paramXYZ(0) = New SqlClient.SqlParameter("@sc", SqlDbType.NVarChar, 20)
         paramXYZ(0).Direction = ParameterDirection.Input
         paramXYZ(0).Value = rst.Rows(0).Item(2).ToString
@@ -1100,8 +1104,8 @@ Public Class feecalc3
                 stable3.AddCell(cell0)
                 stable1.DefaultCell.Border = 0
                 stable1.DefaultCell.BorderWidth = 0
-                ' The details table and the photo go into stable1 only here and in the fallback
-                ' branch, so stable1 is filled only when a photo image was built.
+                ' The details table and the photo go into stable1 here and in the fallback
+                ' branch; when the fallback photo fails, the details go in without a photo.
                 stable1.AddCell(stable)
                 stable1.AddCell(stable3)
             Finally
@@ -1149,7 +1153,10 @@ Public Class feecalc3
                 End Try
 
             Catch ex As Exception
-
+                stable1.DefaultCell.Border = 0
+                stable1.DefaultCell.BorderWidth = 0
+                stable1.AddCell(stable)
+                stable1.AddCell(stable3)
             End Try
         End If
 

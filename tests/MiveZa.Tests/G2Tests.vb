@@ -417,8 +417,7 @@ Public Class G2Tests
         Dim regno = Reg("Arjun Das", "8000000006")
         Query("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 50000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
         MiveZa.global1.current_regno = regno
-        ' The fee advice prints the student's details only beside a photo: with none of the student's,
-        ' the placeholder photo of the account 'dummy'.
+        ' With no photo of the student's, the fee advice shows the placeholder photo of the account 'dummy'.
         PlaceholderPhoto()
         Dim pdf = Path.GetTempPath() & regno & ".pdf"
         Dim answer = AnswerInputBox("Valid till - from today", "30")
