@@ -653,8 +653,7 @@ Partial Public Class feecalc5
                 ' Totals print as five lines. Each line is a two-column label, a one-column amount
                 ' and a three-column blank, six columns in all.
                 If dt4.Rows(i)(10).ToString = "SUM" Then
-                    ' Reassigning sparr1 here also sets the column count for every later fee line,
-                    ' from six headers to five labels.
+                    ' Reassigning sparr1 here replaces the six headers with five labels.
                     sparr1 = {"Gross Fee (Without Scholarship) INR ", "Scholarship / Waiver awarded INR ", "Net Fee (after Scholarship/Waiver) INR ", "Service Tax + Cess INR ", "Total fees Payable INR "}
                     sparr = New String(sparr1.Length - 1) {}
 
