@@ -400,11 +400,12 @@ Public Class batchdet
     Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
         Dim Tmp As String = ""
         Try
-            ' Opens the template address through the shell's default handler. Any failure is
-            ' caught and only sets Tmp, so the user sees no message.
+            ' Opens the template address through the shell's default handler. A failure is
+            ' shown to the user.
             System.Diagnostics.Process.Start("http://www.templates.example/updates/EIT-BA.rar")
         Catch ex As Exception
             Tmp = "Error"
+            MsgBox("Unable to open the download link." & vbCrLf & ex.Message)
         End Try
     End Sub
 End Class
