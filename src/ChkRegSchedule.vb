@@ -90,10 +90,11 @@ Public Class ChkRegSchedule
         Try
             Dim url As String
             url = "http://www.coaching-centre.example/updates/sovereign/EIT-RC.rar"
-            ' Any failure to open the link is caught and ignored.
+            ' A failure to open the link is shown to the user.
             Process.Start(url)
         Catch ex As Exception
             filename = "Error"
+            MsgBox("Unable to open the download link." & vbCrLf & ex.Message)
         End Try
     End Sub
 End Class
