@@ -193,6 +193,7 @@ Partial Public Class Home
         Try
             UnRar(fpath, "preresult.rar")
         Catch ex As Exception
+            MsgBox("Unrar Error" & ex.ToString)
         End Try
         fileFolderpath = fpath & "SovereignFTP\preresult.xls"
         Try
@@ -505,6 +506,7 @@ Partial Public Class Home
 
         Catch ex As Exception
             wmsg = "Error"
+            MsgBox("Unable to open the download link." & vbCrLf & ex.Message)
 
         End Try
     End Sub
