@@ -363,6 +363,7 @@ Partial Public Class Home
             Process.Start(sWebSite)
         Catch exc As Exception
             ss = "Error"
+            MsgBox("Unable to open the link." & vbCrLf & exc.Message)
         End Try
     End Sub
 
