@@ -166,12 +166,13 @@ Partial Public Class Home
             Dim link1 As String = "https://intranet.example/sites/Sovereign12"
 
 
-            ' Process.Start with a URL hands it to the default browser. Any failure is caught, so
-            ' the click then does nothing visible.
+            ' Process.Start with a URL hands it to the default browser. A failure is shown to the
+            ' user.
             System.Diagnostics.Process.Start(link1)
 
         Catch ex As Exception
             ret = "Error"
+            MsgBox("Unable to open the link." & vbCrLf & ex.Message)
 
         End Try
 
