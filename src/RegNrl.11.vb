@@ -209,6 +209,7 @@ Partial Public Class RegNrl
             Process.Start(URL)
         Catch ex As Exception
             lnkstr = "Error"
+            MsgBox("Unable to open the download link." & vbCrLf & ex.Message)
         End Try
     End Sub
 
