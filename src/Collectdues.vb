@@ -13,6 +13,7 @@ Public Class Collectdues
     ''' </summary>
     Dim max_clubid = 0
     Dim max_splitid = 0
+    Dim duesfailed As Boolean = False
     ''' <summary>
     ''' Rebuilds the columns and rows from scratch on each call.
     ''' </summary>
@@ -740,11 +741,13 @@ Public Class Collectdues
 
             End While
         End If
-        ' Stored dues are deleted first and then every grid row is reinserted. A deleteduesm error
-        ' is only shown; saving and the hand-off still run.
+        ' Stored dues are deleted first and then every grid row is reinserted. An error from either
+        ' is shown and stops before the hand-off.
+        duesfailed = False
         deleteduesm()
-
+        If duesfailed Then Exit Sub
         saveduesm()
+        If duesfailed Then Exit Sub
         setexitplancode()
         ' The fee calculation screen reaches this grid through dg, which is set before the panel
         ' is cleared.
@@ -791,6 +794,7 @@ Public Class Collectdues
             If InStr(dt.Rows(0).Item(0).ToString(), "Error") > 0 Then
 
                 MsgBox(dt.Rows(0).Item(0).ToString())
+                duesfailed = True
             Else
 
             End If
@@ -882,6 +886,7 @@ Public Class Collectdues
                 If InStr(dt.Rows(0).Item(0).ToString(), "Error") > 0 Then
 
                     MsgBox(dt.Rows(0).Item(0).ToString())
+                    duesfailed = True
                     Exit Sub
                 End If
             End If
