@@ -76,7 +76,7 @@ Public Class replacement1
                 c0.Items.Add("CDC")
             End If
         End If
-        dgschol1.Columns.Item(0).DefaultCellStyle.Font = New Font("calibiri", 9, FontStyle.Regular, GraphicsUnit.Point)
+        dgschol1.Columns.Item(0).DefaultCellStyle.Font = New Font("Calibri", 9, FontStyle.Regular, GraphicsUnit.Point)
 
 
         '-------------------------------------------------------------------------------------------'
@@ -108,7 +108,7 @@ Public Class replacement1
         c1.HeaderText = "Amount on Instr."
         dgschol1.Columns.Insert(2, c1)
         dgschol1.Columns.Item(2).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
-        dgschol1.Columns.Item(2).DefaultCellStyle.Font = New Font("calibiri", 9, FontStyle.Regular, GraphicsUnit.Point)
+        dgschol1.Columns.Item(2).DefaultCellStyle.Font = New Font("Calibri", 9, FontStyle.Regular, GraphicsUnit.Point)
         dgschol1.Columns.Item(2).DefaultCellStyle.ForeColor = Color.Red
 
     End Sub
@@ -121,7 +121,11 @@ Public Class replacement1
         Dim i As Object
         amt_tobe2 = 0
         For i = 0 To dgschol1.RowCount - 1
-            ' Empty cells add nothing, and the check below still stops the save.
+            ' Empty or non-numeric amounts stop the save here.
+            If Not IsNumeric(dgschol1.Item(2, i).Value) Then
+                MsgBox("Please provide all the information.")
+                Exit Sub
+            End If
             amt_tobe2 = amt_tobe2 + dgschol1.Item(2, i).Value
 
             If dgschol1.Item(0, i).Value = "" Or dgschol1.Item(1, i).Value = "" Or dgschol1.Item(2, i).Value = "" Then
@@ -178,7 +182,11 @@ Public Class replacement1
             End If
             ' Must be set before updatesplit1, which does nothing while splitok is False.
             splitok = True
-            updatesplit1(dg1)
+            Dim splitmsg As String = updatesplit1(dg1)
+            If splitmsg <> "" Then
+                MsgBox(splitmsg)
+                Exit Sub
+            End If
             ' The handler keeps running after Close and goes on to build the next screen.
             Me.Close()
 
