@@ -52,7 +52,7 @@ Public Class collectdues1
             Next
         End If
         ' Column 0 is the mode column, inserted first above.
-        dgschol.Columns(0).DefaultCellStyle.Font = New Font("calibiri", 9, FontStyle.Regular, GraphicsUnit.Point)
+        dgschol.Columns(0).DefaultCellStyle.Font = New Font("Calibri", 9, FontStyle.Regular, GraphicsUnit.Point)
 
         Dim dcol1c1 As New DataGridViewComboBoxColumn
         dcol1c1.Name = "c1"
@@ -79,7 +79,7 @@ Public Class collectdues1
         dcol1c2.HeaderText = "Amount on Instr."
         dgschol.Columns.Insert(2, dcol1c2)
         dgschol.Columns(2).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
-        dgschol.Columns(2).DefaultCellStyle.Font = New Font("calibiri", 9, FontStyle.Regular, GraphicsUnit.Point)
+        dgschol.Columns(2).DefaultCellStyle.Font = New Font("Calibri", 9, FontStyle.Regular, GraphicsUnit.Point)
         dgschol.Columns(2).DefaultCellStyle.ForeColor = Color.Red
     End Sub
 
@@ -144,7 +144,11 @@ Public Class collectdues1
         End If
         ' This is set only after every row is inserted and the total is verified.
         splitok = True
-        updatesplit(dg1)
+        Dim splitmsg As String = updatesplit(dg1)
+        If splitmsg <> "" Then
+            MsgBox(splitmsg)
+            Exit Sub
+        End If
         Me.Close()
     End Sub
 End Class
