@@ -124,8 +124,8 @@ Public Class transfer4
 
     End Sub
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        For Each ctrl As Control In Eform1.SplitContainer2.Panel1.Controls
-            Eform1.SplitContainer2.Panel1.Controls.Remove(ctrl)
+        For i As Integer = Eform1.SplitContainer2.Panel1.Controls.Count - 1 To 0 Step -1
+            Eform1.SplitContainer2.Panel1.Controls.Remove(Eform1.SplitContainer2.Panel1.Controls(i))
         Next
         ' The shared dg and total labels are pointed at this screen's before the next screen is
         ' created.
@@ -361,8 +361,8 @@ Public Class transfer4
         End If
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        For Each ctrl As Control In Eform1.SplitContainer2.Panel1.Controls
-            Eform1.SplitContainer2.Panel1.Controls.Remove(ctrl)
+        For i As Integer = Eform1.SplitContainer2.Panel1.Controls.Count - 1 To 0 Step -1
+            Eform1.SplitContainer2.Panel1.Controls.Remove(Eform1.SplitContainer2.Panel1.Controls(i))
         Next
         ' All four buttons are disabled once the transfer moves on, so this screen cannot save or
         ' open another step again.
@@ -379,8 +379,8 @@ Public Class transfer4
         newForm.Show()
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        For Each ctrl As Control In Eform1.SplitContainer2.Panel1.Controls
-            Eform1.SplitContainer2.Panel1.Controls.Remove(ctrl)
+        For i As Integer = Eform1.SplitContainer2.Panel1.Controls.Count - 1 To 0 Step -1
+            Eform1.SplitContainer2.Panel1.Controls.Remove(Eform1.SplitContainer2.Panel1.Controls(i))
         Next
 
         dg = dgnewfp
