@@ -17,10 +17,10 @@ Partial Public Class feecalc5
         table.LockedWidth = True
         For Each txt As String In {ca, "Page " & pagecnt.ToString}
             Dim cell As New PdfPCell(New Phrase(txt, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK)))
-            cell.HorizontalAlignment = 5
+            cell.HorizontalAlignment = 1
             cell.Border = 1
             cell.BorderWidthTop = 0.05
-            cell.VerticalAlignment = 1
+            cell.VerticalAlignment = 5
             table.AddCell(cell)
         Next
         Try
@@ -34,7 +34,9 @@ Partial Public Class feecalc5
                 Dim da As New SqlDataAdapter("select logo from companies where companycode='FF'", CStr(CN1))
                 Dim dt As New DataTable
                 da.Fill(dt)
-                System.Drawing.Image.FromStream(New MemoryStream(CType(dt.Rows(0).Item(0), Byte()))).Save(path)
+                Using ms As New MemoryStream(CType(dt.Rows(0).Item(0), Byte())), img As System.Drawing.Image = System.Drawing.Image.FromStream(ms)
+                    img.Save(path)
+                End Using
             End If
             Dim pic As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(path)
             pic.ScalePercent(40)
