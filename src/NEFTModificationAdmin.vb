@@ -715,7 +715,8 @@ Public Class NEFTModificationAdmin
         Dim bufferSize As Int32
         Dim sscl As Long
         Dim dscl As Int32
-        Dim target As FileStream
+        Dim target As FileStream = Nothing
+        Dim resp As FtpWebResponse = Nothing
         Try
             ' The trailing separator makes the prefix test exact. "C:\out\12\" does not prefix
             ' "C:\out\123\a", so a sibling folder cannot pass.
@@ -734,7 +735,7 @@ Public Class NEFTModificationAdmin
             ftp.Method = System.Net.WebRequestMethods.Ftp.DownloadFile
             ftp.UseBinary = True
             ftp.Credentials = New NetworkCredential(ftpuser, ftppwd)
-            Dim resp As FtpWebResponse = DirectCast(ftp.GetResponse, FtpWebResponse)
+            resp = DirectCast(ftp.GetResponse, FtpWebResponse)
             sourceStream = resp.GetResponseStream
             sscl = resp.ContentLength
             bufferSize = 2048
@@ -763,6 +764,12 @@ Public Class NEFTModificationAdmin
         Catch ex As Exception
             ' A failure on one file is reported and the caller moves on to the next listed name.
             MsgBox("Exception Occured in main method: " & ex.Message.ToString)
+            If target IsNot Nothing Then
+                target.Close()
+            End If
+            If resp IsNot Nothing Then
+                resp.Close()
+            End If
         Finally
             If sourceStream IsNot Nothing Then
                 sourceStream.Close()
