@@ -147,6 +147,9 @@ Partial Public Class enrapp
                         pbox.Image = Image.FromStream(mstream)
                         Dim bm = pbox.Image
                         bm.Save(imagePath)
+                        bm.Dispose()
+                        pbox.Dispose()
+                        mstream.Dispose()
                     End If
                     Dim logo1 = iTextSharp.text.Image.GetInstance(imagePath)
                     logo1.ScalePercent(40)
@@ -257,6 +260,9 @@ Partial Public Class enrapp
                         pbox.Image = Image.FromStream(mstream)
                         Dim bm = pbox.Image
                         bm.Save(imagePath)
+                        bm.Dispose()
+                        pbox.Dispose()
+                        mstream.Dispose()
                     End If
                     Dim logo1 = iTextSharp.text.Image.GetInstance(imagePath)
                     ' SU's logo is scaled to 30%; every other company uses 40%.
@@ -349,6 +355,9 @@ Partial Public Class enrapp
                         pbox.Image = Image.FromStream(mstream)
                         Dim bm = pbox.Image
                         bm.Save(imagePath)
+                        bm.Dispose()
+                        pbox.Dispose()
+                        mstream.Dispose()
                     End If
                     Dim logo1 = iTextSharp.text.Image.GetInstance(imagePath)
                     logo1.ScalePercent(40)
@@ -436,6 +445,9 @@ Partial Public Class enrapp
                         pbox.Image = Image.FromStream(mstream)
                         Dim bm = pbox.Image
                         bm.Save(imagePath)
+                        bm.Dispose()
+                        pbox.Dispose()
+                        mstream.Dispose()
                     End If
                     Dim logo1 = iTextSharp.text.Image.GetInstance(imagePath)
                     logo1.ScalePercent(40)
@@ -525,6 +537,9 @@ Partial Public Class enrapp
                         pbox.Image = Image.FromStream(mstream)
                         Dim bm = pbox.Image
                         bm.Save(imagePath)
+                        bm.Dispose()
+                        pbox.Dispose()
+                        mstream.Dispose()
                     End If
                     Dim logo1 = iTextSharp.text.Image.GetInstance(imagePath)
                     logo1.ScalePercent(40)
@@ -614,6 +629,9 @@ Partial Public Class enrapp
                         pbox.Image = Image.FromStream(mstream)
                         Dim bm = pbox.Image
                         bm.Save(imagePath)
+                        bm.Dispose()
+                        pbox.Dispose()
+                        mstream.Dispose()
                     End If
                     Dim logo1 = iTextSharp.text.Image.GetInstance(imagePath)
                     logo1.ScalePercent(40)
