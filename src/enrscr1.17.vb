@@ -193,6 +193,9 @@ Partial Public Class enrscr1
                         pb.Image = System.Drawing.Image.FromStream(ms)
                         Dim img As System.Drawing.Image = pb.Image
                         img.Save(logofile)
+                        img.Dispose()
+                        pb.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(logofile)
                     logo.ScalePercent(40.0F)
@@ -285,6 +288,9 @@ Partial Public Class enrscr1
                         pb.Image = System.Drawing.Image.FromStream(ms)
                         Dim img As System.Drawing.Image = pb.Image
                         img.Save(logofile)
+                        img.Dispose()
+                        pb.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(logofile)
                     ' The SU logo is scaled to 30 percent, not the 40 used for the other
@@ -364,6 +370,9 @@ Partial Public Class enrscr1
                         pb.Image = System.Drawing.Image.FromStream(ms)
                         Dim img As System.Drawing.Image = pb.Image
                         img.Save(logofile)
+                        img.Dispose()
+                        pb.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(logofile)
                     logo.ScalePercent(40.0F)
@@ -442,6 +451,9 @@ Partial Public Class enrscr1
                         pb.Image = System.Drawing.Image.FromStream(ms)
                         Dim img As System.Drawing.Image = pb.Image
                         img.Save(logofile)
+                        img.Dispose()
+                        pb.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(logofile)
                     logo.ScalePercent(40.0F)
@@ -521,6 +533,9 @@ Partial Public Class enrscr1
                         pb.Image = System.Drawing.Image.FromStream(ms)
                         Dim img As System.Drawing.Image = pb.Image
                         img.Save(logofile)
+                        img.Dispose()
+                        pb.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(logofile)
                     logo.ScalePercent(40.0F)
@@ -600,6 +615,9 @@ Partial Public Class enrscr1
                         pb.Image = System.Drawing.Image.FromStream(ms)
                         Dim img As System.Drawing.Image = pb.Image
                         img.Save(logofile)
+                        img.Dispose()
+                        pb.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(logofile)
                     logo.ScalePercent(40.0F)
@@ -682,6 +700,9 @@ Partial Public Class enrscr1
                         pb.Image = System.Drawing.Image.FromStream(ms)
                         Dim img As System.Drawing.Image = pb.Image
                         img.Save(logofile)
+                        img.Dispose()
+                        pb.Dispose()
+                        ms.Dispose()
                     End If
                     Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(logofile)
                     logo.ScalePercent(40.0F)
