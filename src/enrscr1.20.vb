@@ -153,6 +153,9 @@ Partial Public Class enrscr1
                         pb.Image = System.Drawing.Image.FromStream(ms1)
                         rim = pb.Image
                         rim.Save(jpgPath)
+                        rim.Dispose()
+                        pb.Dispose()
+                        ms1.Dispose()
                     End If
                     image1 = iTextSharp.text.Image.GetInstance(jpgPath)
                     image1.ScalePercent(25.0F)
