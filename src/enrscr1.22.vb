@@ -185,6 +185,9 @@ Partial Public Class enrscr1
 
                         Dim bmpfp As System.Drawing.Image = pb.Image
                         bmpfp.Save(imageFilePath)
+                        bmpfp.Dispose()
+                        pb.Dispose()
+                        mstp.Dispose()
                     End If
                     Dim imgfp As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(imageFilePath)
                     imgfp.ScalePercent(25.0F)
