@@ -171,6 +171,9 @@ Partial Public Class enrscr1
                         Dim bm As System.Drawing.Image
                         bm = pc.Image
                         bm.Save(tempPat & "ff.png")
+                        bm.Dispose()
+                        pc.Dispose()
+                        ms2.Dispose()
 
 
 
@@ -306,6 +309,9 @@ Partial Public Class enrscr1
                         Dim bm As System.Drawing.Image
                         bm = pc.Image
                         bm.Save(tempPat & "HC.png")
+                        bm.Dispose()
+                        pc.Dispose()
+                        ms2.Dispose()
 
 
 
@@ -415,6 +421,9 @@ Partial Public Class enrscr1
                         Dim bm As System.Drawing.Image
                         bm = pc.Image
                         bm.Save(tempPat & "UQ.png")
+                        bm.Dispose()
+                        pc.Dispose()
+                        ms2.Dispose()
 
 
 
@@ -531,6 +540,9 @@ Partial Public Class enrscr1
                         Dim bm As System.Drawing.Image
                         bm = pc.Image
                         bm.Save(tempPat & "FL.png")
+                        bm.Dispose()
+                        pc.Dispose()
+                        ms2.Dispose()
 
 
 
