@@ -133,6 +133,9 @@ Partial Public Class enrscr1
                         mypic.Image = System.Drawing.Image.FromStream(ms2)
                         Dim myimg As System.Drawing.Image = mypic.Image
                         myimg.Save(ms_fl)
+                        myimg.Dispose()
+                        mypic.Dispose()
+                        ms2.Dispose()
                     End If
 
 
