@@ -142,6 +142,9 @@ Partial Public Class enrscr1
                         Dim bi As Drawing.Image
                         bi = dp.Image
                         bi.Save(path)
+                        bi.Dispose()
+                        dp.Dispose()
+                        ms.Dispose()
                     End If
                     Dim imgcol As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(path)
                     ' Positions are in PDF points from the bottom-left corner. A4 is about 595 by
@@ -257,6 +260,9 @@ Partial Public Class enrscr1
                         Dim bi As Drawing.Image
                         bi = dp.Image
                         bi.Save(path)
+                        bi.Dispose()
+                        dp.Dispose()
+                        ms.Dispose()
                     End If
                     Dim imgcol As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(path)
                     imgcol.ScalePercent(40)
@@ -354,6 +360,9 @@ Partial Public Class enrscr1
                         Dim bi As Drawing.Image
                         bi = dp.Image
                         bi.Save(path)
+                        bi.Dispose()
+                        dp.Dispose()
+                        ms.Dispose()
                     End If
                     Dim imgcol As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(path)
                     imgcol.ScalePercent(40)
@@ -459,6 +468,9 @@ Partial Public Class enrscr1
                         Dim bi As Drawing.Image
                         bi = dp.Image
                         bi.Save(path)
+                        bi.Dispose()
+                        dp.Dispose()
+                        ms.Dispose()
                     End If
                     Dim imgcol As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(path)
                     imgcol.ScalePercent(40)
