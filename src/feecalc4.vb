@@ -65,7 +65,7 @@ Public Class feecalc4
                 combo0.Items.Add(dt.Rows.Item(i)(0).ToString)
             Next
         End If
-        dgschol.Columns.Item(0).DefaultCellStyle.Font = New Font("calibiri", 9, FontStyle.Regular, GraphicsUnit.Point)
+        dgschol.Columns.Item(0).DefaultCellStyle.Font = New Font("Calibri", 9, FontStyle.Regular, GraphicsUnit.Point)
 
         Dim combo As New DataGridViewComboBoxColumn
         combo.Name = "c1"
@@ -93,7 +93,7 @@ Public Class feecalc4
         newcolumn3.HeaderText = "Amount on Instr."
         dgschol.Columns.Insert(2, newcolumn3)
         dgschol.Columns(2).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
-        dgschol.Columns.Item(2).DefaultCellStyle.Font = New Font("calibiri", 9, FontStyle.Regular, GraphicsUnit.Point)
+        dgschol.Columns.Item(2).DefaultCellStyle.Font = New Font("Calibri", 9, FontStyle.Regular, GraphicsUnit.Point)
         dgschol.Columns.Item(2).DefaultCellStyle.ForeColor = Color.Red
         Return
 
