@@ -381,7 +381,7 @@ Public Class CollectionNewReplacement
                         End If
                     Case 7
                         tot11 = 0
-                        If IsDBNull(dgschol1.Item(7, l).Value) Or dgschol1.Item(7, l).Value = "" Then
+                        If IsDBNull(dgschol1.Item(7, l).Value) OrElse dgschol1.Item(7, l).Value = "" Then
                             tot11 = tot11 + 1
                         End If
                         ' A value already rewritten to yyyy-MM-dd passes IsDate and is parsed in
