@@ -384,4 +384,28 @@ Public Class G1Tests
         End Try
     End Sub
 
+    ''' <summary>resevationform1: Enr. Report > SOLRENOR of a student with no photo, and no photo of the account 'dummy'
+    ''' either, still prints the student's details.</summary>
+    <Fact>
+    Public Sub EnrolmentReportWithoutAnyPhotoPrintsTheStudentsDetails()
+        Ui.SignIn()
+        Dim regno = JobsG1Tests.NewRegistration()
+        Dim eno = "HYFL" & UniqueDigits().Substring(4)
+        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, regno, "S" & regno.Substring(6))
+        Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate) VALUES (@p0, 'TF1', 'Tuition Fee', 40000, 18, '2025-06-02')", eno)
+        Exec("UPDATE companies SET logo = @p0 WHERE companycode = 'FL' AND logo IS NULL", Picture(Drawing.Color.SteelBlue, Drawing.Imaging.ImageFormat.Png))
+        Exec("DELETE FROM userpersonaldetails WHERE username = 'dummy'")
+        MiveZa.global1.current_eno = eno
+        Dim screen As New MiveZa.enrscr1()
+        screen.Show()
+        Ui.Pump()
+        ClickOpeningPdf(Sub() CType(Member(screen, "SOLRENORToolStripMenuItem"), ToolStripMenuItem).PerformClick())
+        screen.Close()
+        Dim text = PdfText(IO.Directory.GetFiles(IO.Path.GetTempPath(), eno & "_Ack_*.pdf").Single())
+        Assert.Matches("ENROLMENT +REPORT", text)
+        Assert.Contains("Latha Reddy", text)
+        Assert.Contains(regno, text)
+    End Sub
+
 End Class

@@ -338,23 +338,7 @@ Public Class G2Tests
 
     <Fact>
     Public Sub TypedConcessionAddsItsDiscountRowsToTheFeeGrid()
-        SignIn()
-        Dim dg As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 11}
-        For Each v In {New Object() {"", "Course Fee", "FEE FL", "On Admission", "TF", 50000, 18, "", "", "", ""},
-                       New Object() {"", "Course Fee", "FEE FL", "01-06-2027", "TF", 40000, 18, "", "", "", ""},
-                       New Object() {"", "Books", "FEE FL", "On Admission", "BK", 5000, 18, "", "", "", ""},
-                       New Object() {"", "", "", "", "", 0, 0, "", "", "", ""}, New Object() {"", "", "", "", "", 0, 0, "", "", "", ""}}
-            dg.Rows.Add(v)
-        Next
-        MiveZa.global1.dg = dg
-        MiveZa.global1.lsc = New Label : MiveZa.global1.lfp = New Label
-        Dim f As New MiveZa.feecalc2
-        f.Show()
-        Find(Of TextBox)(f, "tscholname").Text = "Merit"
-        Find(Of TextBox)(f, "theads").Text = "TF"
-        Find(Of TextBox)(f, "tvalues").Text = "10"
-        Find(Of RadioButton)(f, "rbpercent").Checked = True
-        Find(Of Button)(f, "Button1").PerformClick()
+        Dim dg = TypedConcession("10", True)
         Assert.Equal(7, dg.RowCount)
         Assert.Equal({-5000D, -4000D}, {CDec(dg.Item(5, 5).Value), CDec(dg.Item(5, 6).Value)})
         Assert.Equal(" - Merit", dg.Item(9, 5).Value.ToString())
@@ -430,6 +414,150 @@ Public Class G2Tests
         Dim text = PdfText(pdf)
         Assert.True(text.Contains("Arjun Das"), String.Join(" | ", Messages))
         Assert.Contains("59000", text)
+    End Sub
+
+    ''' <summary>feecalc2's concession Merit on TF of the values typed (a percentage or an amount), applied to a fee grid (dg)
+    ''' of TF 50000 and 40000, BK 5000 and two empty rows; the grid.</summary>
+    Private Shared Function TypedConcession(values As String, percent As Boolean) As DataGridView
+        SignIn()
+        Dim dg As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 11}
+        For Each v In {New Object() {"", "Course Fee", "FEE FL", "On Admission", "TF", 50000, 18, "", "", "", ""},
+                       New Object() {"", "Course Fee", "FEE FL", "01-06-2027", "TF", 40000, 18, "", "", "", ""},
+                       New Object() {"", "Books", "FEE FL", "On Admission", "BK", 5000, 18, "", "", "", ""},
+                       New Object() {"", "", "", "", "", 0, 0, "", "", "", ""}, New Object() {"", "", "", "", "", 0, 0, "", "", "", ""}}
+            dg.Rows.Add(v)
+        Next
+        MiveZa.global1.dg = dg
+        MiveZa.global1.lsc = New Label : MiveZa.global1.lfp = New Label
+        MiveZa.global1.enr_STATUS = ""
+        Dim f As New MiveZa.feecalc2
+        f.Show()
+        Find(Of TextBox)(f, "tscholname").Text = "Merit"
+        Find(Of TextBox)(f, "theads").Text = "TF"
+        Find(Of TextBox)(f, "tvalues").Text = values
+        Find(Of RadioButton)(f, If(percent, "rbpercent", "rbamount")).Checked = True
+        Find(Of Button)(f, "Button1").PerformClick()
+        f.Close()
+        Return dg
+    End Function
+
+    ''' <summary>A typed "10%" is refused with a message, and the grid keeps its five rows.</summary>
+    <Fact>
+    Public Sub TypedConcessionWithAPercentSignIsRefused()
+        Dim dg = TypedConcession("10%", True)
+        Assert.Contains("Values must be numbers separated by commas.", Messages)
+        Assert.Equal(5, dg.RowCount)
+    End Sub
+
+    ''' <summary>A typed 45000 fits the 50000 row but not the 40000 one: its row is kept and marked, no half-copied row.</summary>
+    <Fact>
+    Public Sub TypedAmountLargerThanARowLeavesNoHalfRow()
+        Dim dg = TypedConcession("45000", False)
+        Assert.Contains("Invalid amount ...", Messages)
+        Assert.Equal(6, dg.RowCount)
+        Assert.Equal(-45000D, CDec(dg.Item(5, 5).Value))
+        Assert.Equal("OSA", MiveZa.global1.enr_STATUS)
+    End Sub
+
+    ''' <summary>Collect Dues under an OPTIONAL exit plan, the second instrument left blank but for its date, typed and
+    ''' cleared (a database null): the blank date is skipped and the collection is submitted. (Needs feecalc5.4's
+    ''' checkvalidity2 to skip it as well.)</summary>
+    <Fact>
+    Public Sub OptionalPlanSkipsAClearedInstrumentDate()
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim dues = CollectTests.OpenCollectDues(eno, enr, Sub(e)
+                                                              Exec("INSERT IGNORE INTO feeplans (feeplancode, exitplan) VALUES ('HYEXITOPT', 'OPTIONAL')")
+                                                              Exec("UPDATE enrollment SET feeplancode = 'HYEXITOPT' WHERE eno = @p0", e)
+                                                              Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0 AND clubid = 1", e)
+                                                          End Sub)
+        Typed = Function(prompt) "YES"
+        Find(Of Button)(dues, "Button2").PerformClick()
+        Pump()
+        Dim fees = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Last()
+        Dim g = Find(Of DataGridView)(fees, "dgschol1")
+        FillInstruments(g, "61020")
+        For c = 5 To 9
+            g.Item(c, 1).Value = If(c = 7, DBNull.Value, Nothing)
+        Next
+        Find(Of Button)(fees, "Button2").PerformClick()
+        Pump()
+        Assert.True(Messages.Contains("Successfully submitted."), String.Join(" | ", Messages))
+    End Sub
+
+    ''' <summary>Collect Dues of an OPTIONAL plan, the second instrument's number emptied (a database null) and the rest
+    ''' filled: submitted.</summary>
+    <Fact>
+    Public Sub OptionalPlanSubmitsWithAnEmptiedInstrumentNumber()
+        Dim eno = "", enr As MiveZa.enrscr1 = Nothing
+        Dim dues = CollectTests.OpenCollectDues(eno, enr)
+        Find(Of Button)(dues, "Button2").PerformClick()
+        Pump()
+        Dim fees = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Last()
+        Dim g = Find(Of DataGridView)(fees, "dgschol1")
+        FillInstruments(g, "61020")
+        g.Item(8, 1).Value = DBNull.Value
+        Dim plan = MiveZa.global1.current_exitplancode
+        MiveZa.global1.current_exitplancode = "OPTIONAL"
+        Try
+            Find(Of Button)(fees, "Button2").PerformClick()
+            Pump()
+        Finally
+            MiveZa.global1.current_exitplancode = plan
+        End Try
+        Assert.True(Messages.Contains("Successfully submitted."), String.Join(" | ", Messages))
+    End Sub
+
+    ''' <summary>The fee calculator's print (Button3) for a new registration with a due and no photo, and no placeholder
+    ''' photo either (the account 'dummy'); with <paramref name="instrument"/>, one instrument too, so that the print is
+    ''' the fee calculation sheet rather than the fee advice. The PDF's text.</summary>
+    Private Shared Function PrintedWithoutAnyPhoto(instrument As Boolean) As String
+        SignIn()
+        Dim regno = "0426" & DateTime.Now.ToString("MMddHHmmssfffffff").Substring(0, 15)
+        Query("INSERT INTO registration (regno, sid, candidatename, fathername, candidatemobile, regcentre, regdate, testcentre, testdate, programcode, testname, paymode, amount, regby, status) " &
+              "VALUES (@p0, @p1, 'Meera Iyer', 'Ravi', '8000000067', 'HY', NOW(), '901', @p2, '9001', 'NSAT', 'Cash', 650, '10001', 'Registered')", regno, "S" & regno.Substring(8), DateTime.Today.AddDays(5))
+        Query("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 50000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
+        If instrument Then
+            Exec("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '670001', CURDATE(), 'Axis Bank', 59000)", regno)
+        End If
+        Exec("DELETE FROM userpersonaldetails WHERE username = 'dummy'")
+        MiveZa.global1.current_regno = regno
+        Dim pdf = IO.Path.GetTempPath() & regno & ".pdf"
+        Dim answer = AnswerInputBox("Valid till - from today", "30")
+        Dim f = ConfirmedFeeCalculator()
+        ClickOpeningPdf(Sub() Find(Of Button)(f, "Button3").PerformClick())
+        answer.Stop()
+        f.Close()
+        Assert.True(IO.File.Exists(pdf), String.Join(" | ", Messages))
+        Return PdfText(pdf)
+    End Function
+
+    ''' <summary>The fee calculation sheet (feecalc5) without any photo still holds the student's details.</summary>
+    <Fact>
+    Public Sub FeeSheetWithoutAnyPhotoHoldsTheStudentsDetails()
+        Assert.Contains("Meera Iyer", PrintedWithoutAnyPhoto(True))
+    End Sub
+
+    ''' <summary>The fee advice (feecalc3) without any photo still holds the student's details.</summary>
+    <Fact>
+    Public Sub FeeAdviceWithoutAnyPhotoHoldsTheStudentsDetails()
+        Assert.Contains("Meera Iyer", PrintedWithoutAnyPhoto(False))
+    End Sub
+
+    ''' <summary>regsearch: a search that finds one record keeps it on First, Previous, Next and Last.</summary>
+    <Fact>
+    Public Sub RegistrationSearchKeepsItsOnlyRecordOnEachPagingButton()
+        Ui.SignIn()
+        Dim regno = JobsG1Tests.NewRegistration()
+        Using f As New MiveZa.regsearch()
+            f.Show()
+            f.t_search.Text = regno
+            f.B_proceed.PerformClick()
+            For Each b In {f.B_first, f.B_previous, f.B_next, f.B_last}
+                b.PerformClick()
+                Assert.Equal(regno, f.lregno.Text)
+                Assert.Equal("Latha Reddy", f.lsname.Text)
+            Next
+        End Using
     End Sub
 
 End Class

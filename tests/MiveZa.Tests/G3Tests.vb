@@ -783,4 +783,192 @@ Public Class G3Tests
         Assert.Equal("Bank statement missing", request.Rows(0)("denyremarks").ToString())
     End Sub
 
+    ''' <summary>showwallet: the captions Category and Centre to use stand beside the category and the centre.</summary>
+    <Fact>
+    Public Sub WalletScreenCaptionsStandBesideTheirValues()
+        Using f As New MiveZa.showwallet()
+            Assert.Equal("Category", f.Label3.Text)
+            Assert.Equal(f.tcat.Top, f.Label3.Top)
+            Assert.Equal("Centre to use", f.Label11.Text)
+            Assert.Equal(f.tcentre.Top, f.Label11.Top)
+        End Using
+    End Sub
+
+    ''' <summary>A student enrolled under another number, set as the screens' current one, with a PDC of 5900 (5000 and
+    ''' its tax) of the Course Fee due in 30 days (its date).</summary>
+    Private Shared Function EnrolWithPdc(prefix As String, ByRef eno As String) As String
+        Dim regno = Unique(prefix & "R")
+        eno = Unique(prefix & "E")
+        Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
+        Exec("INSERT INTO registration (regno, candidatename, fathername, regcentre) VALUES (@p0, 'Kiran Rao', 'Mohan Rao', 'HY')", regno)
+        Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, feeplancode, enrdate, status) VALUES (@p0, @p1, 'HY', '1001', 'HY1001FP1', NOW(), 'Active')", eno, regno)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) VALUES " &
+             "(@p0, @p1, 'PDC', '202020', @p2, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 2, 0, 'Pending')", eno & "/P2", eno, due)
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.current_regno = regno
+        MiveZa.global1.current_centre = "HY"
+        MiveZa.global1.current_feeplan = "HY1001FP1"
+        Return due
+    End Function
+
+    ''' <summary>Replacement opened with its only row (the PDC) ticked, split in parts of <paramref name="amounts"/> dated
+    ''' <paramref name="due"/> as DDs (Proceed clicked): the split screen.</summary>
+    Private Shared Function Split(due As String, ParamArray amounts() As String) As MiveZa.replacement1
+        Click(OpenEnrolment(), "ReplacementToolStripMenuItem")
+        Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single()
+        Find(Of DataGridView)(f, "dgschol").Item(0, 0).Value = True
+        Dim answer = AnswerInputBox("Number of splits.", CStr(amounts.Length))
+        Find(Of Button)(f, "Button5").PerformClick()
+        Pump()
+        answer.Stop()
+        Dim splitter = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement1).Single()
+        Dim parts = Find(Of DataGridView)(splitter, "dgschol1")
+        For i = 0 To amounts.Length - 1
+            parts.Item(0, i).Value = "DD" : parts.Item(1, i).Value = due : parts.Item(2, i).Value = amounts(i)
+        Next
+        Find(Of Button)(splitter, "Button6").PerformClick()
+        Pump()
+        Return splitter
+    End Function
+
+    <Fact>
+    Public Sub ReplacementAddsTheExcessWithItsInstrumentsRefundable()
+        SignIn()
+        Dim eno As String = Nothing
+        Dim due = EnrolWithPdc("I7X", eno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
+             "(@p0, 'TF', 5000, 18, @p1, 'PDC', 'Course Fee', 'FEE FL DBS', '2027-03-31', 2, 0, 'Paid'), " &
+             "(@p0, 'BS', 3000, 0, @p1, 'PDC', 'Books', 'Books Elnotor', 'No', 3, 0, 'Paid')", eno, due)
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) VALUES " &
+             "(@p0, @p1, 'PDC', '515151', @p2, 'HDFC Bank', 3000, 3000, 'HY', 'Books Elnotor', 'Books', 3, 0, 'Pending')", eno & "/B3", eno, due)
+        Click(OpenEnrolment(), "ReplacementToolStripMenuItem")
+        Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single()
+        Dim grid = Find(Of DataGridView)(f, "dgschol")
+        For Each category In {"Books", "Course Fee"}
+            For Each r As DataGridViewRow In grid.Rows
+                r.Cells(0).Value = CStr(r.Cells(1).Value) = category
+            Next
+            Typed = Function(prompt) "590"
+            Find(Of Button)(f, "Button1").PerformClick()
+            Typed = Nothing
+        Next
+        Dim added = Query("SELECT feecategory, refundable FROM dues WHERE eno = @p0 AND scholtype LIKE 'Excess%' ORDER BY feecategory", eno)
+        Assert.Equal({"Books No", "Course Fee 2027-03-31"}, added.Rows.Cast(Of DataRow).Select(Function(r) r("feecategory") & " " & r("refundable")).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ReplacementSplitStopsAtAnAmountThatIsNotANumber()
+        SignIn()
+        Dim eno As String = Nothing
+        Dim due = EnrolWithPdc("I7S", eno)
+        Dim splitter = Split(due, "3540", "236O")
+        Assert.Contains("Please provide all the information.", Messages)
+        Assert.Empty(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2))
+        Find(Of DataGridView)(splitter, "dgschol1").Item(2, 1).Value = "2360"
+        Find(Of Button)(splitter, "Button6").PerformClick()
+        Pump()
+        Assert.Single(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2))
+    End Sub
+
+    <Fact>
+    Public Sub ReplacementEntryTakesTheInstrumentAgainAfterAMissingDateAndANumberWithLetters()
+        SignIn()
+        Dim eno As String = Nothing
+        Split(EnrolWithPdc("I7N", eno), "5900")
+        Dim entry = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2).Single()
+        Dim grid = Find(Of DataGridView)(entry, "dgschol1")
+        grid(5, 0).Value = "5900" : grid(6, 0).Value = "DD" : grid(8, 0).Value = "303030" : grid(9, 0).Value = "Axis Bank"
+        Dim submit = Find(Of Button)(entry, "Button2")
+        submit.PerformClick()
+        Assert.Contains("check Date/Date format in Row = 1, col= 7", Messages)
+        grid(7, 0).Value = DateTime.Today.ToString("yyyy-MM-dd") : grid(8, 0).Value = "AB303"
+        submit.PerformClick()
+        Assert.Contains("check Instrument No. in Row = 1, col= 8", Messages)
+        grid(8, 0).Value = "303030"
+        submit.PerformClick()
+        Pump()
+        Assert.True(Messages.Any(Function(m) m.StartsWith("Successfully Replaced!")), String.Join(" | ", Messages))
+        Assert.Equal({"202020 Replaced", "303030 "}, Query("SELECT insno, IFNULL(status, '') AS status FROM payments WHERE eno = @p0 ORDER BY insno", eno).Rows.Cast(Of DataRow).Select(Function(r) r("insno") & " " & r("status")).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ReplacementEntryReportsAnInstrumentLeftWithoutItsAmount()
+        SignIn()
+        Dim eno As String = Nothing
+        Split(EnrolWithPdc("I7A", eno), "2950", "2950")
+        Dim entry = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2).Single()
+        Find(Of DataGridView)(entry, "dgschol1")(5, 1).Value = "5900"
+        Find(Of Button)(entry, "Button2").PerformClick()
+        Assert.Contains("check Amount in Row = 1, col= 5", Messages)
+    End Sub
+
+    ''' <summary>strcoll: a collection refused for its instrument date (over 60 days old) leaves the instruments already
+    ''' entered for the enrolment.</summary>
+    <Fact>
+    Public Sub RefusedTaxCollectionKeepsTheInstrumentsEntered()
+        SignIn()
+        Dim eno = EnrolWithDues("I67G", refundable:=Nothing)
+        MiveZa.global1.current_centre = "HY"
+        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
+             "VALUES (@p0, @p1, 'DD', '123123', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T1", eno)
+        Exec("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '620001', CURDATE(), 'Axis Bank', 5000)", eno)
+        Dim f As New MiveZa.strcoll
+        f.Show()
+        Pump()
+        Find(Of RadioButton)(f, "rbrefno").Checked = True
+        Dim company = Find(Of ComboBox)(f, "ccompany")
+        company.SelectedIndex = 0
+        GetType(Control).GetMethod("OnLostFocus", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(company, {EventArgs.Empty})
+        Find(Of ComboBox)(f, "cmode").SelectedItem = "DD"
+        Find(Of ComboBox)(f, "cbank").SelectedItem = "Axis Bank"
+        Find(Of TextBox)(f, "tinsno").Text = "889900"
+        Find(Of TextBox)(f, "tdate").Text = DateTime.Today.AddDays(-70).ToString("ddMMyyyy")
+        Find(Of TextBox)(f, "tamt").Text = "600"
+        Find(Of Button)(f, "Button2").PerformClick()
+        Pump()
+        f.Close()
+        Assert.Contains("Instrument can't be older than 60 days", Messages)
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM paymentsn WHERE eno = @p0", eno))
+    End Sub
+
+    ''' <summary>strcollection: an instrument without tax is not merged with one taxed at 12 %, and two large ones merge to
+    ''' their whole total.</summary>
+    <Fact>
+    Public Sub TaxDifferenceMergeKeepsOneRateAndTheWholeTotal()
+        SignIn()
+        Dim eno = EnrolWithDues("I67M")
+        Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, instax, favour) VALUES " &
+             "(@p0, 'PDC', '710001', '2026-07-01', 'SBI', 10000, 0, 'FEE FL DBS'), (@p0, 'PDC', '710002', '2026-08-01', 'SBI', 336000, 12, 'FEE FL DBS'), " &
+             "(@p0, 'PDC', '710003', '2026-09-01', 'SBI', 336000, 12, 'FEE FL DBS')", eno)
+        Dim f As New MiveZa.strcollection
+        f.Show()
+        Pump()
+        Dim grid = Find(Of DataGridView)(f, "dgschol")
+        grid.Item(0, 0).Value = True
+        grid.Item(0, 1).Value = True
+        Find(Of Button)(f, "Button6").PerformClick()
+        Assert.Contains(Messages, Function(m) m.Contains("instruments of same tax rate to merge"))
+        grid.Item(0, 0).Value = False
+        grid.Item(0, 2).Value = True
+        Find(Of Button)(f, "Button6").PerformClick()
+        Dim rows = grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join(" ", Enumerable.Range(1, 4).Select(Function(c) r.Cells(c).Value))).ToList()
+        f.Close()
+        Assert.Equal({"2026-07-01 1800 0.00 FEE FL DBS", "2026-08-01 36000 12 FEE FL DBS"}, rows)
+    End Sub
+
+    ''' <summary>strcollection2: an amount typed and cleared (a database null) is reported as a missing amount.</summary>
+    <Fact>
+    Public Sub TaxCollectionReportsAClearedAmount()
+        SignIn()
+        EnrolWithDues("I67N")
+        MiveZa.global1.amt_tobe1 = 600
+        Dim f As New MiveZa.strcollection2
+        f.Show()
+        Pump()
+        Find(Of DataGridView)(f, "dgschol1").Item(5, 0).Value = DBNull.Value
+        Find(Of Button)(f, "Button2").PerformClick()
+        f.Close()
+        Assert.Contains("check Amount in Row = 1, col= 5", Messages)
+    End Sub
+
 End Class

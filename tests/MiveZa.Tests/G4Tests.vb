@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports OfficeOpenXml
 
 ''' <summary>
@@ -145,6 +146,121 @@ Public Class G4Tests
         Assert.Equal(1, saved.Rows.Count)
         Assert.Equal("Raised", saved.Rows(0)("status").ToString())
         Assert.Contains("Request Saved with Tranfer request id " & saved.Rows(0)("slno").ToString(), Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ClearPanelTakesEveryControlOffThePane()
+        SignIn()
+        Dim pane = Fixtures.Pane("SplitContainer2", True)
+        For n = 1 To 3
+            pane.Controls.Add(New Label())
+        Next
+        MiveZa.global1.clearpanel22()
+        Assert.Empty(pane.Controls)
+    End Sub
+
+    ''' <summary>A grid of transfer8's or transfer4's eleven columns with the one row given.</summary>
+    Private Shared Function Grid(ParamArray row() As Object) As DataGridView
+        Dim g As New DataGridView With {.AllowUserToAddRows = False}
+        For i = 0 To 10
+            g.Columns.Add("c" & i, "c" & i)
+        Next
+        g.Rows.Add(row)
+        Return g
+    End Function
+
+    ''' <summary>Consolidation (transfer7) of an enrolment that has no unpaid dues lists the new plan's row as Upgrade.</summary>
+    <Fact>
+    Public Sub ConsolidationWithoutDuesListsTheNewPlansRows()
+        SignIn()
+        MiveZa.global1.current_eno = Unique("I67F")
+        MiveZa.global1.dg = Grid("FEE FL", "Course Fee", "01-06-2027", "PDC", "TF", "40000", "18", "No", "New", "", "")
+        Dim f As New MiveZa.transfer7 With {.TopLevel = False}
+        Pane(EmptyShell(), "SplitContainer2", False).Controls.Add(f)
+        f.Show()
+        Pump()
+        Dim cons = Find(Of DataGridView)(f, "dgcons")
+        Assert.Equal(1, cons.RowCount)
+        Assert.Equal("Upgrade", cons.Item(8, 0).Value)
+        Assert.Equal("40000", cons.Item(5, 0).Value)
+    End Sub
+
+    ''' <summary>Finalise > Transfer's Proceed (transfer8) when the transfer cannot be finalised (no approved request)
+    ''' saves no instruments and opens no collection.</summary>
+    <Fact>
+    Public Sub FailedTransferFinaliseDoesNotMoveToTheCollection()
+        SignIn()
+        Dim eno = EnrolWithDues("I67F")
+        Dim host = EmptyShell()
+        Dim t8 As New MiveZa.transfer8 With {.TopLevel = False}
+        Pane(host, "SplitContainer2", True).Controls.Add(t8)
+        t8.Show()
+        Pump()
+        Find(Of Button)(t8, "Button2").PerformClick()
+        Pump()
+        Assert.Contains("Error: no approved transfer request found", Messages)
+        Assert.Empty(Pane(host, "SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)())
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM duesm WHERE eno = @p0", eno))
+    End Sub
+
+    ''' <summary>transfer9's collection by an NEFT that is already used is not finalised, and Finalise stays open for
+    ''' another try.</summary>
+    <Fact>
+    Public Sub TransferCollectionByAUsedNeftIsNotFinalised()
+        Dim eno As String = Nothing
+        Dim enr = TransferTests.EditEnrolment(eno)
+        TransferTests.ApprovedTransfer(eno)
+        Click(enr, "TransferToolStripMenuItem1")
+        Find(Of Button)(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer8)().Single(), "Button2").PerformClick()
+        Pump()
+        Dim t9 = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer9)().Single()
+        Dim g = Find(Of DataGridView)(t9, "dgschol1")
+        FillInstruments(g, "55030", "PDC", 90)
+        Exec("INSERT INTO neftdetails (category, centre, amount, regno, recorddt, received) VALUES ('Course Fee', 'HY', @p1, @p0, NOW(), 1)", eno, g.Item(5, 0).Value)
+        g.Item(6, 0).Value = "NEFT"
+        g.Item(8, 0).Value = Scalar("SELECT MAX(slno) FROM neftdetails WHERE regno = @p0", eno)
+        Find(Of Button)(t9, "Button2").PerformClick()
+        Pump()
+        Assert.DoesNotContain("Successfully Finalised.", Messages)
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM payments WHERE eno = @p0", eno))
+        Assert.True(Find(Of Button)(t9, "Button2").Enabled)
+    End Sub
+
+    ''' <summary>A row of transfer9 matched to an NEFT and then given another mode takes its drawn-from again.</summary>
+    <Fact>
+    Public Sub RowLeavingNeftTakesItsDrawnFromAgain()
+        SignIn()
+        MiveZa.global1.dg = Grid(False, "Course Fee", "FEE FL", Today.ToString("yyyy-MM-dd"), "DD", "18", "10000", "No", "1", "", "11800")
+        Dim t9 As New MiveZa.transfer9 With {.TopLevel = False}
+        Pane(EmptyShell(), "SplitContainer1", True).Controls.Add(t9)
+        t9.Show()
+        Pump()
+        Dim g = Find(Of DataGridView)(t9, "dgschol1")
+        MiveZa.global1.dg = g
+        MiveZa.global1.neft_payment_found = 1
+        MiveZa.transfer9.rowval = 0
+        MiveZa.transfer9.neft_slno = 7
+        MiveZa.transfer9.neft_amt = 11800
+        MiveZa.transfer9.neft_date = Today
+        t9.returnneft()
+        Assert.True(g.Item(9, 0).ReadOnly)
+        g.Item(6, 0).Value = "PDC"
+        g.CurrentCell = g.Item(6, 0)
+        t9.GetType().GetMethod("dgschol1_CellEndEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t9, {g, New DataGridViewCellEventArgs(6, 0)})
+        Assert.False(g.Item(9, 0).ReadOnly)
+    End Sub
+
+    ''' <summary>testschedule: the report buttons, clicked before a date and a centre are chosen, open no report.</summary>
+    <Fact>
+    Public Sub ScheduleReportButtonsWaitForADateAndACentre()
+        SignIn()
+        Dim f As New MiveZa.testschedule
+        f.Show()
+        Pump()
+        Find(Of Button)(f, "Button6").PerformClick()
+        Find(Of Button)(f, "Button14").PerformClick()
+        f.Close()
+        Assert.Equal(0, MiveZa.global1.REPORTNUMBER)
     End Sub
 
 End Class

@@ -113,13 +113,15 @@ Public Class RegionTests
         UploadsAPickedDocument(New MiveZa.NEFTModificationHistory())
     End Sub
 
-    <Fact>
-    Public Sub LogoUploadStoresThePictureUnderItsFileName()
+    <Theory>
+    <InlineData(".jpg")>
+    <InlineData(".jpeg")>
+    Public Sub LogoUploadStoresThePictureUnderItsFileName(extension As String)
         SignIn()
         Dim eno = Unique("RGL")
         Dim dir = Path.Combine(Path.GetTempPath(), eno)
         Directory.CreateDirectory(dir)
-        Dim picked = Path.Combine(dir, eno & ".jpg")
+        Dim picked = Path.Combine(dir, eno & extension)
         File.WriteAllBytes(picked, Picture(Drawing.Color.Teal, Drawing.Imaging.ImageFormat.Png))
         Dim home As New MiveZa.Home()
         home.Show() : Pump()
