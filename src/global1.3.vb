@@ -35,7 +35,6 @@ Partial Module global1
             ' exception reaches the caller, so callers must look for this shape.
             dt.Columns.Add("desc", Type.GetType("System.String"))
             dt.Rows.Add("Error " & ex.ToString)
-            CloseConnection(cmd.Connection)
         End Try
         CloseConnection(cmd.Connection)
         Return dt
@@ -57,7 +56,6 @@ Partial Module global1
         Catch ex As Exception
             dt.Columns.Add("desc", Type.GetType("System.String"))
             dt.Rows.Add("Error " & ex.ToString)
-            CloseConnection(cmd.Connection)
         End Try
         CloseConnection(cmd.Connection)
         Return dt
@@ -79,7 +77,6 @@ Partial Module global1
         Catch ex As Exception
             dt.Columns.Add("desc", Type.GetType("System.String"))
             dt.Rows.Add("Error " & ex.ToString)
-            CloseConnection(cmd.Connection)
         End Try
         CloseConnection(cmd.Connection)
         Return dt

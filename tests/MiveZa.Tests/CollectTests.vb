@@ -17,8 +17,8 @@ Public Class CollectTests
     End Function
 
     ''' <summary>Collect selected Instr., then each instrument a DD of today for its amount (but row <paramref name="blank"/>,
-    ''' left empty), submitted.</summary>
-    Friend Shared Sub Collect(dues As MiveZa.Collectdues, Optional blank As Integer = -1)
+    ''' left empty, then <paramref name="edit"/> done to the instruments), submitted.</summary>
+    Friend Shared Sub Collect(dues As MiveZa.Collectdues, Optional blank As Integer = -1, Optional edit As Action(Of DataGridView) = Nothing)
         Find(Of Button)(dues, "Button2").PerformClick()
         Pump()
         Dim fees = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Last()
@@ -27,6 +27,7 @@ Public Class CollectTests
         For c = 5 To 9
             If blank >= 0 Then g.Item(c, blank).Value = Nothing
         Next
+        edit?.Invoke(g)
         Find(Of Button)(fees, "Button2").PerformClick()
         Pump()
         Assert.True(Messages.Contains("Successfully submitted."), String.Join(" | ", Messages))

@@ -471,17 +471,7 @@ Public Class G2Tests
                                                               Exec("UPDATE dues SET refundable = NULL WHERE eno = @p0 AND clubid = 1", e)
                                                           End Sub)
         Typed = Function(prompt) "YES"
-        Find(Of Button)(dues, "Button2").PerformClick()
-        Pump()
-        Dim fees = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Last()
-        Dim g = Find(Of DataGridView)(fees, "dgschol1")
-        FillInstruments(g, "61020")
-        For c = 5 To 9
-            g.Item(c, 1).Value = If(c = 7, DBNull.Value, Nothing)
-        Next
-        Find(Of Button)(fees, "Button2").PerformClick()
-        Pump()
-        Assert.True(Messages.Contains("Successfully submitted."), String.Join(" | ", Messages))
+        CollectTests.Collect(dues, blank:=1, edit:=Sub(g) g.Item(7, 1).Value = DBNull.Value)
     End Sub
 
     ''' <summary>Collect Dues of an OPTIONAL plan, the second instrument's number emptied (a database null) and the rest
@@ -490,21 +480,15 @@ Public Class G2Tests
     Public Sub OptionalPlanSubmitsWithAnEmptiedInstrumentNumber()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing
         Dim dues = CollectTests.OpenCollectDues(eno, enr)
-        Find(Of Button)(dues, "Button2").PerformClick()
-        Pump()
-        Dim fees = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5)().Last()
-        Dim g = Find(Of DataGridView)(fees, "dgschol1")
-        FillInstruments(g, "61020")
-        g.Item(8, 1).Value = DBNull.Value
         Dim plan = MiveZa.global1.current_exitplancode
-        MiveZa.global1.current_exitplancode = "OPTIONAL"
         Try
-            Find(Of Button)(fees, "Button2").PerformClick()
-            Pump()
+            CollectTests.Collect(dues, edit:=Sub(g)
+                                                 g.Item(8, 1).Value = DBNull.Value
+                                                 MiveZa.global1.current_exitplancode = "OPTIONAL"
+                                             End Sub)
         Finally
             MiveZa.global1.current_exitplancode = plan
         End Try
-        Assert.True(Messages.Contains("Successfully submitted."), String.Join(" | ", Messages))
     End Sub
 
     ''' <summary>The fee calculator's print (Button3) for a new registration with a due and no photo, and no placeholder

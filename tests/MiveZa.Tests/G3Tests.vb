@@ -800,14 +800,9 @@ Public Class G3Tests
         Dim regno = Unique(prefix & "R")
         eno = Unique(prefix & "E")
         Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
-        Exec("INSERT INTO registration (regno, candidatename, fathername, regcentre) VALUES (@p0, 'Kiran Rao', 'Mohan Rao', 'HY')", regno)
-        Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, feeplancode, enrdate, status) VALUES (@p0, @p1, 'HY', '1001', 'HY1001FP1', NOW(), 'Active')", eno, regno)
+        ProcedureRowsTests.Enrol(regno, eno)
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) VALUES " &
              "(@p0, @p1, 'PDC', '202020', @p2, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 2, 0, 'Pending')", eno & "/P2", eno, due)
-        MiveZa.global1.current_eno = eno
-        MiveZa.global1.current_regno = regno
-        MiveZa.global1.current_centre = "HY"
-        MiveZa.global1.current_feeplan = "HY1001FP1"
         Return due
     End Function
 
@@ -906,11 +901,7 @@ Public Class G3Tests
     ''' entered for the enrolment.</summary>
     <Fact>
     Public Sub RefusedTaxCollectionKeepsTheInstrumentsEntered()
-        SignIn()
-        Dim eno = EnrolWithDues("I67G", refundable:=Nothing)
-        MiveZa.global1.current_centre = "HY"
-        Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
-             "VALUES (@p0, @p1, 'DD', '123123', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T1", eno)
+        Dim eno = EnrolWithTaxDue("T1", "123123")
         Exec("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '620001', CURDATE(), 'Axis Bank', 5000)", eno)
         Dim f As New MiveZa.strcoll
         f.Show()
@@ -918,7 +909,7 @@ Public Class G3Tests
         Find(Of RadioButton)(f, "rbrefno").Checked = True
         Dim company = Find(Of ComboBox)(f, "ccompany")
         company.SelectedIndex = 0
-        GetType(Control).GetMethod("OnLostFocus", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(company, {EventArgs.Empty})
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(company, {EventArgs.Empty})
         Find(Of ComboBox)(f, "cmode").SelectedItem = "DD"
         Find(Of ComboBox)(f, "cbank").SelectedItem = "Axis Bank"
         Find(Of TextBox)(f, "tinsno").Text = "889900"

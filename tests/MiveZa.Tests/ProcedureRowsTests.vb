@@ -8,7 +8,7 @@ Imports OfficeOpenXml
 Public Class ProcedureRowsTests
 
     ''' <summary>An enrolled student (registration and enrolment numbers differ) with the screens' globals set.</summary>
-    Private Shared Function Enrol(regno As String, eno As String) As String
+    Friend Shared Function Enrol(regno As String, eno As String) As String
         Exec("INSERT INTO registration (regno, candidatename, fathername, regcentre) VALUES (@p0, 'Kiran Rao', 'Mohan Rao', 'HY')", regno)
         Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, feeplancode, enrdate, status) VALUES (@p0, @p1, 'HY', '1001', 'HY1001FP1', NOW(), 'Active')", eno, regno)
         MiveZa.global1.current_eno = eno
