@@ -1,4 +1,0 @@
-Partial Class Home
-    Inherits System.Windows.Forms.Form
-
-End Class

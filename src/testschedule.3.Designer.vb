@@ -1,4 +1,0 @@
-Partial Class testschedule
-    Inherits System.Windows.Forms.Form
-
-End Class
