@@ -36,7 +36,7 @@ Partial Public Class enrapp
         pc = New PdfPCell(spc)
         spc.Border = 0
         pc.Colspan = 3
-        pc.HorizontalAlignment = 1
+        pc.HorizontalAlignment = Element.ALIGN_CENTER
         VehicleTable.AddCell(pc)
         sph = New Phrase("(Pursuant to Rule 6 of Point of Taxation Rules, 2011) ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
         spc = New PdfPCell(sph)
@@ -48,7 +48,7 @@ Partial Public Class enrapp
         pc = New PdfPCell(spc)
         spc.Border = 0
         pc.Colspan = 3
-        pc.HorizontalAlignment = 1
+        pc.HorizontalAlignment = Element.ALIGN_CENTER
         VehicleTable.AddCell(pc)
 
         Dim dsprgyr As DataTable
@@ -131,7 +131,7 @@ Partial Public Class enrapp
             pc.SetLeading(0.0F, 2)
             pc.Colspan = 3
             ' Alignment 3 is Element.ALIGN_JUSTIFIED; 1 is centre and 0 is left.
-            pc.HorizontalAlignment = 3
+            pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             VehicleTable.AddCell(pc)
 
             st = "1.   STUDENT / PROGRAM DETAILS."
@@ -146,7 +146,7 @@ Partial Public Class enrapp
             spc.Border = 0
             pc.SetLeading(0.0F, 2)
             pc.Colspan = 3
-            pc.HorizontalAlignment = 3
+            pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             VehicleTable.AddCell(pc)
 
             st = "The details of the ""Student's"" Enrolment, Course, Program fees, duration of the course and other relevant details shall be as under:"
@@ -160,7 +160,7 @@ Partial Public Class enrapp
             pc = New PdfPCell(spc)
             spc.Border = 0
             pc.Colspan = 3
-            pc.HorizontalAlignment = 3
+            pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             VehicleTable.AddCell(pc)
         Else
             Exit Sub
@@ -424,7 +424,7 @@ Partial Public Class enrapp
         spc.Border = 0
         pc.SetLeading(0.0F, 2)
         pc.Colspan = 3
-        pc.HorizontalAlignment = 3
+        pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         VehicleTable.AddCell(pc)
 
         ' Column 3 supplies the fee plan named in this sentence.
@@ -439,7 +439,7 @@ Partial Public Class enrapp
         pc = New PdfPCell(spc)
         spc.Border = 0
         pc.Colspan = 3
-        pc.HorizontalAlignment = 3
+        pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         VehicleTable.AddCell(pc)
         ' Only the section 2 rows added since VehicleTable was last flushed are written here.
         doc1.Add(VehicleTable)
@@ -468,7 +468,7 @@ Partial Public Class enrapp
             pc = New PdfPCell(spc)
             spc.Border = 0
             pc.Colspan = 3
-            pc.HorizontalAlignment = 1
+            pc.HorizontalAlignment = Element.ALIGN_CENTER
             VehicleTable.AddCell(pc)
 
             doc1.add(VehicleTable)
@@ -546,7 +546,7 @@ Partial Public Class enrapp
                         pc = New PdfPCell(spc)
                         spc.Border = 0
                         pc.Colspan = 3
-                        pc.HorizontalAlignment = 1
+                        pc.HorizontalAlignment = Element.ALIGN_CENTER
                         VehicleTable.AddCell(pc)
 
                         doc1.add(VehicleTable)
@@ -741,7 +741,7 @@ Partial Public Class enrapp
         pc = New PdfPCell(spc)
         spc.Border = 0
         pc.Colspan = 3
-        pc.HorizontalAlignment = 1
+        pc.HorizontalAlignment = Element.ALIGN_CENTER
         VehicleTable.AddCell(pc)
 
         doc1.add(VehicleTable)
@@ -758,7 +758,7 @@ Partial Public Class enrapp
         spc.Border = 0
         pc.SetLeading(0.0F, 2)
         pc.Colspan = 3
-        pc.HorizontalAlignment = 3
+        pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         VehicleTable.AddCell(pc)
         doc1.add(VehicleTable)
 
@@ -806,7 +806,7 @@ Partial Public Class enrapp
             pc11.BorderWidthRight = 0
             pc11.BorderWidthTop = 0
             pc11.BorderWidthBottom = 0
-            pc11.HorizontalAlignment = 3
+            pc11.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             VehicleTable.AddCell(pc11)
 
         Next
@@ -841,7 +841,7 @@ Partial Public Class enrapp
                 pc11.BorderWidthRight = 0
                 pc11.BorderWidthTop = 0
                 pc11.BorderWidthBottom = 0
-                pc11.HorizontalAlignment = 3
+                pc11.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 VehicleTable.AddCell(pc11)
 
                 pc11 = New PdfPCell(New Phrase(headerb, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
@@ -851,7 +851,7 @@ Partial Public Class enrapp
                 pc11.BorderWidthRight = 0
                 pc11.BorderWidthTop = 0
                 pc11.BorderWidthBottom = 0
-                pc11.HorizontalAlignment = 3
+                pc11.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 VehicleTable.AddCell(pc11)
             End If
         ElseIf lat = 2 Then
@@ -879,7 +879,7 @@ Partial Public Class enrapp
                 pc11.BorderWidthRight = 0
                 pc11.BorderWidthTop = 0
                 pc11.BorderWidthBottom = 0
-                pc11.HorizontalAlignment = 3
+                pc11.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 VehicleTable.AddCell(pc11)
                 pc11 = New PdfPCell(New Phrase(headerb, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
                 pc11.Border = 0
@@ -888,7 +888,7 @@ Partial Public Class enrapp
                 pc11.BorderWidthRight = 0
                 pc11.BorderWidthTop = 0
                 pc11.BorderWidthBottom = 0
-                pc11.HorizontalAlignment = 3
+                pc11.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 VehicleTable.AddCell(pc11)
 
             End If
@@ -908,7 +908,7 @@ Partial Public Class enrapp
         spc.Border = 0
         pc.SetLeading(0.0F, 2)
         pc.Colspan = 3
-        pc.HorizontalAlignment = 3
+        pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         VehicleTable.AddCell(pc)
         doc1.add(VehicleTable)
 
@@ -937,7 +937,7 @@ Partial Public Class enrapp
         pc11.BorderWidthRight = 0
         pc11.BorderWidthTop = 0
         pc11.BorderWidthBottom = 0
-        pc11.HorizontalAlignment = 3
+        pc11.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         VehicleTable.AddCell(pc11)
         doc1.add(VehicleTable)
         VehicleTable.FlushContent()
@@ -963,7 +963,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
         spc.Border = 0
-        pc.HorizontalAlignment = 0
+        pc.HorizontalAlignment = Element.ALIGN_LEFT
         ' SetLeading(10, 0) gives a fixed 10-point leading with no font-size multiplier.
         pc.SetLeading(10, 0)
         VehicleTable.AddCell(pc)
@@ -978,7 +978,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 1
         pc = New PdfPCell(spc)
         spc.Border = 1
-        pc.HorizontalAlignment = 1
+        pc.HorizontalAlignment = Element.ALIGN_CENTER
         pc.MinimumHeight = 160
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
         VehicleTable.AddCell(pc)
@@ -994,7 +994,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
         spc.Border = 0
-        pc.HorizontalAlignment = 0
+        pc.HorizontalAlignment = Element.ALIGN_LEFT
         pc.SetLeading(10, 0)
         VehicleTable.AddCell(pc)
 
@@ -1008,7 +1008,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 1
         pc = New PdfPCell(spc)
         spc.Border = 1
-        pc.HorizontalAlignment = 1
+        pc.HorizontalAlignment = Element.ALIGN_CENTER
         pc.MinimumHeight = 160
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
         pc.SetLeading(10, 0)
@@ -1037,7 +1037,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
         spc.Border = 0
-        pc.HorizontalAlignment = 1
+        pc.HorizontalAlignment = Element.ALIGN_CENTER
         pc.MinimumHeight = 100
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
         VehicleTable.AddCell(pc)
@@ -1053,7 +1053,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
         spc.Border = 0
-        pc.HorizontalAlignment = 0
+        pc.HorizontalAlignment = Element.ALIGN_LEFT
         VehicleTable.AddCell(pc)
 
         st1 = "Signature of Parent / Guardian"
@@ -1066,7 +1066,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
         spc.Border = 0
-        pc.HorizontalAlignment = 1
+        pc.HorizontalAlignment = Element.ALIGN_CENTER
         pc.MinimumHeight = 100
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
         VehicleTable.AddCell(pc)
@@ -1093,7 +1093,7 @@ Partial Public Class enrapp
         pc = New PdfPCell(spc)
         spc.Border = 0
         pc.MinimumHeight = 100
-        pc.HorizontalAlignment = 0
+        pc.HorizontalAlignment = Element.ALIGN_LEFT
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
         VehicleTable.AddCell(pc)
 

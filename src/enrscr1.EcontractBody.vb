@@ -54,7 +54,7 @@ Partial Public Class enrscr1
         cell1 = New PdfPCell(cell)
         cell.Border = 0
         cell1.Colspan = 3
-        cell1.HorizontalAlignment = 1
+        cell1.HorizontalAlignment = Element.ALIGN_CENTER
         invoicetable.AddCell(cell1)
 
         ph = New Phrase("(Pursuant to Rule 6 of Point of Taxation Rules, 2011) ", FontFactory.GetFont("calibri", 8, 1, New Color(196, 23, 27)))
@@ -67,7 +67,7 @@ Partial Public Class enrscr1
         cell1 = New PdfPCell(cell)
         cell.Border = 0
         cell1.Colspan = 3
-        cell1.HorizontalAlignment = 1
+        cell1.HorizontalAlignment = Element.ALIGN_CENTER
         invoicetable.AddCell(cell1)
 
 
@@ -150,7 +150,7 @@ Partial Public Class enrscr1
                 cell1.Colspan = 3
                 ' Alignment values follow iText's Element constants: 0 left, 1 centre, 2 right, 3
                 ' justified.
-                cell1.HorizontalAlignment = 3
+                cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 invoicetable.AddCell(cell1)
 
                 myear = "1.   STUDENT / PROGRAM DETAILS."
@@ -165,7 +165,7 @@ Partial Public Class enrscr1
                 cell.Border = 0
                 cell1.SetLeading(0, 2)
                 cell1.Colspan = 3
-                cell1.HorizontalAlignment = 3
+                cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 invoicetable.AddCell(cell1)
 
                 myear = "The details of the ""Student's"" Enrolment, Course, Program fees, duration of the course and other relevant details shall be as under:"
@@ -179,7 +179,7 @@ Partial Public Class enrscr1
                 cell1 = New PdfPCell(cell)
                 cell.Border = 0
                 cell1.Colspan = 3
-                cell1.HorizontalAlignment = 3
+                cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 invoicetable.AddCell(cell1)
             End If
         End If
@@ -207,26 +207,26 @@ Partial Public Class enrscr1
         Dim args3 As [String]() = New [String](stall3.Length - 1) {}
         ph = New Phrase(stall3(0), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fheadcell = New PdfPCell(ph)
-        fheadcell.HorizontalAlignment = 3
+        fheadcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         ' Border is a side bitmask and 1 is the top side only, so each row gets a rule above it
         ' and none at the sides.
         fheadcell.Border = 1
         fheadcell.PaddingBottom = 5
-        fheadcell.VerticalAlignment = 1
+        fheadcell.VerticalAlignment = Element.ALIGN_CENTER
         fheadcell.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
         table.AddCell(fheadcell)
         fphead2 = New Phrase(stall3(1), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fradd = New PdfPCell(fphead2)
-        fradd.HorizontalAlignment = 1
+        fradd.HorizontalAlignment = Element.ALIGN_CENTER
         fradd.Border = 1
         fradd.PaddingBottom = 5
-        fradd.VerticalAlignment = 1
+        fradd.VerticalAlignment = Element.ALIGN_CENTER
         fradd.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
         ' The copy keeps fradd's fill and top rule. Spanning two columns completes the
         ' three-column row next to the number cell.
         famount = New PdfPCell(fradd)
         famount.Colspan = 2
-        famount.HorizontalAlignment = 1
+        famount.HorizontalAlignment = Element.ALIGN_CENTER
         table.AddCell(famount)
 
         doc1.Add(table)
@@ -236,22 +236,22 @@ Partial Public Class enrscr1
         Dim args4 As [String]() = New [String](stall4.Length - 1) {}
         ph = New Phrase(stall4(0), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fheadcell = New PdfPCell(ph)
-        fheadcell.HorizontalAlignment = 3
+        fheadcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         fheadcell.Border = 1
         fheadcell.PaddingBottom = 5
-        fheadcell.VerticalAlignment = 1
+        fheadcell.VerticalAlignment = Element.ALIGN_CENTER
         fheadcell.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
         table.AddCell(fheadcell)
         fphead2 = New Phrase(stall4(1), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fradd = New PdfPCell(fphead2)
-        fradd.HorizontalAlignment = 1
+        fradd.HorizontalAlignment = Element.ALIGN_CENTER
         fradd.Border = 1
         fradd.PaddingBottom = 5
-        fradd.VerticalAlignment = 1
+        fradd.VerticalAlignment = Element.ALIGN_CENTER
         fradd.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
         famount = New PdfPCell(fradd)
         famount.Colspan = 2
-        famount.HorizontalAlignment = 1
+        famount.HorizontalAlignment = Element.ALIGN_CENTER
         table.AddCell(famount)
 
         doc1.Add(table)
@@ -266,21 +266,21 @@ Partial Public Class enrscr1
         For Loopx As Int16 = 0 To stall4e.Length - 1 Step 1
             ph = New Phrase(stall4e(Loopx), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
             fheadcell = New PdfPCell(ph)
-            fheadcell.HorizontalAlignment = 2
+            fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
             fheadcell.Border = 1
             fheadcell.PaddingBottom = 5
             fheadcell.Colspan = 2
-            fheadcell.VerticalAlignment = 1
+            fheadcell.VerticalAlignment = Element.ALIGN_CENTER
             table.AddCell(fheadcell)
 
             fphead2 = New Phrase(args4e(Loopx), FontFactory.GetFont("calibri", 11, 0, New Color(196, 23, 27)))
             fradd = New PdfPCell(fphead2)
-            fradd.HorizontalAlignment = 1
+            fradd.HorizontalAlignment = Element.ALIGN_CENTER
             fradd.Border = 1
             fradd.PaddingBottom = 5
-            fradd.VerticalAlignment = 1
+            fradd.VerticalAlignment = Element.ALIGN_CENTER
             famount = New PdfPCell(fradd)
-            famount.HorizontalAlignment = 0
+            famount.HorizontalAlignment = Element.ALIGN_LEFT
             table.AddCell(famount)
 
         Next
@@ -292,22 +292,22 @@ Partial Public Class enrscr1
         Dim args5 As [String]() = New [String](stall5.Length - 1) {}
         ph = New Phrase(stall5(0), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fheadcell = New PdfPCell(ph)
-        fheadcell.HorizontalAlignment = 3
+        fheadcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         fheadcell.Border = 1
         fheadcell.PaddingBottom = 5
-        fheadcell.VerticalAlignment = 1
+        fheadcell.VerticalAlignment = Element.ALIGN_CENTER
         fheadcell.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
         table.AddCell(fheadcell)
         fphead2 = New Phrase(stall5(1), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fradd = New PdfPCell(fphead2)
-        fradd.HorizontalAlignment = 1
+        fradd.HorizontalAlignment = Element.ALIGN_CENTER
         fradd.Border = 1
         fradd.PaddingBottom = 5
-        fradd.VerticalAlignment = 1
+        fradd.VerticalAlignment = Element.ALIGN_CENTER
         fradd.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
         famount = New PdfPCell(fradd)
         famount.Colspan = 2
-        famount.HorizontalAlignment = 1
+        famount.HorizontalAlignment = Element.ALIGN_CENTER
         table.AddCell(famount)
 
         doc1.Add(table)
@@ -337,21 +337,21 @@ Partial Public Class enrscr1
         For Loopx As Int16 = 0 To stall6.Length - 1 Step 1
             ph = New Phrase(stall6(Loopx), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
             fheadcell = New PdfPCell(ph)
-            fheadcell.HorizontalAlignment = 2
+            fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
             fheadcell.Border = 1
             fheadcell.PaddingBottom = 5
             fheadcell.Colspan = 2
-            fheadcell.VerticalAlignment = 1
+            fheadcell.VerticalAlignment = Element.ALIGN_CENTER
             table.AddCell(fheadcell)
 
             fphead2 = New Phrase(args6(Loopx), FontFactory.GetFont("calibri", 11, 0, New Color(196, 23, 27)))
             fradd = New PdfPCell(fphead2)
-            fradd.HorizontalAlignment = 1
+            fradd.HorizontalAlignment = Element.ALIGN_CENTER
             fradd.Border = 1
             fradd.PaddingBottom = 5
-            fradd.VerticalAlignment = 1
+            fradd.VerticalAlignment = Element.ALIGN_CENTER
             famount = New PdfPCell(fradd)
-            famount.HorizontalAlignment = 0
+            famount.HorizontalAlignment = Element.ALIGN_LEFT
             table.AddCell(famount)
 
         Next
@@ -363,22 +363,22 @@ Partial Public Class enrscr1
         Dim args7 As [String]() = New [String](stall7.Length - 1) {}
         ph = New Phrase(stall7(0), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fheadcell = New PdfPCell(ph)
-        fheadcell.HorizontalAlignment = 3
+        fheadcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         fheadcell.Border = 1
         fheadcell.PaddingBottom = 5
-        fheadcell.VerticalAlignment = 1
+        fheadcell.VerticalAlignment = Element.ALIGN_CENTER
         fheadcell.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
         table.AddCell(fheadcell)
         fphead2 = New Phrase(stall7(1), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fradd = New PdfPCell(fphead2)
-        fradd.HorizontalAlignment = 1
+        fradd.HorizontalAlignment = Element.ALIGN_CENTER
         fradd.Border = 1
         fradd.PaddingBottom = 5
-        fradd.VerticalAlignment = 1
+        fradd.VerticalAlignment = Element.ALIGN_CENTER
         fradd.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
         famount = New PdfPCell(fradd)
         famount.Colspan = 2
-        famount.HorizontalAlignment = 1
+        famount.HorizontalAlignment = Element.ALIGN_CENTER
         table.AddCell(famount)
 
         doc1.Add(table)
@@ -432,24 +432,24 @@ Partial Public Class enrscr1
         For Loopx As Int16 = 0 To stall8.Length - 1 Step 1
             ph = New Phrase(stall8(Loopx), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
             fheadcell = New PdfPCell(ph)
-            fheadcell.HorizontalAlignment = 2
+            fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
             fheadcell.Border = 1
             fheadcell.PaddingBottom = 5
             fheadcell.Colspan = 2
             ' Setting one side's width above zero also switches that side on, so this cell adds a
             ' 0.5 pt bottom rule to the top one.
             fheadcell.BorderWidthBottom = 0.5
-            fheadcell.VerticalAlignment = 1
+            fheadcell.VerticalAlignment = Element.ALIGN_CENTER
             table.AddCell(fheadcell)
 
             fphead2 = New Phrase(args8(Loopx), FontFactory.GetFont("calibri", 11, 0, New Color(196, 23, 27)))
             fradd = New PdfPCell(fphead2)
-            fradd.HorizontalAlignment = 1
+            fradd.HorizontalAlignment = Element.ALIGN_CENTER
             fradd.Border = 1
             fradd.PaddingBottom = 5
-            fradd.VerticalAlignment = 1
+            fradd.VerticalAlignment = Element.ALIGN_CENTER
             famount = New PdfPCell(fradd)
-            famount.HorizontalAlignment = 0
+            famount.HorizontalAlignment = Element.ALIGN_LEFT
             famount.BorderWidthBottom = 0.5
             table.AddCell(famount)
 
@@ -468,7 +468,7 @@ Partial Public Class enrscr1
         cell.Border = 0
         cell1.SetLeading(0, 2)
         cell1.Colspan = 3
-        cell1.HorizontalAlignment = 3
+        cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         invoicetable.AddCell(cell1)
 
         myear1 = "The details of the Course fees (Fee Plan :" & dt.Rows(0).Item(3).ToString & "), Scholarship / Fee waivers / reward offerred and the payment schedule for the program selected by you for the ""Student"" is as follows:"
@@ -482,7 +482,7 @@ Partial Public Class enrscr1
         cell1 = New PdfPCell(cell)
         cell.Border = 0
         cell1.Colspan = 3
-        cell1.HorizontalAlignment = 3
+        cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         invoicetable.AddCell(cell1)
 
         doc1.Add(invoicetable)
@@ -508,7 +508,7 @@ Partial Public Class enrscr1
             cell1 = New PdfPCell(cell)
             cell.Border = 0
             cell1.Colspan = 3
-            cell1.HorizontalAlignment = 1
+            cell1.HorizontalAlignment = Element.ALIGN_CENTER
             invoicetable.AddCell(cell1)
             doc1.add(invoicetable)
         Else
@@ -544,14 +544,14 @@ Partial Public Class enrscr1
                 ph = New Phrase(stall10(Loopx), FontFactory.GetFont("calibri", 8, 1, Color.BLACK))
                 fheadcell = New PdfPCell(ph)
                 If Loopx = 0 Then
-                    fheadcell.HorizontalAlignment = 0
+                    fheadcell.HorizontalAlignment = Element.ALIGN_LEFT
                 Else
-                    fheadcell.HorizontalAlignment = 2
+                    fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
                 End If
                 fheadcell.Border = 1
                 fheadcell.PaddingBottom = 5
                 fheadcell.BorderWidthBottom = 0.5
-                fheadcell.VerticalAlignment = 1
+                fheadcell.VerticalAlignment = Element.ALIGN_CENTER
                 table.AddCell(fheadcell)
 
             Next
@@ -584,7 +584,7 @@ Partial Public Class enrscr1
                         cell1 = New PdfPCell(cell)
                         cell.Border = 0
                         cell1.Colspan = 3
-                        cell1.HorizontalAlignment = 1
+                        cell1.HorizontalAlignment = Element.ALIGN_CENTER
                         invoicetable.AddCell(cell1)
                         doc1.add(invoicetable)
                     Else
@@ -614,11 +614,11 @@ Partial Public Class enrscr1
                         End If
 
                         fheadcell = New PdfPCell(ph)
-                        fheadcell.HorizontalAlignment = 2
+                        fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
                         fheadcell.Border = 0
                         fheadcell.PaddingBottom = 5
                         fheadcell.Colspan = 2
-                        fheadcell.VerticalAlignment = 1
+                        fheadcell.VerticalAlignment = Element.ALIGN_CENTER
                         table.AddCell(fheadcell)
                         '******************* amount
 
@@ -635,19 +635,19 @@ Partial Public Class enrscr1
 
 
                         fheadcell = New PdfPCell(ph)
-                        fheadcell.HorizontalAlignment = 2
+                        fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
                         fheadcell.Border = 0
                         fheadcell.PaddingBottom = 5
                         fheadcell.Colspan = 1
-                        fheadcell.VerticalAlignment = 1
+                        fheadcell.VerticalAlignment = Element.ALIGN_CENTER
                         table.AddCell(fheadcell)
                         ph = New Phrase("", FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
                         fheadcell = New PdfPCell(ph)
-                        fheadcell.HorizontalAlignment = 2
+                        fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
                         fheadcell.Border = 0
                         fheadcell.PaddingBottom = 5
                         fheadcell.Colspan = 3
-                        fheadcell.VerticalAlignment = 1
+                        fheadcell.VerticalAlignment = Element.ALIGN_CENTER
                         table.AddCell(fheadcell)
 
                     Next
@@ -674,7 +674,7 @@ Partial Public Class enrscr1
                     fradd = New PdfPCell(fphead2)
                     fradd.PaddingBottom = 5
                     cparti = New PdfPCell(fradd)
-                    cparti.HorizontalAlignment = 0
+                    cparti.HorizontalAlignment = Element.ALIGN_LEFT
                     ' Border 1 switches the top side on. The width settings below then add a 0.5
                     ' pt bottom rule and remove the top one, leaving a rule under the line only.
                     cparti.Border = 1
@@ -687,7 +687,7 @@ Partial Public Class enrscr1
                     fradd = New PdfPCell(fphead2)
                     fradd.PaddingBottom = 5
                     cparti = New PdfPCell(fradd)
-                    cparti.HorizontalAlignment = 0
+                    cparti.HorizontalAlignment = Element.ALIGN_LEFT
                     cparti.Border = 1
                     cparti.BorderWidthBottom = 0.5
                     cparti.BorderWidthTop = 0
@@ -698,7 +698,7 @@ Partial Public Class enrscr1
                     fradd = New PdfPCell(fphead2)
                     fradd.PaddingBottom = 5
                     cparti = New PdfPCell(fradd)
-                    cparti.HorizontalAlignment = 2
+                    cparti.HorizontalAlignment = Element.ALIGN_RIGHT
                     cparti.Border = 1
                     cparti.BorderWidthBottom = 0.5
                     cparti.BorderWidthTop = 0
@@ -718,7 +718,7 @@ Partial Public Class enrscr1
                         fradd.BorderWidthBottom = 0
                         fradd.BorderWidthTop = 0
                         cparti = New PdfPCell(fradd)
-                        cparti.HorizontalAlignment = 0
+                        cparti.HorizontalAlignment = Element.ALIGN_LEFT
                         cparti.Border = 0
                         cparti.BorderWidthBottom = 0
                         cparti.BorderWidthTop = 0
@@ -735,9 +735,9 @@ Partial Public Class enrscr1
                         fradd.Border = 0
                         cparti = New PdfPCell(fradd)
                         If rows = 0 Then
-                            cparti.HorizontalAlignment = 0
+                            cparti.HorizontalAlignment = Element.ALIGN_LEFT
                         Else
-                            cparti.HorizontalAlignment = 2
+                            cparti.HorizontalAlignment = Element.ALIGN_RIGHT
                             cparti.PaddingRight = 5
                         End If
                         table.AddCell(cparti)
@@ -757,7 +757,7 @@ Partial Public Class enrscr1
         fradd = New PdfPCell(fphead2)
         fradd.Border = 1
         cparti = New PdfPCell(fradd)
-        cparti.HorizontalAlignment = 3
+        cparti.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cparti.BorderWidthBottom = 0.5
         cparti.Colspan = 6
         table.AddCell(cparti)
@@ -785,7 +785,7 @@ Partial Public Class enrscr1
         cell1 = New PdfPCell(cell)
         cell.Border = 0
         cell1.Colspan = 3
-        cell1.HorizontalAlignment = 1
+        cell1.HorizontalAlignment = Element.ALIGN_CENTER
         invoicetable.AddCell(cell1)
         doc1.add(invoicetable)
         invoicetable.FlushContent()
@@ -801,7 +801,7 @@ Partial Public Class enrscr1
         cell.Border = 0
         cell1.SetLeading(0, 2)
         cell1.Colspan = 3
-        cell1.HorizontalAlignment = 3
+        cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         invoicetable.AddCell(cell1)
         doc1.add(invoicetable)
 
@@ -854,7 +854,7 @@ Partial Public Class enrscr1
                     .BorderWidthRight = 0
                     .BorderWidthTop = 0
                     .BorderWidthBottom = 0
-                    .HorizontalAlignment = 3
+                    .HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 End With
                 invoicetable.AddCell(cell)
             End With
@@ -891,7 +891,7 @@ Partial Public Class enrscr1
                 cell.BorderWidthRight = 0
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 invoicetable.AddCell(cell)
                 ph = New Phrase(a, FontFactory.GetFont("calibri", 10, 0, Color.BLACK))
                 cell = New PdfPCell(ph)
@@ -901,7 +901,7 @@ Partial Public Class enrscr1
                 cell.BorderWidthRight = 0
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 invoicetable.AddCell(cell)
             End If
         ElseIf intinsyear = 2 Or intinsyear = 3 Or intinsyear = 1 Then
@@ -933,7 +933,7 @@ Partial Public Class enrscr1
                 cell.BorderWidthRight = 0
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 invoicetable.AddCell(cell)
                 ph = New Phrase(a, FontFactory.GetFont("calibri", 10, 0, Color.BLACK))
                 cell = New PdfPCell(ph)
@@ -943,7 +943,7 @@ Partial Public Class enrscr1
                 cell.BorderWidthRight = 0
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 invoicetable.AddCell(cell)
             End If
         End If
@@ -962,7 +962,7 @@ Partial Public Class enrscr1
         cell.Border = 0
         cell1.SetLeading(0, 2)
         cell1.Colspan = 3
-        cell1.HorizontalAlignment = 3
+        cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         invoicetable.AddCell(cell1)
         doc1.add(invoicetable)
 
@@ -994,7 +994,7 @@ Partial Public Class enrscr1
         cell.BorderWidthRight = 0
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         invoicetable.AddCell(cell)
 
         doc1.add(invoicetable)
@@ -1019,7 +1019,7 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
         cell.Border = 0
-        cell1.HorizontalAlignment = 0
+        cell1.HorizontalAlignment = Element.ALIGN_LEFT
         ' A fixed 10 pt line height with no font-size multiple.
         cell1.SetLeading(10, 0)
         invoicetable.AddCell(cell1)
@@ -1036,11 +1036,11 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 1
         cell1 = New PdfPCell(cell)
         cell.Border = 1
-        cell1.HorizontalAlignment = 1
+        cell1.HorizontalAlignment = Element.ALIGN_CENTER
         ' At least 160 pt (about 2.2 inches) tall so a photograph fits.
         cell1.MinimumHeight = 160
         ' 5 is iText's middle vertical alignment, which centres the caption in the box.
-        cell1.VerticalAlignment = 5
+        cell1.VerticalAlignment = Element.ALIGN_MIDDLE
         invoicetable.AddCell(cell1)
 
         myear1 = ""
@@ -1053,7 +1053,7 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
         cell.Border = 0
-        cell1.HorizontalAlignment = 0
+        cell1.HorizontalAlignment = Element.ALIGN_LEFT
         cell1.SetLeading(10, 0)
         invoicetable.AddCell(cell1)
 
@@ -1068,9 +1068,9 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 1
         cell1 = New PdfPCell(cell)
         cell.Border = 1
-        cell1.HorizontalAlignment = 1
+        cell1.HorizontalAlignment = Element.ALIGN_CENTER
         cell1.MinimumHeight = 160
-        cell1.VerticalAlignment = 5
+        cell1.VerticalAlignment = Element.ALIGN_MIDDLE
         cell1.SetLeading(10, 0)
         invoicetable.AddCell(cell1)
         invoicetable.SpacingBefore = 10.0F
@@ -1097,9 +1097,9 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
         cell.Border = 0
-        cell1.HorizontalAlignment = 1
+        cell1.HorizontalAlignment = Element.ALIGN_CENTER
         cell1.MinimumHeight = 100
-        cell1.VerticalAlignment = 5
+        cell1.VerticalAlignment = Element.ALIGN_MIDDLE
         invoicetable.AddCell(cell1)
 
         myear1 = ""
@@ -1112,7 +1112,7 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
         cell.Border = 0
-        cell1.HorizontalAlignment = 0
+        cell1.HorizontalAlignment = Element.ALIGN_LEFT
         invoicetable.AddCell(cell1)
 
 
@@ -1126,9 +1126,9 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
         cell.Border = 0
-        cell1.HorizontalAlignment = 1
+        cell1.HorizontalAlignment = Element.ALIGN_CENTER
         cell1.MinimumHeight = 100
-        cell1.VerticalAlignment = 5
+        cell1.VerticalAlignment = Element.ALIGN_MIDDLE
         invoicetable.AddCell(cell1)
         doc1.add(invoicetable)
         invoicetable.FlushContent()
@@ -1152,8 +1152,8 @@ Partial Public Class enrscr1
         cell1 = New PdfPCell(cell)
         cell.Border = 0
         cell1.MinimumHeight = 100
-        cell1.HorizontalAlignment = 0
-        cell1.VerticalAlignment = 5
+        cell1.HorizontalAlignment = Element.ALIGN_LEFT
+        cell1.VerticalAlignment = Element.ALIGN_MIDDLE
         invoicetable.AddCell(cell1)
         doc1.add(invoicetable)
     End Sub

@@ -45,7 +45,7 @@ Partial Public Class enrscr1
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
         cell.Colspan = 3
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         table.AddCell(cell)
 
         phrase = New Phrase("(Pursuant to Rule 6 of Point of Taxation Rules, 2011) ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, New iTextSharp.text.Color(196, 23, 27)))
@@ -59,7 +59,7 @@ Partial Public Class enrscr1
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
         cell.Colspan = 3
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         table.AddCell(cell)
         Dim progyear As String = "0"
         ReDim sp(0)
@@ -140,7 +140,7 @@ Partial Public Class enrscr1
             cell.SetLeading(0.0, 2.0)
             cell.Colspan = 3
             ' In iTextSharp, alignment 3 is justified; 0, 1 and 2 are left, centre and right.
-            cell.HorizontalAlignment = 3
+            cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             table.AddCell(cell)
             cc = "1.   STUDENT / PROGRAM DETAILS."
             phrase = New Phrase(cc, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -155,7 +155,7 @@ Partial Public Class enrscr1
             pcell.Border = PdfPCell.NO_BORDER
             cell.SetLeading(0.0, 2.0)
             cell.Colspan = 3
-            cell.HorizontalAlignment = 3
+            cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             table.AddCell(cell)
             cc = "The details of the ""Student's"" Enrolment, Course, Program fees, duration of the course and other relevant details shall be as under:"
             phrase = New Phrase(cc, FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -169,7 +169,7 @@ Partial Public Class enrscr1
             cell = New PdfPCell(pcell)
             pcell.Border = PdfPCell.NO_BORDER
             cell.Colspan = 3
-            cell.HorizontalAlignment = 3
+            cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             table.AddCell(cell)
         Else
             Exit Sub
@@ -196,7 +196,7 @@ Partial Public Class enrscr1
 
         phrase = New Phrase(sanss(0), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         pcell = New PdfPCell(phrase)
-        pcell.HorizontalAlignment = 3
+        pcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         pcell.Border = PdfPCell.TOP_BORDER
         pcell.PaddingBottom = 5
         pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
@@ -204,14 +204,14 @@ Partial Public Class enrscr1
         table1.AddCell(pcell)
         phs = New Phrase(sanss(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         mcell = New PdfPCell(phs)
-        mcell.HorizontalAlignment = 1
+        mcell.HorizontalAlignment = Element.ALIGN_CENTER
         mcell.Border = PdfPCell.TOP_BORDER
         mcell.PaddingBottom = 5
         mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         mcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         bmc1 = New PdfPCell(mcell)
         bmc1.Colspan = 2
-        bmc1.HorizontalAlignment = 1
+        bmc1.HorizontalAlignment = Element.ALIGN_CENTER
         table1.AddCell(bmc1)
         doc1.Add(table1)
         ' table1 is reused for every block of section 1. Flushing after each Add stops earlier
@@ -222,7 +222,7 @@ Partial Public Class enrscr1
         sanssp = New String(sanss.Length - 1) {}
         phrase = New Phrase(sanss(0), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         pcell = New PdfPCell(phrase)
-        pcell.HorizontalAlignment = 3
+        pcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         pcell.Border = PdfPCell.TOP_BORDER
         pcell.PaddingBottom = 5
         pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
@@ -230,14 +230,14 @@ Partial Public Class enrscr1
         table1.AddCell(pcell)
         phs = New Phrase(sanss(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         mcell = New PdfPCell(phs)
-        mcell.HorizontalAlignment = 1
+        mcell.HorizontalAlignment = Element.ALIGN_CENTER
         mcell.Border = PdfPCell.TOP_BORDER
         mcell.PaddingBottom = 5
         mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         mcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         bmc1 = New PdfPCell(mcell)
         bmc1.Colspan = 2
-        bmc1.HorizontalAlignment = 1
+        bmc1.HorizontalAlignment = Element.ALIGN_CENTER
         table1.AddCell(bmc1)
         doc1.Add(table1)
         table1.FlushContent()
@@ -251,7 +251,7 @@ Partial Public Class enrscr1
 
             phrase = New Phrase(sanss(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             pcell = New PdfPCell(phrase)
-            pcell.HorizontalAlignment = 2
+            pcell.HorizontalAlignment = Element.ALIGN_RIGHT
             pcell.Border = PdfPCell.TOP_BORDER
             pcell.PaddingBottom = 5
             pcell.Colspan = 2
@@ -259,12 +259,12 @@ Partial Public Class enrscr1
             table1.AddCell(pcell)
             phs = New Phrase(sanssp(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
             mcell = New PdfPCell(phs)
-            mcell.HorizontalAlignment = 1
+            mcell.HorizontalAlignment = Element.ALIGN_CENTER
             mcell.Border = PdfPCell.TOP_BORDER
             mcell.PaddingBottom = 5
             mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             bmc1 = New PdfPCell(mcell)
-            bmc1.HorizontalAlignment = 0
+            bmc1.HorizontalAlignment = Element.ALIGN_LEFT
             table1.AddCell(bmc1)
         Next
         doc1.Add(table1)
@@ -274,7 +274,7 @@ Partial Public Class enrscr1
         sanssp = New String(sanss.Length - 1) {}
         phrase = New Phrase(sanss(0), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         pcell = New PdfPCell(phrase)
-        pcell.HorizontalAlignment = 3
+        pcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         pcell.Border = PdfPCell.TOP_BORDER
         pcell.PaddingBottom = 5
         pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
@@ -282,14 +282,14 @@ Partial Public Class enrscr1
         table1.AddCell(pcell)
         phs = New Phrase(sanss(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         mcell = New PdfPCell(phs)
-        mcell.HorizontalAlignment = 1
+        mcell.HorizontalAlignment = Element.ALIGN_CENTER
         mcell.Border = PdfPCell.TOP_BORDER
         mcell.PaddingBottom = 5
         mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         mcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         bmc1 = New PdfPCell(mcell)
         bmc1.Colspan = 2
-        bmc1.HorizontalAlignment = 1
+        bmc1.HorizontalAlignment = Element.ALIGN_CENTER
         table1.AddCell(bmc1)
         doc1.Add(table1)
         table1.FlushContent()
@@ -319,7 +319,7 @@ Partial Public Class enrscr1
 
             phrase = New Phrase(sanss(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             pcell = New PdfPCell(phrase)
-            pcell.HorizontalAlignment = 2
+            pcell.HorizontalAlignment = Element.ALIGN_RIGHT
             pcell.Border = PdfPCell.TOP_BORDER
             pcell.PaddingBottom = 5
             pcell.Colspan = 2
@@ -327,12 +327,12 @@ Partial Public Class enrscr1
             table1.AddCell(pcell)
             phs = New Phrase(sanssp(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
             mcell = New PdfPCell(phs)
-            mcell.HorizontalAlignment = 1
+            mcell.HorizontalAlignment = Element.ALIGN_CENTER
             mcell.Border = PdfPCell.TOP_BORDER
             mcell.PaddingBottom = 5
             mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             bmc1 = New PdfPCell(mcell)
-            bmc1.HorizontalAlignment = 0
+            bmc1.HorizontalAlignment = Element.ALIGN_LEFT
             table1.AddCell(bmc1)
         Next
         doc1.Add(table1)
@@ -342,7 +342,7 @@ Partial Public Class enrscr1
         sanssp = New String(sanss.Length - 1) {}
         phrase = New Phrase(sanss(0), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         pcell = New PdfPCell(phrase)
-        pcell.HorizontalAlignment = 3
+        pcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         pcell.Border = PdfPCell.TOP_BORDER
         pcell.PaddingBottom = 5
         pcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
@@ -350,14 +350,14 @@ Partial Public Class enrscr1
         table1.AddCell(pcell)
         phs = New Phrase(sanss(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         mcell = New PdfPCell(phs)
-        mcell.HorizontalAlignment = 1
+        mcell.HorizontalAlignment = Element.ALIGN_CENTER
         mcell.Border = PdfPCell.TOP_BORDER
         mcell.PaddingBottom = 5
         mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         mcell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         bmc1 = New PdfPCell(mcell)
         bmc1.Colspan = 2
-        bmc1.HorizontalAlignment = 1
+        bmc1.HorizontalAlignment = Element.ALIGN_CENTER
         table1.AddCell(bmc1)
         doc1.Add(table1)
         table1.FlushContent()
@@ -410,7 +410,7 @@ Partial Public Class enrscr1
         For tt2 As Short = 0 To sanss.Length - 1
             phrase = New Phrase(sanss(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             pcell = New PdfPCell(phrase)
-            pcell.HorizontalAlignment = 2
+            pcell.HorizontalAlignment = Element.ALIGN_RIGHT
             pcell.Border = PdfPCell.TOP_BORDER
             pcell.PaddingBottom = 5
             pcell.Colspan = 2
@@ -420,12 +420,12 @@ Partial Public Class enrscr1
             table1.AddCell(pcell)
             phs = New Phrase(sanssp(tt2), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
             mcell = New PdfPCell(phs)
-            mcell.HorizontalAlignment = 1
+            mcell.HorizontalAlignment = Element.ALIGN_CENTER
             mcell.Border = PdfPCell.TOP_BORDER
             mcell.PaddingBottom = 5
             mcell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
             bmc1 = New PdfPCell(mcell)
-            bmc1.HorizontalAlignment = 0
+            bmc1.HorizontalAlignment = Element.ALIGN_LEFT
             bmc1.BorderWidthBottom = 0.5
             table1.AddCell(bmc1)
         Next
@@ -449,7 +449,7 @@ Partial Public Class enrscr1
         pcell.Border = PdfPCell.NO_BORDER
         cell.SetLeading(0.0, 2.0)
         cell.Colspan = 3
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         table.AddCell(cell)
 
         cc = "The details of the Course fees (Fee Plan :" & dt.Rows(0)(3).ToString & "), Scholarship / Fee waivers / reward offerred and the payment schedule for the program selected by you for the ""Student"" is as follows:"
@@ -465,7 +465,7 @@ Partial Public Class enrscr1
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
         cell.Colspan = 3
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         table.AddCell(cell)
 
 
@@ -495,7 +495,7 @@ Partial Public Class enrscr1
             cell = New PdfPCell(pcell)
             pcell.Border = PdfPCell.NO_BORDER
             cell.Colspan = 3
-            cell.HorizontalAlignment = 1
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             table.AddCell(cell)
 
             doc1.add(table)
@@ -533,9 +533,9 @@ Partial Public Class enrscr1
                 phrase = New Phrase(sanss(tt2), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 pcell = New PdfPCell(phrase)
                 If tt2 = 0 Then
-                    pcell.HorizontalAlignment = 0
+                    pcell.HorizontalAlignment = Element.ALIGN_LEFT
                 Else
-                    pcell.HorizontalAlignment = 2
+                    pcell.HorizontalAlignment = Element.ALIGN_RIGHT
                 End If
 
                 pcell.Border = PdfPCell.TOP_BORDER
@@ -580,7 +580,7 @@ Partial Public Class enrscr1
                         cell = New PdfPCell(pcell)
                         pcell.Border = PdfPCell.NO_BORDER
                         cell.Colspan = 3
-                        cell.HorizontalAlignment = 1
+                        cell.HorizontalAlignment = Element.ALIGN_CENTER
                         table.AddCell(cell)
 
                         doc1.add(table)
@@ -618,7 +618,7 @@ Partial Public Class enrscr1
                             phrase = New Phrase(sanss(bt), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(23, 27, 196)))
                         End If
                         pcell = New PdfPCell(phrase)
-                        pcell.HorizontalAlignment = 2
+                        pcell.HorizontalAlignment = Element.ALIGN_RIGHT
                         pcell.Border = PdfPCell.NO_BORDER
                         pcell.PaddingBottom = 5
                         pcell.Colspan = 2
@@ -638,7 +638,7 @@ Partial Public Class enrscr1
                             phrase = New Phrase(Format(CInt(sanssp(bt)), "##,##,##0"), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(23, 27, 196)))
                         End If
                         pcell = New PdfPCell(phrase)
-                        pcell.HorizontalAlignment = 2
+                        pcell.HorizontalAlignment = Element.ALIGN_RIGHT
                         pcell.Border = PdfPCell.NO_BORDER
                         pcell.PaddingBottom = 5
                         pcell.Colspan = 1
@@ -646,7 +646,7 @@ Partial Public Class enrscr1
                         table1.AddCell(pcell)
                         phrase = New Phrase("", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                         pcell = New PdfPCell(phrase)
-                        pcell.HorizontalAlignment = 2
+                        pcell.HorizontalAlignment = Element.ALIGN_RIGHT
                         pcell.Border = PdfPCell.NO_BORDER
                         pcell.PaddingBottom = 5
 
@@ -674,7 +674,7 @@ Partial Public Class enrscr1
 
                     mcell.PaddingBottom = 5
                     bmc1 = New PdfPCell(mcell)
-                    bmc1.HorizontalAlignment = 0
+                    bmc1.HorizontalAlignment = Element.ALIGN_LEFT
                     bmc1.Border = PdfPCell.TOP_BORDER
                     bmc1.BorderWidthBottom = 0.5
                     bmc1.BorderWidthTop = 0
@@ -685,7 +685,7 @@ Partial Public Class enrscr1
 
                     mcell.PaddingBottom = 5
                     bmc1 = New PdfPCell(mcell)
-                    bmc1.HorizontalAlignment = 0
+                    bmc1.HorizontalAlignment = Element.ALIGN_LEFT
                     bmc1.Border = PdfPCell.TOP_BORDER
                     bmc1.BorderWidthBottom = 0.5
                     bmc1.BorderWidthTop = 0
@@ -697,7 +697,7 @@ Partial Public Class enrscr1
 
                     mcell.PaddingBottom = 5
                     bmc1 = New PdfPCell(mcell)
-                    bmc1.HorizontalAlignment = 2
+                    bmc1.HorizontalAlignment = Element.ALIGN_RIGHT
                     bmc1.Border = PdfPCell.TOP_BORDER
 
                     bmc1.BorderWidthBottom = 0.5
@@ -724,7 +724,7 @@ Partial Public Class enrscr1
                         mcell.BorderWidthBottom = 0
                         mcell.BorderWidthTop = 0
                         bmc1 = New PdfPCell(mcell)
-                        bmc1.HorizontalAlignment = 0
+                        bmc1.HorizontalAlignment = Element.ALIGN_LEFT
                         bmc1.Border = PdfPCell.NO_BORDER
                         bmc1.BorderWidthBottom = 0
                         bmc1.BorderWidthTop = 0
@@ -743,9 +743,9 @@ Partial Public Class enrscr1
                         bmc1 = New PdfPCell(mcell)
 
                         If bt = 0 Then
-                            bmc1.HorizontalAlignment = 0
+                            bmc1.HorizontalAlignment = Element.ALIGN_LEFT
                         Else
-                            bmc1.HorizontalAlignment = 2
+                            bmc1.HorizontalAlignment = Element.ALIGN_RIGHT
                             bmc1.PaddingRight = 5
                         End If
                         table1.AddCell(bmc1)
@@ -763,7 +763,7 @@ Partial Public Class enrscr1
         mcell.Border = PdfPCell.TOP_BORDER
 
         bmc1 = New PdfPCell(mcell)
-        bmc1.HorizontalAlignment = 3
+        bmc1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
 
         bmc1.BorderWidthBottom = 0.5
         bmc1.Colspan = 6
@@ -791,7 +791,7 @@ Partial Public Class enrscr1
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
         cell.Colspan = 3
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         table.AddCell(cell)
 
         doc1.add(table)
@@ -810,7 +810,7 @@ Partial Public Class enrscr1
         pcell.Border = PdfPCell.NO_BORDER
         cell.SetLeading(0.0, 2.0)
         cell.Colspan = 3
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         table.AddCell(cell)
 
 
@@ -863,7 +863,7 @@ Partial Public Class enrscr1
             pcell.BorderWidthLeft = 0
             pcell.BorderWidthRight = 0
             pcell.BorderWidthTop = 0
-            pcell.HorizontalAlignment = 3
+            pcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
 
             table.AddCell(pcell)
         Next
@@ -903,7 +903,7 @@ Partial Public Class enrscr1
                 pcell.BorderWidthLeft = 0
                 pcell.BorderWidthRight = 0
                 pcell.BorderWidthTop = 0
-                pcell.HorizontalAlignment = 3
+                pcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
 
                 table.AddCell(pcell)
                 phrase = New Phrase(c, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -914,7 +914,7 @@ Partial Public Class enrscr1
                 pcell.BorderWidthLeft = 0
                 pcell.BorderWidthRight = 0
                 pcell.BorderWidthTop = 0
-                pcell.HorizontalAlignment = 3
+                pcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 table.AddCell(pcell)
 
             End If
@@ -936,7 +936,7 @@ Partial Public Class enrscr1
         pcell.Border = PdfPCell.NO_BORDER
         cell.SetLeading(0.0, 2.0)
         cell.Colspan = 3
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         table.AddCell(cell)
 
         doc1.add(table)
@@ -969,7 +969,7 @@ Partial Public Class enrscr1
         pcell.BorderWidthLeft = 0
         pcell.BorderWidthRight = 0
         pcell.BorderWidthTop = 0
-        pcell.HorizontalAlignment = 3
+        pcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
 
         table.AddCell(pcell)
 
@@ -998,7 +998,7 @@ Partial Public Class enrscr1
 
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
-        cell.HorizontalAlignment = 0
+        cell.HorizontalAlignment = Element.ALIGN_LEFT
         ' This sets a fixed 10-point line height, independent of the font size.
         cell.SetLeading(10.0, 0.0)
         table.AddCell(cell)
@@ -1013,7 +1013,7 @@ Partial Public Class enrscr1
 
         cell = New PdfPCell(pcell)
         pcell.Border = 1
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.MinimumHeight = 160.0F
         cell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
 
@@ -1029,7 +1029,7 @@ Partial Public Class enrscr1
 
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
-        cell.HorizontalAlignment = 0
+        cell.HorizontalAlignment = Element.ALIGN_LEFT
         cell.SetLeading(10.0, 0.0)
         table.AddCell(cell)
         cc = "Phtograph of Student"
@@ -1043,7 +1043,7 @@ Partial Public Class enrscr1
 
         cell = New PdfPCell(pcell)
         pcell.Border = 1
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.MinimumHeight = 160.0F
         cell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         cell.SetLeading(10.0, 0.0)
@@ -1073,7 +1073,7 @@ Partial Public Class enrscr1
 
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.MinimumHeight = 100.0F
         cell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         table.AddCell(cell)
@@ -1089,7 +1089,7 @@ Partial Public Class enrscr1
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
 
-        cell.HorizontalAlignment = 0
+        cell.HorizontalAlignment = Element.ALIGN_LEFT
 
         table.AddCell(cell)
         cc = "Signature of Parent / Guardian"
@@ -1104,7 +1104,7 @@ Partial Public Class enrscr1
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
 
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.MinimumHeight = 100.0F
         cell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
         table.AddCell(cell)
@@ -1133,7 +1133,7 @@ Partial Public Class enrscr1
         cell = New PdfPCell(pcell)
         pcell.Border = PdfPCell.NO_BORDER
         cell.MinimumHeight = 100.0F
-        cell.HorizontalAlignment = 0
+        cell.HorizontalAlignment = Element.ALIGN_LEFT
         cell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
 
         table.AddCell(cell)

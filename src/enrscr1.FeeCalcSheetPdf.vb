@@ -32,7 +32,7 @@ Partial Public Class enrscr1
         pdfCell.Border = 0
         c.Colspan = 4
         ' Alignment 1 is centre. Elsewhere 0 is left, 2 is right and 3 is justified.
-        c.HorizontalAlignment = 1
+        c.HorizontalAlignment = Element.ALIGN_CENTER
         p2.AddCell(c)
         ' The print time uses the machine's current culture format.
         phr = New Phrase("Please check the details carefully and put tick mark in the first column provided. [Printed on " + Convert.ToDateTime(Now).ToString + "]", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.ITALIC, iTextSharp.text.Color.RED))
@@ -45,13 +45,13 @@ Partial Public Class enrscr1
         c = New PdfPCell(pdfCell)
         pdfCell.Border = 0
         c.Colspan = 4
-        c.HorizontalAlignment = 0
+        c.HorizontalAlignment = Element.ALIGN_LEFT
         p2.AddCell(c)
 
         phr = New Phrase("Student & Program Details", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         pdfCell = New PdfPCell(phr)
 
-        pdfCell.HorizontalAlignment = 3
+        pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         pdfCell.Border = 0
         pdfCell.PaddingBottom = 5
         pdfCell.VerticalAlignment = PdfPCell.ALIGN_CENTER
@@ -205,7 +205,7 @@ Partial Public Class enrscr1
             tt.TotalWidth = 78
             tt.LockedWidth = True
             ' Alignment 2 places the photo table at the right of its cell.
-            tt.HorizontalAlignment = 2
+            tt.HorizontalAlignment = Element.ALIGN_RIGHT
 
             Dim conn2 As New SqlConnection("Server=sqlhost.example;Database=Solrenor_azure;User ID=sqladmin;Password=<password>;Trusted_connection=false;")
 
@@ -315,7 +315,7 @@ Partial Public Class enrscr1
             phr = New Phrase("Details of instruments collected/to be collected", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
 
-            pdfCell.HorizontalAlignment = 3
+            pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             pdfCell.Border = 0
             pdfCell.PaddingBottom = 5
             pdfCell.VerticalAlignment = PdfPCell.ALIGN_CENTER
@@ -403,7 +403,7 @@ Partial Public Class enrscr1
                     tbl2.WidthPercentage = 83
                     tbl2.SpacingBefore = 5
                     tbl2.SpacingAfter = 5
-                    tbl2.HorizontalAlignment = 5
+                    tbl2.HorizontalAlignment = Element.ALIGN_MIDDLE
                     Dim field4() As String = {"SNo", "Ins. Dt.", "In favour of", "Mode", "Amount"}
 
                     tbl2.FlushContent()
@@ -413,7 +413,7 @@ Partial Public Class enrscr1
                     phr = New Phrase(bal.Rows(bal.Rows.Count - 1).Item(2).ToString, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                     pdfCell = New PdfPCell(phr)
 
-                    pdfCell.HorizontalAlignment = 3
+                    pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                     pdfCell.Border = PdfPCell.TOP_BORDER
                     pdfCell.BorderWidth = 0.25
                     pdfCell.BorderWidthBottom = 0.25
@@ -432,7 +432,7 @@ Partial Public Class enrscr1
                         phr = New Phrase(field4(k).ToString, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
                         pdfCell = New PdfPCell(phr)
 
-                        pdfCell.HorizontalAlignment = 3
+                        pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                         pdfCell.Border = PdfPCell.TOP_BORDER
                         pdfCell.BorderWidth = 0.25
                         pdfCell.BorderWidthBottom = 0.25
@@ -449,7 +449,7 @@ Partial Public Class enrscr1
                             phr = New Phrase(bal.Rows(s1).Item(col).ToString, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                             pdfCell = New PdfPCell(phr)
 
-                            pdfCell.HorizontalAlignment = 3
+                            pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                             pdfCell.Border = PdfPCell.TOP_BORDER
                             pdfCell.BorderWidth = 0.25
                             pdfCell.BorderWidthBottom = 0.25
@@ -480,7 +480,7 @@ Partial Public Class enrscr1
             phr = New Phrase("Details for NEFT Transfer", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
 
-            pdfCell.HorizontalAlignment = 3
+            pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             pdfCell.Border = PdfPCell.NO_BORDER
             pdfCell.PaddingBottom = 5
             pdfCell.VerticalAlignment = PdfPCell.ALIGN_CENTER
@@ -502,7 +502,7 @@ Partial Public Class enrscr1
 
                 pdfCell = New PdfPCell(phr)
                 pdfCell.Border = 0
-                pdfCell.HorizontalAlignment = 0
+                pdfCell.HorizontalAlignment = Element.ALIGN_LEFT
                 tbl1.AddCell(pdfCell)
             Next
 
@@ -512,7 +512,7 @@ Partial Public Class enrscr1
             phr = New Phrase("For Office use only", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
 
-            pdfCell.HorizontalAlignment = 3
+            pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             pdfCell.Border = PdfPCell.NO_BORDER
             pdfCell.PaddingTop = 2
             pdfCell.PaddingBottom = 4
@@ -587,7 +587,7 @@ Partial Public Class enrscr1
 
             phr = New Phrase("Name of the Enrollment Manager", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
-            pdfCell.HorizontalAlignment = 2
+            pdfCell.HorizontalAlignment = Element.ALIGN_RIGHT
             pdfCell.Border = 0
             pdfCell.PaddingTop = 2
             pdfCell.PaddingBottom = 2
@@ -600,7 +600,7 @@ Partial Public Class enrscr1
 
             phr = New Phrase("Signature", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
-            pdfCell.HorizontalAlignment = 2
+            pdfCell.HorizontalAlignment = Element.ALIGN_RIGHT
             pdfCell.Border = 0
             pdfCell.PaddingTop = 2
             pdfCell.PaddingBottom = 2
@@ -613,7 +613,7 @@ Partial Public Class enrscr1
 
             phr = New Phrase("Please attach this Signed sheet with the enrollment form.", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
-            pdfCell.HorizontalAlignment = 0
+            pdfCell.HorizontalAlignment = Element.ALIGN_LEFT
             pdfCell.Border = 0
             pdfCell.PaddingTop = 2
             pdfCell.PaddingBottom = 2

@@ -19,17 +19,17 @@ Partial Public Class enrscr1
         cb.DefaultCell.BorderWidth = 0
         Dim ph1 As New Phrase(ca, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Dim cell As New PdfPCell(ph1)
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Border = 1
         cell.BorderWidthTop = 0.05
-        cell.VerticalAlignment = 5
+        cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cb.AddCell(cell)
         ph1 = New Phrase("Page " & pagecnt.ToString(), FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ph1)
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Border = 1
         cell.BorderWidthTop = 0.05
-        cell.VerticalAlignment = 5
+        cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cb.AddCell(cell)
         Try
             ' Rows 0 to -1 writes every row, with the table's top edge at 20 points above the page

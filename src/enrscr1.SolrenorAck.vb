@@ -194,9 +194,9 @@ Partial Public Class enrscr1
                             PDFtable1.LockedWidth = True
                             phr = New Phrase("Ref : " & dt.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pen = New PdfPCell(phr)
-                            pen.HorizontalAlignment = 0
+                            pen.HorizontalAlignment = Element.ALIGN_LEFT
                             pen.Border = 0
-                            pen.VerticalAlignment = 1
+                            pen.VerticalAlignment = Element.ALIGN_CENTER
                             PDFtable1.AddCell(pen)
 
                             Try
@@ -300,9 +300,9 @@ Partial Public Class enrscr1
                             PDFtable1.LockedWidth = True
                             phr = New Phrase("Ref : " & dt.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pen = New PdfPCell(phr)
-                            pen.HorizontalAlignment = 0
+                            pen.HorizontalAlignment = Element.ALIGN_LEFT
                             pen.Border = 0
-                            pen.VerticalAlignment = 1
+                            pen.VerticalAlignment = Element.ALIGN_CENTER
                             PDFtable1.AddCell(pen)
 
                             Try
@@ -407,9 +407,9 @@ Partial Public Class enrscr1
                             PDFtable1.LockedWidth = True
                             phr = New Phrase("Ref : " & dt.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pen = New PdfPCell(phr)
-                            pen.HorizontalAlignment = 0
+                            pen.HorizontalAlignment = Element.ALIGN_LEFT
                             pen.Border = 0
-                            pen.VerticalAlignment = 1
+                            pen.VerticalAlignment = Element.ALIGN_CENTER
                             PDFtable1.AddCell(pen)
 
                             Try
@@ -510,9 +510,9 @@ Partial Public Class enrscr1
                             PDFtable1.LockedWidth = True
                             phr = New Phrase("Ref : " & dt.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pen = New PdfPCell(phr)
-                            pen.HorizontalAlignment = 0
+                            pen.HorizontalAlignment = Element.ALIGN_LEFT
                             pen.Border = 0
-                            pen.VerticalAlignment = 1
+                            pen.VerticalAlignment = Element.ALIGN_CENTER
                             PDFtable1.AddCell(pen)
 
                             Try

@@ -242,7 +242,7 @@ Partial Public Class enrscr1
                             pcell1 = New PdfPCell(phra1)
                             pcell1.HorizontalAlignment = Element.ALIGN_LEFT
                             pcell1.Border = 0
-                            pcell1.VerticalAlignment = 1
+                            pcell1.VerticalAlignment = Element.ALIGN_CENTER
                             pdftable1.AddCell(pcell1)
                             Try
                                 ' All rows (0 to -1) are written with the top edge at y = 798,
@@ -362,7 +362,7 @@ Partial Public Class enrscr1
                             pcell1 = New PdfPCell(phra1)
                             pcell1.HorizontalAlignment = Element.ALIGN_LEFT
                             pcell1.Border = 0
-                            pcell1.VerticalAlignment = 1
+                            pcell1.VerticalAlignment = Element.ALIGN_CENTER
                             pdftable1.AddCell(pcell1)
                             Try
                                 pdftable1.WriteSelectedRows(0, -1, 400, 798, writerNew.DirectContent)
@@ -481,7 +481,7 @@ Partial Public Class enrscr1
                             pcell1 = New PdfPCell(phra1)
                             pcell1.HorizontalAlignment = Element.ALIGN_LEFT
                             pcell1.Border = 0
-                            pcell1.VerticalAlignment = 1
+                            pcell1.VerticalAlignment = Element.ALIGN_CENTER
                             pdftable1.AddCell(pcell1)
                             Try
                                 pdftable1.WriteSelectedRows(0, -1, 400, 798, writerNew.DirectContent)
@@ -596,7 +596,7 @@ Partial Public Class enrscr1
                             pcell1 = New PdfPCell(phra1)
                             pcell1.HorizontalAlignment = Element.ALIGN_LEFT
                             pcell1.Border = 0
-                            pcell1.VerticalAlignment = 1
+                            pcell1.VerticalAlignment = Element.ALIGN_CENTER
                             pdftable1.AddCell(pcell1)
                             Try
                                 pdftable1.WriteSelectedRows(0, -1, 400, 798, writerNew.DirectContent)

@@ -45,7 +45,7 @@ Partial Public Class enrscr1
         MphraseC = New Phrase("Student, Program and Study Centre Details (Part 1) [Web Access Code-" + rp + "]", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, Color.BLACK))
         MCellCaption = New PdfPCell(MphraseC)
         ' Alignment 3 is iText's justified alignment.
-        MCellCaption.HorizontalAlignment = 3
+        MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         MCellCaption.Border = 0
         MCellCaption.PaddingBottom = 5
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
@@ -408,7 +408,7 @@ Partial Public Class enrscr1
         WT1.FlushContent()
         MphraseC = New Phrase("Details of Course Fee, Waivers etc., (Part 2)                        Payment Schedule (Part 3)", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, Color.BLACK))
         MCellCaption = New PdfPCell(MphraseC)
-        MCellCaption.HorizontalAlignment = 0
+        MCellCaption.HorizontalAlignment = Element.ALIGN_LEFT
         MCellCaption.Border = 0
         MCellCaption.PaddingBottom = 5
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
@@ -420,7 +420,7 @@ Partial Public Class enrscr1
         WT1.FlushContent()
         MphraseC = New Phrase("Note: This dues are to be cleared on or before duedate subject to scholarship awarded if any. ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
         MCellCaption = New PdfPCell(MphraseC)
-        MCellCaption.HorizontalAlignment = 3
+        MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         MCellCaption.Border = 0
         MCellCaption.PaddingTop = 2
         MCellCaption.PaddingBottom = 4
@@ -445,7 +445,7 @@ Partial Public Class enrscr1
         MphraseC = New Phrase("Important ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
 
         MCellCaption = New PdfPCell(MphraseC)
-        MCellCaption.HorizontalAlignment = 3
+        MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         MCellCaption.Border = 0
         MCellCaption.PaddingTop = 2
         MCellCaption.PaddingBottom = 4
@@ -549,13 +549,13 @@ Partial Public Class enrscr1
         WT1.FlushContent()
         MphraseC = New Phrase(rp, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
         MCellCaption = New PdfPCell(MphraseC)
-        MCellCaption.HorizontalAlignment = 3
+        MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         MCellCaption.Border = 0
         MCellCaption.PaddingTop = 2
         MCellCaption.PaddingBottom = 4
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
         ' This overrides the value 3 (justified) set above, so the stamp is right-aligned.
-        MCellCaption.HorizontalAlignment = 2
+        MCellCaption.HorizontalAlignment = Element.ALIGN_RIGHT
         MCellCaption.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
         WT1.AddCell(MCellCaption)
         WT1.SpacingAfter = 1
@@ -579,13 +579,13 @@ Partial Public Class enrscr1
         WT1.FlushContent()
         MphraseC = New Phrase(caddr, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(165, 42, 42)))
         MCellCaption = New PdfPCell(MphraseC)
-        MCellCaption.HorizontalAlignment = 3
+        MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         MCellCaption.Border = 0
         MCellCaption.PaddingTop = 0
         MCellCaption.PaddingBottom = 0
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
         ' This overrides the value 3 set above, so the address is centred.
-        MCellCaption.HorizontalAlignment = 1
+        MCellCaption.HorizontalAlignment = Element.ALIGN_CENTER
         WT1.AddCell(MCellCaption)
         WT1.SpacingAfter = 0
         WT1.SpacingBefore = 0

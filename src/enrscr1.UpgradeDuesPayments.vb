@@ -43,7 +43,7 @@ Partial Public Class enrscr1
         pCell.BorderWidthRight = 0
         pCell.BorderWidthLeft = 0
         pCell.BorderWidthTop = 0
-        pCell.HorizontalAlignment = 1
+        pCell.HorizontalAlignment = Element.ALIGN_CENTER
         t0.AddCell(pCell)
         ' The column headings print only when there are upgrade dues. The section title above
         ' always prints.
@@ -56,7 +56,7 @@ Partial Public Class enrscr1
                 pCell.BorderWidthBottom = 0.25
                 pCell.BorderWidthRight = 0.25
                 pCell.BorderWidthLeft = 0.25
-                pCell.HorizontalAlignment = 1
+                pCell.HorizontalAlignment = Element.ALIGN_CENTER
                 t0.AddCell(pCell)
             Next
             For j = 0 To dtd.Rows.Count - 1
@@ -86,7 +86,7 @@ Partial Public Class enrscr1
                     pCell.BorderWidthBottom = 0.25
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
-                    pCell.HorizontalAlignment = 0
+                    pCell.HorizontalAlignment = Element.ALIGN_LEFT
                 Else
                     pCell.Border = 1
                     pCell.BorderWidth = 0.25
@@ -94,7 +94,7 @@ Partial Public Class enrscr1
                     pCell.BorderWidthTop = 0
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
-                    pCell.HorizontalAlignment = 0
+                    pCell.HorizontalAlignment = Element.ALIGN_LEFT
                 End If
                 t0.AddCell(pCell)
                 If h = 1 Then
@@ -113,7 +113,7 @@ Partial Public Class enrscr1
                     pCell.BorderWidthBottom = 0.25
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
-                    pCell.HorizontalAlignment = 2
+                    pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 Else
                     pCell.Border = 1
                     pCell.BorderWidth = 0.25
@@ -123,7 +123,7 @@ Partial Public Class enrscr1
                     ' The amount cell has no left border because the label cell's right border
                     ' already draws that line.
                     pCell.BorderWidthLeft = 0
-                    pCell.HorizontalAlignment = 2
+                    pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 End If
                 t0.AddCell(pCell)
             Next
@@ -140,7 +140,7 @@ Partial Public Class enrscr1
                 pCell.BorderWidthBottom = 0
                 pCell.BorderWidthRight = 0
                 pCell.BorderWidthLeft = 0
-                pCell.HorizontalAlignment = 2
+                pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 t0.AddCell(pCell)
             Next
         End If
@@ -154,7 +154,7 @@ Partial Public Class enrscr1
         pCell.BorderWidthRight = 0
         pCell.BorderWidthLeft = 0
         pCell.BorderWidthTop = 0
-        pCell.HorizontalAlignment = 1
+        pCell.HorizontalAlignment = Element.ALIGN_CENTER
         t0.AddCell(pCell)
         If dtdo.Rows.Count > 0 Then
             For k = 0 To dtdo.Rows.Count - 1
@@ -179,7 +179,7 @@ Partial Public Class enrscr1
                     pCell.BorderWidthBottom = 0.25
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
-                    pCell.HorizontalAlignment = 0
+                    pCell.HorizontalAlignment = Element.ALIGN_LEFT
                 Else
                     pCell.Border = 1
                     pCell.BorderWidth = 0.25
@@ -187,7 +187,7 @@ Partial Public Class enrscr1
                     pCell.BorderWidthTop = 0
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
-                    pCell.HorizontalAlignment = 0
+                    pCell.HorizontalAlignment = Element.ALIGN_LEFT
                 End If
                 t0.AddCell(pCell)
                 If h2 = 1 Then
@@ -206,7 +206,7 @@ Partial Public Class enrscr1
                     pCell.BorderWidthBottom = 0.25
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
-                    pCell.HorizontalAlignment = 2
+                    pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 Else
                     pCell.Border = 1
                     pCell.BorderWidth = 0.25
@@ -214,7 +214,7 @@ Partial Public Class enrscr1
                     pCell.BorderWidthTop = 0
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0
-                    pCell.HorizontalAlignment = 2
+                    pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 End If
                 t0.AddCell(pCell)
             Next
@@ -238,7 +238,7 @@ Partial Public Class enrscr1
         pCell.BorderWidthRight = 0
         pCell.BorderWidthLeft = 0
         pCell.BorderWidthTop = 0
-        pCell.HorizontalAlignment = 1
+        pCell.HorizontalAlignment = Element.ALIGN_CENTER
         t1.AddCell(pCell)
         ' heads is reused below for the Previous Payments headings, so both payment blocks share
         ' these six columns.
@@ -251,7 +251,7 @@ Partial Public Class enrscr1
             pCell.BorderWidthBottom = 0.25
             pCell.BorderWidthRight = 0.25
             pCell.BorderWidthLeft = 0.25
-            pCell.HorizontalAlignment = 1
+            pCell.HorizontalAlignment = Element.ALIGN_CENTER
             t1.AddCell(pCell)
         Next
         ' The last row of dt is the totals row, printed separately after this loop, so only rows 0
@@ -279,12 +279,12 @@ Partial Public Class enrscr1
                 ' The amount is right-aligned, the bank name left-aligned, and the other columns
                 ' centred.
                 If n = 5 Then
-                    pCell.HorizontalAlignment = 2
+                    pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 Else
                     If n = 4 Then
-                        pCell.HorizontalAlignment = 0
+                        pCell.HorizontalAlignment = Element.ALIGN_LEFT
                     Else
-                        pCell.HorizontalAlignment = 1
+                        pCell.HorizontalAlignment = Element.ALIGN_CENTER
                     End If
                 End If
                 t1.AddCell(pCell)
@@ -300,7 +300,7 @@ Partial Public Class enrscr1
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0.25
         pCell.BorderWidthLeft = 0.25
-        pCell.HorizontalAlignment = 2
+        pCell.HorizontalAlignment = Element.ALIGN_RIGHT
         t1.AddCell(pCell)
         phr = New Phrase(dt.Rows(dt.Rows.Count - 1)(5).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         pCell = New PdfPCell(phr)
@@ -309,7 +309,7 @@ Partial Public Class enrscr1
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0.25
         pCell.BorderWidthLeft = 0.25
-        pCell.HorizontalAlignment = 2
+        pCell.HorizontalAlignment = Element.ALIGN_RIGHT
         t1.AddCell(pCell)
         Dim l1 As Integer = 0
         ' l1 is how far the due count exceeds the payment count, so only a shorter payments side
@@ -330,7 +330,7 @@ Partial Public Class enrscr1
             pCell.BorderWidthBottom = 0
             pCell.BorderWidthRight = 0
             pCell.BorderWidthLeft = 0
-            pCell.HorizontalAlignment = 2
+            pCell.HorizontalAlignment = Element.ALIGN_RIGHT
             t1.AddCell(pCell)
         Next
 
@@ -343,7 +343,7 @@ Partial Public Class enrscr1
         pCell.BorderWidthRight = 0
         pCell.BorderWidthLeft = 0
         pCell.BorderWidthTop = 0
-        pCell.HorizontalAlignment = 1
+        pCell.HorizontalAlignment = Element.ALIGN_CENTER
         t1.AddCell(pCell)
         For k = 0 To heads.Length - 1
             phr = New Phrase(heads(k), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
@@ -353,7 +353,7 @@ Partial Public Class enrscr1
             pCell.BorderWidthBottom = 0.25
             pCell.BorderWidthRight = 0.25
             pCell.BorderWidthLeft = 0.25
-            pCell.HorizontalAlignment = 1
+            pCell.HorizontalAlignment = Element.ALIGN_CENTER
             t1.AddCell(pCell)
         Next
         ' As with dt, the last row of dto is its totals row, so the detail loop stops one row
@@ -376,12 +376,12 @@ Partial Public Class enrscr1
                 pCell.BorderWidthRight = 0.25
                 pCell.BorderWidthLeft = 0.25
                 If n = 5 Then
-                    pCell.HorizontalAlignment = 2
+                    pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 Else
                     If n = 4 Then
-                        pCell.HorizontalAlignment = 0
+                        pCell.HorizontalAlignment = Element.ALIGN_LEFT
                     Else
-                        pCell.HorizontalAlignment = 1
+                        pCell.HorizontalAlignment = Element.ALIGN_CENTER
                     End If
                 End If
                 t1.AddCell(pCell)
@@ -397,7 +397,7 @@ Partial Public Class enrscr1
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0.25
         pCell.BorderWidthLeft = 0.25
-        pCell.HorizontalAlignment = 2
+        pCell.HorizontalAlignment = Element.ALIGN_RIGHT
         t1.AddCell(pCell)
         phr = New Phrase(dto.Rows(dto.Rows.Count - 1)(5).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         pCell = New PdfPCell(phr)
@@ -406,7 +406,7 @@ Partial Public Class enrscr1
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0.25
         pCell.BorderWidthLeft = 0.25
-        pCell.HorizontalAlignment = 2
+        pCell.HorizontalAlignment = Element.ALIGN_RIGHT
         t1.AddCell(pCell)
         If dto.rows.count > dto.rows.count Then
             For l As Short = 0 To duecont - paycont
@@ -418,7 +418,7 @@ Partial Public Class enrscr1
                 pCell.BorderWidthBottom = 0
                 pCell.BorderWidthRight = 0
                 pCell.BorderWidthLeft = 0
-                pCell.HorizontalAlignment = 2
+                pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 t1.AddCell(pCell)
             Next
         Else

@@ -41,7 +41,7 @@ Partial Public Class enrscr1
         Dim cell2 As PdfPCell = New PdfPCell(cell)
         cell.Border = 0
         cell2.Colspan = 4
-        cell2.HorizontalAlignment = 1
+        cell2.HorizontalAlignment = Element.ALIGN_CENTER
 
         t.SpacingAfter = 5
         t.AddCell(cell2)
@@ -221,7 +221,7 @@ Partial Public Class enrscr1
         Dim t2 As PdfPTable = New PdfPTable(1)
         t2.TotalWidth = 76
         t2.LockedWidth = True
-        t2.HorizontalAlignment = 2
+        t2.HorizontalAlignment = Element.ALIGN_RIGHT
         Dim temppath As String = System.IO.Path.GetTempPath
         temppath = Replace(temppath, "file:\", "")
         Dim fi As System.Drawing.Image
@@ -270,8 +270,8 @@ Partial Public Class enrscr1
                     cell1.BorderWidthRight = 0
                     cell1.BorderWidthTop = 0
                     cell1.BorderWidthBottom = 0
-                    cell1.HorizontalAlignment = 2
-                    cell1.VerticalAlignment = 4
+                    cell1.HorizontalAlignment = Element.ALIGN_RIGHT
+                    cell1.VerticalAlignment = Element.ALIGN_TOP
                     t2.AddCell(cell1)
 
                     wt.DefaultCell.Border = 0
@@ -316,8 +316,8 @@ Partial Public Class enrscr1
                         cell1.BorderWidthRight = 0
                         cell1.BorderWidthTop = 0
                         cell1.BorderWidthBottom = 0
-                        cell1.HorizontalAlignment = 2
-                        cell1.VerticalAlignment = 4
+                        cell1.HorizontalAlignment = Element.ALIGN_RIGHT
+                        cell1.VerticalAlignment = Element.ALIGN_TOP
                         t2.AddCell(cell1)
 
                         wt.DefaultCell.Border = 0
@@ -349,8 +349,8 @@ Partial Public Class enrscr1
             cell1.BorderWidthRight = 0
             cell1.BorderWidthTop = 0
             cell1.BorderWidthBottom = 0
-            cell1.HorizontalAlignment = 2
-            cell1.VerticalAlignment = 4
+            cell1.HorizontalAlignment = Element.ALIGN_RIGHT
+            cell1.VerticalAlignment = Element.ALIGN_TOP
             t2.AddCell(cell1)
 
             wt.DefaultCell.Border = 0

@@ -378,11 +378,11 @@ Public Class escrren3
             namhdr = New Phrase(tcimTitle(hea), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
             tChk = New pdf.PdfPCell(namhdr)
             tChk.Border = 0
-            tChk.HorizontalAlignment = 1
+            tChk.HorizontalAlignment = Element.ALIGN_CENTER
             tInak.AddCell(tChk)
             namtp = New Phrase(tcimVal(hea), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
             tChk = New pdf.PdfPCell(namtp)
-            tChk.HorizontalAlignment = 0
+            tChk.HorizontalAlignment = Element.ALIGN_LEFT
             tChk.Border = 0
             tInak.AddCell(tChk)
         Next
@@ -399,11 +399,11 @@ Public Class escrren3
             namhdr = New Phrase(tinak1(hea), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
             tChk = New pdf.PdfPCell(namhdr)
             tChk.Border = 0
-            tChk.HorizontalAlignment = 1
+            tChk.HorizontalAlignment = Element.ALIGN_CENTER
             tremInk.AddCell(tChk)
             namtp = New Phrase(tfgak(hea), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
             tChk = New pdf.PdfPCell(namtp)
-            tChk.HorizontalAlignment = 0
+            tChk.HorizontalAlignment = Element.ALIGN_LEFT
             tChk.Border = 0
             tremInk.AddCell(tChk)
         Next
@@ -453,7 +453,7 @@ Public Class escrren3
         namtp = New Phrase("          This is an acknowledgement of the Enrollment Form with following details. ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
-        tChk.HorizontalAlignment = 3
+        tChk.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         tChk.Border = 0
         tFormIntro.AddCell(tChk)
         tcomInn.AddCell(tFormIntro)
@@ -475,68 +475,68 @@ Public Class escrren3
 
         namtp = New Phrase(tcHead(0), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         tChk = New pdf.PdfPCell(namtp)
-        tChk.VerticalAlignment = 5
+        tChk.VerticalAlignment = Element.ALIGN_MIDDLE
         tChk.Border = 0
         tChk.BorderWidthLeft = 0
         tChk.BorderWidthRight = 0
         tChk.BorderWidthTop = 0.25
         tChk.BorderWidthBottom = 0.25
-        tChk.HorizontalAlignment = 0
+        tChk.HorizontalAlignment = Element.ALIGN_LEFT
         tCurd.AddCell(tChk)
 
         namtp = New Phrase(tCval(0), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
         tChk = New pdf.PdfPCell(namtp)
-        tChk.VerticalAlignment = 5
+        tChk.VerticalAlignment = Element.ALIGN_MIDDLE
         tChk.Border = 0
         tChk.BorderWidthLeft = 0
         tChk.BorderWidthRight = 0
         tChk.BorderWidthTop = 0.25
         tChk.BorderWidthBottom = 0.25
-        tChk.HorizontalAlignment = 0
+        tChk.HorizontalAlignment = Element.ALIGN_LEFT
         tCurd.AddCell(tChk)
 
         namtp = New Phrase(tcHead(1), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         tChk = New pdf.PdfPCell(namtp)
-        tChk.VerticalAlignment = 5
+        tChk.VerticalAlignment = Element.ALIGN_MIDDLE
         tChk.Border = 0
         tChk.BorderWidthLeft = 0
         tChk.BorderWidthRight = 0
         tChk.BorderWidthTop = 0.25
         tChk.BorderWidthBottom = 0.25
-        tChk.HorizontalAlignment = 0
+        tChk.HorizontalAlignment = Element.ALIGN_LEFT
         tCurd.AddCell(tChk)
         namtp = New Phrase(tCval(1), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
         tChk = New pdf.PdfPCell(namtp)
-        tChk.VerticalAlignment = 5
+        tChk.VerticalAlignment = Element.ALIGN_MIDDLE
         tChk.Border = 0
         tChk.BorderWidthLeft = 0
         tChk.BorderWidthRight = 0
         tChk.BorderWidthTop = 0.25
         tChk.BorderWidthBottom = 0.25
-        tChk.HorizontalAlignment = 0
+        tChk.HorizontalAlignment = Element.ALIGN_LEFT
         tCurd.AddCell(tChk)
 
         For hea = 2 To 4
             namtp = New Phrase(tcHead(hea), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             tChk = New pdf.PdfPCell(namtp)
-            tChk.VerticalAlignment = 5
+            tChk.VerticalAlignment = Element.ALIGN_MIDDLE
             tChk.Border = 0
             tChk.BorderWidthLeft = 0
             tChk.BorderWidthRight = 0
             tChk.BorderWidthTop = 0
             tChk.BorderWidthBottom = 0.25
-            tChk.HorizontalAlignment = 0
+            tChk.HorizontalAlignment = Element.ALIGN_LEFT
             tCurd.AddCell(tChk)
             namtp = New Phrase(tCval(hea), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
             tChk = New pdf.PdfPCell(namtp)
-            tChk.VerticalAlignment = 5
+            tChk.VerticalAlignment = Element.ALIGN_MIDDLE
             tChk.Colspan = 3
             tChk.Border = 0
             tChk.BorderWidthLeft = 0
             tChk.BorderWidthRight = 0
             tChk.BorderWidthTop = 0
             tChk.BorderWidthBottom = 0.25
-            tChk.HorizontalAlignment = 0
+            tChk.HorizontalAlignment = Element.ALIGN_LEFT
             tCurd.AddCell(tChk)
         Next
         tcomInn.AddCell(tCurd)
@@ -546,7 +546,7 @@ Public Class escrren3
         namtp = New Phrase("Instrument Details", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
-        tChk.HorizontalAlignment = 0
+        tChk.HorizontalAlignment = Element.ALIGN_LEFT
         tChk.Border = 0
         tRstria.AddCell(tChk)
         tcomInn.AddCell(tRstria)
@@ -556,14 +556,14 @@ Public Class escrren3
         ' shift into the wrong columns.
         Dim tgaf As New pdf.PdfPTable(5)
         tgaf.SetTotalWidth(New Single() {20, 20, 20, 20, 20})
-        tgaf.HorizontalAlignment = 1
+        tgaf.HorizontalAlignment = Element.ALIGN_CENTER
         Dim tfp As String() = {"", "Mode", "No of Instruments", "Value", ""}
         For hea = 0 To 4
             If hea = 0 Or hea = 4 Then
                 namtp = New Phrase(tfp(hea), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 tChk = New pdf.PdfPCell(namtp)
                 tChk.Border = 0
-                tChk.HorizontalAlignment = 1
+                tChk.HorizontalAlignment = Element.ALIGN_CENTER
                 tgaf.AddCell(tChk)
             Else
                 namtp = New Phrase(tfp(hea), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
@@ -573,7 +573,7 @@ Public Class escrren3
                 tChk.BorderWidthRight = 0.25
                 tChk.BorderWidthTop = 0.25
                 tChk.BorderWidthBottom = 0.25
-                tChk.HorizontalAlignment = 1
+                tChk.HorizontalAlignment = Element.ALIGN_CENTER
                 tgaf.AddCell(tChk)
             End If
         Next
@@ -597,7 +597,7 @@ Public Class escrren3
                             namtp = New Phrase("", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             tChk = New pdf.PdfPCell(namtp)
                             tChk.Border = 0
-                            tChk.HorizontalAlignment = 1
+                            tChk.HorizontalAlignment = Element.ALIGN_CENTER
                             tgaf.AddCell(tChk)
                         Else
                             If hea = 1 Then
@@ -615,7 +615,7 @@ Public Class escrren3
                             tChk.BorderWidthRight = 0.25
                             tChk.BorderWidthTop = 0.25
                             tChk.BorderWidthBottom = 0.25
-                            tChk.HorizontalAlignment = 1
+                            tChk.HorizontalAlignment = Element.ALIGN_CENTER
                             tgaf.AddCell(tChk)
                         End If
                     Next
@@ -643,7 +643,7 @@ Public Class escrren3
                         namtp = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                         tChk = New pdf.PdfPCell(namtp)
                         tChk.Border = 0
-                        tChk.HorizontalAlignment = 1
+                        tChk.HorizontalAlignment = Element.ALIGN_CENTER
                         tgaf.AddCell(tChk)
                     Else
                         If ck = 1 Then
@@ -653,7 +653,7 @@ Public Class escrren3
                             tChk.BorderWidthRight = 0.25
                             tChk.BorderWidthTop = 0.25
                             tChk.BorderWidthBottom = 0.25
-                            tChk.HorizontalAlignment = 1
+                            tChk.HorizontalAlignment = Element.ALIGN_CENTER
                             tgaf.AddCell(tChk)
                         Else
                             If ck = 2 Then
@@ -667,7 +667,7 @@ Public Class escrren3
                             tChk.BorderWidthRight = 0.25
                             tChk.BorderWidthTop = 0.25
                             tChk.BorderWidthBottom = 0.25
-                            tChk.HorizontalAlignment = 1
+                            tChk.HorizontalAlignment = Element.ALIGN_CENTER
                             tgaf.AddCell(tChk)
                         End If
                     End If
@@ -677,13 +677,13 @@ Public Class escrren3
         tcomInn.AddCell(tgaf)
 
         navendlon = New Paragraph("          The enrollment form will be scrutinised and if everything is found correct, the enrollment report will be emailed within 7 working days. SOLRENOR reserves the right to REJECT this enrollment form if any deficiency reported by the SOLRENOR officer is not fulfilled by the student/parent within 3 days of intimation. Further the receipt shall be issued post realisation of the instruments.", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
-        navendlon.Alignment = 3
+        navendlon.Alignment = Element.ALIGN_JUSTIFIED
 
         comCell = New PdfPCell(navendlon)
         comCell.Colspan = 0
         comCell.PaddingTop = 10
         comCell.Border = 0
-        comCell.HorizontalAlignment = 3
+        comCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         comCell.SetLeading(15, 0)
         navendlon.SetLeading(25, 0)
         tcomInn.AddCell(comCell)
@@ -698,14 +698,14 @@ Public Class escrren3
         namtp = New Phrase("Date : " & Convert.ToDateTime(Now()).ToString("dd MMM yyyy HH:mm"), FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
-        tChk.HorizontalAlignment = 0
+        tChk.HorizontalAlignment = Element.ALIGN_LEFT
         tChk.Border = 0
         tChk.SetLeading(20, 0)
         tao.AddCell(tChk)
         namtp = New Phrase("For SOLRENOR          ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
-        tChk.HorizontalAlignment = 2
+        tChk.HorizontalAlignment = Element.ALIGN_RIGHT
         tChk.Border = 0
         tChk.SetLeading(10, 0)
         tao.AddCell(tChk)
@@ -714,7 +714,7 @@ Public Class escrren3
             namtp = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             tChk.FixedHeight = 150
             tChk = New pdf.PdfPCell(namtp)
-            tChk.HorizontalAlignment = 2
+            tChk.HorizontalAlignment = Element.ALIGN_RIGHT
             tChk.Border = 0
             tao.AddCell(tChk)
         Next
@@ -722,13 +722,13 @@ Public Class escrren3
         namtp = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
-        tChk.HorizontalAlignment = 2
+        tChk.HorizontalAlignment = Element.ALIGN_RIGHT
         tChk.Border = 0
         tao.AddCell(tChk)
         namtp = New Phrase("Issued by " + mdname + "       ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
-        tChk.HorizontalAlignment = 2
+        tChk.HorizontalAlignment = Element.ALIGN_RIGHT
         tChk.Border = 0
         tChk.SetLeading(40, 0)
         tao.AddCell(tChk)
@@ -742,14 +742,14 @@ Public Class escrren3
                 namtp = New Phrase("- - - - - - - - - - - - - - - - - - - - - - - - - - - - - -   Please cut here   - - - - - - - - - - - - - - - - - - - - - - - - - - - - - -", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 tChk.FixedHeight = 150
                 tChk = New pdf.PdfPCell(namtp)
-                tChk.HorizontalAlignment = 1
+                tChk.HorizontalAlignment = Element.ALIGN_CENTER
                 tChk.Border = 0
                 tdu.AddCell(tChk)
             Else
                 namtp = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 tChk.FixedHeight = 150
                 tChk = New pdf.PdfPCell(namtp)
-                tChk.HorizontalAlignment = 3
+                tChk.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 tChk.Border = 0
                 tdu.AddCell(tChk)
             End If

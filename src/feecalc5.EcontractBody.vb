@@ -55,7 +55,7 @@ Partial Public Class feecalc5
         cell1.Border = 0
         sp1.Colspan = 3
         ' Alignment codes follow iText's Element values: 0 left, 1 centre, 2 right, 3 justified.
-        sp1.HorizontalAlignment = 1
+        sp1.HorizontalAlignment = Element.ALIGN_CENTER
         text1.AddCell(sp1)
 
         phrase1 = New Phrase("(Pursuant to Rule 6 of Point of Taxation Rules, 2011) ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, New iTextSharp.text.Color(196, 23, 27)))
@@ -68,7 +68,7 @@ Partial Public Class feecalc5
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
         sp1.Colspan = 3
-        sp1.HorizontalAlignment = 1
+        sp1.HorizontalAlignment = Element.ALIGN_CENTER
         text1.AddCell(sp1)
 
         yrs = "0"
@@ -149,7 +149,7 @@ Partial Public Class feecalc5
             ' paragraph double spacing.
             sp1.SetLeading(0.0, 2)
             sp1.Colspan = 3
-            sp1.HorizontalAlignment = 3
+            sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             text1.AddCell(sp1)
 
             paragraph1 = "1.   STUDENT / PROGRAM DETAILS."
@@ -164,7 +164,7 @@ Partial Public Class feecalc5
             cell1.Border = 0
             sp1.SetLeading(0.0, 2)
             sp1.Colspan = 3
-            sp1.HorizontalAlignment = 3
+            sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             text1.AddCell(sp1)
 
             paragraph1 = "The details of the ""Student's"" Enrolment, Course, Program fees, duration of the course and other relevant details shall be as under:"
@@ -178,7 +178,7 @@ Partial Public Class feecalc5
             sp1 = New PdfPCell(cell1)
             cell1.Border = 0
             sp1.Colspan = 3
-            sp1.HorizontalAlignment = 3
+            sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             text1.AddCell(sp1)
 
         End If
@@ -208,7 +208,7 @@ Partial Public Class feecalc5
 
 
         sp1 = New PdfPCell(phrase1)
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         ' Border 1 is iText's top border only, so each row is separated by a single rule above it.
         sp1.Border = 1
         sp1.PaddingBottom = 5
@@ -220,7 +220,7 @@ Partial Public Class feecalc5
 
 
         celltext21 = New PdfPCell(phrase1)
-        celltext21.HorizontalAlignment = 1
+        celltext21.HorizontalAlignment = Element.ALIGN_CENTER
         celltext21.Border = 1
         celltext21.PaddingBottom = 5
         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -229,7 +229,7 @@ Partial Public Class feecalc5
         ' fills all three columns.
         celltext31 = New PdfPCell(celltext21)
         celltext31.Colspan = 2
-        celltext31.HorizontalAlignment = 1
+        celltext31.HorizontalAlignment = Element.ALIGN_CENTER
         celltext2.AddCell(celltext31)
 
         doc1.Add(celltext2)
@@ -241,7 +241,7 @@ Partial Public Class feecalc5
 
 
         sp1 = New PdfPCell(phrase1)
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         sp1.Border = 1
         sp1.PaddingBottom = 5
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -252,14 +252,14 @@ Partial Public Class feecalc5
 
 
         celltext21 = New PdfPCell(phrase1)
-        celltext21.HorizontalAlignment = 1
+        celltext21.HorizontalAlignment = Element.ALIGN_CENTER
         celltext21.Border = 1
         celltext21.PaddingBottom = 5
         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext31 = New PdfPCell(celltext21)
         celltext31.Colspan = 2
-        celltext31.HorizontalAlignment = 1
+        celltext31.HorizontalAlignment = Element.ALIGN_CENTER
         celltext2.AddCell(celltext31)
 
         doc1.Add(celltext2)
@@ -277,7 +277,7 @@ Partial Public Class feecalc5
             ' The label spans the serial-number and particulars columns and the value takes the
             ' third, giving exactly three cells per row.
             sp1 = New PdfPCell(phrase1)
-            sp1.HorizontalAlignment = 2
+            sp1.HorizontalAlignment = Element.ALIGN_RIGHT
             sp1.Border = 1
             sp1.PaddingBottom = 5
             sp1.Colspan = 2
@@ -288,12 +288,12 @@ Partial Public Class feecalc5
 
 
             celltext21 = New PdfPCell(phrase1)
-            celltext21.HorizontalAlignment = 1
+            celltext21.HorizontalAlignment = Element.ALIGN_CENTER
             celltext21.Border = 1
             celltext21.PaddingBottom = 5
             celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
-            celltext31.HorizontalAlignment = 0
+            celltext31.HorizontalAlignment = Element.ALIGN_LEFT
             celltext2.AddCell(celltext31)
 
 
@@ -309,7 +309,7 @@ Partial Public Class feecalc5
 
 
         sp1 = New PdfPCell(phrase1)
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         sp1.Border = 1
         sp1.PaddingBottom = 5
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -320,14 +320,14 @@ Partial Public Class feecalc5
 
 
         celltext21 = New PdfPCell(phrase1)
-        celltext21.HorizontalAlignment = 1
+        celltext21.HorizontalAlignment = Element.ALIGN_CENTER
         celltext21.Border = 1
         celltext21.PaddingBottom = 5
         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext31 = New PdfPCell(celltext21)
         celltext31.Colspan = 2
-        celltext31.HorizontalAlignment = 1
+        celltext31.HorizontalAlignment = Element.ALIGN_CENTER
         celltext2.AddCell(celltext31)
 
         doc1.Add(celltext2)
@@ -361,7 +361,7 @@ Partial Public Class feecalc5
 
 
             sp1 = New PdfPCell(phrase1)
-            sp1.HorizontalAlignment = 2
+            sp1.HorizontalAlignment = Element.ALIGN_RIGHT
             sp1.Border = 1
             sp1.PaddingBottom = 5
             sp1.Colspan = 2
@@ -372,12 +372,12 @@ Partial Public Class feecalc5
 
 
             celltext21 = New PdfPCell(phrase1)
-            celltext21.HorizontalAlignment = 1
+            celltext21.HorizontalAlignment = Element.ALIGN_CENTER
             celltext21.Border = 1
             celltext21.PaddingBottom = 5
             celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
-            celltext31.HorizontalAlignment = 0
+            celltext31.HorizontalAlignment = Element.ALIGN_LEFT
             celltext2.AddCell(celltext31)
 
 
@@ -391,7 +391,7 @@ Partial Public Class feecalc5
 
 
         sp1 = New PdfPCell(phrase1)
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         sp1.Border = 1
         sp1.PaddingBottom = 5
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -402,14 +402,14 @@ Partial Public Class feecalc5
 
 
         celltext21 = New PdfPCell(phrase1)
-        celltext21.HorizontalAlignment = 1
+        celltext21.HorizontalAlignment = Element.ALIGN_CENTER
         celltext21.Border = 1
         celltext21.PaddingBottom = 5
         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
         celltext31 = New PdfPCell(celltext21)
         celltext31.Colspan = 2
-        celltext31.HorizontalAlignment = 1
+        celltext31.HorizontalAlignment = Element.ALIGN_CENTER
         celltext2.AddCell(celltext31)
 
         doc1.Add(celltext2)
@@ -459,7 +459,7 @@ Partial Public Class feecalc5
 
 
             sp1 = New PdfPCell(phrase1)
-            sp1.HorizontalAlignment = 2
+            sp1.HorizontalAlignment = Element.ALIGN_RIGHT
             sp1.Border = 1
             sp1.PaddingBottom = 5
             sp1.Colspan = 2
@@ -474,12 +474,12 @@ Partial Public Class feecalc5
 
 
             celltext21 = New PdfPCell(phrase1)
-            celltext21.HorizontalAlignment = 1
+            celltext21.HorizontalAlignment = Element.ALIGN_CENTER
             celltext21.Border = 1
             celltext21.PaddingBottom = 5
             celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
-            celltext31.HorizontalAlignment = 0
+            celltext31.HorizontalAlignment = Element.ALIGN_LEFT
             celltext31.BorderWidthBottom = 0.5
             celltext2.AddCell(celltext31)
 
@@ -503,7 +503,7 @@ Partial Public Class feecalc5
         cell1.Border = 0
         sp1.SetLeading(0.0, 2)
         sp1.Colspan = 3
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         text1.AddCell(sp1)
 
         ' Column 3 of dttable1 is the fee plan named in the lead-in.
@@ -518,7 +518,7 @@ Partial Public Class feecalc5
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
         sp1.Colspan = 3
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         text1.AddCell(sp1)
         doc1.Add(text1)
 
@@ -549,7 +549,7 @@ Partial Public Class feecalc5
             sp1 = New PdfPCell(cell1)
             cell1.Border = 0
             sp1.Colspan = 3
-            sp1.HorizontalAlignment = 1
+            sp1.HorizontalAlignment = Element.ALIGN_CENTER
             text1.AddCell(sp1)
 
             doc1.Add(text1)
@@ -594,9 +594,9 @@ Partial Public Class feecalc5
 
                 sp1 = New PdfPCell(phrase1)
                 If j = 0 Then
-                    sp1.HorizontalAlignment = 0
+                    sp1.HorizontalAlignment = Element.ALIGN_LEFT
                 Else
-                    sp1.HorizontalAlignment = 2
+                    sp1.HorizontalAlignment = Element.ALIGN_RIGHT
                 End If
 
                 sp1.Border = 1
@@ -637,7 +637,7 @@ Partial Public Class feecalc5
                         sp1 = New PdfPCell(cell1)
                         cell1.Border = 0
                         sp1.Colspan = 3
-                        sp1.HorizontalAlignment = 1
+                        sp1.HorizontalAlignment = Element.ALIGN_CENTER
                         text1.AddCell(sp1)
 
                         doc1.Add(text1)
@@ -672,7 +672,7 @@ Partial Public Class feecalc5
                         End If
 
                         sp1 = New PdfPCell(phrase1)
-                        sp1.HorizontalAlignment = 2
+                        sp1.HorizontalAlignment = Element.ALIGN_RIGHT
                         sp1.Border = 0
                         sp1.PaddingBottom = 5
                         sp1.Colspan = 2
@@ -692,7 +692,7 @@ Partial Public Class feecalc5
 
 
                         celltext21 = New PdfPCell(phrase1)
-                        celltext21.HorizontalAlignment = 2
+                        celltext21.HorizontalAlignment = Element.ALIGN_RIGHT
                         celltext21.Border = 0
                         celltext21.PaddingBottom = 5
                         celltext21.Colspan = 1
@@ -702,7 +702,7 @@ Partial Public Class feecalc5
 
 
                         celltext21 = New PdfPCell(phrase1)
-                        celltext21.HorizontalAlignment = 2
+                        celltext21.HorizontalAlignment = Element.ALIGN_RIGHT
                         celltext21.Border = 0
                         celltext21.PaddingBottom = 5
                         celltext21.Colspan = 3
@@ -737,7 +737,7 @@ Partial Public Class feecalc5
                     sp1 = New PdfPCell(phrase1)
                     sp1.PaddingBottom = 5
                     sp1 = New PdfPCell(sp1)
-                    sp1.HorizontalAlignment = 0
+                    sp1.HorizontalAlignment = Element.ALIGN_LEFT
                     sp1.Border = 1
                     sp1.BorderWidthBottom = 0.5
                     sp1.BorderWidthTop = 0
@@ -750,7 +750,7 @@ Partial Public Class feecalc5
                     sp1 = New PdfPCell(phrase1)
                     sp1.PaddingBottom = 5
                     sp1 = New PdfPCell(sp1)
-                    sp1.HorizontalAlignment = 0
+                    sp1.HorizontalAlignment = Element.ALIGN_LEFT
                     sp1.Border = 1
                     sp1.BorderWidthBottom = 0.5
                     sp1.BorderWidthTop = 0
@@ -763,7 +763,7 @@ Partial Public Class feecalc5
                     sp1 = New PdfPCell(phrase1)
                     sp1.PaddingBottom = 5
                     sp1 = New PdfPCell(sp1)
-                    sp1.HorizontalAlignment = 2
+                    sp1.HorizontalAlignment = Element.ALIGN_RIGHT
                     sp1.Border = 1
                     sp1.BorderWidthBottom = 0.5
                     sp1.BorderWidthTop = 0
@@ -784,7 +784,7 @@ Partial Public Class feecalc5
                         cell2.BorderWidthTop = 0
                         sp1 = New PdfPCell(cell2)
 
-                        sp1.HorizontalAlignment = 0
+                        sp1.HorizontalAlignment = Element.ALIGN_LEFT
                         sp1.Border = 0
                         sp1.BorderWidthBottom = 0
                         sp1.BorderWidthTop = 0
@@ -804,9 +804,9 @@ Partial Public Class feecalc5
                         cell2.Border = 0
                         sp1 = New PdfPCell(cell2)
                         If j = 0 Then
-                            sp1.HorizontalAlignment = 0
+                            sp1.HorizontalAlignment = Element.ALIGN_LEFT
                         Else
-                            sp1.HorizontalAlignment = 2
+                            sp1.HorizontalAlignment = Element.ALIGN_RIGHT
 
 
                             sp1.PaddingRight = 5
@@ -830,7 +830,7 @@ Partial Public Class feecalc5
 
         sp1 = New PdfPCell(cell2)
 
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         sp1.BorderWidthBottom = 0.5
         sp1.Colspan = 6
         celltext2.AddCell(sp1)
@@ -858,7 +858,7 @@ Partial Public Class feecalc5
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
         sp1.Colspan = 3
-        sp1.HorizontalAlignment = 1
+        sp1.HorizontalAlignment = Element.ALIGN_CENTER
         text1.AddCell(sp1)
 
         doc1.Add(text1)
@@ -876,7 +876,7 @@ Partial Public Class feecalc5
         cell1.Border = 0
         sp1.SetLeading(0.0, 2)
         sp1.Colspan = 3
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         text1.AddCell(sp1)
 
         doc1.Add(text1)
@@ -934,7 +934,7 @@ Partial Public Class feecalc5
             cell1.BorderWidthRight = 0
             cell1.BorderWidthTop = 0
             cell1.BorderWidthBottom = 0
-            cell1.HorizontalAlignment = 3
+            cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             text1.AddCell(cell1)
         Next
 
@@ -983,7 +983,7 @@ Partial Public Class feecalc5
                 cell.BorderWidthRight = 0
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 text1.AddCell(cell)
 
                 phrase1 = New Phrase(paragraph1, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -995,7 +995,7 @@ Partial Public Class feecalc5
                 cell.BorderWidthRight = 0
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 text1.AddCell(cell)
 
             End If
@@ -1035,7 +1035,7 @@ Partial Public Class feecalc5
                 cell.BorderWidthRight = 0
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 text1.AddCell(cell)
 
                 phrase1 = New Phrase(paragraph1, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -1047,7 +1047,7 @@ Partial Public Class feecalc5
                 cell.BorderWidthRight = 0
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 text1.AddCell(cell)
             End If
         End If
@@ -1069,7 +1069,7 @@ Partial Public Class feecalc5
         cell1.Border = 0
         sp1.SetLeading(0.0, 2)
         sp1.Colspan = 3
-        sp1.HorizontalAlignment = 3
+        sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         text1.AddCell(sp1)
         doc1.Add(text1)
         ' A fresh two-column table, so the jurisdiction text lines up under the same letter column
@@ -1104,7 +1104,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthRight = 0
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
-        cell1.HorizontalAlignment = 3
+        cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         text1.AddCell(cell1)
         doc1.Add(text1)
 
@@ -1136,7 +1136,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
-        sp1.HorizontalAlignment = 0
+        sp1.HorizontalAlignment = Element.ALIGN_LEFT
         ' A fixed leading of 10 points with no multiplier.
         sp1.SetLeading(10.0, 0.0)
         text1.AddCell(sp1)
@@ -1152,7 +1152,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 1
         sp1 = New PdfPCell(cell1)
         cell1.Border = 1
-        sp1.HorizontalAlignment = 1
+        sp1.HorizontalAlignment = Element.ALIGN_CENTER
         ' At least 160 points tall, to leave room for a pasted photograph.
         sp1.MinimumHeight = 160
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1170,7 +1170,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
-        sp1.HorizontalAlignment = 0
+        sp1.HorizontalAlignment = Element.ALIGN_LEFT
         sp1.SetLeading(10.0, 0.0)
         text1.AddCell(sp1)
 
@@ -1185,7 +1185,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 1
         sp1 = New PdfPCell(cell1)
         cell1.Border = 1
-        sp1.HorizontalAlignment = 1
+        sp1.HorizontalAlignment = Element.ALIGN_CENTER
         sp1.MinimumHeight = 160
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.SetLeading(10.0, 0.0)
@@ -1227,7 +1227,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
-        sp1.HorizontalAlignment = 1
+        sp1.HorizontalAlignment = Element.ALIGN_CENTER
         sp1.MinimumHeight = 100
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         text1.AddCell(sp1)
@@ -1244,7 +1244,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
-        sp1.HorizontalAlignment = 0
+        sp1.HorizontalAlignment = Element.ALIGN_LEFT
         text1.AddCell(sp1)
 
         paragraph1 = "Signature of Parent / Guardian"
@@ -1258,7 +1258,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
-        sp1.HorizontalAlignment = 1
+        sp1.HorizontalAlignment = Element.ALIGN_CENTER
         sp1.MinimumHeight = 100
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         text1.AddCell(sp1)
@@ -1291,7 +1291,7 @@ Partial Public Class feecalc5
         sp1 = New PdfPCell(cell1)
         cell1.Border = 0
         sp1.MinimumHeight = 100
-        sp1.HorizontalAlignment = 0
+        sp1.HorizontalAlignment = Element.ALIGN_LEFT
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         text1.AddCell(sp1)
         doc1.Add(text1)

@@ -82,7 +82,7 @@ Partial Public Class feecalc5
         studtab.AddCell(pCell)
         ph = New Phrase("Student & Program Details", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ph)
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = 0
         cell.PaddingBottom = 5.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -215,7 +215,7 @@ Partial Public Class feecalc5
         titletab = New PdfPTable(2)
         titletab.TotalWidth = 78.0!
         titletab.LockedWidth = True
-        titletab.HorizontalAlignment = 2
+        titletab.HorizontalAlignment = Element.ALIGN_RIGHT
         Dim SqlConnection1 As New SqlConnection("Server=dbserver.example;Database=Solrenor_azure;User ID=<db-user>;Password=<db-password>;Trusted_connection=false;")
         Dim cmd As New SqlCommand("select photo from [solrenor_azure].[dbo].userpersonaldetails where  username in (select username from [solrenor_azure].[dbo].usermaster where  sid in (select sid from sovereign.dbo.registration where regno=@regno))", SqlConnection1)
         cmd.Parameters.AddWithValue("@regno", Convert.ToString(current_regno))
@@ -311,7 +311,7 @@ Partial Public Class feecalc5
         ' After the flush above, studtab holds only this heading.
         Dim list_instrn_tit As New Phrase("Details of instruments collected/to be collected", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(list_instrn_tit)
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = 0
         cell.PaddingBottom = 5.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -336,7 +336,7 @@ Partial Public Class feecalc5
             cell.BorderWidthBottom = 0.25F
             cell.BorderWidthRight = 0.25F
             cell.BorderWidthLeft = 0.25F
-            cell.HorizontalAlignment = 1
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             itab.AddCell(cell)
         Next
 
@@ -365,11 +365,11 @@ Partial Public Class feecalc5
                     ' The serial number is centred, the amount right-aligned and text columns
                     ' left-aligned.
                     If i = 0 Then
-                        cell.HorizontalAlignment = 1
+                        cell.HorizontalAlignment = Element.ALIGN_CENTER
                     ElseIf i = 1 Then
-                        cell.HorizontalAlignment = 2
+                        cell.HorizontalAlignment = Element.ALIGN_RIGHT
                     Else
-                        cell.HorizontalAlignment = 0
+                        cell.HorizontalAlignment = Element.ALIGN_LEFT
                     End If
                     cell.Border = 1
                     cell.BorderWidth = 0.25F
@@ -401,7 +401,7 @@ Partial Public Class feecalc5
                 partialtab.WidthPercentage = 83
                 partialtab.SpacingBefore = 5
                 partialtab.SpacingAfter = 5
-                partialtab.HorizontalAlignment = 5
+                partialtab.HorizontalAlignment = Element.ALIGN_MIDDLE
                 partialtab_array = {"SNo", "Ins. Dt.", "In favour of", "Mode", "Amount"}
                 partialtab.FlushContent()
                 ' The last row of sp_getbalance is not a schedule entry. Its column 2 becomes a
@@ -409,7 +409,7 @@ Partial Public Class feecalc5
                 ' is not printed again.
                 ph = New Phrase(partins.Rows(partins.Rows.Count - 1).Item(2).ToString(), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                 cell = New PdfPCell(ph)
-                cell.HorizontalAlignment = 3
+                cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 cell.Border = 1
                 cell.BorderWidth = 0.25F
                 cell.BorderWidthBottom = 0.25F
@@ -428,7 +428,7 @@ Partial Public Class feecalc5
                 For s = 0 To partins.Columns.Count - 1
                     ph = New Phrase(partialtab_array(s).ToString(), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
                     cell = New PdfPCell(ph)
-                    cell.HorizontalAlignment = 3
+                    cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                     cell.Border = 1
                     cell.BorderWidth = 0.25F
                     cell.BorderWidthBottom = 0.25F
@@ -444,7 +444,7 @@ Partial Public Class feecalc5
                     For s = 0 To partins.Columns.Count - 1
                         ph = New Phrase(partins.Rows(k).Item(s).ToString(), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                         cell = New PdfPCell(ph)
-                        cell.HorizontalAlignment = 3
+                        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                         cell.Border = 1
                         cell.BorderWidth = 0.25F
                         cell.BorderWidthBottom = 0.25F
@@ -455,9 +455,9 @@ Partial Public Class feecalc5
                         ' Column 2 (in favour of) is left-aligned and column 4 (amount)
                         ' right-aligned; the rest are centred.
                         If s = 2 Then
-                            cell.HorizontalAlignment = 0
+                            cell.HorizontalAlignment = Element.ALIGN_LEFT
                         ElseIf s = 4 Then
-                            cell.HorizontalAlignment = 2
+                            cell.HorizontalAlignment = Element.ALIGN_RIGHT
                         Else
                             cell.HorizontalAlignment = Element.ALIGN_CENTER
                         End If
@@ -472,7 +472,7 @@ Partial Public Class feecalc5
         studtab.FlushContent()
         Dim nef_tit2 As New Phrase("Details for NEFT Transfer", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(nef_tit2)
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = 0
         cell.PaddingBottom = 5.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -495,7 +495,7 @@ Partial Public Class feecalc5
             End If
             cell = New PdfPCell(ph)
             cell.Border = 0
-            cell.HorizontalAlignment = 0
+            cell.HorizontalAlignment = Element.ALIGN_LEFT
             rtab.AddCell(cell)
         Next
         doc.Add(rtab)
@@ -503,7 +503,7 @@ Partial Public Class feecalc5
 
         Dim office_use As New Phrase("For Office use only", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(office_use)
-        cell.HorizontalAlignment = 3
+        cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cell.Border = 0
         cell.PaddingTop = 2.0
         cell.PaddingBottom = 4.0
@@ -572,7 +572,7 @@ Partial Public Class feecalc5
         studtab.FlushContent()
         Dim sign_eno_tit As New Phrase("Name of the Enrollment Manager", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(sign_eno_tit)
-        cell.HorizontalAlignment = 2
+        cell.HorizontalAlignment = Element.ALIGN_RIGHT
         cell.Border = 0
         cell.PaddingTop = 2.0
         cell.PaddingBottom = 2.0
@@ -585,7 +585,7 @@ Partial Public Class feecalc5
         studtab.FlushContent()
         Dim sign_tit As New Phrase("Signature", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(sign_tit)
-        cell.HorizontalAlignment = 2
+        cell.HorizontalAlignment = Element.ALIGN_RIGHT
         cell.Border = 0
         cell.PaddingTop = 2.0
         cell.PaddingBottom = 2.0
@@ -596,7 +596,7 @@ Partial Public Class feecalc5
         studtab.FlushContent()
         Dim final_tit As New Phrase("Please attach this Signed sheet with the enrollment form.", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(final_tit)
-        cell.HorizontalAlignment = 0
+        cell.HorizontalAlignment = Element.ALIGN_LEFT
         cell.Border = 0
         cell.PaddingTop = 2.0
         cell.PaddingBottom = 2.0

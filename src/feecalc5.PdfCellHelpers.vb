@@ -113,7 +113,7 @@ Partial Public Class feecalc5
         innerTable.SetTotalWidth(New Single() {10, 95, 280})
         innerTable.LockedWidth = True
         ' 0 aligns the table left inside its outer cell.
-        innerTable.HorizontalAlignment = 0
+        innerTable.HorizontalAlignment = Element.ALIGN_LEFT
         ' Applies only to cells added as plain content; PdfPCells from addphrase keep their own
         ' borders.
         innerTable.DefaultCell.Border = 0

@@ -17,10 +17,10 @@ Partial Public Class feecalc5
         table.LockedWidth = True
         For Each txt As String In {ca, "Page " & pagecnt.ToString}
             Dim cell As New PdfPCell(New Phrase(txt, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK)))
-            cell.HorizontalAlignment = 1
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             cell.Border = 1
             cell.BorderWidthTop = 0.05
-            cell.VerticalAlignment = 5
+            cell.VerticalAlignment = Element.ALIGN_MIDDLE
             table.AddCell(cell)
         Next
         Try
