@@ -191,7 +191,7 @@ Partial Public Class enrapp
                             phrase1 = New iTextSharp.text.Phrase("Ref : " & payt.Rows(0).Item(6).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phrase1)
                             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
                             table.AddCell(cell)
 
@@ -291,7 +291,7 @@ Partial Public Class enrapp
                             phrase1 = New iTextSharp.text.Phrase("Ref : " & payt.Rows(0).Item(6).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phrase1)
                             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
                             table.AddCell(cell)
 
@@ -385,7 +385,7 @@ Partial Public Class enrapp
                             phrase1 = New iTextSharp.text.Phrase("Ref : " & payt.Rows(0).Item(6).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phrase1)
                             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
                             table.AddCell(cell)
 
@@ -476,7 +476,7 @@ Partial Public Class enrapp
                             phrase1 = New iTextSharp.text.Phrase("Ref : " & payt.Rows(0).Item(6).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phrase1)
                             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
                             table.AddCell(cell)
 
@@ -568,7 +568,7 @@ Partial Public Class enrapp
                             phrase1 = New iTextSharp.text.Phrase("Ref : " & payt.Rows(0).Item(6).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phrase1)
                             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
                             table.AddCell(cell)
 
@@ -660,7 +660,7 @@ Partial Public Class enrapp
                             phrase1 = New iTextSharp.text.Phrase("Ref : " & payt.Rows(0).Item(6).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phrase1)
                             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
                             table.AddCell(cell)
                             Try

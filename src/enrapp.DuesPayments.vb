@@ -25,7 +25,7 @@ Partial Public Class enrapp
         table1.SpacingAfter = 5
         ' The two inner tables are added through DefaultCell, so these zero borders keep the outer
         ' frame invisible.
-        table1.DefaultCell.Border = 0
+        table1.DefaultCell.Border = PdfPCell.NO_BORDER
         table1.DefaultCell.BorderWidth = 0
 
 
@@ -41,7 +41,7 @@ Partial Public Class enrapp
             For i = 0 To str.Length - 1
                 phrase = New Phrase(str(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 cell = New PdfPCell(phrase)
-                cell.Border = 1
+                cell.Border = PdfPCell.TOP_BORDER
                 cell.BorderWidth = 0.25
                 cell.BorderWidthBottom = 0.25
                 cell.BorderWidthRight = 0.25
@@ -71,14 +71,14 @@ Partial Public Class enrapp
                 ' Totals are boxed on all sides. Other lines drop the top and bottom rules so that
                 ' consecutive lines read as one continuous column.
                 If rw = 1 Or rw = 2 Then
-                    cell.Border = 1
+                    cell.Border = PdfPCell.TOP_BORDER
                     cell.BorderWidth = 0.25
                     cell.BorderWidthBottom = 0.25
                     cell.BorderWidthRight = 0.25
                     cell.BorderWidthLeft = 0.25
                     cell.HorizontalAlignment = PdfPCell.ALIGN_LEFT
                 Else
-                    cell.Border = 1
+                    cell.Border = PdfPCell.TOP_BORDER
                     cell.BorderWidth = 0.25
                     cell.BorderWidthBottom = 0
                     cell.BorderWidthTop = 0
@@ -99,14 +99,14 @@ Partial Public Class enrapp
                 End If
                 cell = New PdfPCell(phrase)
                 If rw = 1 Or rw = 2 Then
-                    cell.Border = 1
+                    cell.Border = PdfPCell.TOP_BORDER
                     cell.BorderWidth = 0.25
                     cell.BorderWidthBottom = 0.25
                     cell.BorderWidthRight = 0.25
                     cell.BorderWidthLeft = 0.25
                     cell.HorizontalAlignment = PdfPCell.ALIGN_RIGHT
                 Else
-                    cell.Border = 1
+                    cell.Border = PdfPCell.TOP_BORDER
                     cell.BorderWidth = 0.25
                     cell.BorderWidthBottom = 0
                     cell.BorderWidthTop = 0
@@ -125,7 +125,7 @@ Partial Public Class enrapp
             For k = 1 To paycont - duecont
                 phrase = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 cell = New PdfPCell(phrase)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthBottom = 0
                 cell.BorderWidthRight = 0
@@ -144,7 +144,7 @@ Partial Public Class enrapp
         For i = 0 To str.Length - 1
             phrase = New Phrase(str(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             cell = New PdfPCell(phrase)
-            cell.Border = 1
+            cell.Border = PdfPCell.TOP_BORDER
             cell.BorderWidth = 0.25
             cell.BorderWidthBottom = 0.25
             cell.BorderWidthRight = 0.25
@@ -166,7 +166,7 @@ Partial Public Class enrapp
                     phrase = New Phrase(dt.Rows(i).Item(j).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 End If
                 cell = New PdfPCell(phrase)
-                cell.Border = 1
+                cell.Border = PdfPCell.TOP_BORDER
                 cell.BorderWidth = 0.25
                 cell.BorderWidthBottom = 0.25
                 cell.BorderWidthRight = 0.25
@@ -190,7 +190,7 @@ Partial Public Class enrapp
         phrase = New Phrase(dt.Rows(i).Item(4).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         cell = New PdfPCell(phrase)
         cell.Colspan = 5
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell.BorderWidth = 0.25
         cell.BorderWidthBottom = 0.25
         cell.BorderWidthRight = 0.25
@@ -199,7 +199,7 @@ Partial Public Class enrapp
         table.AddCell(cell)
         phrase = New Phrase(dt.Rows(i).Item(5).ToString, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         cell = New PdfPCell(phrase)
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell.BorderWidth = 0.25
         cell.BorderWidthBottom = 0.25
         cell.BorderWidthRight = 0.25
@@ -217,7 +217,7 @@ Partial Public Class enrapp
                 phrase = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 cell = New PdfPCell(phrase)
                 cell.Colspan = 6
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthBottom = 0
                 cell.BorderWidthRight = 0

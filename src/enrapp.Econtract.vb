@@ -33,7 +33,7 @@ Partial Public Class enrapp
             Dim c1 As PdfPCell = New PdfPCell(p)
             ' The same 0.25 width is set on all four sides so every cell in a table gets a uniform
             ' thin border.
-            c1.Border = 1
+            c1.Border = PdfPCell.TOP_BORDER
             c1.BorderWidth = 0.25
             c1.BorderWidthLeft = 0.25
             c1.BorderWidthRight = 0.25
@@ -45,7 +45,7 @@ Partial Public Class enrapp
         Else
             Dim p1 As iTextSharp.text.Phrase = New iTextSharp.text.Phrase(phr, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             Dim c1 As PdfPCell = New PdfPCell(p1)
-            c1.Border = 1
+            c1.Border = PdfPCell.TOP_BORDER
             c1.BorderWidth = 0.25
             c1.BorderWidthLeft = 0.25
             c1.BorderWidthRight = 0.25
@@ -63,7 +63,7 @@ Partial Public Class enrapp
         If boldt = True Then
             p = New iTextSharp.text.Phrase(phr, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             Dim c1 As PdfPCell = New PdfPCell(p)
-            c1.Border = 1
+            c1.Border = PdfPCell.TOP_BORDER
             c1.BorderWidth = 0.25
             c1.BorderWidthLeft = 0.25
             c1.BorderWidthRight = 0.25
@@ -75,7 +75,7 @@ Partial Public Class enrapp
         Else
             Dim p1 As iTextSharp.text.Phrase = New iTextSharp.text.Phrase(phr, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             Dim c1 As PdfPCell = New PdfPCell(p1)
-            c1.Border = 1
+            c1.Border = PdfPCell.TOP_BORDER
             c1.BorderWidth = 0.25
             c1.BorderWidthLeft = 0.25
             c1.BorderWidthRight = 0.25
@@ -110,7 +110,7 @@ Partial Public Class enrapp
         feeplan.SetTotalWidth(New Single() {10, 95, 280})
         feeplan.LockedWidth = True
         feeplan.HorizontalAlignment = Element.ALIGN_LEFT
-        feeplan.DefaultCell.Border = 0
+        feeplan.DefaultCell.Border = PdfPCell.NO_BORDER
         addphrase1(feeplan, "  ", True)
         addphrase(feeplan, "Name of the student", True)
         addphrase(feeplan, If(tmptable.Rows.Count > 0, tmptable.Rows(0)(0).ToString, ""), False)

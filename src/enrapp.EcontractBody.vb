@@ -21,7 +21,7 @@ Partial Public Class enrapp
             .SetTotalWidth(New Single() {540})
         End With
         VehicleTable.LockedWidth = True
-        VehicleTable.DefaultCell.Border = 0
+        VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
         VehicleTable.DefaultCell.BorderWidth = 0
 
         Dim sph = New Phrase("ENROLMENT  CONTRACT ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, Color.BLACK))
@@ -34,7 +34,7 @@ Partial Public Class enrapp
         spc.BorderWidthBottom = 0
         Dim pc As PdfPCell
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.Colspan = 3
         pc.HorizontalAlignment = Element.ALIGN_CENTER
         VehicleTable.AddCell(pc)
@@ -46,7 +46,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.Colspan = 3
         pc.HorizontalAlignment = Element.ALIGN_CENTER
         VehicleTable.AddCell(pc)
@@ -125,7 +125,7 @@ Partial Public Class enrapp
             spc.BorderWidthTop = 0
             spc.BorderWidthBottom = 0
             pc = New PdfPCell(spc)
-            spc.Border = 0
+            spc.Border = PdfPCell.NO_BORDER
             ' SetLeading(0, 2) uses no fixed leading and twice the font size, giving double-spaced
             ' lines.
             pc.SetLeading(0.0F, 2)
@@ -143,7 +143,7 @@ Partial Public Class enrapp
             spc.BorderWidthTop = 0
             spc.BorderWidthBottom = 0
             pc = New PdfPCell(spc)
-            spc.Border = 0
+            spc.Border = PdfPCell.NO_BORDER
             pc.SetLeading(0.0F, 2)
             pc.Colspan = 3
             pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -158,7 +158,7 @@ Partial Public Class enrapp
             spc.BorderWidthTop = 0
             spc.BorderWidthBottom = 0
             pc = New PdfPCell(spc)
-            spc.Border = 0
+            spc.Border = PdfPCell.NO_BORDER
             pc.Colspan = 3
             pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             VehicleTable.AddCell(pc)
@@ -186,7 +186,7 @@ Partial Public Class enrapp
         table1 = New PdfPTable(width1)
         table1.TotalWidth = 530
         table1.LockedWidth = True
-        table1.DefaultCell.Border = 0
+        table1.DefaultCell.Border = PdfPCell.NO_BORDER
         table1.DefaultCell.BorderWidth = 0
         table1.WidthPercentage = 100
         Dim i As Short
@@ -195,7 +195,7 @@ Partial Public Class enrapp
         cell = New PdfPCell(sph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         ' Border 1 is Rectangle.TOP, so only a rule along the top edge is drawn.
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell.PaddingBottom = 5.0F
         cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cell.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -204,7 +204,7 @@ Partial Public Class enrapp
         Dim pc11 As PdfPCell
         pc11 = New PdfPCell(ph1)
         pc11.HorizontalAlignment = Element.ALIGN_CENTER
-        pc11.Border = 1
+        pc11.Border = PdfPCell.TOP_BORDER
         pc11.PaddingBottom = 5.0F
         pc11.VerticalAlignment = Element.ALIGN_MIDDLE
         pc11.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -220,7 +220,7 @@ Partial Public Class enrapp
         sph = New Phrase(header1(0), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
         cell = New PdfPCell(sph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell.PaddingBottom = 5.0F
         cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cell.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -228,7 +228,7 @@ Partial Public Class enrapp
         ph1 = New Phrase(header1(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
         pc11 = New PdfPCell(ph1)
         pc11.HorizontalAlignment = Element.ALIGN_CENTER
-        pc11.Border = 1
+        pc11.Border = PdfPCell.TOP_BORDER
         pc11.PaddingBottom = 5.0F
         pc11.VerticalAlignment = Element.ALIGN_MIDDLE
         pc11.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -247,7 +247,7 @@ Partial Public Class enrapp
             sph = New Phrase(header1(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
             cell = New PdfPCell(sph)
             cell.HorizontalAlignment = Element.ALIGN_RIGHT
-            cell.Border = 1
+            cell.Border = PdfPCell.TOP_BORDER
             cell.PaddingBottom = 5.0F
             cell.Colspan = 2
             cell.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -255,7 +255,7 @@ Partial Public Class enrapp
             ph1 = New Phrase(header(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
             pc11 = New PdfPCell(ph1)
             pc11.HorizontalAlignment = Element.ALIGN_CENTER
-            pc11.Border = 1
+            pc11.Border = PdfPCell.TOP_BORDER
             pc11.PaddingBottom = 5.0F
             pc11.VerticalAlignment = Element.ALIGN_MIDDLE
             cell2 = New PdfPCell(pc11)
@@ -272,7 +272,7 @@ Partial Public Class enrapp
         sph = New Phrase(header1(0), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
         cell = New PdfPCell(sph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell.PaddingBottom = 5.0F
         cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cell.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -280,7 +280,7 @@ Partial Public Class enrapp
         ph1 = New Phrase(header1(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
         pc11 = New PdfPCell(ph1)
         pc11.HorizontalAlignment = Element.ALIGN_CENTER
-        pc11.Border = 1
+        pc11.Border = PdfPCell.TOP_BORDER
         pc11.PaddingBottom = 5.0F
         pc11.VerticalAlignment = Element.ALIGN_MIDDLE
         pc11.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -311,7 +311,7 @@ Partial Public Class enrapp
             sph = New Phrase(header1(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
             cell = New PdfPCell(sph)
             cell.HorizontalAlignment = Element.ALIGN_RIGHT
-            cell.Border = 1
+            cell.Border = PdfPCell.TOP_BORDER
             cell.PaddingBottom = 5.0F
             cell.Colspan = 2
             cell.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -319,7 +319,7 @@ Partial Public Class enrapp
             ph1 = New Phrase(header(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
             pc11 = New PdfPCell(ph1)
             pc11.HorizontalAlignment = Element.ALIGN_CENTER
-            pc11.Border = 1
+            pc11.Border = PdfPCell.TOP_BORDER
             pc11.PaddingBottom = 5.0F
             pc11.VerticalAlignment = Element.ALIGN_MIDDLE
             cell2 = New PdfPCell(pc11)
@@ -336,7 +336,7 @@ Partial Public Class enrapp
         sph = New Phrase(header1(0), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
         cell = New PdfPCell(sph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell.PaddingBottom = 5.0F
         cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cell.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -344,7 +344,7 @@ Partial Public Class enrapp
         ph1 = New Phrase(header1(1), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
         pc11 = New PdfPCell(ph1)
         pc11.HorizontalAlignment = Element.ALIGN_CENTER
-        pc11.Border = 1
+        pc11.Border = PdfPCell.TOP_BORDER
         pc11.PaddingBottom = 5.0F
         pc11.VerticalAlignment = Element.ALIGN_MIDDLE
         pc11.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -392,7 +392,7 @@ Partial Public Class enrapp
             sph = New Phrase(header1(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
             cell = New PdfPCell(sph)
             cell.HorizontalAlignment = Element.ALIGN_RIGHT
-            cell.Border = 1
+            cell.Border = PdfPCell.TOP_BORDER
             cell.PaddingBottom = 5.0F
             cell.Colspan = 2
             cell.BorderWidthBottom = 0.5F
@@ -401,7 +401,7 @@ Partial Public Class enrapp
             ph1 = New Phrase(header(i), FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
             pc11 = New PdfPCell(ph1)
             pc11.HorizontalAlignment = Element.ALIGN_CENTER
-            pc11.Border = 1
+            pc11.Border = PdfPCell.TOP_BORDER
             pc11.PaddingBottom = 5.0F
             pc11.VerticalAlignment = Element.ALIGN_MIDDLE
             cell2 = New PdfPCell(pc11)
@@ -421,7 +421,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.SetLeading(0.0F, 2)
         pc.Colspan = 3
         pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -437,7 +437,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.Colspan = 3
         pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         VehicleTable.AddCell(pc)
@@ -454,7 +454,7 @@ Partial Public Class enrapp
                 .SetTotalWidth(New Single() {540})
             End With
             VehicleTable.LockedWidth = True
-            VehicleTable.DefaultCell.Border = 0
+            VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
             VehicleTable.DefaultCell.BorderWidth = 0
 
 
@@ -466,7 +466,7 @@ Partial Public Class enrapp
             spc.BorderWidthTop = 0
             spc.BorderWidthBottom = 0
             pc = New PdfPCell(spc)
-            spc.Border = 0
+            spc.Border = PdfPCell.NO_BORDER
             pc.Colspan = 3
             pc.HorizontalAlignment = Element.ALIGN_CENTER
             VehicleTable.AddCell(pc)
@@ -485,7 +485,7 @@ Partial Public Class enrapp
         table2 = New PdfPTable(width)
         table2.TotalWidth = 530
         table2.LockedWidth = True
-        table2.DefaultCell.Border = 0
+        table2.DefaultCell.Border = PdfPCell.NO_BORDER
         table2.DefaultCell.BorderWidth = 0
         table2.WidthPercentage = 100
 
@@ -509,7 +509,7 @@ Partial Public Class enrapp
                 Else
                     cell3.HorizontalAlignment = Element.ALIGN_RIGHT
                 End If
-                cell3.Border = 1
+                cell3.Border = PdfPCell.TOP_BORDER
                 cell3.PaddingBottom = 5.0F
                 cell3.BorderWidthBottom = 0.5
                 cell3.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -532,7 +532,7 @@ Partial Public Class enrapp
                             .SetTotalWidth(New Single() {540})
                         End With
                         VehicleTable.LockedWidth = True
-                        VehicleTable.DefaultCell.Border = 0
+                        VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
                         VehicleTable.DefaultCell.BorderWidth = 0
 
 
@@ -544,7 +544,7 @@ Partial Public Class enrapp
                         spc.BorderWidthTop = 0
                         spc.BorderWidthBottom = 0
                         pc = New PdfPCell(spc)
-                        spc.Border = 0
+                        spc.Border = PdfPCell.NO_BORDER
                         pc.Colspan = 3
                         pc.HorizontalAlignment = Element.ALIGN_CENTER
                         VehicleTable.AddCell(pc)
@@ -582,7 +582,7 @@ Partial Public Class enrapp
                         End If
                         cell3 = New PdfPCell(sph)
                         cell3.HorizontalAlignment = Element.ALIGN_RIGHT
-                        cell3.Border = 0
+                        cell3.Border = PdfPCell.NO_BORDER
                         cell3.PaddingBottom = 5.0F
                         cell3.Colspan = 2
                         cell3.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -600,7 +600,7 @@ Partial Public Class enrapp
                         End If
                         cell3 = New PdfPCell(sph)
                         cell3.HorizontalAlignment = Element.ALIGN_RIGHT
-                        cell3.Border = 0
+                        cell3.Border = PdfPCell.NO_BORDER
                         cell3.PaddingBottom = 5.0F
                         cell3.Colspan = 1
                         cell3.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -609,7 +609,7 @@ Partial Public Class enrapp
                         sph = New Phrase("", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, Color.BLACK))
                         cell3 = New PdfPCell(sph)
                         cell3.HorizontalAlignment = Element.ALIGN_RIGHT
-                        cell3.Border = 0
+                        cell3.Border = PdfPCell.NO_BORDER
                         cell3.PaddingBottom = 5.0F
                         cell3.Colspan = 3
                         cell3.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -628,7 +628,7 @@ Partial Public Class enrapp
                         Dim tb As New PdfPTable(width)
                         tb.TotalWidth = 530
                         tb.LockedWidth = True
-                        tb.DefaultCell.Border = 0
+                        tb.DefaultCell.Border = PdfPCell.NO_BORDER
                         tb.DefaultCell.BorderWidth = 0
                         tb.WidthPercentage = 100
                         ' The three NET cells span 1, 3 and 2 columns to fill the six-column row.
@@ -638,7 +638,7 @@ Partial Public Class enrapp
                         pc11.PaddingBottom = 5.0F
                         cell2 = New PdfPCell(pc11)
                         cell2.HorizontalAlignment = Element.ALIGN_LEFT
-                        cell2.Border = 1
+                        cell2.Border = PdfPCell.TOP_BORDER
                         cell2.BorderWidthBottom = 0.5
                         cell2.BorderWidthTop = 0
                         cell2.Colspan = 1
@@ -648,7 +648,7 @@ Partial Public Class enrapp
                         pc11.PaddingBottom = 5.0F
                         cell2 = New PdfPCell(pc11)
                         cell2.HorizontalAlignment = Element.ALIGN_LEFT
-                        cell2.Border = 1
+                        cell2.Border = PdfPCell.TOP_BORDER
                         cell2.BorderWidthBottom = 0.5
                         cell2.BorderWidthTop = 0
                         cell2.Colspan = 3
@@ -658,7 +658,7 @@ Partial Public Class enrapp
                         pc11.PaddingBottom = 5.0F
                         cell2 = New PdfPCell(pc11)
                         cell2.HorizontalAlignment = Element.ALIGN_RIGHT
-                        cell2.Border = 1
+                        cell2.Border = PdfPCell.TOP_BORDER
                         cell2.BorderWidthBottom = 0.5
                         cell2.BorderWidthTop = 0
                         cell2.Colspan = 2
@@ -669,12 +669,12 @@ Partial Public Class enrapp
                         ' one instalment must arrive together, or the heading is printed again.
                         If programname <> "Installment : " & dt22.Rows(j)(9).ToString() Then
                             pc11 = New PdfPCell(New Phrase("Installment : " & dt22.Rows(j)(9).ToString(), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, New Color(0, 23, 247))))
-                            pc11.Border = 0
+                            pc11.Border = PdfPCell.NO_BORDER
                             pc11.BorderWidthBottom = 0
                             pc11.BorderWidthTop = 0
                             cell2 = New PdfPCell(pc11)
                             cell2.HorizontalAlignment = Element.ALIGN_LEFT
-                            cell2.Border = 0
+                            cell2.Border = PdfPCell.NO_BORDER
                             cell2.BorderWidthBottom = 0
                             cell2.BorderWidthTop = 0
                             cell2.Colspan = 6
@@ -689,7 +689,7 @@ Partial Public Class enrapp
                             ' right.
                             Dim pn1 As New Phrase(dt22.Rows(j)(i).ToString(), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
                             Dim p11 As New PdfPCell(pn1)
-                            p11.Border = 0
+                            p11.Border = PdfPCell.NO_BORDER
                             Dim cel2 As New PdfPCell(p11)
                             If i = 0 Then
                                 cel2.HorizontalAlignment = Element.ALIGN_LEFT
@@ -713,7 +713,7 @@ Partial Public Class enrapp
         table2.FlushContent()
         ' The tax rate in this note is fixed text, not derived from the schedule rows.
         pc11 = New PdfPCell(New Phrase("The Service tax has been calculated @ 12.36%  as per the current prevailing tax rates/laws and is subject to revision with change in governing service tax laws/rules.", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27))))
-        pc11.Border = 1
+        pc11.Border = PdfPCell.TOP_BORDER
         Dim celline As New PdfPCell(pc11)
         celline.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         celline.BorderWidthBottom = 0.5F
@@ -727,7 +727,7 @@ Partial Public Class enrapp
             .SetTotalWidth(New Single() {540})
         End With
         VehicleTable.LockedWidth = True
-        VehicleTable.DefaultCell.Border = 0
+        VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
         VehicleTable.DefaultCell.BorderWidth = 0
 
 
@@ -739,7 +739,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.Colspan = 3
         pc.HorizontalAlignment = Element.ALIGN_CENTER
         VehicleTable.AddCell(pc)
@@ -755,7 +755,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.SetLeading(0.0F, 2)
         pc.Colspan = 3
         pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -770,7 +770,7 @@ Partial Public Class enrapp
         VehicleTable = New PdfPTable(width2)
         VehicleTable.TotalWidth = 530
         VehicleTable.LockedWidth = True
-        VehicleTable.DefaultCell.Border = 0
+        VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
         VehicleTable.DefaultCell.BorderWidth = 0
         VehicleTable.WidthPercentage = 100
         ' header is sized to eight entries to match headera, but only the first seven are filled
@@ -789,10 +789,10 @@ Partial Public Class enrapp
             Dim celll As New PdfPTable(1)
             celll.TotalWidth = 8
             celll.LockedWidth = True
-            celll.DefaultCell.Border = 1
+            celll.DefaultCell.Border = PdfPCell.TOP_BORDER
             celll.DefaultCell.BorderWidth = 0.25
             pc11 = New PdfPCell(New Phrase(headera(i), FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
-            pc11.Border = 0
+            pc11.Border = PdfPCell.NO_BORDER
             pc11.BorderWidth = 0
             pc11.BorderWidthLeft = 0
             pc11.BorderWidthRight = 0
@@ -800,7 +800,7 @@ Partial Public Class enrapp
             pc11.BorderWidthBottom = 0
             VehicleTable.AddCell(pc11)
             pc11 = New PdfPCell(New Phrase(header(i), FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
-            pc11.Border = 0
+            pc11.Border = PdfPCell.NO_BORDER
             pc11.BorderWidth = 0
             pc11.BorderWidthLeft = 0
             pc11.BorderWidthRight = 0
@@ -835,7 +835,7 @@ Partial Public Class enrapp
             If rf <> "" Then
                 headerb = "Exit Option - The parent has opted for an exit option and have given the PDCs for only Class IX and X Curriculum. The parent specifically agrees to pay the PDCs towards class XI,XII curriculum as mentioned on the Fee Acknowledgement on or Before " & rf & ". In case parent fails to submit these Fee Instruments by  " & rf & " the student will be considered exited and all further benefits, scholarships etc will be withdrawn."
                 pc11 = New PdfPCell(New Phrase("h", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
-                pc11.Border = 0
+                pc11.Border = PdfPCell.NO_BORDER
                 pc11.BorderWidth = 0
                 pc11.BorderWidthLeft = 0
                 pc11.BorderWidthRight = 0
@@ -845,7 +845,7 @@ Partial Public Class enrapp
                 VehicleTable.AddCell(pc11)
 
                 pc11 = New PdfPCell(New Phrase(headerb, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
-                pc11.Border = 0
+                pc11.Border = PdfPCell.NO_BORDER
                 pc11.BorderWidth = 0
                 pc11.BorderWidthLeft = 0
                 pc11.BorderWidthRight = 0
@@ -873,7 +873,7 @@ Partial Public Class enrapp
             If rf <> "" Then
                 headerb = "Exit Option - This Program gives student an option of leaving this course after the completion of class X curriculum provided a written communication is submitted to the SOLRENOR Study center on or before " & rf & " and an acknowledgement is received from SOLRENOR office with the seal and signature of the center Head. In such a case SOLRENOR will not present Any PDC on or after dated " & rf & " and will return these PDCs to the Parent / legal guardian within 180 days of the due date of the Information i.e. " & rf & ". In the event such an intimation is not received by the SOLRENOR Office by " & rf & ", it will be automatically considered that the parent/Legal Guardian wants student to complete the Full term of this course and all PDCs will be payable by the Parent / Legal Guardian. SOLRENOR will not receive any exit intimation after the due date i.e. " & rf & " under any circumstances."
                 pc11 = New PdfPCell(New Phrase("h", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
-                pc11.Border = 0
+                pc11.Border = PdfPCell.NO_BORDER
                 pc11.BorderWidth = 0
                 pc11.BorderWidthLeft = 0
                 pc11.BorderWidthRight = 0
@@ -882,7 +882,7 @@ Partial Public Class enrapp
                 pc11.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 VehicleTable.AddCell(pc11)
                 pc11 = New PdfPCell(New Phrase(headerb, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
-                pc11.Border = 0
+                pc11.Border = PdfPCell.NO_BORDER
                 pc11.BorderWidth = 0
                 pc11.BorderWidthLeft = 0
                 pc11.BorderWidthRight = 0
@@ -905,7 +905,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.SetLeading(0.0F, 2)
         pc.Colspan = 3
         pc.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -916,12 +916,12 @@ Partial Public Class enrapp
         VehicleTable = New PdfPTable(width2)
         VehicleTable.TotalWidth = 530
         VehicleTable.LockedWidth = True
-        VehicleTable.DefaultCell.Border = 0
+        VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
         VehicleTable.DefaultCell.BorderWidth = 0
         VehicleTable.WidthPercentage = 100
 
         pc11 = New PdfPCell(New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.BOLD, Color.BLACK)))
-        pc11.Border = 0
+        pc11.Border = PdfPCell.NO_BORDER
         pc11.BorderWidth = 0
         pc11.BorderWidthLeft = 0
         pc11.BorderWidthRight = 0
@@ -931,7 +931,7 @@ Partial Public Class enrapp
         Dim s2 As String
         s2 = "The registered office of SOLRENOR Limited is at New Delhi. In case of any dispute, student / parents subject to the exclusive jurisdiction of appropriate courts in Delhi / New Delhi only. All Disputes shall be referred to the sole arbitrator appointed by the management of SOLRENOR Limited. The decision of the arbitrator shall be final and binding. The Arbitrator so appointed shall not be incapacitated for reasons of their being the employee of SOLRENOR Limited or its sister concerns, and for reason of having any prior linkage with the company."
         pc11 = New PdfPCell(New Phrase(s2, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, Color.BLACK)))
-        pc11.Border = 0
+        pc11.Border = PdfPCell.NO_BORDER
         pc11.BorderWidth = 0
         pc11.BorderWidthLeft = 0
         pc11.BorderWidthRight = 0
@@ -949,7 +949,7 @@ Partial Public Class enrapp
         VehicleTable = New PdfPTable(width1)
         VehicleTable.TotalWidth = 530
         VehicleTable.LockedWidth = True
-        VehicleTable.DefaultCell.Border = 0
+        VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
         VehicleTable.DefaultCell.BorderWidth = 0
         VehicleTable.WidthPercentage = 100
         st1 = ""
@@ -962,7 +962,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.HorizontalAlignment = Element.ALIGN_LEFT
         ' SetLeading(10, 0) gives a fixed 10-point leading with no font-size multiplier.
         pc.SetLeading(10, 0)
@@ -977,7 +977,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 1
         spc.BorderWidthBottom = 1
         pc = New PdfPCell(spc)
-        spc.Border = 1
+        spc.Border = PdfPCell.TOP_BORDER
         pc.HorizontalAlignment = Element.ALIGN_CENTER
         pc.MinimumHeight = 160
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -993,7 +993,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.HorizontalAlignment = Element.ALIGN_LEFT
         pc.SetLeading(10, 0)
         VehicleTable.AddCell(pc)
@@ -1007,7 +1007,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 1
         spc.BorderWidthBottom = 1
         pc = New PdfPCell(spc)
-        spc.Border = 1
+        spc.Border = PdfPCell.TOP_BORDER
         pc.HorizontalAlignment = Element.ALIGN_CENTER
         pc.MinimumHeight = 160
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1023,7 +1023,7 @@ Partial Public Class enrapp
         VehicleTable = New PdfPTable(width1)
         VehicleTable.TotalWidth = 530
         VehicleTable.LockedWidth = True
-        VehicleTable.DefaultCell.Border = 0
+        VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
         VehicleTable.DefaultCell.BorderWidth = 0
         VehicleTable.WidthPercentage = 100
 
@@ -1036,7 +1036,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.HorizontalAlignment = Element.ALIGN_CENTER
         pc.MinimumHeight = 100
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1052,7 +1052,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.HorizontalAlignment = Element.ALIGN_LEFT
         VehicleTable.AddCell(pc)
 
@@ -1065,7 +1065,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.HorizontalAlignment = Element.ALIGN_CENTER
         pc.MinimumHeight = 100
         pc.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1078,7 +1078,7 @@ Partial Public Class enrapp
         VehicleTable = New PdfPTable(width1)
         VehicleTable.TotalWidth = 530
         VehicleTable.LockedWidth = True
-        VehicleTable.DefaultCell.Border = 0
+        VehicleTable.DefaultCell.Border = PdfPCell.NO_BORDER
         VehicleTable.DefaultCell.BorderWidth = 0
         VehicleTable.WidthPercentage = 100
 
@@ -1091,7 +1091,7 @@ Partial Public Class enrapp
         spc.BorderWidthTop = 0
         spc.BorderWidthBottom = 0
         pc = New PdfPCell(spc)
-        spc.Border = 0
+        spc.Border = PdfPCell.NO_BORDER
         pc.MinimumHeight = 100
         pc.HorizontalAlignment = Element.ALIGN_LEFT
         pc.VerticalAlignment = Element.ALIGN_MIDDLE

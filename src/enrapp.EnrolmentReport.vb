@@ -24,7 +24,7 @@ Partial Public Class enrapp
         ' 540pt width has to stay locked.
         ltrtbl.SetTotalWidth(New Single() {540.0F})
         ltrtbl.LockedWidth = True
-        ltrtbl.DefaultCell.Border = 0
+        ltrtbl.DefaultCell.Border = PdfPCell.NO_BORDER
         ltrtbl.DefaultCell.BorderWidth = 0
         Dim ltrp As Phrase
         ltrp = New Phrase("ENROLMENT  REPORT", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
@@ -35,14 +35,14 @@ Partial Public Class enrapp
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         tmpcell = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         tmpcell.Colspan = 4
         tmpcell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
         ltrtbl.AddCell(tmpcell)
         ltrp = New Phrase("Student & Program Details", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ltrp)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingBottom = 5.0F
         cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -59,7 +59,7 @@ Partial Public Class enrapp
         Dim ltrtbl11 As New PdfPTable(New Single() {85.0F, 120.0F, 85.0F, 160.0F})
         ltrtbl11.TotalWidth = 450.0F
         ltrtbl11.LockedWidth = True
-        ltrtbl11.DefaultCell.Border = 1
+        ltrtbl11.DefaultCell.Border = PdfPCell.TOP_BORDER
         ltrtbl11.DefaultCell.BorderWidth = 1
 
         ' The order of this list fixes the layout. Entries 0–11 print two pairs per row and
@@ -152,7 +152,7 @@ Partial Public Class enrapp
         For i = 0 To 11 Step 2
             ltrp = New Phrase(details(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.DARK_GRAY))
             cell = New PdfPCell(ltrp)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -161,7 +161,7 @@ Partial Public Class enrapp
             ltrtbl11.AddCell(cell)
             ltrp = New Phrase(detailvalue(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
             cell = New PdfPCell(ltrp)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -170,7 +170,7 @@ Partial Public Class enrapp
             ltrtbl11.AddCell(cell)
             ltrp = New Phrase(details(i + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.DARK_GRAY))
             cell = New PdfPCell(ltrp)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -179,7 +179,7 @@ Partial Public Class enrapp
             ltrtbl11.AddCell(cell)
             ltrp = New Phrase(detailvalue(i + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
             cell = New PdfPCell(ltrp)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -193,7 +193,7 @@ Partial Public Class enrapp
         For i = 12 To 18
             ltrp = New Phrase(details(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.DARK_GRAY))
             cell = New PdfPCell(ltrp)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -203,7 +203,7 @@ Partial Public Class enrapp
             ltrp = New Phrase(detailvalue(i), FontFactory.GetFont("calibri", 6, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
             cell = New PdfPCell(ltrp)
             cell.Colspan = 3
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -257,7 +257,7 @@ Partial Public Class enrapp
                     tmpcell = New PdfPCell(intergraph1, True)
                     tmpcell.Padding = 2
                     tmpcell.Colspan = 8
-                    tmpcell.Border = 0
+                    tmpcell.Border = PdfPCell.NO_BORDER
                     tmpcell.BorderWidth = 0
                     tmpcell.BorderWidthLeft = 0
                     tmpcell.BorderWidthRight = 0
@@ -270,7 +270,7 @@ Partial Public Class enrapp
 
                     ' The details grid is added to ltrtbl1 together with a photo, in each of the
                     ' three branches, or alone when the placeholder fails.
-                    ltrtbl1.DefaultCell.Border = 0
+                    ltrtbl1.DefaultCell.Border = PdfPCell.NO_BORDER
                     ltrtbl1.DefaultCell.BorderWidth = 0
                     ltrtbl1.AddCell(ltrtbl11)
                     ltrtbl1.AddCell(ltrtbl12)
@@ -300,7 +300,7 @@ Partial Public Class enrapp
                         tmpcell = New PdfPCell(intergraph1, True)
                         tmpcell.Padding = 2
                         tmpcell.Colspan = 10
-                        tmpcell.Border = 0
+                        tmpcell.Border = PdfPCell.NO_BORDER
                         tmpcell.BorderWidth = 0
                         tmpcell.BorderWidthLeft = 0
                         tmpcell.BorderWidthRight = 0
@@ -311,13 +311,13 @@ Partial Public Class enrapp
 
                         ltrtbl12.AddCell(tmpcell)
 
-                        ltrtbl1.DefaultCell.Border = 0
+                        ltrtbl1.DefaultCell.Border = PdfPCell.NO_BORDER
                         ltrtbl1.DefaultCell.BorderWidth = 0
                         ltrtbl1.AddCell(ltrtbl11)
                         ltrtbl1.AddCell(ltrtbl12)
                     End Using
                 Catch ex As Exception
-                    ltrtbl1.DefaultCell.Border = 0
+                    ltrtbl1.DefaultCell.Border = PdfPCell.NO_BORDER
                     ltrtbl1.DefaultCell.BorderWidth = 0
                     ltrtbl1.AddCell(ltrtbl11)
                     ltrtbl1.AddCell("")
@@ -330,7 +330,7 @@ Partial Public Class enrapp
             tmpcell = New PdfPCell(intergraph1, True)
             tmpcell.Padding = 2
             tmpcell.Colspan = 8
-            tmpcell.Border = 0
+            tmpcell.Border = PdfPCell.NO_BORDER
             tmpcell.BorderWidth = 0
             tmpcell.BorderWidthLeft = 0
             tmpcell.BorderWidthRight = 0
@@ -341,7 +341,7 @@ Partial Public Class enrapp
 
             ltrtbl12.AddCell(tmpcell)
 
-            ltrtbl1.DefaultCell.Border = 0
+            ltrtbl1.DefaultCell.Border = PdfPCell.NO_BORDER
             ltrtbl1.DefaultCell.BorderWidth = 0
             ltrtbl1.AddCell(ltrtbl11)
             ltrtbl1.AddCell(ltrtbl12)
@@ -355,7 +355,7 @@ Partial Public Class enrapp
         ltrp = New Phrase("Details of Dues and Collections", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ltrp)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingBottom = 5.0F
         cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -365,7 +365,7 @@ Partial Public Class enrapp
         ltrp = New Phrase("Important ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ltrp)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2.0F
         cell.PaddingBottom = 4.0F
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -387,7 +387,7 @@ Partial Public Class enrapp
         Dim ltrtbl2 As New PdfPTable(New Single() {10.0F, 520.0F})
         ltrtbl2.TotalWidth = 530.0F
         ltrtbl2.LockedWidth = True
-        ltrtbl2.DefaultCell.Border = 0
+        ltrtbl2.DefaultCell.Border = PdfPCell.NO_BORDER
         ltrtbl2.DefaultCell.BorderWidth = 0
         ltrtbl2.WidthPercentage = 100
         ' The loop runs over title, not description. Each new note needs both a title entry and a
@@ -405,11 +405,11 @@ Partial Public Class enrapp
             Dim ltrtbl21 As New PdfPTable(1)
             ltrtbl21.TotalWidth = 8.0F
             ltrtbl21.LockedWidth = True
-            ltrtbl21.DefaultCell.Border = 1
+            ltrtbl21.DefaultCell.Border = PdfPCell.TOP_BORDER
             ltrtbl21.DefaultCell.BorderWidth = 0.25F
             ltrp = New Phrase(title(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             cell = New PdfPCell(ltrp)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -418,7 +418,7 @@ Partial Public Class enrapp
             ltrtbl2.AddCell(cell)
             ltrp = New Phrase(description(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             cell = New PdfPCell(ltrp)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -452,7 +452,7 @@ Partial Public Class enrapp
         ltrp = New Phrase(cmstr, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
         cell = New PdfPCell(ltrp)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2.0F
         cell.PaddingBottom = 4.0F
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -485,7 +485,7 @@ Partial Public Class enrapp
         ltrp = New Phrase(cmpadd, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(165, 42, 42)))
         cell = New PdfPCell(ltrp)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 0.0F
         cell.PaddingBottom = 0.0F
         cell.VerticalAlignment = Element.ALIGN_CENTER

@@ -29,19 +29,19 @@ Partial Public Class enrapp
             ' out by total width.
             .SetTotalWidth({500, 40})
             .LockedWidth = True
-            .DefaultCell.Border = 0
+            .DefaultCell.Border = PdfPCell.NO_BORDER
             .DefaultCell.BorderWidth = 0
             ph = New Phrase(ca, FontFactory.GetFont("calibri", 5, 0, iTextSharp.text.Color.BLACK))
             pc = New PdfPCell(ph)
             pc.HorizontalAlignment = Element.ALIGN_CENTER
-            pc.Border = 1
+            pc.Border = PdfPCell.TOP_BORDER
             pc.BorderWidthTop = 0.05
             pc.VerticalAlignment = Element.ALIGN_MIDDLE
             table.AddCell(pc)
             ph = New Phrase("Page " & pagecnt.ToString, FontFactory.GetFont("calibri", 5, 0, iTextSharp.text.Color.BLACK))
             pc = New PdfPCell(ph)
             pc.HorizontalAlignment = Element.ALIGN_CENTER
-            pc.Border = 1
+            pc.Border = PdfPCell.TOP_BORDER
             pc.BorderWidthTop = 0.05
             pc.VerticalAlignment = Element.ALIGN_MIDDLE
             table.AddCell(pc)

@@ -28,7 +28,7 @@ Partial Public Class enrscr1
         w(0) = 540
         mtblmain.SetTotalWidth(w)
         mtblmain.LockedWidth = True
-        mtblmain.DefaultCell.Border = 0
+        mtblmain.DefaultCell.Border = Rectangle.NO_BORDER
         mtblmain.DefaultCell.BorderWidth = 0
 
         Dim mphrase As New Phrase("Receipt For Caution Fees / Security Deposit", FontFactory.GetFont("calibri", 14, iTextSharp.text.Font.BOLD, New Color(196, 23, 27)))
@@ -377,7 +377,7 @@ Partial Public Class enrscr1
                     Dim Celltble1 As PdfPCell = New PdfPCell(mimg, True)
                     Celltble1.Padding = 2
                     Celltble1.Colspan = 8
-                    Celltble1.Border = 0
+                    Celltble1.Border = Rectangle.NO_BORDER
                     Celltble1.BorderWidth = 0
                     Celltble1.BorderWidthLeft = 0
                     Celltble1.BorderWidthRight = 0
@@ -389,7 +389,7 @@ Partial Public Class enrscr1
                     ' DefaultCell applies to the nested tables added next, because
                     ' AddCell(PdfPTable) wraps them in a default cell. Without these lines the
                     ' wrapper cells would get borders.
-                    mtblmain1.DefaultCell.Border = 0
+                    mtblmain1.DefaultCell.Border = Rectangle.NO_BORDER
                     mtblmain1.DefaultCell.BorderWidth = 0
                     ' The part-1 details table enters the outer table together with a photo, here
                     ' and in the two other photo branches. When no image loads at all, it is
@@ -420,7 +420,7 @@ Partial Public Class enrscr1
                         Dim Celltble1 As PdfPCell = New PdfPCell(mimg, True)
                         Celltble1.Padding = 2
                         Celltble1.Colspan = 10
-                        Celltble1.Border = 0
+                        Celltble1.Border = Rectangle.NO_BORDER
                         Celltble1.BorderWidth = 0
                         Celltble1.BorderWidthLeft = 0
                         Celltble1.BorderWidthRight = 0
@@ -429,13 +429,13 @@ Partial Public Class enrscr1
                         Celltble1.HorizontalAlignment = Element.ALIGN_RIGHT
                         Celltble1.VerticalAlignment = Element.ALIGN_TOP
                         table1.AddCell(Celltble1)
-                        mtblmain1.DefaultCell.Border = 0
+                        mtblmain1.DefaultCell.Border = Rectangle.NO_BORDER
                         mtblmain1.DefaultCell.BorderWidth = 0
                         mtblmain1.AddCell(table)
                         mtblmain1.AddCell(table1)
                     End Using
                 Catch ex As Exception
-                    mtblmain1.DefaultCell.Border = 0
+                    mtblmain1.DefaultCell.Border = Rectangle.NO_BORDER
                     mtblmain1.DefaultCell.BorderWidth = 0
                     mtblmain1.AddCell(table)
                     mtblmain1.AddCell("")
@@ -447,7 +447,7 @@ Partial Public Class enrscr1
             Dim Celltble1 As PdfPCell = New PdfPCell(mimg, True)
             Celltble1.Padding = 2
             Celltble1.Colspan = 8
-            Celltble1.Border = 0
+            Celltble1.Border = Rectangle.NO_BORDER
             Celltble1.BorderWidth = 0
             Celltble1.BorderWidthLeft = 0
             Celltble1.BorderWidthRight = 0
@@ -456,7 +456,7 @@ Partial Public Class enrscr1
             Celltble1.HorizontalAlignment = Element.ALIGN_RIGHT
             Celltble1.VerticalAlignment = Element.ALIGN_TOP
             table1.AddCell(Celltble1)
-            mtblmain1.DefaultCell.Border = 0
+            mtblmain1.DefaultCell.Border = Rectangle.NO_BORDER
             mtblmain1.DefaultCell.BorderWidth = 0
             mtblmain1.AddCell(table)
             mtblmain1.AddCell(table1)
@@ -588,7 +588,7 @@ Partial Public Class enrscr1
         mtblmain_mainNotes = New PdfPTable(w1)
         mtblmain_mainNotes.TotalWidth = 530 ' Width of table.
         mtblmain_mainNotes.LockedWidth = True
-        mtblmain_mainNotes.DefaultCell.Border = 0
+        mtblmain_mainNotes.DefaultCell.Border = Rectangle.NO_BORDER
         mtblmain_mainNotes.DefaultCell.BorderWidth = 0
         ' With LockedWidth set, TotalWidth (530) governs and this percentage has no effect. The
         ' columns are 10 for the number and 520 for the text.

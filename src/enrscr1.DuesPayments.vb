@@ -20,7 +20,7 @@ Partial Public Class enrscr1
         table1.WidthPercentage = 90
         table1.SpacingBefore = 5
         table1.SpacingAfter = 5
-        table1.DefaultCell.Border = 0
+        table1.DefaultCell.Border = PdfPCell.NO_BORDER
         table1.DefaultCell.BorderWidth = 0
         Dim table2 As New PdfPTable(2)
         table2.SetTotalWidth(New Single(1) {75.0F, 25.0F})
@@ -35,7 +35,7 @@ Partial Public Class enrscr1
             For i As Object = 0 To arr.Length - 1
                 ph = New Phrase(arr(i), FontFactory.GetFont("calibri", 8, FontStyle.Regular, iTextSharp.text.Color.DARK_GRAY))
                 le = New PdfPCell(ph)
-                le.Border = 1
+                le.Border = PdfPCell.TOP_BORDER
                 le.BorderWidth = 0.25
                 With le
                     .BorderWidthBottom = 0.25F
@@ -85,7 +85,7 @@ Partial Public Class enrscr1
                 ' Grand and total rows are boxed with a bottom rule. Item and percentage rows have
                 ' no top or bottom edge, so consecutive items read as one open column.
                 If b = 1 Or b = 2 Then
-                    le.Border = 1
+                    le.Border = PdfPCell.TOP_BORDER
                     le.BorderWidth = 0.25
                     With le
                         .BorderWidthBottom = 0.25F
@@ -94,7 +94,7 @@ Partial Public Class enrscr1
                     End With
                     le.HorizontalAlignment = Element.ALIGN_LEFT
                 Else
-                    le.Border = 1
+                    le.Border = PdfPCell.TOP_BORDER
                     le.BorderWidth = 0.25
                     With le
                         .BorderWidthBottom = 0
@@ -118,7 +118,7 @@ Partial Public Class enrscr1
                 le = New PdfPCell(ph)
 
                 If b = 1 Or b = 2 Then
-                    le.Border = 1
+                    le.Border = PdfPCell.TOP_BORDER
                     le.BorderWidth = 0.25
                     With le
                         .BorderWidthBottom = 0.25F
@@ -127,7 +127,7 @@ Partial Public Class enrscr1
                     End With
                     le.HorizontalAlignment = Element.ALIGN_RIGHT
                 Else
-                    le.Border = 1
+                    le.Border = PdfPCell.TOP_BORDER
                     le.BorderWidth = 0.25
                     With le
                         .BorderWidthBottom = 0
@@ -149,7 +149,7 @@ Partial Public Class enrscr1
             Dim E As Int16
             For E = 1 To paycont - duecont + (paycont - duecont) Mod 2 : ph = New Phrase(" ", FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.BLUE))
                 le = New PdfPCell(ph)
-                le.Border = 0
+                le.Border = PdfPCell.NO_BORDER
                 le.BorderWidth = 0
                 With le
                     .BorderWidthBottom = 0.0F
@@ -166,7 +166,7 @@ Partial Public Class enrscr1
             ph = New Phrase(xit, FontFactory.GetFont("calibri", 8, FontStyle.Regular, iTextSharp.text.Color.RED))
             le = New PdfPCell(ph)
             le.Colspan = 2
-            le.Border = 1
+            le.Border = PdfPCell.TOP_BORDER
             le.BorderWidth = 0
             With le
                 .BorderWidthBottom = 0.25F
@@ -208,7 +208,7 @@ Partial Public Class enrscr1
 
                     le = New PdfPCell(ph)
                     If c = 1 Or c = 2 Then
-                        le.Border = 1
+                        le.Border = PdfPCell.TOP_BORDER
                         le.BorderWidth = 0.25
                         With le
                             .BorderWidthBottom = 0.25F
@@ -217,7 +217,7 @@ Partial Public Class enrscr1
                         End With
                         le.HorizontalAlignment = Element.ALIGN_LEFT
                     Else
-                        le.Border = 1
+                        le.Border = PdfPCell.TOP_BORDER
                         le.BorderWidth = 0.25
                         With le
                             .BorderWidthBottom = 0
@@ -241,7 +241,7 @@ Partial Public Class enrscr1
                     le = New PdfPCell(ph)
 
                     If c = 1 Or c = 2 Then
-                        le.Border = 1
+                        le.Border = PdfPCell.TOP_BORDER
                         le.BorderWidth = 0.25
                         With le
                             .BorderWidthBottom = 0.25F
@@ -250,7 +250,7 @@ Partial Public Class enrscr1
                         End With
                         le.HorizontalAlignment = Element.ALIGN_RIGHT
                     Else
-                        le.Border = 1
+                        le.Border = PdfPCell.TOP_BORDER
                         le.BorderWidth = 0.25
                         With le
                             .BorderWidthBottom = 0
@@ -282,7 +282,7 @@ Partial Public Class enrscr1
             For i As Object = 0 To arr.Length - 1
                 ph = New Phrase(arr(i), FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.DARK_GRAY))
                 le = New PdfPCell(ph)
-                le.Border = 1
+                le.Border = PdfPCell.TOP_BORDER
                 le.BorderWidth = 0.25
                 With le
                     .BorderWidthBottom = 0.25F
@@ -305,7 +305,7 @@ Partial Public Class enrscr1
                         ph = New Phrase(dt.Rows(i)(j).ToString, FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.DARK_GRAY))
                     End If
                     le = New PdfPCell(ph)
-                    le.Border = 1
+                    le.Border = PdfPCell.TOP_BORDER
                     le.BorderWidth = 0.25
                     With le
                         .BorderWidthBottom = 0.25F
@@ -330,7 +330,7 @@ Partial Public Class enrscr1
             ph = New Phrase(dt.Rows(dt.Rows.Count - 1)(4).ToString, FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.BLUE))
             le = New PdfPCell(ph)
             le.Colspan = 5
-            le.Border = 1
+            le.Border = PdfPCell.TOP_BORDER
             le.BorderWidth = 0.25
             With le
                 .BorderWidthBottom = 0.25F
@@ -342,7 +342,7 @@ Partial Public Class enrscr1
 
             ph = New Phrase(dt.Rows(dt.Rows.Count - 1)(5).ToString, FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.BLUE))
             le = New PdfPCell(ph)
-            le.Border = 1
+            le.Border = PdfPCell.TOP_BORDER
             le.BorderWidth = 0.25
             With le
                 .BorderWidthBottom = 0.25F
@@ -360,7 +360,7 @@ Partial Public Class enrscr1
                     ph = New Phrase(" ", FontFactory.GetFont("calibri", 7, FontStyle.Regular, iTextSharp.text.Color.BLUE))
                     le = New PdfPCell(ph)
                     le.Colspan = 6
-                    le.Border = 0
+                    le.Border = PdfPCell.NO_BORDER
                     le.BorderWidth = 0
                     With le
                         .BorderWidthBottom = 0.0F

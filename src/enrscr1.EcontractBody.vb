@@ -39,7 +39,7 @@ Partial Public Class enrscr1
             .SetTotalWidth(New Single() {540})
         End With
         invoicetable.LockedWidth = True
-        invoicetable.DefaultCell.Border = 0
+        invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
         invoicetable.DefaultCell.BorderWidth = 0
         Dim ph As Phrase
         ph = New Phrase("ENROLMENT  CONTRACT ", FontFactory.GetFont("calibri", 11, 1, Color.BLACK))
@@ -52,7 +52,7 @@ Partial Public Class enrscr1
         ' cell1 is a copy of cell. Only what was set on cell before this line, and on cell1 after
         ' it, reaches the added cell.
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.Colspan = 3
         cell1.HorizontalAlignment = Element.ALIGN_CENTER
         invoicetable.AddCell(cell1)
@@ -65,7 +65,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.Colspan = 3
         cell1.HorizontalAlignment = Element.ALIGN_CENTER
         invoicetable.AddCell(cell1)
@@ -144,7 +144,7 @@ Partial Public Class enrscr1
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
                 cell1 = New PdfPCell(cell)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 ' A fixed leading of 0 plus 2 × font size gives double-spaced lines.
                 cell1.SetLeading(0, 2)
                 cell1.Colspan = 3
@@ -162,7 +162,7 @@ Partial Public Class enrscr1
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
                 cell1 = New PdfPCell(cell)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell1.SetLeading(0, 2)
                 cell1.Colspan = 3
                 cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -177,7 +177,7 @@ Partial Public Class enrscr1
                 cell.BorderWidthTop = 0
                 cell.BorderWidthBottom = 0
                 cell1 = New PdfPCell(cell)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell1.Colspan = 3
                 cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
                 invoicetable.AddCell(cell1)
@@ -199,7 +199,7 @@ Partial Public Class enrscr1
         table = New PdfPTable(cwidth)
         table.TotalWidth = 530.0F
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         ' With LockedWidth set, TotalWidth governs and WidthPercentage has no effect.
         table.WidthPercentage = 100
@@ -210,7 +210,7 @@ Partial Public Class enrscr1
         fheadcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         ' Border is a side bitmask and 1 is the top side only, so each row gets a rule above it
         ' and none at the sides.
-        fheadcell.Border = 1
+        fheadcell.Border = PdfPCell.TOP_BORDER
         fheadcell.PaddingBottom = 5
         fheadcell.VerticalAlignment = Element.ALIGN_CENTER
         fheadcell.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
@@ -218,7 +218,7 @@ Partial Public Class enrscr1
         fphead2 = New Phrase(stall3(1), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fradd = New PdfPCell(fphead2)
         fradd.HorizontalAlignment = Element.ALIGN_CENTER
-        fradd.Border = 1
+        fradd.Border = PdfPCell.TOP_BORDER
         fradd.PaddingBottom = 5
         fradd.VerticalAlignment = Element.ALIGN_CENTER
         fradd.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
@@ -237,7 +237,7 @@ Partial Public Class enrscr1
         ph = New Phrase(stall4(0), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fheadcell = New PdfPCell(ph)
         fheadcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        fheadcell.Border = 1
+        fheadcell.Border = PdfPCell.TOP_BORDER
         fheadcell.PaddingBottom = 5
         fheadcell.VerticalAlignment = Element.ALIGN_CENTER
         fheadcell.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
@@ -245,7 +245,7 @@ Partial Public Class enrscr1
         fphead2 = New Phrase(stall4(1), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fradd = New PdfPCell(fphead2)
         fradd.HorizontalAlignment = Element.ALIGN_CENTER
-        fradd.Border = 1
+        fradd.Border = PdfPCell.TOP_BORDER
         fradd.PaddingBottom = 5
         fradd.VerticalAlignment = Element.ALIGN_CENTER
         fradd.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
@@ -267,7 +267,7 @@ Partial Public Class enrscr1
             ph = New Phrase(stall4e(Loopx), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
             fheadcell = New PdfPCell(ph)
             fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
-            fheadcell.Border = 1
+            fheadcell.Border = PdfPCell.TOP_BORDER
             fheadcell.PaddingBottom = 5
             fheadcell.Colspan = 2
             fheadcell.VerticalAlignment = Element.ALIGN_CENTER
@@ -276,7 +276,7 @@ Partial Public Class enrscr1
             fphead2 = New Phrase(args4e(Loopx), FontFactory.GetFont("calibri", 11, 0, New Color(196, 23, 27)))
             fradd = New PdfPCell(fphead2)
             fradd.HorizontalAlignment = Element.ALIGN_CENTER
-            fradd.Border = 1
+            fradd.Border = PdfPCell.TOP_BORDER
             fradd.PaddingBottom = 5
             fradd.VerticalAlignment = Element.ALIGN_CENTER
             famount = New PdfPCell(fradd)
@@ -293,7 +293,7 @@ Partial Public Class enrscr1
         ph = New Phrase(stall5(0), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fheadcell = New PdfPCell(ph)
         fheadcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        fheadcell.Border = 1
+        fheadcell.Border = PdfPCell.TOP_BORDER
         fheadcell.PaddingBottom = 5
         fheadcell.VerticalAlignment = Element.ALIGN_CENTER
         fheadcell.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
@@ -301,7 +301,7 @@ Partial Public Class enrscr1
         fphead2 = New Phrase(stall5(1), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fradd = New PdfPCell(fphead2)
         fradd.HorizontalAlignment = Element.ALIGN_CENTER
-        fradd.Border = 1
+        fradd.Border = PdfPCell.TOP_BORDER
         fradd.PaddingBottom = 5
         fradd.VerticalAlignment = Element.ALIGN_CENTER
         fradd.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
@@ -338,7 +338,7 @@ Partial Public Class enrscr1
             ph = New Phrase(stall6(Loopx), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
             fheadcell = New PdfPCell(ph)
             fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
-            fheadcell.Border = 1
+            fheadcell.Border = PdfPCell.TOP_BORDER
             fheadcell.PaddingBottom = 5
             fheadcell.Colspan = 2
             fheadcell.VerticalAlignment = Element.ALIGN_CENTER
@@ -347,7 +347,7 @@ Partial Public Class enrscr1
             fphead2 = New Phrase(args6(Loopx), FontFactory.GetFont("calibri", 11, 0, New Color(196, 23, 27)))
             fradd = New PdfPCell(fphead2)
             fradd.HorizontalAlignment = Element.ALIGN_CENTER
-            fradd.Border = 1
+            fradd.Border = PdfPCell.TOP_BORDER
             fradd.PaddingBottom = 5
             fradd.VerticalAlignment = Element.ALIGN_CENTER
             famount = New PdfPCell(fradd)
@@ -364,7 +364,7 @@ Partial Public Class enrscr1
         ph = New Phrase(stall7(0), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fheadcell = New PdfPCell(ph)
         fheadcell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        fheadcell.Border = 1
+        fheadcell.Border = PdfPCell.TOP_BORDER
         fheadcell.PaddingBottom = 5
         fheadcell.VerticalAlignment = Element.ALIGN_CENTER
         fheadcell.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
@@ -372,7 +372,7 @@ Partial Public Class enrscr1
         fphead2 = New Phrase(stall7(1), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         fradd = New PdfPCell(fphead2)
         fradd.HorizontalAlignment = Element.ALIGN_CENTER
-        fradd.Border = 1
+        fradd.Border = PdfPCell.TOP_BORDER
         fradd.PaddingBottom = 5
         fradd.VerticalAlignment = Element.ALIGN_CENTER
         fradd.BackgroundColor = New Color(System.Drawing.Color.PapayaWhip)
@@ -433,7 +433,7 @@ Partial Public Class enrscr1
             ph = New Phrase(stall8(Loopx), FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
             fheadcell = New PdfPCell(ph)
             fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
-            fheadcell.Border = 1
+            fheadcell.Border = PdfPCell.TOP_BORDER
             fheadcell.PaddingBottom = 5
             fheadcell.Colspan = 2
             ' Setting one side's width above zero also switches that side on, so this cell adds a
@@ -445,7 +445,7 @@ Partial Public Class enrscr1
             fphead2 = New Phrase(args8(Loopx), FontFactory.GetFont("calibri", 11, 0, New Color(196, 23, 27)))
             fradd = New PdfPCell(fphead2)
             fradd.HorizontalAlignment = Element.ALIGN_CENTER
-            fradd.Border = 1
+            fradd.Border = PdfPCell.TOP_BORDER
             fradd.PaddingBottom = 5
             fradd.VerticalAlignment = Element.ALIGN_CENTER
             famount = New PdfPCell(fradd)
@@ -465,7 +465,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.SetLeading(0, 2)
         cell1.Colspan = 3
         cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -480,7 +480,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.Colspan = 3
         cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         invoicetable.AddCell(cell1)
@@ -496,7 +496,7 @@ Partial Public Class enrscr1
                 .SetTotalWidth(New Single() {540})
             End With
             invoicetable.LockedWidth = True
-            invoicetable.DefaultCell.Border = 0
+            invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
             invoicetable.DefaultCell.BorderWidth = 0
             ph = New Phrase(" ", FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
             cell = New PdfPCell(ph)
@@ -506,7 +506,7 @@ Partial Public Class enrscr1
             cell.BorderWidthTop = 0
             cell.BorderWidthBottom = 0
             cell1 = New PdfPCell(cell)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell1.Colspan = 3
             cell1.HorizontalAlignment = Element.ALIGN_CENTER
             invoicetable.AddCell(cell1)
@@ -519,7 +519,7 @@ Partial Public Class enrscr1
         table = New PdfPTable(cwidth)
         table.TotalWidth = 530.0F
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         table.WidthPercentage = 100
         Dim stall10() As String = {"Fee Head", "Actual Amount", "Waiver / Schol", "Fee Payable", "GST", "Amount to Pay"}
@@ -548,7 +548,7 @@ Partial Public Class enrscr1
                 Else
                     fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
                 End If
-                fheadcell.Border = 1
+                fheadcell.Border = PdfPCell.TOP_BORDER
                 fheadcell.PaddingBottom = 5
                 fheadcell.BorderWidthBottom = 0.5
                 fheadcell.VerticalAlignment = Element.ALIGN_CENTER
@@ -572,7 +572,7 @@ Partial Public Class enrscr1
                             .SetTotalWidth(New Single() {540})
                         End With
                         invoicetable.LockedWidth = True
-                        invoicetable.DefaultCell.Border = 0
+                        invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
                         invoicetable.DefaultCell.BorderWidth = 0
                         ph = New Phrase(" ", FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
                         cell = New PdfPCell(ph)
@@ -582,7 +582,7 @@ Partial Public Class enrscr1
                         cell.BorderWidthTop = 0
                         cell.BorderWidthBottom = 0
                         cell1 = New PdfPCell(cell)
-                        cell.Border = 0
+                        cell.Border = PdfPCell.NO_BORDER
                         cell1.Colspan = 3
                         cell1.HorizontalAlignment = Element.ALIGN_CENTER
                         invoicetable.AddCell(cell1)
@@ -615,7 +615,7 @@ Partial Public Class enrscr1
 
                         fheadcell = New PdfPCell(ph)
                         fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
-                        fheadcell.Border = 0
+                        fheadcell.Border = PdfPCell.NO_BORDER
                         fheadcell.PaddingBottom = 5
                         fheadcell.Colspan = 2
                         fheadcell.VerticalAlignment = Element.ALIGN_CENTER
@@ -636,7 +636,7 @@ Partial Public Class enrscr1
 
                         fheadcell = New PdfPCell(ph)
                         fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
-                        fheadcell.Border = 0
+                        fheadcell.Border = PdfPCell.NO_BORDER
                         fheadcell.PaddingBottom = 5
                         fheadcell.Colspan = 1
                         fheadcell.VerticalAlignment = Element.ALIGN_CENTER
@@ -644,7 +644,7 @@ Partial Public Class enrscr1
                         ph = New Phrase("", FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
                         fheadcell = New PdfPCell(ph)
                         fheadcell.HorizontalAlignment = Element.ALIGN_RIGHT
-                        fheadcell.Border = 0
+                        fheadcell.Border = PdfPCell.NO_BORDER
                         fheadcell.PaddingBottom = 5
                         fheadcell.Colspan = 3
                         fheadcell.VerticalAlignment = Element.ALIGN_CENTER
@@ -664,7 +664,7 @@ Partial Public Class enrscr1
                     ptable.TotalWidth = 530.0F
                     ptable.LockedWidth = True
 
-                    ptable.DefaultCell.Border = 0
+                    ptable.DefaultCell.Border = PdfPCell.NO_BORDER
                     ptable.DefaultCell.BorderWidth = 0
                     ptable.WidthPercentage = 100
 
@@ -677,7 +677,7 @@ Partial Public Class enrscr1
                     cparti.HorizontalAlignment = Element.ALIGN_LEFT
                     ' Border 1 switches the top side on. The width settings below then add a 0.5
                     ' pt bottom rule and remove the top one, leaving a rule under the line only.
-                    cparti.Border = 1
+                    cparti.Border = PdfPCell.TOP_BORDER
                     cparti.BorderWidthBottom = 0.5
                     cparti.BorderWidthTop = 0
                     cparti.Colspan = 1
@@ -688,7 +688,7 @@ Partial Public Class enrscr1
                     fradd.PaddingBottom = 5
                     cparti = New PdfPCell(fradd)
                     cparti.HorizontalAlignment = Element.ALIGN_LEFT
-                    cparti.Border = 1
+                    cparti.Border = PdfPCell.TOP_BORDER
                     cparti.BorderWidthBottom = 0.5
                     cparti.BorderWidthTop = 0
                     cparti.Colspan = 3
@@ -699,7 +699,7 @@ Partial Public Class enrscr1
                     fradd.PaddingBottom = 5
                     cparti = New PdfPCell(fradd)
                     cparti.HorizontalAlignment = Element.ALIGN_RIGHT
-                    cparti.Border = 1
+                    cparti.Border = PdfPCell.TOP_BORDER
                     cparti.BorderWidthBottom = 0.5
                     cparti.BorderWidthTop = 0
                     cparti.Colspan = 2
@@ -714,12 +714,12 @@ Partial Public Class enrscr1
 
                         fphead2 = New Phrase("Installment : " & dtfee.Rows(c).Item(9).ToString, FontFactory.GetFont("calibri", 9, 1, New Color(0, 23, 247)))
                         fradd = New PdfPCell(fphead2)
-                        fradd.Border = 0
+                        fradd.Border = PdfPCell.NO_BORDER
                         fradd.BorderWidthBottom = 0
                         fradd.BorderWidthTop = 0
                         cparti = New PdfPCell(fradd)
                         cparti.HorizontalAlignment = Element.ALIGN_LEFT
-                        cparti.Border = 0
+                        cparti.Border = PdfPCell.NO_BORDER
                         cparti.BorderWidthBottom = 0
                         cparti.BorderWidthTop = 0
                         cparti.Colspan = 6
@@ -732,7 +732,7 @@ Partial Public Class enrscr1
 
                         fphead2 = New Phrase(dtfee.Rows(c).Item(rows).ToString, FontFactory.GetFont("calibri", 8, 0, New Color(196, 23, 27)))
                         fradd = New PdfPCell(fphead2)
-                        fradd.Border = 0
+                        fradd.Border = PdfPCell.NO_BORDER
                         cparti = New PdfPCell(fradd)
                         If rows = 0 Then
                             cparti.HorizontalAlignment = Element.ALIGN_LEFT
@@ -755,7 +755,7 @@ Partial Public Class enrscr1
         '****************************************************** note *********************
         fphead2 = New Phrase("The GST has been calculated @" & STRATE & "%  as per the current prevailing tax rates/laws and is subject to revision with change in governing GST laws/rules.", FontFactory.GetFont("calibri", 8, 0, New Color(196, 23, 27)))
         fradd = New PdfPCell(fphead2)
-        fradd.Border = 1
+        fradd.Border = PdfPCell.TOP_BORDER
         cparti = New PdfPCell(fradd)
         cparti.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         cparti.BorderWidthBottom = 0.5
@@ -773,7 +773,7 @@ Partial Public Class enrscr1
             .SetTotalWidth(New Single() {540})
         End With
         invoicetable.LockedWidth = True
-        invoicetable.DefaultCell.Border = 0
+        invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
         invoicetable.DefaultCell.BorderWidth = 0
         ph = New Phrase(" ", FontFactory.GetFont("calibri", 11, 0, Color.BLACK))
         cell = New PdfPCell(ph)
@@ -783,7 +783,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.Colspan = 3
         cell1.HorizontalAlignment = Element.ALIGN_CENTER
         invoicetable.AddCell(cell1)
@@ -798,7 +798,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.SetLeading(0, 2)
         cell1.Colspan = 3
         cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -811,7 +811,7 @@ Partial Public Class enrscr1
         invoicetable = New PdfPTable(cwidth)
         invoicetable.TotalWidth = 530.0F
         invoicetable.LockedWidth = True
-        invoicetable.DefaultCell.Border = 0
+        invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
         invoicetable.DefaultCell.BorderWidth = 0
         invoicetable.WidthPercentage = 100
         Dim stall3a() As String = {"a", "b", "c", "d", "e", "f", "g", "h"}
@@ -833,12 +833,12 @@ Partial Public Class enrscr1
                 .TotalWidth = 8.0F
                 .LockedWidth = True
 
-                .DefaultCell.Border = 1
+                .DefaultCell.Border = PdfPCell.TOP_BORDER
                 .DefaultCell.BorderWidth = 0.25
 
                 cell = New PdfPCell(New Phrase(stall3a(Loopv), FontFactory.GetFont("calibri", 10, 0, Color.BLACK)))
                 With cell
-                    .Border = 0
+                    .Border = PdfPCell.NO_BORDER
                     .BorderWidth = 0
                     .BorderWidthLeft = 0
                     .BorderWidthRight = 0
@@ -848,7 +848,7 @@ Partial Public Class enrscr1
                 invoicetable.AddCell(cell)
                 cell = New PdfPCell(New Phrase(args3a(Loopv), FontFactory.GetFont("calibri", 10, 0, Color.BLACK)))
                 With cell
-                    .Border = 0
+                    .Border = PdfPCell.NO_BORDER
                     .BorderWidth = 0
                     .BorderWidthLeft = 0
                     .BorderWidthRight = 0
@@ -885,7 +885,7 @@ Partial Public Class enrscr1
                 a = "Exit Option - The parent has opted for an exit option and have given the PDCs for only Class IX and X Curriculum. The parent specifically agrees to pay the PDCs towards class XI,XII curriculum as mentioned on the Fee Acknowledgement on or Before " & newd1 & ". In case parent fails to submit these Fee Instruments by  " & newd1 & " the student will be considered exited and all further benefits, scholarships etc will be withdrawn."
                 ph = New Phrase("h", FontFactory.GetFont("calibri", 10, 0, Color.BLACK))
                 cell = New PdfPCell(ph)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthLeft = 0
                 cell.BorderWidthRight = 0
@@ -895,7 +895,7 @@ Partial Public Class enrscr1
                 invoicetable.AddCell(cell)
                 ph = New Phrase(a, FontFactory.GetFont("calibri", 10, 0, Color.BLACK))
                 cell = New PdfPCell(ph)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthLeft = 0
                 cell.BorderWidthRight = 0
@@ -927,7 +927,7 @@ Partial Public Class enrscr1
 
                 ph = New Phrase("h", FontFactory.GetFont("calibri", 10, 0, Color.BLACK))
                 cell = New PdfPCell(ph)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthLeft = 0
                 cell.BorderWidthRight = 0
@@ -937,7 +937,7 @@ Partial Public Class enrscr1
                 invoicetable.AddCell(cell)
                 ph = New Phrase(a, FontFactory.GetFont("calibri", 10, 0, Color.BLACK))
                 cell = New PdfPCell(ph)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthLeft = 0
                 cell.BorderWidthRight = 0
@@ -959,7 +959,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.SetLeading(0, 2)
         cell1.Colspan = 3
         cell1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -971,13 +971,13 @@ Partial Public Class enrscr1
         invoicetable = New PdfPTable(cwidth)
         invoicetable.TotalWidth = 530.0F
         invoicetable.LockedWidth = True
-        invoicetable.DefaultCell.Border = 0
+        invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
         invoicetable.DefaultCell.BorderWidth = 0
         invoicetable.WidthPercentage = 100
         ' An empty first cell indents the jurisdiction text under the heading.
         ph = New Phrase(" ", FontFactory.GetFont("calibri", 10, 1, Color.BLACK))
         cell = New PdfPCell(ph)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.BorderWidth = 0
         cell.BorderWidthLeft = 0
         cell.BorderWidthRight = 0
@@ -988,7 +988,7 @@ Partial Public Class enrscr1
 
         ph = New Phrase(aa, FontFactory.GetFont("calibri", 10, 0, Color.BLACK))
         cell = New PdfPCell(ph)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.BorderWidth = 0
         cell.BorderWidthLeft = 0
         cell.BorderWidthRight = 0
@@ -1006,7 +1006,7 @@ Partial Public Class enrscr1
         invoicetable = New PdfPTable(cwidth)
         invoicetable.TotalWidth = 530.0F
         invoicetable.LockedWidth = True
-        invoicetable.DefaultCell.Border = 0
+        invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
         invoicetable.DefaultCell.BorderWidth = 0
         invoicetable.WidthPercentage = 100
         myear1 = ""
@@ -1018,7 +1018,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.HorizontalAlignment = Element.ALIGN_LEFT
         ' A fixed 10 pt line height with no font-size multiple.
         cell1.SetLeading(10, 0)
@@ -1035,7 +1035,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 1
         cell.BorderWidthBottom = 1
         cell1 = New PdfPCell(cell)
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell1.HorizontalAlignment = Element.ALIGN_CENTER
         ' At least 160 pt (about 2.2 inches) tall so a photograph fits.
         cell1.MinimumHeight = 160
@@ -1052,7 +1052,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.HorizontalAlignment = Element.ALIGN_LEFT
         cell1.SetLeading(10, 0)
         invoicetable.AddCell(cell1)
@@ -1067,7 +1067,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 1
         cell.BorderWidthBottom = 1
         cell1 = New PdfPCell(cell)
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell1.HorizontalAlignment = Element.ALIGN_CENTER
         cell1.MinimumHeight = 160
         cell1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1084,7 +1084,7 @@ Partial Public Class enrscr1
         invoicetable = New PdfPTable(cwidth)
         invoicetable.TotalWidth = 530.0F
         invoicetable.LockedWidth = True
-        invoicetable.DefaultCell.Border = 0
+        invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
         invoicetable.DefaultCell.BorderWidth = 0
         invoicetable.WidthPercentage = 100
         myear1 = "For SOLRENOR LIMITED (Authorised Signatory)"
@@ -1096,7 +1096,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.HorizontalAlignment = Element.ALIGN_CENTER
         cell1.MinimumHeight = 100
         cell1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1111,7 +1111,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.HorizontalAlignment = Element.ALIGN_LEFT
         invoicetable.AddCell(cell1)
 
@@ -1125,7 +1125,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.HorizontalAlignment = Element.ALIGN_CENTER
         cell1.MinimumHeight = 100
         cell1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1138,7 +1138,7 @@ Partial Public Class enrscr1
         invoicetable = New PdfPTable(cwidth)
         invoicetable.TotalWidth = 530.0F
         invoicetable.LockedWidth = True
-        invoicetable.DefaultCell.Border = 0
+        invoicetable.DefaultCell.Border = PdfPCell.NO_BORDER
         invoicetable.DefaultCell.BorderWidth = 0
         invoicetable.WidthPercentage = 100
         myear1 = "* Valid only if signed and sealed by the SOLRENOR office"
@@ -1150,7 +1150,7 @@ Partial Public Class enrscr1
         cell.BorderWidthTop = 0
         cell.BorderWidthBottom = 0
         cell1 = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell1.MinimumHeight = 100
         cell1.HorizontalAlignment = Element.ALIGN_LEFT
         cell1.VerticalAlignment = Element.ALIGN_MIDDLE

@@ -32,7 +32,7 @@ Partial Public Class enrscr1
             .SetTotalWidth(New Single() {540})
         End With
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         phrase = New Phrase("ENROLMENT  CONTRACT ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         pcell = New PdfPCell(phrase)
@@ -187,7 +187,7 @@ Partial Public Class enrscr1
         Dim table1 As New PdfPTable(Widths)
         table1.TotalWidth = 530
         table1.LockedWidth = True
-        table1.DefaultCell.Border = 0
+        table1.DefaultCell.Border = PdfPCell.NO_BORDER
         table1.DefaultCell.BorderWidth = 0
         table1.WidthPercentage = 100
         sanss = {"S. No.", "Particulars"}
@@ -482,7 +482,7 @@ Partial Public Class enrscr1
                 .SetTotalWidth(New Single() {540})
             End With
             table.LockedWidth = True
-            table.DefaultCell.Border = 0
+            table.DefaultCell.Border = PdfPCell.NO_BORDER
             table.DefaultCell.BorderWidth = 0
             phrase = New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             pcell = New PdfPCell(phrase)
@@ -510,7 +510,7 @@ Partial Public Class enrscr1
         table1 = New PdfPTable(Widths)
         table1.TotalWidth = 530
         table1.LockedWidth = True
-        table1.DefaultCell.Border = 0
+        table1.DefaultCell.Border = PdfPCell.NO_BORDER
         table1.DefaultCell.BorderWidth = 0
         table1.WidthPercentage = 100
         sanss = {"Fee Head", "Actual Amount", "Waiver / Schol", "Fee Payable", "Service Tax", "Amount to Pay"}
@@ -567,7 +567,7 @@ Partial Public Class enrscr1
                             .SetTotalWidth(New Single() {540})
                         End With
                         table.LockedWidth = True
-                        table.DefaultCell.Border = 0
+                        table.DefaultCell.Border = PdfPCell.NO_BORDER
                         table.DefaultCell.BorderWidth = 0
                         phrase = New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                         pcell = New PdfPCell(phrase)
@@ -665,7 +665,7 @@ Partial Public Class enrscr1
                     table3 = New PdfPTable(Widths)
                     table3.TotalWidth = 530
                     table3.LockedWidth = True
-                    table3.DefaultCell.Border = 0
+                    table3.DefaultCell.Border = PdfPCell.NO_BORDER
                     table3.DefaultCell.BorderWidth = 0
                     table3.WidthPercentage = 100
                     ' The three cells span 1 + 3 + 2 = 6 columns, one full row of table1.
@@ -778,7 +778,7 @@ Partial Public Class enrscr1
             .SetTotalWidth(New Single() {540})
         End With
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         phrase = New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         pcell = New PdfPCell(phrase)
@@ -820,7 +820,7 @@ Partial Public Class enrscr1
         table = New PdfPTable(Widths)
         table.TotalWidth = 530
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         table.WidthPercentage = 100
         sanss = {"a", "b", "c", "d", "e", "f", "g", "h"}
@@ -944,7 +944,7 @@ Partial Public Class enrscr1
         table = New PdfPTable(Widths)
         table.TotalWidth = 530
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         table.WidthPercentage = 100
 
@@ -982,7 +982,7 @@ Partial Public Class enrscr1
         table = New PdfPTable(Widths)
         table.TotalWidth = 530
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         table.WidthPercentage = 100
         cc = ""
@@ -1012,7 +1012,7 @@ Partial Public Class enrscr1
         pcell.BorderWidthTop = 1
 
         cell = New PdfPCell(pcell)
-        pcell.Border = 1
+        pcell.Border = PdfPCell.TOP_BORDER
         cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.MinimumHeight = 160.0F
         cell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
@@ -1042,7 +1042,7 @@ Partial Public Class enrscr1
         pcell.BorderWidthTop = 1
 
         cell = New PdfPCell(pcell)
-        pcell.Border = 1
+        pcell.Border = PdfPCell.TOP_BORDER
         cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.MinimumHeight = 160.0F
         cell.VerticalAlignment = PdfPCell.ALIGN_MIDDLE
@@ -1059,7 +1059,7 @@ Partial Public Class enrscr1
         table = New PdfPTable(Widths)
         table.TotalWidth = 530
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         table.WidthPercentage = 100
         cc = "For SAMPLE EDUCATION COMPANY (Authorised Signatory)"
@@ -1118,7 +1118,7 @@ Partial Public Class enrscr1
         table = New PdfPTable(Widths)
         table.TotalWidth = 530
         table.LockedWidth = True
-        table.DefaultCell.Border = 0
+        table.DefaultCell.Border = PdfPCell.NO_BORDER
         table.DefaultCell.BorderWidth = 0
         table.WidthPercentage = 100
         cc = "* Valid only if signed and sealed by the SAMPLE EDUCATION COMPANY Office"

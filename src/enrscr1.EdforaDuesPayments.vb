@@ -166,7 +166,7 @@ Partial Public Class enrscr1
             For n As Short = 1 To paycont - duecont + (paycont - duecont) Mod 2
                 phs = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 cellr = New PdfPCell(phs)
-                cellr.Border = 0
+                cellr.Border = Rectangle.NO_BORDER
                 cellr.BorderWidth = 0
                 cellr.BorderWidthBottom = 0
                 cellr.BorderWidthRight = 0
@@ -284,7 +284,7 @@ Partial Public Class enrscr1
                     phs = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                     cellr = New PdfPCell(phs)
                     cellr.Colspan = 6
-                    cellr.Border = 0
+                    cellr.Border = Rectangle.NO_BORDER
                     cellr.BorderWidth = 0
                     cellr.BorderWidthBottom = 0
                     cellr.BorderWidthRight = 0

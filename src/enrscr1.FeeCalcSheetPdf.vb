@@ -18,7 +18,7 @@ Partial Public Class enrscr1
         ' 495 pt, locked, so every heading band has the same width regardless of page margins.
         p2.SetTotalWidth(New Single() {495})
         p2.LockedWidth = True
-        p2.DefaultCell.Border = 0
+        p2.DefaultCell.Border = PdfPCell.NO_BORDER
         p2.DefaultCell.BorderWidth = 0
 
         Dim phr As New Phrase("FEE CALCULATION SHEET", FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
@@ -29,7 +29,7 @@ Partial Public Class enrscr1
         pdfCell.BorderWidthTop = 0
         pdfCell.BorderWidthBottom = 0
         Dim c As New PdfPCell(pdfCell)
-        pdfCell.Border = 0
+        pdfCell.Border = PdfPCell.NO_BORDER
         c.Colspan = 4
         ' Alignment 1 is centre. Elsewhere 0 is left, 2 is right and 3 is justified.
         c.HorizontalAlignment = Element.ALIGN_CENTER
@@ -43,7 +43,7 @@ Partial Public Class enrscr1
         pdfCell.BorderWidthTop = 0
         pdfCell.BorderWidthBottom = 0
         c = New PdfPCell(pdfCell)
-        pdfCell.Border = 0
+        pdfCell.Border = PdfPCell.NO_BORDER
         c.Colspan = 4
         c.HorizontalAlignment = Element.ALIGN_LEFT
         p2.AddCell(c)
@@ -52,7 +52,7 @@ Partial Public Class enrscr1
         pdfCell = New PdfPCell(phr)
 
         pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        pdfCell.Border = 0
+        pdfCell.Border = PdfPCell.NO_BORDER
         pdfCell.PaddingBottom = 5
         pdfCell.VerticalAlignment = PdfPCell.ALIGN_CENTER
         pdfCell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.LightGray)
@@ -69,7 +69,7 @@ Partial Public Class enrscr1
 
         tbb.TotalWidth = 385
         tbb.LockedWidth = True
-        tbb.DefaultCell.Border = 0
+        tbb.DefaultCell.Border = PdfPCell.NO_BORDER
         tbb.DefaultCell.BorderWidth = 0
 
         Dim mthcnt As Integer = 0
@@ -183,7 +183,7 @@ Partial Public Class enrscr1
                 tbb.AddCell(t)
                 phr = New Phrase(field2(j), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 pdfCell = New PdfPCell(phr)
-                pdfCell.Border = 0
+                pdfCell.Border = PdfPCell.NO_BORDER
                 pdfCell.BorderWidth = 0
                 pdfCell.BorderWidthLeft = 0
                 pdfCell.BorderWidthRight = 0
@@ -192,7 +192,7 @@ Partial Public Class enrscr1
                 tbb.AddCell(pdfCell)
                 phr = New Phrase(val(j), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
                 pdfCell = New PdfPCell(phr)
-                pdfCell.Border = 0
+                pdfCell.Border = PdfPCell.NO_BORDER
                 pdfCell.BorderWidth = 0
                 pdfCell.BorderWidthLeft = 0
                 pdfCell.BorderWidthRight = 0
@@ -245,7 +245,7 @@ Partial Public Class enrscr1
                     Dim photoCell = New PdfPCell(photo, True)
                     photoCell.Padding = 5
                     photoCell.Colspan = 8
-                    photoCell.Border = 0
+                    photoCell.Border = PdfPCell.NO_BORDER
                     photoCell.BorderWidth = 0
                     photoCell.BorderWidthLeft = 0
                     photoCell.BorderWidthRight = 0
@@ -253,7 +253,7 @@ Partial Public Class enrscr1
                     photoCell.BorderWidthBottom = 0
                     photoCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
                     tt.AddCell(photoCell)
-                    tbl.DefaultCell.Border = 0
+                    tbl.DefaultCell.Border = PdfPCell.NO_BORDER
                     tbl.DefaultCell.BorderWidth = 0
                     ' tbb reaches the page here or in the placeholder branch below. If
                     ' neither photo loads, that branch adds the details grid without a photo.
@@ -285,7 +285,7 @@ Partial Public Class enrscr1
                         Dim photoCell = New PdfPCell(photo, True)
                         photoCell.Padding = 5
                         photoCell.Colspan = 8
-                        photoCell.Border = 0
+                        photoCell.Border = PdfPCell.NO_BORDER
                         photoCell.BorderWidth = 0
                         photoCell.BorderWidthLeft = 0
                         photoCell.BorderWidthRight = 0
@@ -293,14 +293,14 @@ Partial Public Class enrscr1
                         photoCell.BorderWidthBottom = 0
                         photoCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
                         tt.AddCell(photoCell)
-                        tbl.DefaultCell.Border = 0
+                        tbl.DefaultCell.Border = PdfPCell.NO_BORDER
                         tbl.DefaultCell.BorderWidth = 0
                         tbl.AddCell(tbb)
                         tbl.AddCell(tt)
 
                     End Using
                 Catch ex As Exception
-                    tbl.DefaultCell.Border = 0
+                    tbl.DefaultCell.Border = PdfPCell.NO_BORDER
                     tbl.DefaultCell.BorderWidth = 0
                     tbl.AddCell(tbb)
                     tbl.AddCell("")
@@ -316,7 +316,7 @@ Partial Public Class enrscr1
             pdfCell = New PdfPCell(phr)
 
             pdfCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-            pdfCell.Border = 0
+            pdfCell.Border = PdfPCell.NO_BORDER
             pdfCell.PaddingBottom = 5
             pdfCell.VerticalAlignment = PdfPCell.ALIGN_CENTER
             pdfCell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.LightGray)
@@ -501,7 +501,7 @@ Partial Public Class enrscr1
                 End If
 
                 pdfCell = New PdfPCell(phr)
-                pdfCell.Border = 0
+                pdfCell.Border = PdfPCell.NO_BORDER
                 pdfCell.HorizontalAlignment = Element.ALIGN_LEFT
                 tbl1.AddCell(pdfCell)
             Next
@@ -530,7 +530,7 @@ Partial Public Class enrscr1
             ta = New PdfPTable(wid)
             ta.TotalWidth = 485
             ta.LockedWidth = True
-            ta.DefaultCell.Border = 0
+            ta.DefaultCell.Border = PdfPCell.NO_BORDER
             ta.DefaultCell.BorderWidth = 0
             ta.WidthPercentage = 100
             Dim field6() As String = {"1", "2", "3", "4", "5"}
@@ -565,7 +565,7 @@ Partial Public Class enrscr1
                 ta.AddCell(t)
                 phr = New Phrase(field6(j), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 pdfCell = New PdfPCell(phr)
-                pdfCell.Border = 0
+                pdfCell.Border = PdfPCell.NO_BORDER
                 pdfCell.BorderWidth = 0
                 pdfCell.BorderWidthLeft = 0
                 pdfCell.BorderWidthRight = 0
@@ -574,7 +574,7 @@ Partial Public Class enrscr1
                 ta.AddCell(pdfCell)
                 phr = New Phrase(lbltext(j), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 pdfCell = New PdfPCell(phr)
-                pdfCell.Border = 0
+                pdfCell.Border = PdfPCell.NO_BORDER
                 pdfCell.BorderWidth = 0
                 pdfCell.BorderWidthLeft = 0
                 pdfCell.BorderWidthRight = 0
@@ -588,7 +588,7 @@ Partial Public Class enrscr1
             phr = New Phrase("Name of the Enrollment Manager", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
             pdfCell.HorizontalAlignment = Element.ALIGN_RIGHT
-            pdfCell.Border = 0
+            pdfCell.Border = PdfPCell.NO_BORDER
             pdfCell.PaddingTop = 2
             pdfCell.PaddingBottom = 2
             pdfCell.VerticalAlignment = PdfPCell.ALIGN_CENTER
@@ -601,7 +601,7 @@ Partial Public Class enrscr1
             phr = New Phrase("Signature", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
             pdfCell.HorizontalAlignment = Element.ALIGN_RIGHT
-            pdfCell.Border = 0
+            pdfCell.Border = PdfPCell.NO_BORDER
             pdfCell.PaddingTop = 2
             pdfCell.PaddingBottom = 2
             pdfCell.VerticalAlignment = PdfPCell.ALIGN_CENTER
@@ -614,7 +614,7 @@ Partial Public Class enrscr1
             phr = New Phrase("Please attach this Signed sheet with the enrollment form.", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             pdfCell = New PdfPCell(phr)
             pdfCell.HorizontalAlignment = Element.ALIGN_LEFT
-            pdfCell.Border = 0
+            pdfCell.Border = PdfPCell.NO_BORDER
             pdfCell.PaddingTop = 2
             pdfCell.PaddingBottom = 2
             pdfCell.VerticalAlignment = PdfPCell.ALIGN_CENTER

@@ -101,7 +101,7 @@ Partial Public Class enrscr1
 
             p4 = New Phrase(strarr1(i), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
             c5 = New PdfPCell(p4)
-            c5.Border = 0
+            c5.Border = PdfPCell.NO_BORDER
             c5.HorizontalAlignment = Element.ALIGN_CENTER
             pdfTab14.AddCell(c5)
 
@@ -109,7 +109,7 @@ Partial Public Class enrscr1
             c4 = New PdfPCell(p3)
 
             c4.HorizontalAlignment = Element.ALIGN_LEFT
-            c4.Border = 0
+            c4.Border = PdfPCell.NO_BORDER
             pdfTab14.AddCell(c4)
         Next
         pdfTab.AddCell(pdfTab14)
@@ -157,7 +157,7 @@ Partial Public Class enrscr1
         p4 = New Phrase("          This is an acknowledgement of the Enrollment Form with following details. ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         c5.FixedHeight = 150
         c5 = New PdfPCell(p4)
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
         c5.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         pdfTab10.AddCell(c5)
         pdfTab.AddCell(pdfTab10)
@@ -178,7 +178,7 @@ Partial Public Class enrscr1
         p4 = New Phrase(strarr1(0), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         c5 = New PdfPCell(p4)
         c5.VerticalAlignment = Element.ALIGN_MIDDLE
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
         c5.BorderWidthLeft = 0
         c5.BorderWidthRight = 0
         c5.BorderWidthTop = 0.25
@@ -191,7 +191,7 @@ Partial Public Class enrscr1
         p4 = New Phrase(strarr(0), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
         c5 = New PdfPCell(p4)
         c5.VerticalAlignment = Element.ALIGN_MIDDLE
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
         c5.BorderWidthLeft = 0
         c5.BorderWidthRight = 0
         c5.BorderWidthTop = 0.25
@@ -204,7 +204,7 @@ Partial Public Class enrscr1
         p4 = New Phrase(strarr1(1), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         c5 = New PdfPCell(p4)
         c5.VerticalAlignment = Element.ALIGN_MIDDLE
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
         c5.BorderWidthLeft = 0
         c5.BorderWidthRight = 0
         c5.BorderWidthTop = 0.25
@@ -217,7 +217,7 @@ Partial Public Class enrscr1
         p4 = New Phrase(strarr(1), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
         c5 = New PdfPCell(p4)
         c5.VerticalAlignment = Element.ALIGN_MIDDLE
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
         c5.BorderWidthLeft = 0
         c5.BorderWidthRight = 0
         c5.BorderWidthTop = 0.25
@@ -234,7 +234,7 @@ Partial Public Class enrscr1
             p4 = New Phrase(strarr1(i), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             c5 = New PdfPCell(p4)
             c5.VerticalAlignment = Element.ALIGN_MIDDLE
-            c5.Border = 0
+            c5.Border = PdfPCell.NO_BORDER
             c5.BorderWidthLeft = 0
             c5.BorderWidthRight = 0
             c5.BorderWidthTop = 0
@@ -247,7 +247,7 @@ Partial Public Class enrscr1
             p4 = New Phrase(strarr(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
             c5 = New PdfPCell(p4)
             c5.VerticalAlignment = Element.ALIGN_MIDDLE
-            c5.Border = 0
+            c5.Border = PdfPCell.NO_BORDER
             c5.BorderWidthLeft = 0
             c5.BorderWidthRight = 0
             c5.BorderWidthTop = 0
@@ -266,7 +266,7 @@ Partial Public Class enrscr1
         c5.FixedHeight = 150
         c5 = New PdfPCell(p4)
         c5.HorizontalAlignment = Element.ALIGN_LEFT
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
         pdfTab12.AddCell(c5)
         pdfTab.AddCell(pdfTab12)
         ' Five equal columns. The outer two stay borderless and empty as side margins, so only the
@@ -283,13 +283,13 @@ Partial Public Class enrscr1
             If i = 0 Or i = 4 Then
                 p4 = New Phrase(strarr1(i), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 c5 = New PdfPCell(p4)
-                c5.Border = 0
+                c5.Border = PdfPCell.NO_BORDER
                 c5.HorizontalAlignment = Element.ALIGN_CENTER
                 pdfTab11.AddCell(c5)
             Else
                 p4 = New Phrase(strarr1(i), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 c5 = New PdfPCell(p4)
-                c5.Border = 0
+                c5.Border = PdfPCell.NO_BORDER
                 c5.BorderWidthLeft = 0.25
                 c5.BorderWidthRight = 0.25
                 c5.BorderWidthTop = 0.25
@@ -316,7 +316,7 @@ Partial Public Class enrscr1
                         If j = 0 Or j = 4 Then
                             p4 = New Phrase("", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             c5 = New PdfPCell(p4)
-                            c5.Border = 0
+                            c5.Border = PdfPCell.NO_BORDER
 
                             c5.HorizontalAlignment = Element.ALIGN_CENTER
                             pdfTab11.AddCell(c5)
@@ -330,7 +330,7 @@ Partial Public Class enrscr1
 
                             End If
                             c5 = New PdfPCell(p4)
-                            c5.Border = 0
+                            c5.Border = PdfPCell.NO_BORDER
                             c5.BorderWidthLeft = 0.25
                             c5.BorderWidthRight = 0.25
                             c5.BorderWidthTop = 0.25
@@ -364,7 +364,7 @@ Partial Public Class enrscr1
                     If j = 0 Or j = 4 Then
                         p4 = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                         c5 = New PdfPCell(p4)
-                        c5.Border = 0
+                        c5.Border = PdfPCell.NO_BORDER
 
                         c5.HorizontalAlignment = Element.ALIGN_CENTER
                         pdfTab11.AddCell(c5)
@@ -408,7 +408,7 @@ Partial Public Class enrscr1
         c2 = New PdfPCell(para)
         c2.Colspan = 0
         c2.PaddingTop = 10
-        c2.Border = 0
+        c2.Border = PdfPCell.NO_BORDER
         c2.HorizontalAlignment = Element.ALIGN_JUSTIFIED
 
         c2.SetLeading(15, 0)
@@ -424,7 +424,7 @@ Partial Public Class enrscr1
         c5.FixedHeight = 150
         c5 = New PdfPCell(p4)
         c5.HorizontalAlignment = Element.ALIGN_LEFT
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
 
         c5.SetLeading(30, 0)
         pdfTab13.AddCell(c5)
@@ -446,7 +446,7 @@ Partial Public Class enrscr1
         c5.FixedHeight = 150
         c5 = New PdfPCell(p4)
         c5.HorizontalAlignment = Element.ALIGN_RIGHT
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
 
         c5.SetLeading(40, 0)
         pdfTab13.AddCell(c5)
@@ -458,7 +458,7 @@ Partial Public Class enrscr1
             c5.FixedHeight = 120
             c5 = New PdfPCell(p4)
             c5.HorizontalAlignment = Element.ALIGN_RIGHT
-            c5.Border = 0
+            c5.Border = PdfPCell.NO_BORDER
 
 
             pdfTab13.AddCell(c5)
@@ -467,7 +467,7 @@ Partial Public Class enrscr1
         c5.FixedHeight = 140
         c5 = New PdfPCell(p4)
         c5.HorizontalAlignment = Element.ALIGN_RIGHT
-        c5.Border = 0
+        c5.Border = PdfPCell.NO_BORDER
 
         c5.SetLeading(40, 0)
         pdfTab13.AddCell(c5)
@@ -483,7 +483,7 @@ Partial Public Class enrscr1
                 c5.FixedHeight = 150
                 c5 = New PdfPCell(p4)
                 c5.HorizontalAlignment = Element.ALIGN_CENTER
-                c5.Border = 0
+                c5.Border = PdfPCell.NO_BORDER
                 pdfTab15.AddCell(c5)
             Else
 
@@ -491,7 +491,7 @@ Partial Public Class enrscr1
                 c5.FixedHeight = 150
                 c5 = New PdfPCell(p4)
                 c5.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-                c5.Border = 0
+                c5.Border = PdfPCell.NO_BORDER
                 pdfTab15.AddCell(c5)
             End If
         Next

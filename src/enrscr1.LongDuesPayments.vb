@@ -30,7 +30,7 @@ Partial Public Class enrscr1
             .SpacingAfter = 5
             ' A zero default border keeps the nested tables, which are added as plain cells, free
             ' of an outer frame.
-            .DefaultCell.Border = 0
+            .DefaultCell.Border = PdfPCell.NO_BORDER
             .DefaultCell.BorderWidth = 0
         End With
 
@@ -307,7 +307,7 @@ Partial Public Class enrscr1
             pt = New Phrase(" ", FontFactory.GetFont("calibri", 6, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
             cell1 = New PdfPCell(pt)
             cell1.Colspan = 6
-            cell1.Border = 0
+            cell1.Border = PdfPCell.NO_BORDER
             cell1.BorderWidth = 0
             cell1.BorderWidthBottom = 0
             cell1.BorderWidthRight = 0

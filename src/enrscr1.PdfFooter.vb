@@ -15,19 +15,19 @@ Partial Public Class enrscr1
         ' Locked widths of 500 and 40 give a fixed 540-point footer row.
         cb.SetTotalWidth(New Single() {500, 40})
         cb.LockedWidth = True
-        cb.DefaultCell.Border = 0
+        cb.DefaultCell.Border = PdfPCell.NO_BORDER
         cb.DefaultCell.BorderWidth = 0
         Dim ph1 As New Phrase(ca, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Dim cell As New PdfPCell(ph1)
         cell.HorizontalAlignment = Element.ALIGN_CENTER
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell.BorderWidthTop = 0.05
         cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cb.AddCell(cell)
         ph1 = New Phrase("Page " & pagecnt.ToString(), FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ph1)
         cell.HorizontalAlignment = Element.ALIGN_CENTER
-        cell.Border = 1
+        cell.Border = PdfPCell.TOP_BORDER
         cell.BorderWidthTop = 0.05
         cell.VerticalAlignment = Element.ALIGN_MIDDLE
         cb.AddCell(cell)

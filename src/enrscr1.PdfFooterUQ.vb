@@ -24,13 +24,13 @@ Partial Public Class enrscr1
             .SetTotalWidth(w)
             .LockedWidth = True
         End With
-        tab_header.DefaultCell.Border = 0
+        tab_header.DefaultCell.Border = PdfPCell.NO_BORDER
         tab_header.DefaultCell.BorderWidth = 0
 
         phra_header = New Phrase(CStr(ca), FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell_header = New PdfPCell(phra_header)
         cell_header.HorizontalAlignment = Element.ALIGN_CENTER
-        cell_header.Border = 1
+        cell_header.Border = PdfPCell.TOP_BORDER
         cell_header.BorderWidthTop = 0.05
         cell_header.VerticalAlignment = Element.ALIGN_MIDDLE
         tab_header.AddCell(cell_header)
@@ -38,7 +38,7 @@ Partial Public Class enrscr1
         phra_header = New Phrase("Page " + pagecnt.ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell_header = New PdfPCell(phra_header)
         cell_header.HorizontalAlignment = Element.ALIGN_CENTER
-        cell_header.Border = 1
+        cell_header.Border = PdfPCell.TOP_BORDER
         cell_header.BorderWidthTop = 0.05
         cell_header.VerticalAlignment = Element.ALIGN_MIDDLE
         tab_header.AddCell(cell_header)

@@ -195,7 +195,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dt.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pen = New PdfPCell(phr)
                             pen.HorizontalAlignment = Element.ALIGN_LEFT
-                            pen.Border = 0
+                            pen.Border = PdfPCell.NO_BORDER
                             pen.VerticalAlignment = Element.ALIGN_CENTER
                             PDFtable1.AddCell(pen)
 
@@ -301,7 +301,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dt.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pen = New PdfPCell(phr)
                             pen.HorizontalAlignment = Element.ALIGN_LEFT
-                            pen.Border = 0
+                            pen.Border = PdfPCell.NO_BORDER
                             pen.VerticalAlignment = Element.ALIGN_CENTER
                             PDFtable1.AddCell(pen)
 
@@ -408,7 +408,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dt.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pen = New PdfPCell(phr)
                             pen.HorizontalAlignment = Element.ALIGN_LEFT
-                            pen.Border = 0
+                            pen.Border = PdfPCell.NO_BORDER
                             pen.VerticalAlignment = Element.ALIGN_CENTER
                             PDFtable1.AddCell(pen)
 
@@ -511,7 +511,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dt.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pen = New PdfPCell(phr)
                             pen.HorizontalAlignment = Element.ALIGN_LEFT
-                            pen.Border = 0
+                            pen.Border = PdfPCell.NO_BORDER
                             pen.VerticalAlignment = Element.ALIGN_CENTER
                             PDFtable1.AddCell(pen)
 

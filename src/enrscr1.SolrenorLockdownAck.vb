@@ -241,7 +241,7 @@ Partial Public Class enrscr1
                             phra1 = New Phrase("Ref : " + tab1.Rows(0)(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pcell1 = New PdfPCell(phra1)
                             pcell1.HorizontalAlignment = Element.ALIGN_LEFT
-                            pcell1.Border = 0
+                            pcell1.Border = PdfPCell.NO_BORDER
                             pcell1.VerticalAlignment = Element.ALIGN_CENTER
                             pdftable1.AddCell(pcell1)
                             Try
@@ -361,7 +361,7 @@ Partial Public Class enrscr1
                             phra1 = New Phrase("Ref : " + tab1.Rows(0)(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pcell1 = New PdfPCell(phra1)
                             pcell1.HorizontalAlignment = Element.ALIGN_LEFT
-                            pcell1.Border = 0
+                            pcell1.Border = PdfPCell.NO_BORDER
                             pcell1.VerticalAlignment = Element.ALIGN_CENTER
                             pdftable1.AddCell(pcell1)
                             Try
@@ -480,7 +480,7 @@ Partial Public Class enrscr1
                             phra1 = New Phrase("Ref : " + tab1.Rows(0)(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pcell1 = New PdfPCell(phra1)
                             pcell1.HorizontalAlignment = Element.ALIGN_LEFT
-                            pcell1.Border = 0
+                            pcell1.Border = PdfPCell.NO_BORDER
                             pcell1.VerticalAlignment = Element.ALIGN_CENTER
                             pdftable1.AddCell(pcell1)
                             Try
@@ -595,7 +595,7 @@ Partial Public Class enrscr1
                             phra1 = New Phrase("Ref : " + tab1.Rows(0)(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             pcell1 = New PdfPCell(phra1)
                             pcell1.HorizontalAlignment = Element.ALIGN_LEFT
-                            pcell1.Border = 0
+                            pcell1.Border = PdfPCell.NO_BORDER
                             pcell1.VerticalAlignment = Element.ALIGN_CENTER
                             pdftable1.AddCell(pcell1)
                             Try

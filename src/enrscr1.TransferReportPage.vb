@@ -17,7 +17,7 @@ Partial Public Class enrscr1
         With WT1
             .SetTotalWidth(New Single() {540})
             .LockedWidth = True
-            .DefaultCell.Border = 0
+            .DefaultCell.Border = PdfPCell.NO_BORDER
             .DefaultCell.BorderWidth = 0
         End With
         Dim rp As String
@@ -34,7 +34,7 @@ Partial Public Class enrscr1
         End With
         Dim MCellC As New PdfPCell(MCellCaption)
         With MCellCaption
-            .Border = 0
+            .Border = PdfPCell.NO_BORDER
         End With
         MCellC.Colspan = 4
         MCellC.HorizontalAlignment = PdfCell.ALIGN_CENTER
@@ -46,7 +46,7 @@ Partial Public Class enrscr1
         MCellCaption = New PdfPCell(MphraseC)
         ' Alignment 3 is iText's justified alignment.
         MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        MCellCaption.Border = 0
+        MCellCaption.Border = PdfPCell.NO_BORDER
         MCellCaption.PaddingBottom = 5
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
         MCellCaption.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -66,7 +66,7 @@ Partial Public Class enrscr1
 
         mT1.TotalWidth = 450.0F
         mT1.LockedWidth = True
-        mT1.DefaultCell.Border = 1
+        mT1.DefaultCell.Border = PdfPCell.TOP_BORDER
         mT1.DefaultCell.BorderWidth = 1
         Dim mCellCaptionP As PdfPCell
         Dim mphraseCP As Phrase
@@ -165,7 +165,7 @@ Partial Public Class enrscr1
             MphraseC = New Phrase(strCaption(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             mCellCaptionP = New PdfPCell(MphraseC)
             With mCellCaptionP
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -179,7 +179,7 @@ Partial Public Class enrscr1
             mCellCaptionP = New PdfPCell(mphraseCP)
 
             With mCellCaptionP
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -193,7 +193,7 @@ Partial Public Class enrscr1
             MphraseC = New Phrase(strCaption(i + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             mCellCaptionP = New PdfPCell(MphraseC)
             With mCellCaptionP
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -205,7 +205,7 @@ Partial Public Class enrscr1
             mphraseCP = New Phrase(strValue(i + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
             mCellCaptionP = New PdfPCell(mphraseCP)
             With mCellCaptionP
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -222,7 +222,7 @@ Partial Public Class enrscr1
             MphraseC = New Phrase(strCaption(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             mCellCaptionP = New PdfPCell(MphraseC)
             With mCellCaptionP
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -235,7 +235,7 @@ Partial Public Class enrscr1
             mCellCaptionP = New PdfPCell(mphraseCP)
             mCellCaptionP.Colspan = 3
             With mCellCaptionP
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -292,7 +292,7 @@ Partial Public Class enrscr1
                     mCP2.Padding = 2
                     mCP2.Colspan = 8
                     With mCP2
-                        .Border = 0
+                        .Border = PdfPCell.NO_BORDER
                         .BorderWidth = 0
                         .BorderWidthLeft = 0
                         .BorderWidthRight = 0
@@ -305,7 +305,7 @@ Partial Public Class enrscr1
                     mCP2.VerticalAlignment = PdfCell.ALIGN_TOP
                     mT2.AddCell(mCP2)
                     With mT3.DefaultCell
-                        .Border = 0
+                        .Border = PdfPCell.NO_BORDER
                         .BorderWidth = 0
                     End With
 
@@ -340,7 +340,7 @@ Partial Public Class enrscr1
                         mCP2.Padding = 2
                         mCP2.Colspan = 10
                         With mCP2
-                            .Border = 0
+                            .Border = PdfPCell.NO_BORDER
                             .BorderWidth = 0
                             .BorderWidthLeft = 0
                             .BorderWidthRight = 0
@@ -353,7 +353,7 @@ Partial Public Class enrscr1
                         mCP2.VerticalAlignment = PdfCell.ALIGN_TOP
                         mT2.AddCell(mCP2)
                         With mT3.DefaultCell
-                            .Border = 0
+                            .Border = PdfPCell.NO_BORDER
                             .BorderWidth = 0
                         End With
                         mT3.AddCell(mT1)
@@ -361,7 +361,7 @@ Partial Public Class enrscr1
                     End Using
                 Catch ex As Exception
                     With mT3.DefaultCell
-                        .Border = 0
+                        .Border = PdfPCell.NO_BORDER
                         .BorderWidth = 0
                     End With
                     mT3.AddCell(mT1)
@@ -378,7 +378,7 @@ Partial Public Class enrscr1
             mCP2.Padding = 2
             mCP2.Colspan = 8
             With mCP2
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -391,7 +391,7 @@ Partial Public Class enrscr1
             mCP2.VerticalAlignment = PdfCell.ALIGN_TOP
             mT2.AddCell(mCP2)
             With mT3.DefaultCell
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
             End With
 
@@ -409,7 +409,7 @@ Partial Public Class enrscr1
         MphraseC = New Phrase("Details of Course Fee, Waivers etc., (Part 2)                        Payment Schedule (Part 3)", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, Color.BLACK))
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = Element.ALIGN_LEFT
-        MCellCaption.Border = 0
+        MCellCaption.Border = PdfPCell.NO_BORDER
         MCellCaption.PaddingBottom = 5
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
         MCellCaption.BackgroundColor = New Color(Drawing.Color.PapayaWhip)
@@ -421,7 +421,7 @@ Partial Public Class enrscr1
         MphraseC = New Phrase("Note: This dues are to be cleared on or before duedate subject to scholarship awarded if any. ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.BLACK))
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        MCellCaption.Border = 0
+        MCellCaption.Border = PdfPCell.NO_BORDER
         MCellCaption.PaddingTop = 2
         MCellCaption.PaddingBottom = 4
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
@@ -446,7 +446,7 @@ Partial Public Class enrscr1
 
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        MCellCaption.Border = 0
+        MCellCaption.Border = PdfPCell.NO_BORDER
         MCellCaption.PaddingTop = 2
         MCellCaption.PaddingBottom = 4
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
@@ -472,7 +472,7 @@ Partial Public Class enrscr1
         WTN.TotalWidth = 530.0F
         WTN.LockedWidth = True
 
-        WTN.DefaultCell.Border = 0
+        WTN.DefaultCell.Border = PdfPCell.NO_BORDER
         WTN.DefaultCell.BorderWidth = 0
         WTN.WidthPercentage = 100.0F
         ' The loop runs over arrsec1, so only the first four arrsec2 entries are printed.
@@ -487,13 +487,13 @@ Partial Public Class enrscr1
             Dim mT6 As New PdfPTable(1)
             mT6.TotalWidth = 8.0F
             mT6.LockedWidth = True
-            mT6.DefaultCell.Border = 1
+            mT6.DefaultCell.Border = PdfPCell.TOP_BORDER
             mT6.DefaultCell.BorderWidth = 0.25
             MphraseC = New Phrase(arrsec1(i), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, Color.BLACK))
             MCellCaption = New PdfPCell(MphraseC)
 
             With MCellCaption
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -507,7 +507,7 @@ Partial Public Class enrscr1
             MCellCaption = New PdfPCell(MphraseC)
 
             With MCellCaption
-                .Border = 0
+                .Border = PdfPCell.NO_BORDER
                 .BorderWidth = 0
                 .BorderWidthLeft = 0
                 .BorderWidthRight = 0
@@ -550,7 +550,7 @@ Partial Public Class enrscr1
         MphraseC = New Phrase(rp, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(196, 23, 27)))
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        MCellCaption.Border = 0
+        MCellCaption.Border = PdfPCell.NO_BORDER
         MCellCaption.PaddingTop = 2
         MCellCaption.PaddingBottom = 4
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER
@@ -580,7 +580,7 @@ Partial Public Class enrscr1
         MphraseC = New Phrase(caddr, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New Color(165, 42, 42)))
         MCellCaption = New PdfPCell(MphraseC)
         MCellCaption.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        MCellCaption.Border = 0
+        MCellCaption.Border = PdfPCell.NO_BORDER
         MCellCaption.PaddingTop = 0
         MCellCaption.PaddingBottom = 0
         MCellCaption.VerticalAlignment = PdfCell.ALIGN_CENTER

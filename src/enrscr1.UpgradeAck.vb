@@ -234,7 +234,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dtm.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
@@ -319,7 +319,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dtm.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
@@ -399,7 +399,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dtm.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
@@ -480,7 +480,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dtm.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
@@ -562,7 +562,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dtm.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
@@ -644,7 +644,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dtm.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try
@@ -729,7 +729,7 @@ Partial Public Class enrscr1
                             phr = New Phrase("Ref : " & dtm.Rows(0).Item(6).ToString, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             cell = New PdfPCell(phr)
                             cell.HorizontalAlignment = Element.ALIGN_LEFT
-                            cell.Border = 0
+                            cell.Border = PdfPCell.NO_BORDER
                             cell.VerticalAlignment = Element.ALIGN_MIDDLE
                             firstTable.AddCell(cell)
                             Try

@@ -23,7 +23,7 @@ Partial Public Class enrscr1
             .SpacingAfter = 5.0F
             ' AddCell(t0) and AddCell(t1) wrap each nested table in a copy of DefaultCell, so
             ' turning borders off here keeps the two halves without an outer frame.
-            CType(.DefaultCell, PdfPCell).Border = 0
+            CType(.DefaultCell, PdfPCell).Border = PdfPCell.NO_BORDER
             CType(.DefaultCell, PdfPCell).BorderWidth = CType(0.0F, Single)
         End With
         Dim t0 = New PdfPTable(2)
@@ -37,7 +37,7 @@ Partial Public Class enrscr1
         phr = New Phrase("Upgrade Dues", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
         pCell = New PdfPCell(phr)
         pCell.Colspan = 2
-        pCell.Border = 1
+        pCell.Border = PdfPCell.TOP_BORDER
         pCell.BorderWidth = 0
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0
@@ -51,7 +51,7 @@ Partial Public Class enrscr1
             For k As Integer = 0 To heads.Length - 1
                 phr = New Phrase(heads(k), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
                 pCell = New PdfPCell(phr)
-                pCell.Border = 1
+                pCell.Border = PdfPCell.TOP_BORDER
                 pCell.BorderWidth = 0.25
                 pCell.BorderWidthBottom = 0.25
                 pCell.BorderWidthRight = 0.25
@@ -81,14 +81,14 @@ Partial Public Class enrscr1
                 ' Total rows are fully boxed. Other rows drop their top and bottom borders, so
                 ' consecutive fee lines read as one continuous column.
                 If h = 1 Or h = 2 Then
-                    pCell.Border = 1
+                    pCell.Border = PdfPCell.TOP_BORDER
                     pCell.BorderWidth = 0.25
                     pCell.BorderWidthBottom = 0.25
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
                     pCell.HorizontalAlignment = Element.ALIGN_LEFT
                 Else
-                    pCell.Border = 1
+                    pCell.Border = PdfPCell.TOP_BORDER
                     pCell.BorderWidth = 0.25
                     pCell.BorderWidthBottom = 0
                     pCell.BorderWidthTop = 0
@@ -108,14 +108,14 @@ Partial Public Class enrscr1
                 End If
                 pCell = New PdfPCell(phr)
                 If h = 1 Or h = 2 Then
-                    pCell.Border = 1
+                    pCell.Border = PdfPCell.TOP_BORDER
                     pCell.BorderWidth = 0.25
                     pCell.BorderWidthBottom = 0.25
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
                     pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 Else
-                    pCell.Border = 1
+                    pCell.Border = PdfPCell.TOP_BORDER
                     pCell.BorderWidth = 0.25
                     pCell.BorderWidthBottom = 0
                     pCell.BorderWidthTop = 0
@@ -135,7 +135,7 @@ Partial Public Class enrscr1
             For l As Short = 1 To (paycont - duecont) + (paycont - duecont) Mod 2
                 phr = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 pCell = New PdfPCell(phr)
-                pCell.Border = 0
+                pCell.Border = PdfPCell.NO_BORDER
                 pCell.BorderWidth = 0
                 pCell.BorderWidthBottom = 0
                 pCell.BorderWidthRight = 0
@@ -148,7 +148,7 @@ Partial Public Class enrscr1
         phr = New Phrase("Old Dues", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
         pCell = New PdfPCell(phr)
         pCell.Colspan = 2
-        pCell.Border = 1
+        pCell.Border = PdfPCell.TOP_BORDER
         pCell.BorderWidth = 0
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0
@@ -174,14 +174,14 @@ Partial Public Class enrscr1
                 End If
                 pCell = New PdfPCell(phr)
                 If h2 = 1 Or h2 = 2 Then
-                    pCell.Border = 1
+                    pCell.Border = PdfPCell.TOP_BORDER
                     pCell.BorderWidth = 0.25
                     pCell.BorderWidthBottom = 0.25
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
                     pCell.HorizontalAlignment = Element.ALIGN_LEFT
                 Else
-                    pCell.Border = 1
+                    pCell.Border = PdfPCell.TOP_BORDER
                     pCell.BorderWidth = 0.25
                     pCell.BorderWidthBottom = 0
                     pCell.BorderWidthTop = 0
@@ -201,14 +201,14 @@ Partial Public Class enrscr1
                 End If
                 pCell = New PdfPCell(phr)
                 If h2 = 1 Or h2 = 2 Then
-                    pCell.Border = 1
+                    pCell.Border = PdfPCell.TOP_BORDER
                     pCell.BorderWidth = 0.25
                     pCell.BorderWidthBottom = 0.25
                     pCell.BorderWidthRight = 0.25
                     pCell.BorderWidthLeft = 0.25
                     pCell.HorizontalAlignment = Element.ALIGN_RIGHT
                 Else
-                    pCell.Border = 1
+                    pCell.Border = PdfPCell.TOP_BORDER
                     pCell.BorderWidth = 0.25
                     pCell.BorderWidthBottom = 0
                     pCell.BorderWidthTop = 0
@@ -232,7 +232,7 @@ Partial Public Class enrscr1
         phr = New Phrase("Upgrade Payments", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
         pCell = New PdfPCell(phr)
         pCell.Colspan = 6
-        pCell.Border = 1
+        pCell.Border = PdfPCell.TOP_BORDER
         pCell.BorderWidth = 0
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0
@@ -246,7 +246,7 @@ Partial Public Class enrscr1
         For k = 0 To heads.Length - 1
             phr = New Phrase(heads(k), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             pCell = New PdfPCell(phr)
-            pCell.Border = 1
+            pCell.Border = PdfPCell.TOP_BORDER
             pCell.BorderWidth = 0.25
             pCell.BorderWidthBottom = 0.25
             pCell.BorderWidthRight = 0.25
@@ -271,7 +271,7 @@ Partial Public Class enrscr1
                     End If
                 End If
                 pCell = New PdfPCell(phr)
-                pCell.Border = 1
+                pCell.Border = PdfPCell.TOP_BORDER
                 pCell.BorderWidth = 0.25
                 pCell.BorderWidthBottom = 0.25
                 pCell.BorderWidthRight = 0.25
@@ -295,7 +295,7 @@ Partial Public Class enrscr1
         phr = New Phrase(dt.Rows(dt.Rows.Count - 1)(4).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         pCell = New PdfPCell(phr)
         pCell.Colspan = 5
-        pCell.Border = 1
+        pCell.Border = PdfPCell.TOP_BORDER
         pCell.BorderWidth = 0.25
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0.25
@@ -304,7 +304,7 @@ Partial Public Class enrscr1
         t1.AddCell(pCell)
         phr = New Phrase(dt.Rows(dt.Rows.Count - 1)(5).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         pCell = New PdfPCell(phr)
-        pCell.Border = 1
+        pCell.Border = PdfPCell.TOP_BORDER
         pCell.BorderWidth = 0.25
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0.25
@@ -325,7 +325,7 @@ Partial Public Class enrscr1
             phr = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
             pCell = New PdfPCell(phr)
             pCell.Colspan = 6
-            pCell.Border = 0
+            pCell.Border = PdfPCell.NO_BORDER
             pCell.BorderWidth = 0
             pCell.BorderWidthBottom = 0
             pCell.BorderWidthRight = 0
@@ -337,7 +337,7 @@ Partial Public Class enrscr1
         phr = New Phrase("Previous Payments", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, Color.RED))
         pCell = New PdfPCell(phr)
         pCell.Colspan = 6
-        pCell.Border = 1
+        pCell.Border = PdfPCell.TOP_BORDER
         pCell.BorderWidth = 0
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0
@@ -348,7 +348,7 @@ Partial Public Class enrscr1
         For k = 0 To heads.Length - 1
             phr = New Phrase(heads(k), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.DARK_GRAY))
             pCell = New PdfPCell(phr)
-            pCell.Border = 1
+            pCell.Border = PdfPCell.TOP_BORDER
             pCell.BorderWidth = 0.25
             pCell.BorderWidthBottom = 0.25
             pCell.BorderWidthRight = 0.25
@@ -370,7 +370,7 @@ Partial Public Class enrscr1
                     End If
                 End If
                 pCell = New PdfPCell(phr)
-                pCell.Border = 1
+                pCell.Border = PdfPCell.TOP_BORDER
                 pCell.BorderWidth = 0.25
                 pCell.BorderWidthBottom = 0.25
                 pCell.BorderWidthRight = 0.25
@@ -392,7 +392,7 @@ Partial Public Class enrscr1
         phr = New Phrase(dto.Rows(dto.Rows.Count - 1)(4).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         pCell = New PdfPCell(phr)
         pCell.Colspan = 5
-        pCell.Border = 1
+        pCell.Border = PdfPCell.TOP_BORDER
         pCell.BorderWidth = 0.25
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0.25
@@ -401,7 +401,7 @@ Partial Public Class enrscr1
         t1.AddCell(pCell)
         phr = New Phrase(dto.Rows(dto.Rows.Count - 1)(5).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
         pCell = New PdfPCell(phr)
-        pCell.Border = 1
+        pCell.Border = PdfPCell.TOP_BORDER
         pCell.BorderWidth = 0.25
         pCell.BorderWidthBottom = 0.25
         pCell.BorderWidthRight = 0.25
@@ -413,7 +413,7 @@ Partial Public Class enrscr1
                 phr = New Phrase(" ", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
                 pCell = New PdfPCell(phr)
                 pCell.Colspan = 6
-                pCell.Border = 0
+                pCell.Border = PdfPCell.NO_BORDER
                 pCell.BorderWidth = 0
                 pCell.BorderWidthBottom = 0
                 pCell.BorderWidthRight = 0

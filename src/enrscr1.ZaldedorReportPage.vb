@@ -21,7 +21,7 @@ Partial Public Class enrscr1
         Dim width() As Single = New Single(0) {540}
         table.SetTotalWidth(width)
         t.LockedWidth = True
-        t.DefaultCell.Border = 0
+        t.DefaultCell.Border = PdfPCell.NO_BORDER
         t.DefaultCell.BorderWidth = 0
 
         Dim cell As PdfPCell
@@ -39,7 +39,7 @@ Partial Public Class enrscr1
         cell.BorderWidthBottom = 0
 
         Dim cell2 As PdfPCell = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell2.Colspan = 4
         cell2.HorizontalAlignment = Element.ALIGN_CENTER
 
@@ -59,14 +59,14 @@ Partial Public Class enrscr1
         Dim table2 As PdfPTable = New PdfPTable(width2)
         table2.TotalWidth = 450
         table2.LockedWidth = True
-        table2.DefaultCell.Border = 1
+        table2.DefaultCell.Border = PdfPCell.TOP_BORDER
         table2.DefaultCell.BorderWidth = 1
         table2.SpacingAfter = 5
 
         p = New Phrase(" ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(p)
         cell.HorizontalAlignment = PdfPCell.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
 
         cell.PaddingBottom = 5
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -153,7 +153,7 @@ Partial Public Class enrscr1
             p = New Phrase(enrcheck(w1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.DARK_GRAY))
             cell = New PdfPCell(p)
 
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -164,7 +164,7 @@ Partial Public Class enrscr1
             p = New Phrase(enrcheck1(w1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
             cell = New PdfPCell(p)
 
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -173,7 +173,7 @@ Partial Public Class enrscr1
             table2.AddCell(cell)
             p = New Phrase(enrcheck(w1 + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.DARK_GRAY))
             cell = New PdfPCell(p)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -183,7 +183,7 @@ Partial Public Class enrscr1
             table2.AddCell(cell)
             p = New Phrase(enrcheck1(w1 + 1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
             cell = New PdfPCell(p)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -196,7 +196,7 @@ Partial Public Class enrscr1
         For i As Integer = 12 To 13
             p = New Phrase(enrcheck(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.DARK_GRAY))
             cell = New PdfPCell(p)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -206,7 +206,7 @@ Partial Public Class enrscr1
             p = New Phrase(enrcheck1(i), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
             cell = New PdfPCell(p)
             cell.Colspan = 3
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -264,7 +264,7 @@ Partial Public Class enrscr1
                     cell1.Padding = 2
                     cell1.PaddingTop = 20
                     cell1.Colspan = 8
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.BorderWidth = 0
                     cell1.BorderWidthLeft = 0
                     cell1.BorderWidthRight = 0
@@ -274,7 +274,7 @@ Partial Public Class enrscr1
                     cell1.VerticalAlignment = Element.ALIGN_TOP
                     t2.AddCell(cell1)
 
-                    wt.DefaultCell.Border = 0
+                    wt.DefaultCell.Border = PdfPCell.NO_BORDER
                     wt.DefaultCell.BorderWidth = 0
                     ' Details and photo share one row of wt, 450 points on the left and 80 on the
                     ' right. Each branch adds both itself; when no photo cell can be built, wt gets
@@ -310,7 +310,7 @@ Partial Public Class enrscr1
                         cell1 = New PdfPCell(iTextSharp.text.Image.GetInstance(fl1), True)
                         cell1.Padding = 2
                         cell1.Colspan = 10
-                        cell1.Border = 0
+                        cell1.Border = PdfPCell.NO_BORDER
                         cell1.BorderWidth = 0
                         cell1.BorderWidthLeft = 0
                         cell1.BorderWidthRight = 0
@@ -320,7 +320,7 @@ Partial Public Class enrscr1
                         cell1.VerticalAlignment = Element.ALIGN_TOP
                         t2.AddCell(cell1)
 
-                        wt.DefaultCell.Border = 0
+                        wt.DefaultCell.Border = PdfPCell.NO_BORDER
                         wt.DefaultCell.BorderWidth = 0
                         wt.AddCell(table2)
                         wt.AddCell(t2)
@@ -330,7 +330,7 @@ Partial Public Class enrscr1
                         End If
                     End Try
                 Catch ex As Exception
-                    wt.DefaultCell.Border = 0
+                    wt.DefaultCell.Border = PdfPCell.NO_BORDER
                     wt.DefaultCell.BorderWidth = 0
                     wt.AddCell(table2)
                     wt.AddCell("")
@@ -343,7 +343,7 @@ Partial Public Class enrscr1
             cell1 = New PdfPCell(im3, True)
             cell1.Padding = 2
             cell1.Colspan = 8
-            cell1.Border = 0
+            cell1.Border = PdfPCell.NO_BORDER
             cell1.BorderWidth = 0
             cell1.BorderWidthLeft = 0
             cell1.BorderWidthRight = 0
@@ -353,7 +353,7 @@ Partial Public Class enrscr1
             cell1.VerticalAlignment = Element.ALIGN_TOP
             t2.AddCell(cell1)
 
-            wt.DefaultCell.Border = 0
+            wt.DefaultCell.Border = PdfPCell.NO_BORDER
             wt.DefaultCell.BorderWidth = 0
             wt.AddCell(table2)
             wt.AddCell(t2)
@@ -370,7 +370,7 @@ Partial Public Class enrscr1
 
         cell = New PdfPCell(p)
         cell.HorizontalAlignment = Element.ALIGN_LEFT
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingBottom = 5
         cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -385,7 +385,7 @@ Partial Public Class enrscr1
         p = New Phrase("Note: This dues are to be cleared on or before duedate subject to scholarship awarded if any. ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(p)
         cell.HorizontalAlignment = PdfPCell.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2
         cell.PaddingBottom = 4
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -405,7 +405,7 @@ Partial Public Class enrscr1
         p = New Phrase("Important ", FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(p)
         cell.HorizontalAlignment = PdfPCell.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2
         cell.PaddingBottom = 4
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -427,7 +427,7 @@ Partial Public Class enrscr1
         Dim table3 As PdfPTable = New PdfPTable(clwd2)
         table3.TotalWidth = 530
         table3.LockedWidth = True
-        table3.DefaultCell.Border = 0
+        table3.DefaultCell.Border = PdfPCell.NO_BORDER
         table3.DefaultCell.BorderWidth = 0
         table3.WidthPercentage = 100
         Dim enrcheck7() As String
@@ -448,11 +448,11 @@ Partial Public Class enrscr1
             Dim t1 As New PdfPTable(1)
             t1.TotalWidth = 8
             t1.LockedWidth = True
-            t1.DefaultCell.Border = 1
+            t1.DefaultCell.Border = PdfPCell.TOP_BORDER
             t1.DefaultCell.BorderWidth = 0.25
             p = New Phrase(enrcheck7(l1), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             cell = New PdfPCell(p)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -461,7 +461,7 @@ Partial Public Class enrscr1
             table3.AddCell(cell)
             p = New Phrase(enrcheck8(l1), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             cell = New PdfPCell(p)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0
             cell.BorderWidthLeft = 0
             cell.BorderWidthRight = 0
@@ -496,7 +496,7 @@ Partial Public Class enrscr1
         p = New Phrase(generated, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(196, 23, 27)))
         cell = New PdfPCell(p)
         cell.HorizontalAlignment = PdfPCell.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2
         cell.PaddingBottom = 4
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -528,7 +528,7 @@ Partial Public Class enrscr1
         p = New Phrase(addr, FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, New iTextSharp.text.Color(165, 42, 42)))
         cell = New PdfPCell(p)
         cell.HorizontalAlignment = PdfPCell.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 0
         cell.PaddingBottom = 0
         cell.VerticalAlignment = Element.ALIGN_CENTER

@@ -377,13 +377,13 @@ Public Class escrren3
         For hea = 0 To tcimTitle.Length - 1
             namhdr = New Phrase(tcimTitle(hea), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
             tChk = New pdf.PdfPCell(namhdr)
-            tChk.Border = 0
+            tChk.Border = PdfPCell.NO_BORDER
             tChk.HorizontalAlignment = Element.ALIGN_CENTER
             tInak.AddCell(tChk)
             namtp = New Phrase(tcimVal(hea), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
             tChk = New pdf.PdfPCell(namtp)
             tChk.HorizontalAlignment = Element.ALIGN_LEFT
-            tChk.Border = 0
+            tChk.Border = PdfPCell.NO_BORDER
             tInak.AddCell(tChk)
         Next
         tcomInn.AddCell(tInak)
@@ -398,13 +398,13 @@ Public Class escrren3
         For hea = 0 To tcimTitle.Length - 1
             namhdr = New Phrase(tinak1(hea), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
             tChk = New pdf.PdfPCell(namhdr)
-            tChk.Border = 0
+            tChk.Border = PdfPCell.NO_BORDER
             tChk.HorizontalAlignment = Element.ALIGN_CENTER
             tremInk.AddCell(tChk)
             namtp = New Phrase(tfgak(hea), FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
             tChk = New pdf.PdfPCell(namtp)
             tChk.HorizontalAlignment = Element.ALIGN_LEFT
-            tChk.Border = 0
+            tChk.Border = PdfPCell.NO_BORDER
             tremInk.AddCell(tChk)
         Next
 
@@ -454,7 +454,7 @@ Public Class escrren3
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
         tChk.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tFormIntro.AddCell(tChk)
         tcomInn.AddCell(tFormIntro)
 
@@ -476,7 +476,7 @@ Public Class escrren3
         namtp = New Phrase(tcHead(0), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         tChk = New pdf.PdfPCell(namtp)
         tChk.VerticalAlignment = Element.ALIGN_MIDDLE
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tChk.BorderWidthLeft = 0
         tChk.BorderWidthRight = 0
         tChk.BorderWidthTop = 0.25
@@ -487,7 +487,7 @@ Public Class escrren3
         namtp = New Phrase(tCval(0), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
         tChk = New pdf.PdfPCell(namtp)
         tChk.VerticalAlignment = Element.ALIGN_MIDDLE
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tChk.BorderWidthLeft = 0
         tChk.BorderWidthRight = 0
         tChk.BorderWidthTop = 0.25
@@ -498,7 +498,7 @@ Public Class escrren3
         namtp = New Phrase(tcHead(1), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         tChk = New pdf.PdfPCell(namtp)
         tChk.VerticalAlignment = Element.ALIGN_MIDDLE
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tChk.BorderWidthLeft = 0
         tChk.BorderWidthRight = 0
         tChk.BorderWidthTop = 0.25
@@ -508,7 +508,7 @@ Public Class escrren3
         namtp = New Phrase(tCval(1), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLUE))
         tChk = New pdf.PdfPCell(namtp)
         tChk.VerticalAlignment = Element.ALIGN_MIDDLE
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tChk.BorderWidthLeft = 0
         tChk.BorderWidthRight = 0
         tChk.BorderWidthTop = 0.25
@@ -520,7 +520,7 @@ Public Class escrren3
             namtp = New Phrase(tcHead(hea), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             tChk = New pdf.PdfPCell(namtp)
             tChk.VerticalAlignment = Element.ALIGN_MIDDLE
-            tChk.Border = 0
+            tChk.Border = PdfPCell.NO_BORDER
             tChk.BorderWidthLeft = 0
             tChk.BorderWidthRight = 0
             tChk.BorderWidthTop = 0
@@ -531,7 +531,7 @@ Public Class escrren3
             tChk = New pdf.PdfPCell(namtp)
             tChk.VerticalAlignment = Element.ALIGN_MIDDLE
             tChk.Colspan = 3
-            tChk.Border = 0
+            tChk.Border = PdfPCell.NO_BORDER
             tChk.BorderWidthLeft = 0
             tChk.BorderWidthRight = 0
             tChk.BorderWidthTop = 0
@@ -547,7 +547,7 @@ Public Class escrren3
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
         tChk.HorizontalAlignment = Element.ALIGN_LEFT
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tRstria.AddCell(tChk)
         tcomInn.AddCell(tRstria)
 
@@ -562,13 +562,13 @@ Public Class escrren3
             If hea = 0 Or hea = 4 Then
                 namtp = New Phrase(tfp(hea), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 tChk = New pdf.PdfPCell(namtp)
-                tChk.Border = 0
+                tChk.Border = PdfPCell.NO_BORDER
                 tChk.HorizontalAlignment = Element.ALIGN_CENTER
                 tgaf.AddCell(tChk)
             Else
                 namtp = New Phrase(tfp(hea), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                 tChk = New pdf.PdfPCell(namtp)
-                tChk.Border = 0
+                tChk.Border = PdfPCell.NO_BORDER
                 tChk.BorderWidthLeft = 0.25
                 tChk.BorderWidthRight = 0.25
                 tChk.BorderWidthTop = 0.25
@@ -596,7 +596,7 @@ Public Class escrren3
                         If hea = 0 Or hea = 4 Then
                             namtp = New Phrase("", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                             tChk = New pdf.PdfPCell(namtp)
-                            tChk.Border = 0
+                            tChk.Border = PdfPCell.NO_BORDER
                             tChk.HorizontalAlignment = Element.ALIGN_CENTER
                             tgaf.AddCell(tChk)
                         Else
@@ -610,7 +610,7 @@ Public Class escrren3
                                 namtp = New Phrase(ackdt.Rows(ck)(hea - 1).ToString, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
                             End If
                             tChk = New pdf.PdfPCell(namtp)
-                            tChk.Border = 0
+                            tChk.Border = PdfPCell.NO_BORDER
                             tChk.BorderWidthLeft = 0.25
                             tChk.BorderWidthRight = 0.25
                             tChk.BorderWidthTop = 0.25
@@ -642,7 +642,7 @@ Public Class escrren3
                     If ck = 0 Or ck = 4 Then
                         namtp = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                         tChk = New pdf.PdfPCell(namtp)
-                        tChk.Border = 0
+                        tChk.Border = PdfPCell.NO_BORDER
                         tChk.HorizontalAlignment = Element.ALIGN_CENTER
                         tgaf.AddCell(tChk)
                     Else
@@ -682,7 +682,7 @@ Public Class escrren3
         comCell = New PdfPCell(navendlon)
         comCell.Colspan = 0
         comCell.PaddingTop = 10
-        comCell.Border = 0
+        comCell.Border = PdfPCell.NO_BORDER
         comCell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         comCell.SetLeading(15, 0)
         navendlon.SetLeading(25, 0)
@@ -699,14 +699,14 @@ Public Class escrren3
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
         tChk.HorizontalAlignment = Element.ALIGN_LEFT
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tChk.SetLeading(20, 0)
         tao.AddCell(tChk)
         namtp = New Phrase("For SOLRENOR          ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
         tChk.HorizontalAlignment = Element.ALIGN_RIGHT
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tChk.SetLeading(10, 0)
         tao.AddCell(tChk)
 
@@ -715,7 +715,7 @@ Public Class escrren3
             tChk.FixedHeight = 150
             tChk = New pdf.PdfPCell(namtp)
             tChk.HorizontalAlignment = Element.ALIGN_RIGHT
-            tChk.Border = 0
+            tChk.Border = PdfPCell.NO_BORDER
             tao.AddCell(tChk)
         Next
 
@@ -723,13 +723,13 @@ Public Class escrren3
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
         tChk.HorizontalAlignment = Element.ALIGN_RIGHT
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tao.AddCell(tChk)
         namtp = New Phrase("Issued by " + mdname + "       ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         tChk.FixedHeight = 150
         tChk = New pdf.PdfPCell(namtp)
         tChk.HorizontalAlignment = Element.ALIGN_RIGHT
-        tChk.Border = 0
+        tChk.Border = PdfPCell.NO_BORDER
         tChk.SetLeading(40, 0)
         tao.AddCell(tChk)
         tcomInn.AddCell(tao)
@@ -743,14 +743,14 @@ Public Class escrren3
                 tChk.FixedHeight = 150
                 tChk = New pdf.PdfPCell(namtp)
                 tChk.HorizontalAlignment = Element.ALIGN_CENTER
-                tChk.Border = 0
+                tChk.Border = PdfPCell.NO_BORDER
                 tdu.AddCell(tChk)
             Else
                 namtp = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 tChk.FixedHeight = 150
                 tChk = New pdf.PdfPCell(namtp)
                 tChk.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-                tChk.Border = 0
+                tChk.Border = PdfPCell.NO_BORDER
                 tdu.AddCell(tChk)
             End If
         Next

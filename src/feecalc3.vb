@@ -1026,14 +1026,14 @@ Public Class feecalc3
                 .TotalWidth = 10
             End With
             stable9.LockedWidth = True
-            stable9.DefaultCell.Border = 1
+            stable9.DefaultCell.Border = iTextSharp.text.Rectangle.TOP_BORDER
             stable9.DefaultCell.BorderWidth = 0.25
 
 
             Dim pathCheck As String = Replace(Replace(IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase), "file:\", ""), "file:", "") & "\includes\" & "sqre.png"
             Dim htmlaks As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(pathCheck)
             Dim cll As New iTextSharp.text.pdf.PdfPCell(htmlaks, True)
-            cll.Border = 0
+            cll.Border = iTextSharp.text.Rectangle.NO_BORDER
             cll.BorderWidth = 0
             cll.BorderWidthLeft = 0
             cll.BorderWidthRight = 0
@@ -1094,7 +1094,7 @@ Public Class feecalc3
                 Dim cell0 As New iTextSharp.text.pdf.PdfPCell(DIlandDIFJon, True)
                 cell0.Padding = 5
                 cell0.Colspan = 8
-                cell0.Border = 0
+                cell0.Border = iTextSharp.text.Rectangle.NO_BORDER
                 cell0.BorderWidth = 0
                 cell0.BorderWidthLeft = 0
                 cell0.BorderWidthRight = 0
@@ -1102,7 +1102,7 @@ Public Class feecalc3
                 cell0.BorderWidthBottom = 0
                 cell0.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
                 stable3.AddCell(cell0)
-                stable1.DefaultCell.Border = 0
+                stable1.DefaultCell.Border = iTextSharp.text.Rectangle.NO_BORDER
                 stable1.DefaultCell.BorderWidth = 0
                 ' The details table and the photo go into stable1 here and in the fallback
                 ' branch; when the fallback photo fails, the details go in without a photo.
@@ -1134,7 +1134,7 @@ Public Class feecalc3
                     Dim cell0 As New iTextSharp.text.pdf.PdfPCell(DIlandDIFJon, True)
                     cell0.Padding = 5
                     cell0.Colspan = 8
-                    cell0.Border = 0
+                    cell0.Border = iTextSharp.text.Rectangle.NO_BORDER
                     cell0.BorderWidth = 0
                     cell0.BorderWidthLeft = 0
                     cell0.BorderWidthRight = 0
@@ -1142,7 +1142,7 @@ Public Class feecalc3
                     cell0.BorderWidthBottom = 0
                     cell0.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
                     stable3.AddCell(cell0)
-                    stable1.DefaultCell.Border = 0
+                    stable1.DefaultCell.Border = iTextSharp.text.Rectangle.NO_BORDER
                     stable1.DefaultCell.BorderWidth = 0
                     stable1.AddCell(stable)
                     stable1.AddCell(stable3)
@@ -1153,7 +1153,7 @@ Public Class feecalc3
                 End Try
 
             Catch ex As Exception
-                stable1.DefaultCell.Border = 0
+                stable1.DefaultCell.Border = iTextSharp.text.Rectangle.NO_BORDER
                 stable1.DefaultCell.BorderWidth = 0
                 stable1.AddCell(stable)
                 stable1.AddCell(stable3)
@@ -1187,7 +1187,7 @@ Public Class feecalc3
         For i = 0 To Tat.Length - 1 Step 1
             phrase = New iTextSharp.text.Phrase(Tat(i), iTextSharp.text.FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             Cell = New iTextSharp.text.pdf.PdfPCell(phrase)
-            Cell.Border = 1
+            Cell.Border = iTextSharp.text.Rectangle.TOP_BORDER
             Cell.BorderWidth = 0.25
             Cell.BorderWidthBottom = 0.25
             Cell.BorderWidthRight = 0.25
@@ -1226,7 +1226,7 @@ Public Class feecalc3
                     Else
                         Cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
                     End If
-                    Cell.Border = 1
+                    Cell.Border = iTextSharp.text.Rectangle.TOP_BORDER
                     Cell.BorderWidth = 0.25
 
                     If j = rst3.Rows.Count - 1 Then
@@ -1267,7 +1267,7 @@ Public Class feecalc3
                 phrase = New iTextSharp.text.Phrase(dtx.Rows(dtx.Rows.Count - 1)(2).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                 Cell = New iTextSharp.text.pdf.PdfPCell(phrase)
                 Cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-                Cell.Border = 1
+                Cell.Border = iTextSharp.text.Rectangle.TOP_BORDER
                 Cell.BorderWidth = 0.25
                 Cell.BorderWidthBottom = 0.25
                 Cell.BorderWidthRight = 0.25
@@ -1285,7 +1285,7 @@ Public Class feecalc3
                     phrase = New iTextSharp.text.Phrase(Tat11(i).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
                     Cell = New iTextSharp.text.pdf.PdfPCell(phrase)
                     Cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-                    Cell.Border = 1
+                    Cell.Border = iTextSharp.text.Rectangle.TOP_BORDER
                     Cell.BorderWidth = 0.25
                     Cell.BorderWidthBottom = 0.25
                     Cell.BorderWidthRight = 0.25
@@ -1304,7 +1304,7 @@ Public Class feecalc3
                         phrase = New iTextSharp.text.Phrase(dtx.Rows(j)(i).ToString, iTextSharp.text.FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                         Cell = New iTextSharp.text.pdf.PdfPCell(phrase)
                         Cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-                        Cell.Border = 1
+                        Cell.Border = iTextSharp.text.Rectangle.TOP_BORDER
                         Cell.BorderWidth = 0.25
                         Cell.BorderWidthBottom = 0.25
                         Cell.BorderWidthRight = 0.25
@@ -1355,7 +1355,7 @@ Public Class feecalc3
                 phrase = New iTextSharp.text.Phrase(Tat1(i), iTextSharp.text.FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
             End If
             Cell = New iTextSharp.text.pdf.PdfPCell(phrase)
-            Cell.Border = 0
+            Cell.Border = iTextSharp.text.Rectangle.NO_BORDER
             Cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
             ptable1.AddCell(Cell)
         Next
@@ -1495,7 +1495,7 @@ Public Class feecalc3
         Dim pTable As New iTextSharp.text.pdf.PdfPTable(1)
         pTable.WidthPercentage = 100
         pTable.DefaultCell.BorderWidth = 0
-        pTable.DefaultCell.Border = 0
+        pTable.DefaultCell.Border = iTextSharp.text.Rectangle.NO_BORDER
         Dim phrase As New iTextSharp.text.Phrase
         Dim phrase1 As New iTextSharp.text.Phrase
         Dim Cell7 As New iTextSharp.text.pdf.PdfPCell(phrase1)
@@ -1510,7 +1510,7 @@ Public Class feecalc3
         For i = 0 To Tatxxx.Length - 1 Step 1
             phrase1 = New iTextSharp.text.Phrase(Tatxxx(i), iTextSharp.text.FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-            Cell7.Border = 0
+            Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
             Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
             ptable23.AddCell(Cell7)
 
@@ -1518,7 +1518,7 @@ Public Class feecalc3
             phrase = New iTextSharp.text.Phrase(Tatxxx1(i), iTextSharp.text.FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             Cell1f = New iTextSharp.text.pdf.PdfPCell(phrase)
             Cell1f.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-            Cell1f.Border = 0
+            Cell1f.Border = iTextSharp.text.Rectangle.NO_BORDER
             ptable23.AddCell(Cell1f)
 
         Next
@@ -1548,7 +1548,7 @@ Public Class feecalc3
         For i = 0 To Tatx.Length - 1 Step 1
             phrase = New iTextSharp.text.Phrase(Tatx(i), iTextSharp.text.FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             Cell1f = New iTextSharp.text.pdf.PdfPCell(phrase)
-            Cell1f.Border = 0
+            Cell1f.Border = iTextSharp.text.Rectangle.NO_BORDER
             Cell1f.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
             itablem.AddCell(Cell1f)
             If i = 4 Then
@@ -1558,7 +1558,7 @@ Public Class feecalc3
             End If
             Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
             Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-            Cell7.Border = 0
+            Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
 
             itablem.AddCell(Cell7)
         Next
@@ -1636,7 +1636,7 @@ Public Class feecalc3
         For x = 0 To Tat7.Length - 1 Step 1
             phrase = New iTextSharp.text.Phrase(Tat7(x), iTextSharp.text.FontFactory.GetFont("calibri", ln, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             Cell1f = New iTextSharp.text.pdf.PdfPCell(phrase)
-            Cell1f.Border = 1
+            Cell1f.Border = iTextSharp.text.Rectangle.TOP_BORDER
             Cell1f.BorderWidthLeft = 0.5
             Cell1f.BorderWidthRight = 0.5
             Cell1f.BorderWidthTop = 0.5
@@ -1651,7 +1651,7 @@ Public Class feecalc3
                 phrase1 = New iTextSharp.text.Phrase(slist7(k), iTextSharp.text.FontFactory.GetFont("calibri", ln + 1, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
                 Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-                Cell7.Border = 1
+                Cell7.Border = iTextSharp.text.Rectangle.TOP_BORDER
                 Cell7.BorderWidthLeft = 0.5
                 Cell7.BorderWidthRight = 0.5
                 Cell7.BorderWidthTop = 0.5
@@ -1668,19 +1668,19 @@ Public Class feecalc3
         phrase1 = New iTextSharp.text.Phrase("* Please transfer the amount exactly as printed here, only in the account number provided. Never split or merge the amount.", iTextSharp.text.FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         itable9.AddCell(Cell7)
         phrase1 = New iTextSharp.text.Phrase("The alphabet in the IFSC code after UTIB is number zero and not the English alphabet - O.", iTextSharp.text.FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         itable9.AddCell(Cell7)
 
 
         phrase1 = New iTextSharp.text.Phrase("Please transfer / deposit the fee only if you agree to the following terms and conditions.", iTextSharp.text.FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         itable9.AddCell(Cell7)
         pTable.AddCell(itable9)
 
@@ -1697,7 +1697,7 @@ Public Class feecalc3
         Do
             phrase1 = New iTextSharp.text.Phrase("", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-            Cell7.Border = 0
+            Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
             Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
             itable10.AddCell(Cell7)
             k2 = k2 + 1
@@ -1705,19 +1705,19 @@ Public Class feecalc3
 
         phrase1 = New iTextSharp.text.Phrase("Date", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
         itable10.AddCell(Cell7)
 
         phrase1 = New iTextSharp.text.Phrase("Place", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
         itable10.AddCell(Cell7)
 
         phrase1 = New iTextSharp.text.Phrase("Signature of the Applicant", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_RIGHT
         itable10.AddCell(Cell7)
 
@@ -1730,7 +1730,7 @@ Public Class feecalc3
         phrase1 = New iTextSharp.text.Phrase("* You can either transfer this amount from your own internet banking or you can request the bank where you have an A/c to execute this NEFT.", iTextSharp.text.FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         itable11.AddCell(Cell7)
         pTable.AddCell(itable11)
 
@@ -1741,7 +1741,7 @@ Public Class feecalc3
         phrase1 = New iTextSharp.text.Phrase("Please do not accept this sheet if it is not signed  and sealed by the SOLRENOR office.", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         itable15.AddCell(Cell7)
 
         Dim k1 As Integer = 0
@@ -1751,7 +1751,7 @@ Public Class feecalc3
             phrase1 = New iTextSharp.text.Phrase("", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
             Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-            Cell7.Border = 0
+            Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
             itable15.AddCell(Cell7)
             k1 = k1 + 1
         Loop Until k1 > 6
@@ -1760,19 +1760,19 @@ Public Class feecalc3
         phrase1 = New iTextSharp.text.Phrase("Sheet prepared by", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         itable15.AddCell(Cell7)
 
         phrase1 = New iTextSharp.text.Phrase("         Name of the Officer", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         itable15.AddCell(Cell7)
 
         phrase1 = New iTextSharp.text.Phrase("         Designation", iTextSharp.text.FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
         Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
         Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-        Cell7.Border = 0
+        Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
         itable15.AddCell(Cell7)
         pTable.AddCell(itable15)
 
@@ -1877,13 +1877,13 @@ Public Class feecalc3
         For i = 0 To Headings.Length - 1 Step 1
             phrase1 = New iTextSharp.text.Phrase(Headings(i), iTextSharp.text.FontFactory.GetFont("calibri", fontsize, iTextSharp.text.Font.BOLD + iTextSharp.text.Font.ITALIC + iTextSharp.text.Font.UNDERLINE, iTextSharp.text.Color.BLACK))
             Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-            Cell7.Border = 0
+            Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
             Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
             nestedTable.AddCell(Cell7)
             phrase = New iTextSharp.text.Phrase(fields(i), iTextSharp.text.FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             cell = New iTextSharp.text.pdf.PdfPCell(phrase)
             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
-            cell.Border = 0
+            cell.Border = iTextSharp.text.Rectangle.NO_BORDER
             nestedTable.AddCell(cell)
         Next
 
@@ -1921,14 +1921,14 @@ Public Class feecalc3
         For i = 0 To Headings.Length - 1 Step 1
             phrase1 = New iTextSharp.text.Phrase(Headings(i), iTextSharp.text.FontFactory.GetFont("calibri", fontsize - 1, iTextSharp.text.Font.ITALIC, iTextSharp.text.Color.BLACK))
             Cell7 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-            Cell7.Border = 0
+            Cell7.Border = iTextSharp.text.Rectangle.NO_BORDER
             Cell7.HorizontalAlignment = iTextSharp.text.Element.ALIGN_RIGHT
             nestedTable.AddCell(Cell7)
             phrase = New iTextSharp.text.Phrase(fields(i), iTextSharp.text.FontFactory.GetFont("calibri", fontsize, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             cell = New iTextSharp.text.pdf.PdfPCell(phrase)
             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_LEFT
             cell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
-            cell.Border = 0
+            cell.Border = iTextSharp.text.Rectangle.NO_BORDER
             nestedTable.AddCell(cell)
         Next
 

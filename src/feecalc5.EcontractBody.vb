@@ -39,7 +39,7 @@ Partial Public Class feecalc5
         Dim widths4() As Single = {540}
         text1.SetTotalWidth(widths4)
         text1.LockedWidth = True
-        text1.DefaultCell.Border = 0
+        text1.DefaultCell.Border = PdfPCell.NO_BORDER
         text1.DefaultCell.BorderWidth = 0
 
         phrase1 = New Phrase("ENROLMENT  CONTRACT ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
@@ -52,7 +52,7 @@ Partial Public Class feecalc5
         ' sp1 copies cell1 as it stands here, so changes made to cell1 after this line do not
         ' reach the table.
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.Colspan = 3
         ' Alignment codes follow iText's Element values: 0 left, 1 centre, 2 right, 3 justified.
         sp1.HorizontalAlignment = Element.ALIGN_CENTER
@@ -66,7 +66,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.Colspan = 3
         sp1.HorizontalAlignment = Element.ALIGN_CENTER
         text1.AddCell(sp1)
@@ -144,7 +144,7 @@ Partial Public Class feecalc5
             cell1.BorderWidthTop = 0
             cell1.BorderWidthBottom = 0
             sp1 = New PdfPCell(cell1)
-            cell1.Border = 0
+            cell1.Border = PdfPCell.NO_BORDER
             ' A multiplied leading of 2 sets the line spacing to twice the font size, giving this
             ' paragraph double spacing.
             sp1.SetLeading(0.0, 2)
@@ -161,7 +161,7 @@ Partial Public Class feecalc5
             cell1.BorderWidthTop = 0
             cell1.BorderWidthBottom = 0
             sp1 = New PdfPCell(cell1)
-            cell1.Border = 0
+            cell1.Border = PdfPCell.NO_BORDER
             sp1.SetLeading(0.0, 2)
             sp1.Colspan = 3
             sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -176,7 +176,7 @@ Partial Public Class feecalc5
             cell1.BorderWidthTop = 0
             cell1.BorderWidthBottom = 0
             sp1 = New PdfPCell(cell1)
-            cell1.Border = 0
+            cell1.Border = PdfPCell.NO_BORDER
             sp1.Colspan = 3
             sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
             text1.AddCell(sp1)
@@ -197,7 +197,7 @@ Partial Public Class feecalc5
         celltext2 = New PdfPTable(widths)
         celltext2.TotalWidth = 530
         celltext2.LockedWidth = True
-        celltext2.DefaultCell.Border = 0
+        celltext2.DefaultCell.Border = PdfPCell.NO_BORDER
         celltext2.DefaultCell.BorderWidth = 0
         celltext2.WidthPercentage = 100
         ' In every block sparr is sized to match sparr1, and labels and values are paired by
@@ -210,7 +210,7 @@ Partial Public Class feecalc5
         sp1 = New PdfPCell(phrase1)
         sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         ' Border 1 is iText's top border only, so each row is separated by a single rule above it.
-        sp1.Border = 1
+        sp1.Border = PdfPCell.TOP_BORDER
         sp1.PaddingBottom = 5
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -221,7 +221,7 @@ Partial Public Class feecalc5
 
         celltext21 = New PdfPCell(phrase1)
         celltext21.HorizontalAlignment = Element.ALIGN_CENTER
-        celltext21.Border = 1
+        celltext21.Border = PdfPCell.TOP_BORDER
         celltext21.PaddingBottom = 5
         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -242,7 +242,7 @@ Partial Public Class feecalc5
 
         sp1 = New PdfPCell(phrase1)
         sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        sp1.Border = 1
+        sp1.Border = PdfPCell.TOP_BORDER
         sp1.PaddingBottom = 5
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -253,7 +253,7 @@ Partial Public Class feecalc5
 
         celltext21 = New PdfPCell(phrase1)
         celltext21.HorizontalAlignment = Element.ALIGN_CENTER
-        celltext21.Border = 1
+        celltext21.Border = PdfPCell.TOP_BORDER
         celltext21.PaddingBottom = 5
         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -278,7 +278,7 @@ Partial Public Class feecalc5
             ' third, giving exactly three cells per row.
             sp1 = New PdfPCell(phrase1)
             sp1.HorizontalAlignment = Element.ALIGN_RIGHT
-            sp1.Border = 1
+            sp1.Border = PdfPCell.TOP_BORDER
             sp1.PaddingBottom = 5
             sp1.Colspan = 2
             sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -289,7 +289,7 @@ Partial Public Class feecalc5
 
             celltext21 = New PdfPCell(phrase1)
             celltext21.HorizontalAlignment = Element.ALIGN_CENTER
-            celltext21.Border = 1
+            celltext21.Border = PdfPCell.TOP_BORDER
             celltext21.PaddingBottom = 5
             celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
@@ -310,7 +310,7 @@ Partial Public Class feecalc5
 
         sp1 = New PdfPCell(phrase1)
         sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        sp1.Border = 1
+        sp1.Border = PdfPCell.TOP_BORDER
         sp1.PaddingBottom = 5
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -321,7 +321,7 @@ Partial Public Class feecalc5
 
         celltext21 = New PdfPCell(phrase1)
         celltext21.HorizontalAlignment = Element.ALIGN_CENTER
-        celltext21.Border = 1
+        celltext21.Border = PdfPCell.TOP_BORDER
         celltext21.PaddingBottom = 5
         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -362,7 +362,7 @@ Partial Public Class feecalc5
 
             sp1 = New PdfPCell(phrase1)
             sp1.HorizontalAlignment = Element.ALIGN_RIGHT
-            sp1.Border = 1
+            sp1.Border = PdfPCell.TOP_BORDER
             sp1.PaddingBottom = 5
             sp1.Colspan = 2
             sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -373,7 +373,7 @@ Partial Public Class feecalc5
 
             celltext21 = New PdfPCell(phrase1)
             celltext21.HorizontalAlignment = Element.ALIGN_CENTER
-            celltext21.Border = 1
+            celltext21.Border = PdfPCell.TOP_BORDER
             celltext21.PaddingBottom = 5
             celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
@@ -392,7 +392,7 @@ Partial Public Class feecalc5
 
         sp1 = New PdfPCell(phrase1)
         sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        sp1.Border = 1
+        sp1.Border = PdfPCell.TOP_BORDER
         sp1.PaddingBottom = 5
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
         sp1.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -403,7 +403,7 @@ Partial Public Class feecalc5
 
         celltext21 = New PdfPCell(phrase1)
         celltext21.HorizontalAlignment = Element.ALIGN_CENTER
-        celltext21.Border = 1
+        celltext21.Border = PdfPCell.TOP_BORDER
         celltext21.PaddingBottom = 5
         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
         celltext21.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.PapayaWhip)
@@ -460,7 +460,7 @@ Partial Public Class feecalc5
 
             sp1 = New PdfPCell(phrase1)
             sp1.HorizontalAlignment = Element.ALIGN_RIGHT
-            sp1.Border = 1
+            sp1.Border = PdfPCell.TOP_BORDER
             sp1.PaddingBottom = 5
             sp1.Colspan = 2
             ' Setting a bottom width adds a 0.5-point rule under each row of this last block, so
@@ -475,7 +475,7 @@ Partial Public Class feecalc5
 
             celltext21 = New PdfPCell(phrase1)
             celltext21.HorizontalAlignment = Element.ALIGN_CENTER
-            celltext21.Border = 1
+            celltext21.Border = PdfPCell.TOP_BORDER
             celltext21.PaddingBottom = 5
             celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
             celltext31 = New PdfPCell(celltext21)
@@ -500,7 +500,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.SetLeading(0.0, 2)
         sp1.Colspan = 3
         sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -516,7 +516,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.Colspan = 3
         sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
         text1.AddCell(sp1)
@@ -534,7 +534,7 @@ Partial Public Class feecalc5
             Dim widths6() As Single = {540}
             text1.SetTotalWidth(widths6)
             text1.LockedWidth = True
-            text1.DefaultCell.Border = 0
+            text1.DefaultCell.Border = PdfPCell.NO_BORDER
             text1.DefaultCell.BorderWidth = 0
 
             ' A one-space row gives top spacing on the new page.
@@ -547,7 +547,7 @@ Partial Public Class feecalc5
             cell1.BorderWidthTop = 0
             cell1.BorderWidthBottom = 0
             sp1 = New PdfPCell(cell1)
-            cell1.Border = 0
+            cell1.Border = PdfPCell.NO_BORDER
             sp1.Colspan = 3
             sp1.HorizontalAlignment = Element.ALIGN_CENTER
             text1.AddCell(sp1)
@@ -567,7 +567,7 @@ Partial Public Class feecalc5
         celltext2 = New PdfPTable(widths)
         celltext2.TotalWidth = 530
         celltext2.LockedWidth = True
-        celltext2.DefaultCell.Border = 0
+        celltext2.DefaultCell.Border = PdfPCell.NO_BORDER
         celltext2.DefaultCell.BorderWidth = 0
         celltext2.WidthPercentage = 100
         sparr1 = {"Fee Head", "Actual Amount", "Waiver / Schol", "Fee Payable", "Service Tax", "Amount to Pay"}
@@ -599,7 +599,7 @@ Partial Public Class feecalc5
                     sp1.HorizontalAlignment = Element.ALIGN_RIGHT
                 End If
 
-                sp1.Border = 1
+                sp1.Border = PdfPCell.TOP_BORDER
                 sp1.PaddingBottom = 5
                 sp1.BorderWidthBottom = 0.5
                 sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -623,7 +623,7 @@ Partial Public Class feecalc5
                         Dim widthsn() As Single = {540}
                         text1.SetTotalWidth(widthsn)
                         text1.LockedWidth = True
-                        text1.DefaultCell.Border = 0
+                        text1.DefaultCell.Border = PdfPCell.NO_BORDER
                         text1.DefaultCell.BorderWidth = 0
 
                         phrase1 = New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -635,7 +635,7 @@ Partial Public Class feecalc5
                         cell1.BorderWidthTop = 0
                         cell1.BorderWidthBottom = 0
                         sp1 = New PdfPCell(cell1)
-                        cell1.Border = 0
+                        cell1.Border = PdfPCell.NO_BORDER
                         sp1.Colspan = 3
                         sp1.HorizontalAlignment = Element.ALIGN_CENTER
                         text1.AddCell(sp1)
@@ -673,7 +673,7 @@ Partial Public Class feecalc5
 
                         sp1 = New PdfPCell(phrase1)
                         sp1.HorizontalAlignment = Element.ALIGN_RIGHT
-                        sp1.Border = 0
+                        sp1.Border = PdfPCell.NO_BORDER
                         sp1.PaddingBottom = 5
                         sp1.Colspan = 2
                         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -693,7 +693,7 @@ Partial Public Class feecalc5
 
                         celltext21 = New PdfPCell(phrase1)
                         celltext21.HorizontalAlignment = Element.ALIGN_RIGHT
-                        celltext21.Border = 0
+                        celltext21.Border = PdfPCell.NO_BORDER
                         celltext21.PaddingBottom = 5
                         celltext21.Colspan = 1
                         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -703,7 +703,7 @@ Partial Public Class feecalc5
 
                         celltext21 = New PdfPCell(phrase1)
                         celltext21.HorizontalAlignment = Element.ALIGN_RIGHT
-                        celltext21.Border = 0
+                        celltext21.Border = PdfPCell.NO_BORDER
                         celltext21.PaddingBottom = 5
                         celltext21.Colspan = 3
                         celltext21.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -724,7 +724,7 @@ Partial Public Class feecalc5
                     celltext3 = New PdfPTable(widths)
                     celltext3.TotalWidth = 530
                     celltext3.LockedWidth = True
-                    celltext3.DefaultCell.Border = 0
+                    celltext3.DefaultCell.Border = PdfPCell.NO_BORDER
                     celltext3.DefaultCell.BorderWidth = 0
                     celltext3.WidthPercentage = 100
 
@@ -738,7 +738,7 @@ Partial Public Class feecalc5
                     sp1.PaddingBottom = 5
                     sp1 = New PdfPCell(sp1)
                     sp1.HorizontalAlignment = Element.ALIGN_LEFT
-                    sp1.Border = 1
+                    sp1.Border = PdfPCell.TOP_BORDER
                     sp1.BorderWidthBottom = 0.5
                     sp1.BorderWidthTop = 0
                     sp1.Colspan = 1
@@ -751,7 +751,7 @@ Partial Public Class feecalc5
                     sp1.PaddingBottom = 5
                     sp1 = New PdfPCell(sp1)
                     sp1.HorizontalAlignment = Element.ALIGN_LEFT
-                    sp1.Border = 1
+                    sp1.Border = PdfPCell.TOP_BORDER
                     sp1.BorderWidthBottom = 0.5
                     sp1.BorderWidthTop = 0
                     sp1.Colspan = 3
@@ -764,7 +764,7 @@ Partial Public Class feecalc5
                     sp1.PaddingBottom = 5
                     sp1 = New PdfPCell(sp1)
                     sp1.HorizontalAlignment = Element.ALIGN_RIGHT
-                    sp1.Border = 1
+                    sp1.Border = PdfPCell.TOP_BORDER
                     sp1.BorderWidthBottom = 0.5
                     sp1.BorderWidthTop = 0
                     sp1.Colspan = 2
@@ -778,14 +778,14 @@ Partial Public Class feecalc5
 
 
                         cell2 = New PdfPCell(phrase1)
-                        cell2.Border = 0
+                        cell2.Border = PdfPCell.NO_BORDER
 
                         cell2.BorderWidthBottom = 0
                         cell2.BorderWidthTop = 0
                         sp1 = New PdfPCell(cell2)
 
                         sp1.HorizontalAlignment = Element.ALIGN_LEFT
-                        sp1.Border = 0
+                        sp1.Border = PdfPCell.NO_BORDER
                         sp1.BorderWidthBottom = 0
                         sp1.BorderWidthTop = 0
                         sp1.Colspan = 6
@@ -801,7 +801,7 @@ Partial Public Class feecalc5
 
 
                         cell2 = New PdfPCell(phrase1)
-                        cell2.Border = 0
+                        cell2.Border = PdfPCell.NO_BORDER
                         sp1 = New PdfPCell(cell2)
                         If j = 0 Then
                             sp1.HorizontalAlignment = Element.ALIGN_LEFT
@@ -826,7 +826,7 @@ Partial Public Class feecalc5
 
 
         cell2 = New PdfPCell(phrase1)
-        cell2.Border = 1
+        cell2.Border = PdfPCell.TOP_BORDER
 
         sp1 = New PdfPCell(cell2)
 
@@ -844,7 +844,7 @@ Partial Public Class feecalc5
         Dim widths2() As Single = {540}
         text1.SetTotalWidth(widths2)
         text1.LockedWidth = True
-        text1.DefaultCell.Border = 0
+        text1.DefaultCell.Border = PdfPCell.NO_BORDER
         text1.DefaultCell.BorderWidth = 0
 
         phrase1 = New Phrase(" ", FontFactory.GetFont("calibri", 11, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -856,7 +856,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthBottom = 0
 
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.Colspan = 3
         sp1.HorizontalAlignment = Element.ALIGN_CENTER
         text1.AddCell(sp1)
@@ -873,7 +873,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.SetLeading(0.0, 2)
         sp1.Colspan = 3
         sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -887,7 +887,7 @@ Partial Public Class feecalc5
 
         text1.TotalWidth = 530
         text1.LockedWidth = True
-        text1.DefaultCell.Border = 0
+        text1.DefaultCell.Border = PdfPCell.NO_BORDER
         text1.DefaultCell.BorderWidth = 0
         text1.WidthPercentage = 100
 
@@ -911,13 +911,13 @@ Partial Public Class feecalc5
             celltext2 = New PdfPTable(1)
             celltext2.TotalWidth = 8
             celltext2.LockedWidth = True
-            celltext2.DefaultCell.Border = 1
+            celltext2.DefaultCell.Border = PdfPCell.TOP_BORDER
             celltext2.DefaultCell.BorderWidth = 0.25
 
             phrase1 = New Phrase(sparr2(i), FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
 
             cell1 = New PdfPCell(phrase1)
-            cell1.Border = 0
+            cell1.Border = PdfPCell.NO_BORDER
             cell1.BorderWidth = 0
             cell1.BorderWidthLeft = 0
             cell1.BorderWidthRight = 0
@@ -928,7 +928,7 @@ Partial Public Class feecalc5
             phrase1 = New Phrase(sparr(i), FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
 
             cell1 = New PdfPCell(phrase1)
-            cell1.Border = 0
+            cell1.Border = PdfPCell.NO_BORDER
             cell1.BorderWidth = 0
             cell1.BorderWidthLeft = 0
             cell1.BorderWidthRight = 0
@@ -977,7 +977,7 @@ Partial Public Class feecalc5
                 phrase1 = New Phrase("h", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
 
                 cell = New PdfPCell(phrase1)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthLeft = 0
                 cell.BorderWidthRight = 0
@@ -989,7 +989,7 @@ Partial Public Class feecalc5
                 phrase1 = New Phrase(paragraph1, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
 
                 cell = New PdfPCell(phrase1)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthLeft = 0
                 cell.BorderWidthRight = 0
@@ -1029,7 +1029,7 @@ Partial Public Class feecalc5
                 phrase1 = New Phrase("h", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
 
                 cell = New PdfPCell(phrase1)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthLeft = 0
                 cell.BorderWidthRight = 0
@@ -1041,7 +1041,7 @@ Partial Public Class feecalc5
                 phrase1 = New Phrase(paragraph1, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
 
                 cell = New PdfPCell(phrase1)
-                cell.Border = 0
+                cell.Border = PdfPCell.NO_BORDER
                 cell.BorderWidth = 0
                 cell.BorderWidthLeft = 0
                 cell.BorderWidthRight = 0
@@ -1066,7 +1066,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.SetLeading(0.0, 2)
         sp1.Colspan = 3
         sp1.HorizontalAlignment = Element.ALIGN_JUSTIFIED
@@ -1078,14 +1078,14 @@ Partial Public Class feecalc5
 
         text1.TotalWidth = 530
         text1.LockedWidth = True
-        text1.DefaultCell.Border = 0
+        text1.DefaultCell.Border = PdfPCell.NO_BORDER
         text1.DefaultCell.BorderWidth = 0
         text1.WidthPercentage = 100
 
         phrase1 = New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
 
         cell1 = New PdfPCell(phrase1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         cell1.BorderWidth = 0
         cell1.BorderWidthLeft = 0
         cell1.BorderWidthRight = 0
@@ -1098,7 +1098,7 @@ Partial Public Class feecalc5
         phrase1 = New Phrase(paragraph1, FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
 
         cell1 = New PdfPCell(phrase1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         cell1.BorderWidth = 0
         cell1.BorderWidthLeft = 0
         cell1.BorderWidthRight = 0
@@ -1119,7 +1119,7 @@ Partial Public Class feecalc5
 
         text1.TotalWidth = 530
         text1.LockedWidth = True
-        text1.DefaultCell.Border = 0
+        text1.DefaultCell.Border = PdfPCell.NO_BORDER
         text1.DefaultCell.BorderWidth = 0
         text1.WidthPercentage = 100
 
@@ -1135,7 +1135,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.HorizontalAlignment = Element.ALIGN_LEFT
         ' A fixed leading of 10 points with no multiplier.
         sp1.SetLeading(10.0, 0.0)
@@ -1151,7 +1151,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 1
         cell1.BorderWidthBottom = 1
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 1
+        cell1.Border = PdfPCell.TOP_BORDER
         sp1.HorizontalAlignment = Element.ALIGN_CENTER
         ' At least 160 points tall, to leave room for a pasted photograph.
         sp1.MinimumHeight = 160
@@ -1169,7 +1169,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.HorizontalAlignment = Element.ALIGN_LEFT
         sp1.SetLeading(10.0, 0.0)
         text1.AddCell(sp1)
@@ -1184,7 +1184,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 1
         cell1.BorderWidthBottom = 1
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 1
+        cell1.Border = PdfPCell.TOP_BORDER
         sp1.HorizontalAlignment = Element.ALIGN_CENTER
         sp1.MinimumHeight = 160
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1210,7 +1210,7 @@ Partial Public Class feecalc5
 
         text1.TotalWidth = 530
         text1.LockedWidth = True
-        text1.DefaultCell.Border = 0
+        text1.DefaultCell.Border = PdfPCell.NO_BORDER
         text1.DefaultCell.BorderWidth = 0
         text1.WidthPercentage = 100
 
@@ -1226,7 +1226,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.HorizontalAlignment = Element.ALIGN_CENTER
         sp1.MinimumHeight = 100
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1243,7 +1243,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.HorizontalAlignment = Element.ALIGN_LEFT
         text1.AddCell(sp1)
 
@@ -1257,7 +1257,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.HorizontalAlignment = Element.ALIGN_CENTER
         sp1.MinimumHeight = 100
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE
@@ -1273,7 +1273,7 @@ Partial Public Class feecalc5
 
         text1.TotalWidth = 530
         text1.LockedWidth = True
-        text1.DefaultCell.Border = 0
+        text1.DefaultCell.Border = PdfPCell.NO_BORDER
         text1.DefaultCell.BorderWidth = 0
         text1.WidthPercentage = 100
 
@@ -1289,7 +1289,7 @@ Partial Public Class feecalc5
         cell1.BorderWidthTop = 0
         cell1.BorderWidthBottom = 0
         sp1 = New PdfPCell(cell1)
-        cell1.Border = 0
+        cell1.Border = PdfPCell.NO_BORDER
         sp1.MinimumHeight = 100
         sp1.HorizontalAlignment = Element.ALIGN_LEFT
         sp1.VerticalAlignment = Element.ALIGN_MIDDLE

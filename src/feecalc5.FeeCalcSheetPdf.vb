@@ -52,7 +52,7 @@ Partial Public Class feecalc5
         ' heading.
         studtab.SetTotalWidth(New Single() {495.0!})
         studtab.LockedWidth = True
-        studtab.DefaultCell.Border = 0
+        studtab.DefaultCell.Border = PdfPCell.NO_BORDER
         studtab.DefaultCell.BorderWidth = 0.0F
         ph = New Phrase("FEE CALCULATION SHEET", FontFactory.GetFont("calibri", 12, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ph)
@@ -62,7 +62,7 @@ Partial Public Class feecalc5
         cell.BorderWidthTop = 0.0F
         cell.BorderWidthBottom = 0.0F
         pCell = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         pCell.Colspan = 4
         pCell.HorizontalAlignment = Element.ALIGN_CENTER
         studtab.AddCell(pCell)
@@ -76,14 +76,14 @@ Partial Public Class feecalc5
         cell.BorderWidthTop = 0.0F
         cell.BorderWidthBottom = 0.0F
         pCell = New PdfPCell(cell)
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         pCell.Colspan = 4
         pCell.HorizontalAlignment = Element.ALIGN_LEFT
         studtab.AddCell(pCell)
         ph = New Phrase("Student & Program Details", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(ph)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingBottom = 5.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.LightGray)
@@ -96,7 +96,7 @@ Partial Public Class feecalc5
         tit = New PdfPTable(New Single() {10.0!, 95.0!, 280.0!})
         tit.TotalWidth = 385.0!
         tit.LockedWidth = True
-        tit.DefaultCell.Border = 0
+        tit.DefaultCell.Border = PdfPCell.NO_BORDER
         tit.DefaultCell.BorderWidth = 0.0F
         ys = 0
         pTitle = {"Name of the student", "Registration number", "Studycentre details", "Program details", "Feeplan details", "Scholarship details", "Prepared by", "Prepared on"}
@@ -176,14 +176,14 @@ Partial Public Class feecalc5
             cka = New PdfPTable(1)
             cka.TotalWidth = 10.0!
             cka.LockedWidth = True
-            cka.DefaultCell.Border = 1
+            cka.DefaultCell.Border = PdfPCell.TOP_BORDER
             cka.DefaultCell.BorderWidth = 0.25F
             ' The tick box image is read from includes\sqre.png beside the running assembly.
             ' CodeBase is a file: URI, so its prefix is stripped to get a plain directory path.
             imgFilePathCheck = Replace(Replace(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase), "file:\", ""), "file:", "") & "\includes\sqre.png"
             ckp = iTextSharp.text.Image.GetInstance(imgFilePathCheck)
             cell78 = New PdfPCell(ckp, True)
-            cell78.Border = 0
+            cell78.Border = PdfPCell.NO_BORDER
             cell78.BorderWidth = 0.0
             cell78.BorderWidthLeft = 0.0
             cell78.BorderWidthRight = 0.0
@@ -194,7 +194,7 @@ Partial Public Class feecalc5
             tit.AddCell(cka)
             ph = New Phrase(pTitle(x), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             cell = New PdfPCell(ph)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0.0F
             cell.BorderWidthLeft = 0.0F
             cell.BorderWidthRight = 0.0F
@@ -203,7 +203,7 @@ Partial Public Class feecalc5
             tit.AddCell(cell)
             ph = New Phrase(studdet(x), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLUE))
             cell = New PdfPCell(ph)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0.0F
             cell.BorderWidthLeft = 0.0F
             cell.BorderWidthRight = 0.0F
@@ -247,7 +247,7 @@ Partial Public Class feecalc5
                         Dim Phr_photo As New PdfPCell(oClass, True)
                         Phr_photo.Padding = 5.0
                         Phr_photo.Colspan = 8
-                        Phr_photo.Border = 0
+                        Phr_photo.Border = PdfPCell.NO_BORDER
                         Phr_photo.BorderWidth = 0.0F
                         Phr_photo.BorderWidthLeft = 0.0F
                         Phr_photo.BorderWidthRight = 0.0F
@@ -256,7 +256,7 @@ Partial Public Class feecalc5
                         Phr_photo.HorizontalAlignment = Element.ALIGN_CENTER
                         titletab.AddCell(Phr_photo)
                     End If
-                    gff.DefaultCell.Border = 0
+                    gff.DefaultCell.Border = PdfPCell.NO_BORDER
                     gff.DefaultCell.BorderWidth = 0.0F
                     gff.AddCell(tit)
                     gff.AddCell(titletab)
@@ -284,7 +284,7 @@ Partial Public Class feecalc5
                     Dim Phr_photo As New PdfPCell(oClass1, True)
                     Phr_photo.Padding = 5.0!
                     Phr_photo.Colspan = 8
-                    Phr_photo.Border = 0
+                    Phr_photo.Border = PdfPCell.NO_BORDER
                     Phr_photo.BorderWidth = 0.0F
                     Phr_photo.BorderWidthLeft = 0.0F
                     Phr_photo.BorderWidthRight = 0.0F
@@ -292,13 +292,13 @@ Partial Public Class feecalc5
                     Phr_photo.BorderWidthBottom = 0.0F
                     Phr_photo.HorizontalAlignment = Element.ALIGN_CENTER
                     titletab.AddCell(Phr_photo)
-                    gff.DefaultCell.Border = 0
+                    gff.DefaultCell.Border = PdfPCell.NO_BORDER
                     gff.DefaultCell.BorderWidth = 0.0F
                     gff.AddCell(tit)
                     gff.AddCell(titletab)
                 End Using
             Catch ex As Exception
-                gff.DefaultCell.Border = 0
+                gff.DefaultCell.Border = PdfPCell.NO_BORDER
                 gff.DefaultCell.BorderWidth = 0.0F
                 gff.AddCell(tit)
                 gff.AddCell(titletab)
@@ -312,7 +312,7 @@ Partial Public Class feecalc5
         Dim list_instrn_tit As New Phrase("Details of instruments collected/to be collected", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(list_instrn_tit)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingBottom = 5.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New iTextSharp.text.Color(System.Drawing.Color.LightGray)
@@ -331,7 +331,7 @@ Partial Public Class feecalc5
         For j = 0 To headtab_array.Length - 1
             ph = New Phrase(headtab_array(j), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             cell = New PdfPCell(ph)
-            cell.Border = 1
+            cell.Border = PdfPCell.TOP_BORDER
             cell.BorderWidth = 0.25F
             cell.BorderWidthBottom = 0.25F
             cell.BorderWidthRight = 0.25F
@@ -371,7 +371,7 @@ Partial Public Class feecalc5
                     Else
                         cell.HorizontalAlignment = Element.ALIGN_LEFT
                     End If
-                    cell.Border = 1
+                    cell.Border = PdfPCell.TOP_BORDER
                     cell.BorderWidth = 0.25F
                     If k = data.Rows.Count - 1 Then
                         cell.BorderWidthBottom = 0.25F
@@ -410,7 +410,7 @@ Partial Public Class feecalc5
                 ph = New Phrase(partins.Rows(partins.Rows.Count - 1).Item(2).ToString(), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                 cell = New PdfPCell(ph)
                 cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-                cell.Border = 1
+                cell.Border = PdfPCell.TOP_BORDER
                 cell.BorderWidth = 0.25F
                 cell.BorderWidthBottom = 0.25F
                 cell.BorderWidthRight = 0.25F
@@ -429,7 +429,7 @@ Partial Public Class feecalc5
                     ph = New Phrase(partialtab_array(s).ToString(), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
                     cell = New PdfPCell(ph)
                     cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-                    cell.Border = 1
+                    cell.Border = PdfPCell.TOP_BORDER
                     cell.BorderWidth = 0.25F
                     cell.BorderWidthBottom = 0.25F
                     cell.BorderWidthRight = 0.25F
@@ -445,7 +445,7 @@ Partial Public Class feecalc5
                         ph = New Phrase(partins.Rows(k).Item(s).ToString(), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                         cell = New PdfPCell(ph)
                         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-                        cell.Border = 1
+                        cell.Border = PdfPCell.TOP_BORDER
                         cell.BorderWidth = 0.25F
                         cell.BorderWidthBottom = 0.25F
                         cell.BorderWidthRight = 0.25F
@@ -473,7 +473,7 @@ Partial Public Class feecalc5
         Dim nef_tit2 As New Phrase("Details for NEFT Transfer", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(nef_tit2)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingBottom = 5.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.PaddingTop = 5.0
@@ -494,7 +494,7 @@ Partial Public Class feecalc5
                 ph = New Phrase(nefts(j), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.RED))
             End If
             cell = New PdfPCell(ph)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.HorizontalAlignment = Element.ALIGN_LEFT
             rtab.AddCell(cell)
         Next
@@ -504,7 +504,7 @@ Partial Public Class feecalc5
         Dim office_use As New Phrase("For Office use only", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(office_use)
         cell.HorizontalAlignment = Element.ALIGN_JUSTIFIED
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2.0
         cell.PaddingBottom = 4.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -518,7 +518,7 @@ Partial Public Class feecalc5
         rtab = New PdfPTable(New Single() {10.0!, 15.0!, 460.0!})
         rtab.TotalWidth = 485.0!
         rtab.LockedWidth = True
-        rtab.DefaultCell.Border = 0
+        rtab.DefaultCell.Border = PdfPCell.NO_BORDER
         rtab.DefaultCell.BorderWidth = 0
         rtab.WidthPercentage = 100
         Dim ck() As String = New String() {"1", "2", "3", "4"}
@@ -535,12 +535,12 @@ Partial Public Class feecalc5
             cka = New PdfPTable(1)
             cka.TotalWidth = 10.0!
             cka.LockedWidth = True
-            cka.DefaultCell.Border = 1
+            cka.DefaultCell.Border = PdfPCell.TOP_BORDER
             cka.DefaultCell.BorderWidth = 0.25F
             imgFilePathCheck = Replace(Replace(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase), "file:\", ""), "file:", "") & "\includes\sqre.png"
             ckp = iTextSharp.text.Image.GetInstance(imgFilePathCheck)
             cell78 = New PdfPCell(ckp, True)
-            cell78.Border = 0
+            cell78.Border = PdfPCell.NO_BORDER
             cell78.BorderWidth = 0.0
             cell78.BorderWidthLeft = 0.0
             cell78.BorderWidthRight = 0.0
@@ -551,7 +551,7 @@ Partial Public Class feecalc5
             rtab.AddCell(cka)
             ph = New Phrase(ck(x), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             cell = New PdfPCell(ph)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0.0F
             cell.BorderWidthLeft = 0.0F
             cell.BorderWidthRight = 0.0F
@@ -560,7 +560,7 @@ Partial Public Class feecalc5
             rtab.AddCell(cell)
             ph = New Phrase(ck1(x), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             cell = New PdfPCell(ph)
-            cell.Border = 0
+            cell.Border = PdfPCell.NO_BORDER
             cell.BorderWidth = 0.0F
             cell.BorderWidthLeft = 0.0F
             cell.BorderWidthRight = 0.0F
@@ -573,7 +573,7 @@ Partial Public Class feecalc5
         Dim sign_eno_tit As New Phrase("Name of the Enrollment Manager", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(sign_eno_tit)
         cell.HorizontalAlignment = Element.ALIGN_RIGHT
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2.0
         cell.PaddingBottom = 2.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -586,7 +586,7 @@ Partial Public Class feecalc5
         Dim sign_tit As New Phrase("Signature", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(sign_tit)
         cell.HorizontalAlignment = Element.ALIGN_RIGHT
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2.0
         cell.PaddingBottom = 2.0
         cell.VerticalAlignment = Element.ALIGN_CENTER
@@ -597,7 +597,7 @@ Partial Public Class feecalc5
         Dim final_tit As New Phrase("Please attach this Signed sheet with the enrollment form.", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
         cell = New PdfPCell(final_tit)
         cell.HorizontalAlignment = Element.ALIGN_LEFT
-        cell.Border = 0
+        cell.Border = PdfPCell.NO_BORDER
         cell.PaddingTop = 2.0
         cell.PaddingBottom = 2.0
         cell.VerticalAlignment = Element.ALIGN_CENTER

@@ -21,7 +21,7 @@ Partial Public Class feecalc5
         If boldt = True Then
             boldPhrase = New Phrase(phr, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             cell = New iTextSharp.text.pdf.PdfPCell(boldPhrase)
-            cell.Border = 1
+            cell.Border = PdfPCell.TOP_BORDER
             cell.BorderWidth = 0.25
             cell.BorderWidthLeft = 0.25
             cell.BorderWidthRight = 0.25
@@ -35,7 +35,7 @@ Partial Public Class feecalc5
         Else
             phrase1 = New Phrase(phr, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             cell1 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-            cell1.Border = 1
+            cell1.Border = PdfPCell.TOP_BORDER
             cell1.BorderWidth = 0.25
             cell1.BorderWidthLeft = 0.25
             cell1.BorderWidthRight = 0.25
@@ -56,7 +56,7 @@ Partial Public Class feecalc5
         If boldt = True Then
             boldPhrase = New Phrase(phr, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
             cell = New iTextSharp.text.pdf.PdfPCell(boldPhrase)
-            cell.Border = 1
+            cell.Border = PdfPCell.TOP_BORDER
             cell.BorderWidth = 0.25
             cell.BorderWidthLeft = 0.25
             cell.BorderWidthRight = 0.25
@@ -68,7 +68,7 @@ Partial Public Class feecalc5
         Else
             phrase1 = New Phrase(phr, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
             cell1 = New iTextSharp.text.pdf.PdfPCell(phrase1)
-            cell1.Border = 1
+            cell1.Border = PdfPCell.TOP_BORDER
             cell1.BorderWidth = 0.25
             cell1.BorderWidthLeft = 0.25
             cell1.BorderWidthRight = 0.25
@@ -116,7 +116,7 @@ Partial Public Class feecalc5
         innerTable.HorizontalAlignment = Element.ALIGN_LEFT
         ' Applies only to cells added as plain content; PdfPCells from addphrase keep their own
         ' borders.
-        innerTable.DefaultCell.Border = 0
+        innerTable.DefaultCell.Border = PdfPCell.NO_BORDER
         ' A narrow spacer cell fills the 10-point first column.
         addphrase1(innerTable, "  ", True)
         addphrase(innerTable, "Name of the student", True)

@@ -18,7 +18,7 @@ Partial Public Class feecalc5
         For Each txt As String In {ca, "Page " & pagecnt.ToString}
             Dim cell As New PdfPCell(New Phrase(txt, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK)))
             cell.HorizontalAlignment = Element.ALIGN_CENTER
-            cell.Border = 1
+            cell.Border = PdfPCell.TOP_BORDER
             cell.BorderWidthTop = 0.05
             cell.VerticalAlignment = Element.ALIGN_MIDDLE
             table.AddCell(cell)

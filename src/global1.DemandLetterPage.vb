@@ -141,7 +141,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
 
                 phrase2 = New Phrase("To ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -150,7 +150,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
 
                 phrase2 = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -163,7 +163,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
 
 
@@ -177,7 +177,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
 
                 phrase2 = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -192,7 +192,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
 
                 phrase2 = New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -201,7 +201,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
 
                 phrase2 = New Phrase("Dear Parent", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -209,7 +209,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_LEFT
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
 
                 phrase2 = New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -218,7 +218,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
                 ' The body text from here on uses 10-point fonts, replacing the 8-point fonts of
                 ' the address block.
@@ -240,7 +240,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
                 phrase2 = New Phrase("", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 phrase2.Add(New Chunk("              We thank you for choosing " & cou & " for a meaningfull education of your ward. With due regards we wish to draw your attention towards the outstanding amount payable towards course fee of your ward studying in " & cou & " due to revision in Service tax. Please refer to the following ", font2))
@@ -249,7 +249,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 tableOne.AddCell(cell1)
                 table.AddCell(tableOne)
                 'next table
@@ -277,7 +277,7 @@ Partial Module global1
                 For m = 0 To 5
                     phrase2 = New Phrase(header(m), FontFactory.GetFont("calibri", 8, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1 = New PdfPCell(phrase2)
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.BorderWidthLeft = 0.25
                     cell1.BorderWidthRight = 0.25
                     cell1.BorderWidthTop = 0.25
@@ -426,7 +426,7 @@ Partial Module global1
                                     End If
 
                                     cell1 = New PdfPCell(phrase2)
-                                    cell1.Border = 0
+                                    cell1.Border = PdfPCell.NO_BORDER
                                     cell1.BorderWidthLeft = 0.25
                                     cell1.BorderWidthRight = 0.25
                                     cell1.BorderWidthTop = 0.25
@@ -493,7 +493,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 TableA.AddCell(cell1)
 
                 'amount already paid 
@@ -529,7 +529,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 TableA.AddCell(cell1)
 
                 ' Zero or a negative difference means the revised tax is fully covered. Only the
@@ -542,7 +542,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
 
 
@@ -553,7 +553,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
 
                     phrase2 = New Phrase("You have 2 options to pay this revised service tax.", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -561,7 +561,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
 
                     phrase2 = New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -569,21 +569,21 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
                     phrase2 = New Phrase("Option 1 (Recommended)", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
                     phrase2 = New Phrase("Please transfer this amount of INR " & (ct - ex).ToString & "/- through NEFT ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
                     ' In the payable branch, this first TableA goes into the page here and the
                     ' closing lines go into a new TableA built further down. In the paid branch,
@@ -609,42 +609,42 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("– INR " & (ct - ex).ToString & "/-", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Name of the Beneficiary ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- " & company, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("A/c No" & vbTab, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- " & Trim(com2.ToString), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
 
 
@@ -653,14 +653,14 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- UTIB0CCH274", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
 
 
@@ -669,14 +669,14 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- Axis Bank Mumbai Branch", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
 
                     phrase2 = New Phrase("Please use only NEFT as a transfer mode even if you are transferring this money from an Axis Bank A/c. Never Use IMPS / Cash Deposit / Within Bank Transfer. Kindly Execute this NEFT within 7 days of the date of issue of this letter. Your acknowledgement will be sent to your registered mail ID / Mobile No. ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -684,7 +684,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.Colspan = 2
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("For any further clarifications, you can contact to your " & cou & " Study Centre. ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -692,7 +692,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.Colspan = 2
 
                     TableB.AddCell(cell1)
@@ -704,7 +704,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.Colspan = 2
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase(" ", FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -712,7 +712,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.Colspan = 2
                     TableB.AddCell(cell1)
                     'add to final table
@@ -733,7 +733,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
 
                     phrase2 = New Phrase("You can submit a single cheque of this amount along with this letter at your studycentre. ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -741,7 +741,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
                     table.AddCell(TableA)
 
@@ -763,35 +763,35 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("– INR " & (ct - ex).ToString & "/-", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Cheque to be issued in favour of ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("- " & company, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Cheque to be issued dated ", FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     ' The cheque date is the print date, while the deposit deadline is seven days
                     ' later.
@@ -800,14 +800,14 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Kindly deposit this instrument to your " & cou & " Study center on or before " & Convert.ToDateTime(DateAdd(DateInterval.Day, 7, Today)).ToString("dd MMM yyyy"), FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                     cell1.FixedHeight = 150
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.Colspan = 2
                     TableB.AddCell(cell1)
                     phrase2 = New Phrase("Note: Please do write Student’s Name and Enrolment No. on the backside of cheque(s).", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -815,7 +815,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.Colspan = 2
                     TableB.AddCell(cell1)
                     'add to final table
@@ -836,7 +836,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     TableA.AddCell(cell1)
 
                 End If
@@ -845,7 +845,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 cell1.Colspan = 2
                 TableA.AddCell(cell1)
 
@@ -854,7 +854,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 cell1.Colspan = 2
                 TableA.AddCell(cell1)
 
@@ -863,7 +863,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 cell1.Colspan = 2
                 TableA.AddCell(cell1)
                 phrase2 = New Phrase("* If you witness any error in this calculation. Please contact the study centre where your ward is studying.", FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
@@ -871,7 +871,7 @@ Partial Module global1
                 cell1 = New PdfPCell(phrase2)
                 cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                 cell1.HorizontalAlignment = Element.ALIGN_Justified
-                cell1.Border = 0
+                cell1.Border = PdfPCell.NO_BORDER
                 cell1.Colspan = 2
                 TableA.AddCell(cell1)
                 ' The exit-option footnote appears only when marked instalments carried a positive
@@ -882,7 +882,7 @@ Partial Module global1
                     cell1 = New PdfPCell(phrase2)
                     cell1.VerticalAlignment = Element.ALIGN_MIDDLE
                     cell1.HorizontalAlignment = Element.ALIGN_Justified
-                    cell1.Border = 0
+                    cell1.Border = PdfPCell.NO_BORDER
                     cell1.Colspan = 2
                     TableA.AddCell(cell1)
                 End If

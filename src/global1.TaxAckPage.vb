@@ -201,7 +201,7 @@ Partial Module global1
             For jj As Int16 = 0 To 5
                 phrase = New iTextSharp.text.Phrase(strTitle(jj), FontFactory.GetFont("calibri", 10, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK))
                 pdfcell = New iTextSharp.text.pdf.PdfPCell(phrase)
-                pdfcell.Border = 0
+                pdfcell.Border = iTextSharp.text.Rectangle.NO_BORDER
                 pdfcell.BorderWidthLeft = 0.25
                 pdfcell.BorderWidthRight = 0.25
                 pdfcell.BorderWidthTop = 0.25
@@ -231,7 +231,7 @@ Partial Module global1
                 For ii As Int16 = 0 To 5
                     phrase = New iTextSharp.text.Phrase(dt.Rows(jj)(ii).ToString, FontFactory.GetFont("calibri", 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.RED))
                     pdfcell = New iTextSharp.text.pdf.PdfPCell(phrase)
-                    pdfcell.Border = 0
+                    pdfcell.Border = iTextSharp.text.Rectangle.NO_BORDER
                     pdfcell.BorderWidthLeft = 0.25
                     pdfcell.BorderWidthRight = 0.25
                     pdfcell.BorderWidthTop = 0.25

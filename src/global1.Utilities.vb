@@ -12,7 +12,7 @@ Partial Module global1
 		' Locking the width is needed for WriteSelectedRows, which places the table at absolute
 		' coordinates; total 540 = 500 text column + 40 blank column.
 		table.LockedWidth = True
-		table.DefaultCell.Border = 0
+		table.DefaultCell.Border = iTextSharp.text.Rectangle.NO_BORDER
 		table.DefaultCell.BorderWidth = 0
 		Dim cell As PdfPCell
 		cell = New PdfPCell(New Phrase(ca, FontFactory.GetFont("calibri", 5, iTextSharp.text.Font.NORMAL, iTextSharp.text.Color.BLACK)))
