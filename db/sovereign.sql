@@ -390,7 +390,7 @@ DELIMITER ;
 -- DenyRequest, enrscr1's Bank MIS Vs Payments (Insids1), Tax Collection Ack. (strcollection), the
 -- TAB options (TAB1) and Collect Additional (Additional; also the transfer's UpgADfee). Each is
 -- written from its caller: the parameters it passes and the columns it reads.
--- enrollment, payments: part g4 (g4_next there numbers instruments and receipts);
+-- enrollment, payments: part g4 (nextcounter there numbers instruments and receipts);
 -- neftdetails: part formsA; feecalct, feecalcrequest: part g1.
 
 -- Fee calculation sheets of registrations (feecalct, one row a line) and their approval requests.
@@ -489,11 +489,11 @@ BEGIN
             UPDATE neftdetails n SET n.received = 1, n.usedfor = 'Additional', n.usedforremark = eno, n.usedforamount = amount
             WHERE CAST(n.slno AS CHAR) = insno;
         END IF;
-        SET r = CONCAT('RT', LPAD(g4_next('receipt'), 8, '0'));
+        SET r = CONCAT('RT', LPAD(nextcounter('receipt'), 8, '0'));
         INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, category, favour, enteredby, enteredon,
                               paydate, centre, receiptno)
-        VALUES (CONCAT(IFNULL(c, ''), 'I', LPAD(g4_next('insid'), 8, '0')), eno, mode, insno,
-                IFNULL(g3_date(insdate), CURDATE()), bank, amount, CONCAT(feehead, ' - ', category),
+        VALUES (CONCAT(IFNULL(c, ''), 'I', LPAD(nextcounter('insid'), 8, '0')), eno, mode, insno,
+                IFNULL(textdate(insdate), CURDATE()), bank, amount, CONCAT(feehead, ' - ', category),
                 company, `user`, NOW(), CURDATE(), c, r);
         SELECT r AS result;
     END IF;
@@ -624,7 +624,7 @@ ALTER TABLE duesm ADD COLUMN IF NOT EXISTS amt BIGINT NULL, ADD COLUMN IF NOT EX
     ADD COLUMN IF NOT EXISTS feecat VARCHAR(200) NULL, ADD COLUMN IF NOT EXISTS fav VARCHAR(300) NULL,
     ADD COLUMN IF NOT EXISTS clubid INT NULL, ADD COLUMN IF NOT EXISTS splitid INT NULL;
 ALTER TABLE dues ADD COLUMN IF NOT EXISTS clubid INT NULL, ADD COLUMN IF NOT EXISTS splitid INT NULL;
-CREATE TABLE IF NOT EXISTS g4_counters (name VARCHAR(30) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
+CREATE TABLE IF NOT EXISTS counters (name VARCHAR(30) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
 
 -- The student's web account: usermaster (username of a student id; solrenor_azure.sql) and its profile as the
 -- web site keeps it (names, birth date, sex, father, e-mail; profile completed or not).
@@ -890,7 +890,7 @@ DROP PROCEDURE IF EXISTS sp_checkenr8n $$
 CREATE PROCEDURE sp_checkenr8n(IN programcode VARCHAR(20), IN centrecode VARCHAR(20), IN validon VARCHAR(10))
 BEGIN
     DECLARE d DATE;
-    SET d = IFNULL(g3_date(validon), CURDATE());
+    SET d = IFNULL(textdate(validon), CURDATE());
     SELECT f.centre, f.program, f.feeplancode, DATE_FORMAT(IFNULL(f.validto, '2099-12-31'), '%Y-%m-%d') AS validto
     FROM feeplans f
     WHERE f.centre = centrecode AND f.program = programcode AND IFNULL(f.active, 1) = 1
@@ -981,7 +981,7 @@ BEGIN
     -- the plan's instalments become the registration's dues, which the fee calculator (feecalc3) lists
     INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, scholtype, scholper,
         status, createdon)
-    SELECT RegNo, x.feehead, x.fee, x.stax, g1_insdate(x.insdate), x.mode, x.category, x.favour, x.refundable, x.scholtype,
+    SELECT RegNo, x.feehead, x.fee, x.stax, instalmentdate(x.insdate), x.mode, x.category, x.favour, x.refundable, x.scholtype,
            x.scholper, 'Due', NOW()
     FROM feeplandetails x WHERE x.feeplancode = FeeplanCode AND NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = RegNo);
     SELECT 'OK' AS result;
@@ -1033,7 +1033,7 @@ BEGIN
         SELECT 'Error: no pending request to update' AS result;
     ELSE
         UPDATE pendingenr p SET p.ndds = ndds, p.ddvalue = ddvalue, p.npdcs = npdcs, p.pdcvalue = pdcvalue,
-            p.formcollectedon = IFNULL(g3_date(formcollectedon), CURDATE())
+            p.formcollectedon = IFNULL(textdate(formcollectedon), CURDATE())
         WHERE p.id = pid;
         SELECT pid AS result;
     END IF;
@@ -1148,15 +1148,15 @@ DELIMITER $$
 
 -- ---------------------------------------------------------------- approvals (enrapp, enrapp1, App_exception, App_exception1)
 -- 1 when the approval rights list (current_AA, e.g. "L1,L2") holds the right r.
-DROP FUNCTION IF EXISTS g1_hasright $$
-CREATE FUNCTION g1_hasright(rights VARCHAR(200), r VARCHAR(10)) RETURNS TINYINT DETERMINISTIC
+DROP FUNCTION IF EXISTS hasright $$
+CREATE FUNCTION hasright(rights VARCHAR(200), r VARCHAR(10)) RETURNS TINYINT DETERMINISTIC
 BEGIN
     RETURN FIND_IN_SET(r, REPLACE(IFNULL(rights, ''), ' ', '')) > 0;
 END $$
 
 -- 1 when centre c is one of the user's centres ("*" = all).
-DROP FUNCTION IF EXISTS g1_usercentre $$
-CREATE FUNCTION g1_usercentre(userid VARCHAR(50), c VARCHAR(10)) RETURNS TINYINT READS SQL DATA
+DROP FUNCTION IF EXISTS isusercentre $$
+CREATE FUNCTION isusercentre(userid VARCHAR(50), c VARCHAR(10)) RETURNS TINYINT READS SQL DATA
 BEGIN
     DECLARE l VARCHAR(500);
     SELECT u.centres INTO l FROM users u WHERE u.userid = SUBSTRING_INDEX(userid, '-', 1);
@@ -1164,8 +1164,8 @@ BEGIN
 END $$
 
 -- A date given as text: dd-MM-yyyy, yyyy-MM-dd, or a number of days from today (fee plan instalment dates).
-DROP FUNCTION IF EXISTS g1_insdate $$
-CREATE FUNCTION g1_insdate(d VARCHAR(50)) RETURNS DATE DETERMINISTIC
+DROP FUNCTION IF EXISTS instalmentdate $$
+CREATE FUNCTION instalmentdate(d VARCHAR(50)) RETURNS DATE DETERMINISTIC
 BEGIN
     IF d REGEXP '^[0-9]{2}-[0-9]{2}-[0-9]{4}$' THEN RETURN STR_TO_DATE(d, '%d-%m-%Y'); END IF;
     IF d REGEXP '^[0-9]{4}-[0-9]{2}-[0-9]{2}$' THEN RETURN STR_TO_DATE(d, '%Y-%m-%d'); END IF;
@@ -1183,17 +1183,17 @@ BEGIN
            DATE(f.raisedon) AS Raised_on, DATE(f.formdate) AS Form_collected_on,
            f.say AS Academic_year, f.status AS Status
     FROM feecalcrequest f LEFT JOIN registration r ON r.regno = f.regno
-    WHERE g1_usercentre(userid, f.centre)
-      AND ((f.status IN ('Waiting for L1 Approval', 'Waiting for L1 Finalise') AND g1_hasright(`right`, 'L1'))
-        OR (f.status = 'Waiting for L2 Approval' AND g1_hasright(`right`, 'L2')))
+    WHERE isusercentre(userid, f.centre)
+      AND ((f.status IN ('Waiting for L1 Approval', 'Waiting for L1 Finalise') AND hasright(`right`, 'L1'))
+        OR (f.status = 'Waiting for L2 Approval' AND hasright(`right`, 'L2')))
     UNION ALL
     SELECT r.candidatename, p.regno, p.centre, p.program, IFNULL(p.feeplan, ''), p.raisedby,
            DATE(p.createdon), DATE(p.formcollectedon), p.say,
            CASE WHEN p.esmflag = 1 THEN 'Eschedule Error' WHEN p.etmflag = 1 THEN 'Result/Schol Error'
                 WHEN p.efmflag = 1 THEN 'Feeplan Error' ELSE 'Registration Error' END
     FROM pendingenr p LEFT JOIN registration r ON r.regno = p.regno
-    WHERE p.status = 'Active' AND p.adminflag + p.etmflag + p.efmflag + p.esmflag > 0 AND g1_usercentre(userid, p.centre)
-      AND (g1_hasright(`right`, 'L1') OR g1_hasright(`right`, 'L2'));
+    WHERE p.status = 'Active' AND p.adminflag + p.etmflag + p.efmflag + p.esmflag > 0 AND isusercentre(userid, p.centre)
+      AND (hasright(`right`, 'L1') OR hasright(`right`, 'L2'));
 END $$
 
 -- The approval request summary: how many of each status wait for the approver.
@@ -1201,15 +1201,15 @@ DROP PROCEDURE IF EXISTS sp_getpendingenrs1 $$
 CREATE PROCEDURE sp_getpendingenrs1(IN userid VARCHAR(25), IN `right` VARCHAR(25))
 BEGIN
     SELECT f.status AS Status, COUNT(*) AS Requests FROM feecalcrequest f
-    WHERE g1_usercentre(userid, f.centre)
-      AND ((f.status IN ('Waiting for L1 Approval', 'Waiting for L1 Finalise') AND g1_hasright(`right`, 'L1'))
-        OR (f.status = 'Waiting for L2 Approval' AND g1_hasright(`right`, 'L2')))
+    WHERE isusercentre(userid, f.centre)
+      AND ((f.status IN ('Waiting for L1 Approval', 'Waiting for L1 Finalise') AND hasright(`right`, 'L1'))
+        OR (f.status = 'Waiting for L2 Approval' AND hasright(`right`, 'L2')))
     GROUP BY f.status ORDER BY f.status;
 END $$
 
 -- "Correct Error": the pending form's error is cleared (no row = done; a row tells why not).
-DROP PROCEDURE IF EXISTS g1_clearflag $$
-CREATE PROCEDURE g1_clearflag(IN regno VARCHAR(25), IN flag VARCHAR(10))
+DROP PROCEDURE IF EXISTS clearpendingflag $$
+CREATE PROCEDURE clearpendingflag(IN regno VARCHAR(25), IN flag VARCHAR(10))
 BEGIN
     DECLARE pid BIGINT;
     SELECT MAX(p.id) INTO pid FROM pendingenr p WHERE p.regno = regno AND p.status = 'Active';
@@ -1226,24 +1226,24 @@ END $$
 DROP PROCEDURE IF EXISTS sp_clearesm $$
 CREATE PROCEDURE sp_clearesm(IN regno VARCHAR(25))
 BEGIN
-    CALL g1_clearflag(regno, 'esm');
+    CALL clearpendingflag(regno, 'esm');
 END $$
 
 DROP PROCEDURE IF EXISTS sp_clearetm $$
 CREATE PROCEDURE sp_clearetm(IN regno VARCHAR(25))
 BEGIN
-    CALL g1_clearflag(regno, 'etm');
+    CALL clearpendingflag(regno, 'etm');
 END $$
 
 DROP PROCEDURE IF EXISTS sp_clearefm $$
 CREATE PROCEDURE sp_clearefm(IN regno VARCHAR(25))
 BEGIN
-    CALL g1_clearflag(regno, 'efm');
+    CALL clearpendingflag(regno, 'efm');
 END $$
 
 -- Can the sheet go on: NO1 while the student's web profile is incomplete, NO2 while the TAB opted is unpaid, else OK.
-DROP FUNCTION IF EXISTS g1_readiness $$
-CREATE FUNCTION g1_readiness(regno VARCHAR(25)) RETURNS VARCHAR(5) READS SQL DATA
+DROP FUNCTION IF EXISTS sheetreadiness $$
+CREATE FUNCTION sheetreadiness(regno VARCHAR(25)) RETURNS VARCHAR(5) READS SQL DATA
 BEGIN
     IF EXISTS (SELECT 1 FROM registration r JOIN usermaster u ON u.sid = r.sid LEFT JOIN webprofiles w ON w.username = u.username
                WHERE r.regno = regno AND IFNULL(w.profilecompleted, 0) = 0) THEN
@@ -1271,7 +1271,7 @@ BEGIN
     ELSEIF EXISTS (SELECT 1 FROM feeplans p WHERE p.feeplancode = fp AND IFNULL(p.validto, '2099-12-31') < CURDATE()) THEN
         SELECT 'NO3' AS result;
     ELSE
-        SELECT g1_readiness(regno) AS result;
+        SELECT sheetreadiness(regno) AS result;
     END IF;
 END $$
 
@@ -1282,7 +1282,7 @@ BEGIN
     IF NOT EXISTS (SELECT 1 FROM feecalcrequest f WHERE f.regno = regno AND f.status = 'Waiting for L1 Finalise') THEN
         SELECT 'Not approved' AS result;
     ELSE
-        SELECT g1_readiness(regno) AS result;
+        SELECT sheetreadiness(regno) AS result;
     END IF;
 END $$
 
@@ -1302,7 +1302,7 @@ BEGIN
         SELECT f.eno INTO e FROM feecalcrequest f WHERE f.slno = t;
         IF e IS NULL THEN
             SELECT CONCAT(LEFT(IFNULL(f.centre, 'XX'), 2), RIGHT(IFNULL(f.say, YEAR(CURDATE())), 2),
-                          LPAD(g4_next('eno'), 9, '0')) INTO e FROM feecalcrequest f WHERE f.slno = t;
+                          LPAD(nextcounter('eno'), 9, '0')) INTO e FROM feecalcrequest f WHERE f.slno = t;
             INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, billdate, status, enrby, say)
             SELECT e, f.regno, r.sid, f.centre, f.program, f.batch, f.feeplan, NOW(), NOW(), 'Active', f.raisedby, f.say
             FROM feecalcrequest f LEFT JOIN registration r ON r.regno = f.regno WHERE f.slno = t;
@@ -1311,12 +1311,12 @@ BEGIN
             UPDATE dues d SET d.eno = e WHERE d.eno = regno;
             IF NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = e) THEN
                 INSERT INTO dues (eno, amount, strate, duedate, mode, feecategory, favour, clubid, splitid, status, createdon)
-                SELECT e, ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100)), m.st, g1_insdate(m.dt), m.mode, m.feecat, m.fav, m.clubid, m.splitid, 'Due', NOW()
+                SELECT e, ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100)), m.st, instalmentdate(m.dt), m.mode, m.feecat, m.fav, m.clubid, m.splitid, 'Due', NOW()
                 FROM duesm m WHERE m.eno = regno;
             END IF;
             IF NOT EXISTS (SELECT 1 FROM dues d WHERE d.eno = e) THEN
                 INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, status, createdon)
-                SELECT e, x.feehead, x.fee, x.stax, g1_insdate(x.insdate), x.mode, x.category, x.favour, x.refundable, 'Due', NOW()
+                SELECT e, x.feehead, x.fee, x.stax, instalmentdate(x.insdate), x.mode, x.category, x.favour, x.refundable, 'Due', NOW()
                 FROM feeplandetails x JOIN feecalcrequest f ON f.feeplan = x.feeplancode WHERE f.slno = t;
             END IF;
             UPDATE feecalct c SET c.eno = e WHERE c.regno = regno AND c.eno IS NULL;
@@ -1332,13 +1332,13 @@ CREATE PROCEDURE sp_generatereceiptid(IN regno VARCHAR(25))
 BEGIN
     DECLARE r VARCHAR(50);
     IF EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '') THEN
-        SET r = CONCAT('RT', LPAD(g4_next('receipt'), 8, '0'));
+        SET r = CONCAT('RT', LPAD(nextcounter('receipt'), 8, '0'));
         UPDATE paymentsn p SET p.receiptno = r WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '';
     END IF;
     SELECT p.eno, 'Error: no receipt id' AS descr FROM paymentsn p WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '';
 END $$
 
--- The sheet's instruments become the enrolment's payments, and the sheet's dues are paid (g1_paydues).
+-- The sheet's instruments become the enrolment's payments, and the sheet's dues are paid (paydues).
 DROP PROCEDURE IF EXISTS sp_copypayments $$
 CREATE PROCEDURE sp_copypayments(IN regno VARCHAR(25), IN eno VARCHAR(25))
 BEGIN
@@ -1352,7 +1352,7 @@ BEGIN
         SELECT p.insid, eno, p.mode, p.insno, p.dated, p.bank, p.amount, p.insdue, p.instax, p.category, p.grem, p.enteredby,
                p.centre, p.paydate, p.enteredon, p.payid, p.splitid, p.favour, p.receiptno, p.status
         FROM paymentsn p WHERE p.eno = regno;
-        CALL g1_paydues(eno, regno);
+        CALL paydues(eno, regno);
         DELETE FROM paymentsn WHERE paymentsn.eno = regno;
         SELECT CONCAT(n, ' instruments copied') AS result;
     END IF;
@@ -1468,8 +1468,8 @@ BEGIN
 END $$
 
 -- Finalise an approved transfer: the enrolment takes the new centre / programme / batch.
-DROP PROCEDURE IF EXISTS g1_finalisetransfer $$
-CREATE PROCEDURE g1_finalisetransfer(IN eno VARCHAR(25), IN what VARCHAR(10))
+DROP PROCEDURE IF EXISTS finalisetransfer $$
+CREATE PROCEDURE finalisetransfer(IN eno VARCHAR(25), IN what VARCHAR(10))
 BEGIN
     DECLARE t BIGINT;
     SELECT MAX(x.slno) INTO t FROM transferrequest x WHERE x.eno = eno AND x.status = 'Approved' AND IFNULL(x.finalised, 0) = 0;
@@ -1489,19 +1489,19 @@ END $$
 DROP PROCEDURE IF EXISTS sp_finalisecentre $$
 CREATE PROCEDURE sp_finalisecentre(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_finalisetransfer(eno, 'centre');
+    CALL finalisetransfer(eno, 'centre');
 END $$
 
 DROP PROCEDURE IF EXISTS sp_finaliseprog $$
 CREATE PROCEDURE sp_finaliseprog(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_finalisetransfer(eno, 'prog');
+    CALL finalisetransfer(eno, 'prog');
 END $$
 
 DROP PROCEDURE IF EXISTS sp_finalisebatch $$
 CREATE PROCEDURE sp_finalisebatch(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_finalisetransfer(eno, 'batch');
+    CALL finalisetransfer(eno, 'batch');
 END $$
 
 -- Blacklist: Q asks ("Not Blacklisted" / "Already Blacklisted"), B blacklists, R removes.
@@ -1526,7 +1526,7 @@ END $$
 DROP PROCEDURE IF EXISTS spn_strdetail2 $$
 CREATE PROCEDURE spn_strdetail2(IN eno VARCHAR(25))
 BEGIN
-    SELECT g3_taxbalance(eno, 'FL', 'A') + g3_taxbalance(eno, 'ED', 'A') + g3_taxbalance(eno, 'USA', 'A') AS taxdue;
+    SELECT taxbalance(eno, 'FL', 'A') + taxbalance(eno, 'ED', 'A') + taxbalance(eno, 'USA', 'A') AS taxdue;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getregno4eno $$
@@ -1574,20 +1574,20 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Lockdown $$
 CREATE PROCEDURE sp_getduesreport1_Lockdown(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_duesreport(eno, NULL, 1);
+    CALL duesreport(eno, NULL, 1);
 END $$
 
 -- Zaldedor (company MP) pages: the enrolment's payments and dues in favour of MP, as the SOLRENOR report's.
 DROP PROCEDURE IF EXISTS sp_getpayreport_Zaldedor $$
 CREATE PROCEDURE sp_getpayreport_Zaldedor(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_companypays(eno, 'MP');
+    CALL companypayments(eno, 'MP');
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Zaldedor_Lockdown $$
 CREATE PROCEDURE sp_getduesreport1_Zaldedor_Lockdown(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_duesreport(eno, 'MP', 1);
+    CALL duesreport(eno, 'MP', 1);
 END $$
 
 -- Zaldedor / Elnotor pages of the enrolment report: the dues and payments in favour of the company the page
@@ -1595,8 +1595,8 @@ END $$
 -- sp_getpayreport_Zaldedor give them.
 
 -- The payments in favour of company c (a numbered list and their total; one row S.No 100 when there are none).
-DROP PROCEDURE IF EXISTS g1_companypays $$
-CREATE PROCEDURE g1_companypays(IN eno VARCHAR(25), IN c VARCHAR(10))
+DROP PROCEDURE IF EXISTS companypayments $$
+CREATE PROCEDURE companypayments(IN eno VARCHAR(25), IN c VARCHAR(10))
 BEGIN
     IF NOT EXISTS (SELECT 1 FROM payments p WHERE p.eno = eno AND p.favour = c) THEN
         SELECT '100' AS `S.No`, '' AS Mode, '' AS Dated, '' AS `DD/Chq. No`, '' AS Bank, '' AS Amount, '' AS Ref, c AS cn;
@@ -1612,21 +1612,21 @@ BEGIN
 END $$
 
 -- The tax on fees whose amounts times their rates (%) sum to t, rounded once, half to even (as the screens' Math.Round).
-DROP FUNCTION IF EXISTS g1_tax $$
-CREATE FUNCTION g1_tax(t DECIMAL(30,4)) RETURNS BIGINT DETERMINISTIC
+DROP FUNCTION IF EXISTS roundedtax $$
+CREATE FUNCTION roundedtax(t DECIMAL(30,4)) RETURNS BIGINT DETERMINISTIC
     RETURN ROUND(t / 100) - (MOD(t, 200) = 50) $$
 
 -- The dues per company of the enrolment report (sp_getduesreport1), or those in favour of company c only (particulars,
 -- amount, cn, feehead1; the tax as enosearch counts it), without those cancelled when lockdown is 1.
-DROP PROCEDURE IF EXISTS g1_duesreport $$
-CREATE PROCEDURE g1_duesreport(IN eno VARCHAR(25), IN c VARCHAR(10), IN lockdown INT)
+DROP PROCEDURE IF EXISTS duesreport $$
+CREATE PROCEDURE duesreport(IN eno VARCHAR(25), IN c VARCHAR(10), IN lockdown INT)
 BEGIN
     WITH d AS (SELECT du.*, IFNULL(c, COALESCE(cp.companycode, ce.companycode)) AS cn FROM dues du
                LEFT JOIN companies cp ON cp.companycode = du.favour
                LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
                WHERE du.eno = eno AND (c IS NULL OR du.favour = c) AND (lockdown = 0 OR IFNULL(du.status, '') <> 'Cancelled')),
          t AS (SELECT d.cn, SUM(d.amount) AS amount, MAX(IFNULL(d.strate, 0)) AS strate, IF(d.clubid IS NULL,
-                      SUM(g1_tax(d.amount * IFNULL(d.strate, 0))), g1_tax(SUM(d.amount * IFNULL(d.strate, 0)))) AS tax FROM d GROUP BY d.cn, d.clubid)
+                      SUM(roundedtax(d.amount * IFNULL(d.strate, 0))), roundedtax(SUM(d.amount * IFNULL(d.strate, 0)))) AS tax FROM d GROUP BY d.cn, d.clubid)
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 0) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
     FROM d
@@ -1638,25 +1638,25 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Zaldedor $$
 CREATE PROCEDURE sp_getduesreport1_Zaldedor(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_duesreport(eno, 'MP', 0);
+    CALL duesreport(eno, 'MP', 0);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Mega $$
 CREATE PROCEDURE sp_getduesreport1_Mega(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_duesreport(eno, 'BS', 0);
+    CALL duesreport(eno, 'BS', 0);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getduesreport1_Mega_Lockdown $$
 CREATE PROCEDURE sp_getduesreport1_Mega_Lockdown(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_duesreport(eno, 'BS', 1);
+    CALL duesreport(eno, 'BS', 1);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getpayreport_Megacosm $$
 CREATE PROCEDURE sp_getpayreport_Megacosm(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_companypays(eno, 'BS');
+    CALL companypayments(eno, 'BS');
 END $$
 
 -- Details of > Dues and Payments (Insids1) and the E Contract (enrapp.createEcontract): the enrolment's dues
@@ -1723,8 +1723,8 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getrefunddate $$
 CREATE PROCEDURE sp_getrefunddate(IN eno VARCHAR(25))
 BEGIN
-    SELECT MIN(g3_date(d.refundable)) AS refunddate FROM dues d
-    WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND g3_date(d.refundable) IS NOT NULL
+    SELECT MIN(textdate(d.refundable)) AS refunddate FROM dues d
+    WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND textdate(d.refundable) IS NOT NULL
     HAVING COUNT(*) > 0;
 END $$
 
@@ -1737,17 +1737,17 @@ BEGIN
 END $$
 
 -- The time of the enrolment's latest finalised (else approved) transfer, at which the transfer report splits.
-DROP FUNCTION IF EXISTS g1_transtime $$
-CREATE FUNCTION g1_transtime(eno VARCHAR(25)) RETURNS DATETIME READS SQL DATA
+DROP FUNCTION IF EXISTS transfertime $$
+CREATE FUNCTION transfertime(eno VARCHAR(25)) RETURNS DATETIME READS SQL DATA
     RETURN (SELECT IFNULL(t.aon, t.ron) FROM transferrequest t WHERE t.eno = eno AND t.status = 'Approved'
             ORDER BY t.finalised DESC, t.slno DESC LIMIT 1) $$
 
 -- Payments entered before / from the transfer date (S.No, Mode, Dated, DD/Chq. No, Bank, Amount, Ref, cn); the
 -- transfer's day (sp_gettransdate's) splits at its time, as sp_getduesold.
-DROP PROCEDURE IF EXISTS g1_payreport $$
-CREATE PROCEDURE g1_payreport(IN eno VARCHAR(25), IN d1 DATE, IN d2 DATE)
+DROP PROCEDURE IF EXISTS payreport $$
+CREATE PROCEDURE payreport(IN eno VARCHAR(25), IN d1 DATE, IN d2 DATE)
 BEGIN
-    DECLARE td DATETIME DEFAULT g1_transtime(eno);
+    DECLARE td DATETIME DEFAULT transfertime(eno);
     WITH q AS (SELECT p.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM payments p
                LEFT JOIN companies cp ON cp.companycode = p.favour
                LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
@@ -1765,20 +1765,20 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getpayreportold $$
 CREATE PROCEDURE sp_getpayreportold(IN eno VARCHAR(25), IN `date` VARCHAR(10))
 BEGIN
-    CALL g1_payreport(eno, '1900-01-01', IF(`date` = '', '1900-01-01', IFNULL(g3_date(`date`), '2999-12-31')));
+    CALL payreport(eno, '1900-01-01', IF(`date` = '', '1900-01-01', IFNULL(textdate(`date`), '2999-12-31')));
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getpayreport3 $$
 CREATE PROCEDURE sp_getpayreport3(IN eno VARCHAR(25), IN `date` VARCHAR(10))
 BEGIN
-    CALL g1_payreport(eno, IFNULL(g3_date(`date`), '1900-01-01'), '2999-12-31');
+    CALL payreport(eno, IFNULL(textdate(`date`), '1900-01-01'), '2999-12-31');
 END $$
 
 -- Dues made before the transfer (sp_gettransdate's; particulars, amount).
 DROP PROCEDURE IF EXISTS sp_getduesold $$
 CREATE PROCEDURE sp_getduesold(IN eno VARCHAR(25))
 BEGIN
-    DECLARE td DATETIME DEFAULT g1_transtime(eno);
+    DECLARE td DATETIME DEFAULT transfertime(eno);
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 2) AS amount
     FROM dues d WHERE d.eno = eno AND (td IS NULL OR IFNULL(d.createdon, '1900-01-01') < td)
@@ -1789,13 +1789,13 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport3 $$
 CREATE PROCEDURE sp_getduesreport3(IN eno VARCHAR(25))
 BEGIN
-    DECLARE td DATETIME DEFAULT g1_transtime(eno);
+    DECLARE td DATETIME DEFAULT transfertime(eno);
     WITH d AS (SELECT du.*, COALESCE(cp.companycode, ce.companycode) AS cn FROM dues du
                LEFT JOIN companies cp ON cp.companycode = du.favour
                LEFT JOIN enrollment e ON e.eno = du.eno LEFT JOIN centres ce ON ce.centre = e.cstudy
                WHERE du.eno = eno AND IFNULL(du.status, '') <> 'Cancelled' AND (td IS NULL OR IFNULL(du.createdon, '1900-01-01') >= td)),
          t AS (SELECT d.cn, SUM(d.amount) AS amount, MAX(IFNULL(d.strate, 0)) AS strate, IF(d.clubid IS NULL,
-                      SUM(g1_tax(d.amount * IFNULL(d.strate, 0))), g1_tax(SUM(d.amount * IFNULL(d.strate, 0)))) AS tax FROM d GROUP BY d.cn, d.clubid)
+                      SUM(roundedtax(d.amount * IFNULL(d.strate, 0))), roundedtax(SUM(d.amount * IFNULL(d.strate, 0)))) AS tax FROM d GROUP BY d.cn, d.clubid)
     SELECT CONCAT(IFNULL(NULLIF(d.feecategory, ''), d.feehead), IFNULL(CONCAT(' (due ', DATE_FORMAT(d.duedate, '%d-%m-%Y'), ')'), '')) AS particulars,
            FORMAT(d.amount, 2) AS amount, d.cn, CONCAT('1', IFNULL(DATE_FORMAT(d.duedate, '%Y%m%d'), ''), IFNULL(d.feehead, '')) AS feehead1
     FROM d
@@ -1951,16 +1951,16 @@ BEGIN
         DELETE FROM feecalct WHERE feecalct.regno = RegNo AND feecalct.eno IS NULL;
         IF EXISTS (SELECT 1 FROM duesm m WHERE m.eno = RegNo) THEN
             INSERT INTO feecalct (regno, sname, course, batchcode, installment, feehead, amount, tax, total, duedate, status)
-            SELECT RegNo, r.candidatename, f.program, b, ROW_NUMBER() OVER (ORDER BY g1_insdate(m.dt), m.id), m.feecat,
+            SELECT RegNo, r.candidatename, f.program, b, ROW_NUMBER() OVER (ORDER BY instalmentdate(m.dt), m.id), m.feecat,
                    ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100), 2), m.amt - ROUND(m.amt / (1 + IFNULL(m.st, 0) / 100), 2), m.amt,
-                   g1_insdate(m.dt),
+                   instalmentdate(m.dt),
                    'Waiting for L1 Approval'
             FROM duesm m JOIN feeplans f ON f.feeplancode = fp LEFT JOIN registration r ON r.regno = RegNo WHERE m.eno = RegNo;
         ELSE
             INSERT INTO feecalct (regno, sname, course, batchcode, installment, feehead, amount, tax, total, duedate, status)
-            SELECT RegNo, r.candidatename, f.program, b, ROW_NUMBER() OVER (ORDER BY g1_insdate(x.insdate), x.id),
+            SELECT RegNo, r.candidatename, f.program, b, ROW_NUMBER() OVER (ORDER BY instalmentdate(x.insdate), x.id),
                    CONCAT_WS(' - ', x.feehead, x.category), x.fee, ROUND(x.fee * IFNULL(x.stax, 0) / 100, 2),
-                   ROUND(x.fee * (1 + IFNULL(x.stax, 0) / 100), 2), g1_insdate(x.insdate), 'Waiting for L1 Approval'
+                   ROUND(x.fee * (1 + IFNULL(x.stax, 0) / 100), 2), instalmentdate(x.insdate), 'Waiting for L1 Approval'
             FROM feeplandetails x JOIN feeplans f ON f.feeplancode = x.feeplancode LEFT JOIN registration r ON r.regno = RegNo
             WHERE x.feeplancode = fp;
         END IF;
@@ -1996,8 +1996,8 @@ DELIMITER ;
 USE sovereign;
 
 -- ---------------------------------------------------------------- tables
-CREATE TABLE IF NOT EXISTS g2_counters (name VARCHAR(60) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
-INSERT IGNORE INTO g2_counters (name, value) VALUES ('sid', 500000000), ('regid', 0), ('invoice', 0);
+CREATE TABLE IF NOT EXISTS regcounters (name VARCHAR(60) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
+INSERT IGNORE INTO regcounters (name, value) VALUES ('sid', 500000000), ('regid', 0), ('invoice', 0);
 
 CREATE TABLE IF NOT EXISTS registration (regno VARCHAR(25) NOT NULL PRIMARY KEY);
 ALTER TABLE registration
@@ -2157,18 +2157,18 @@ INSERT IGNORE INTO settings (name, value) VALUES ('testfee', '500');
 -- ---------------------------------------------------------------- helpers
 DELIMITER $$
 
-DROP FUNCTION IF EXISTS g2_next $$
-CREATE FUNCTION g2_next(n VARCHAR(60)) RETURNS BIGINT MODIFIES SQL DATA
+DROP FUNCTION IF EXISTS nextregcounter $$
+CREATE FUNCTION nextregcounter(n VARCHAR(60)) RETURNS BIGINT MODIFIES SQL DATA
 BEGIN
     DECLARE v BIGINT;
-    INSERT INTO g2_counters (name, value) VALUES (n, 1) ON DUPLICATE KEY UPDATE value = value + 1;
-    SELECT c.value INTO v FROM g2_counters c WHERE c.name = n;
+    INSERT INTO regcounters (name, value) VALUES (n, 1) ON DUPLICATE KEY UPDATE value = value + 1;
+    SELECT c.value INTO v FROM regcounters c WHERE c.name = n;
     RETURN v;
 END $$
 
 -- The test fee of a schedule (the schedule's own, else the installation's).
-DROP FUNCTION IF EXISTS g2_testfee $$
-CREATE FUNCTION g2_testfee(sid BIGINT) RETURNS INT READS SQL DATA
+DROP FUNCTION IF EXISTS scheduletestfee $$
+CREATE FUNCTION scheduletestfee(sid BIGINT) RETURNS INT READS SQL DATA
 BEGIN
     DECLARE f INT;
     SELECT s.testfee INTO f FROM schedules s WHERE s.scheduleid = sid;
@@ -2179,8 +2179,8 @@ BEGIN
 END $$
 
 -- A registration number: "04" + test date yyMMdd + test centre (3) + program (4) + running number (4) = 19.
-DROP FUNCTION IF EXISTS g2_regnopart1 $$
-CREATE FUNCTION g2_regnopart1(sid BIGINT) RETURNS VARCHAR(20) READS SQL DATA
+DROP FUNCTION IF EXISTS regnoprefix $$
+CREATE FUNCTION regnoprefix(sid BIGINT) RETURNS VARCHAR(20) READS SQL DATA
 BEGIN
     DECLARE p VARCHAR(20);
     SELECT CONCAT('#', DATE_FORMAT(s.testdate, '%y%m%d'), RIGHT(LPAD(s.testcentrecode, 3, '0'), 3),
@@ -2189,12 +2189,12 @@ BEGIN
     RETURN p;
 END $$
 
-DROP FUNCTION IF EXISTS g2_newregno $$
-CREATE FUNCTION g2_newregno(sid BIGINT, servercode VARCHAR(10)) RETURNS VARCHAR(25) MODIFIES SQL DATA
+DROP FUNCTION IF EXISTS newregno $$
+CREATE FUNCTION newregno(sid BIGINT, servercode VARCHAR(10)) RETURNS VARCHAR(25) MODIFIES SQL DATA
 BEGIN
     DECLARE p VARCHAR(25);
-    SET p = REPLACE(g2_regnopart1(sid), '#', IFNULL(servercode, '04'));
-    RETURN CONCAT(p, LPAD(g2_next(CONCAT('regno', p)), 4, '0'));
+    SET p = REPLACE(regnoprefix(sid), '#', IFNULL(servercode, '04'));
+    RETURN CONCAT(p, LPAD(nextregcounter(CONCAT('regno', p)), 4, '0'));
 END $$
 
 DELIMITER ;
@@ -2209,8 +2209,8 @@ BEGIN
 END $$
 
 -- Makes sure a student profile exists for a SID that so far has only registrations.
-DROP PROCEDURE IF EXISTS g2_profilefromreg $$
-CREATE PROCEDURE g2_profilefromreg(IN psid VARCHAR(25))
+DROP PROCEDURE IF EXISTS profilefromreg $$
+CREATE PROCEDURE profilefromreg(IN psid VARCHAR(25))
 BEGIN
     IF psid IS NOT NULL AND NOT EXISTS (SELECT 1 FROM students s WHERE s.sid = psid) THEN
         INSERT INTO students (sid, firstname, middlename, lastname, ffirstname, fmiddlename, flastname, mfirstname,
@@ -2241,7 +2241,7 @@ BEGIN
     ELSEIF `Option` = '5' THEN
         SELECT q.sid, q.regid INTO vsid, vrid FROM regrequests q WHERE q.regid = `Input` LIMIT 1;
     END IF;
-    CALL g2_profilefromreg(vsid);
+    CALL profilefromreg(vsid);
     IF vsid IS NULL OR NOT EXISTS (SELECT 1 FROM students s WHERE s.sid = vsid) THEN
         SELECT CONCAT('INVALID ', CASE `Option` WHEN '2' THEN 'Registration No.' WHEN '3' THEN 'Enrollment No.'
                       WHEN '5' THEN 'RegID' ELSE 'SID' END, ': ', IFNULL(`Input`, '')) AS msg;
@@ -2308,10 +2308,10 @@ BEGIN
     DECLARE vsid VARCHAR(25);
     DECLARE other VARCHAR(25);
     IF IFNULL(`Mode`, '0') = '0' OR IFNULL(SID, '') = '' THEN
-        SET vsid = CAST(g2_next('sid') AS CHAR);
+        SET vsid = CAST(nextregcounter('sid') AS CHAR);
     ELSE
         SET vsid = SID;
-        CALL g2_profilefromreg(vsid);
+        CALL profilefromreg(vsid);
     END IF;
     IF IFNULL(Aadhar, '') <> '' THEN
         SELECT s.sid INTO other FROM students s WHERE s.aadhaar = Aadhar AND s.sid <> vsid LIMIT 1;
@@ -2339,8 +2339,8 @@ BEGIN
 END $$
 
 -- The schedule of a program at a test centre on a date ('' when none).
-DROP FUNCTION IF EXISTS g2_schedule $$
-CREATE FUNCTION g2_schedule(pc VARCHAR(25), tc VARCHAR(100), td DATE) RETURNS BIGINT READS SQL DATA
+DROP FUNCTION IF EXISTS findschedule $$
+CREATE FUNCTION findschedule(pc VARCHAR(25), tc VARCHAR(100), td DATE) RETURNS BIGINT READS SQL DATA
 BEGIN
     DECLARE v BIGINT;
     SELECT s.scheduleid INTO v FROM schedules s
@@ -2355,7 +2355,7 @@ CREATE PROCEDURE SR_checkeligibility(IN class VARCHAR(20), IN PgmCode VARCHAR(20
 BEGIN
     DECLARE sch BIGINT;
     DECLARE pclass VARCHAR(10);
-    SET sch = g2_schedule(PgmCode, TestCentre, CAST(TestDate AS DATE));
+    SET sch = findschedule(PgmCode, TestCentre, CAST(TestDate AS DATE));
     SELECT p.class INTO pclass FROM programs p WHERE p.programcode = PgmCode;
     IF sch IS NULL OR EXISTS (SELECT 1 FROM schedules s WHERE s.scheduleid = sch AND IFNULL(s.stopsovereign, 0) = 1) THEN
         SELECT 1 AS ec;
@@ -2378,7 +2378,7 @@ BEGIN
     DECLARE fee INT;
     DECLARE disc DECIMAL(12,2) DEFAULT 0;
     DECLARE rid VARCHAR(20);
-    SET sch = g2_schedule(programcode, testcentre, CAST(Testdate AS DATE));
+    SET sch = findschedule(programcode, testcentre, CAST(Testdate AS DATE));
     IF sch IS NULL THEN
         SELECT 'Error: No test schedule for this program, test centre and date.' AS regid, '' AS testfee;
     ELSEIF NOT EXISTS (SELECT 1 FROM students s WHERE s.sid = SID) THEN
@@ -2386,13 +2386,13 @@ BEGIN
     ELSEIF EXISTS (SELECT 1 FROM registration r WHERE r.sid = SID AND r.scheduleid = sch AND IFNULL(r.status, '') <> 'Cancelled') THEN
         SELECT 'NA' AS regid, '' AS testfee;
     ELSE
-        SET fee = g2_testfee(sch);
+        SET fee = scheduletestfee(sch);
         IF IFNULL(Coupon, '') <> '' THEN
             SELECT IFNULL(c.Discount, 0) INTO disc FROM RCoupon c
             WHERE c.CouponCode = Coupon AND IFNULL(c.Status, 'Valid') = 'Valid' AND (c.ValidTill IS NULL OR c.ValidTill >= CURDATE());
             SET fee = GREATEST(fee - disc, 0);
         END IF;
-        SET rid = CAST(g2_next('regid') AS CHAR);
+        SET rid = CAST(nextregcounter('regid') AS CHAR);
         INSERT INTO regrequests (regid, sid, sflag, class, programcode, studycentre, regcentre, testcentre, testdate,
             cdate, coupon, testfee, regnooreno, remarks, createdon)
         VALUES (rid, SID, sflag, Class, programcode, studycentre, regcentre, testcentre, CAST(Testdate AS DATE),
@@ -2435,7 +2435,7 @@ BEGIN
     DECLARE inv VARCHAR(30);
     DECLARE pmode VARCHAR(20);
     DECLARE fee DECIMAL(12,2);
-    SELECT g2_schedule(q.programcode, q.testcentre, q.testdate), CAST(IFNULL(NULLIF(TestFee, ''), q.testfee) AS DECIMAL(12,2))
+    SELECT findschedule(q.programcode, q.testcentre, q.testdate), CAST(IFNULL(NULLIF(TestFee, ''), q.testfee) AS DECIMAL(12,2))
     INTO sch, fee FROM regrequests q WHERE q.regid = Regid;
     IF NOT EXISTS (SELECT 1 FROM regrequests q WHERE q.regid = Regid) THEN
         SELECT 'Error: RegID not found.' AS status, '' AS regno, '' AS invoiceno;
@@ -2449,8 +2449,8 @@ BEGIN
     ELSE
         SET pmode = CASE paymentmethod WHEN '8' THEN 'Cash' WHEN '9' THEN 'Paytm' WHEN '7' THEN 'NEFT'
             WHEN '10' THEN 'Wallet' WHEN '11' THEN 'DD' WHEN '12' THEN 'Coupon' ELSE IFNULL(paymentmethod, 'Cash') END;
-        SET rno = g2_newregno(sch, '04');
-        SET inv = CONCAT(IFNULL(regcentre, ''), '/', DATE_FORMAT(CURDATE(), '%Y'), '/', LPAD(g2_next('invoice'), 6, '0'));
+        SET rno = newregno(sch, '04');
+        SET inv = CONCAT(IFNULL(regcentre, ''), '/', DATE_FORMAT(CURDATE(), '%Y'), '/', LPAD(nextregcounter('invoice'), 6, '0'));
         INSERT INTO registration (regno, sid, candidatename, sname1, sname2, sname3, fname1, fname2, fname3, fathername,
             mothername, dateofbirth, sex, currentclass, ay, candidatemobile, candidatemailid, fathermobile, fathermailid,
             mothermobile, mothermailid, prefmobile, prefmobileof, prefmailid, prefmailof, address, address2, city, state,
@@ -2569,7 +2569,7 @@ DROP PROCEDURE IF EXISTS sp_gettestfee $$
 CREATE PROCEDURE sp_gettestfee(IN scheduleid BIGINT, IN sflag VARCHAR(10), IN centre VARCHAR(10))
 BEGIN
     IF EXISTS (SELECT 1 FROM schedules s WHERE s.scheduleid = scheduleid) THEN
-        SELECT g2_testfee(scheduleid) AS testfee;
+        SELECT scheduletestfee(scheduleid) AS testfee;
     END IF;
 END $$
 
@@ -2577,7 +2577,7 @@ DROP PROCEDURE IF EXISTS sp_getbdtestfee $$
 CREATE PROCEDURE sp_getbdtestfee(IN scheduleid BIGINT, IN sflag VARCHAR(10), IN cdate VARCHAR(10))
 BEGIN
     IF EXISTS (SELECT 1 FROM schedules s WHERE s.scheduleid = scheduleid) THEN
-        SELECT g2_testfee(scheduleid) AS testfee;
+        SELECT scheduletestfee(scheduleid) AS testfee;
     END IF;
 END $$
 
@@ -2595,14 +2595,14 @@ DROP PROCEDURE IF EXISTS sp_getregnopart1 $$
 CREATE PROCEDURE sp_getregnopart1(IN scheduleid BIGINT)
 BEGIN
     IF EXISTS (SELECT 1 FROM schedules s WHERE s.scheduleid = scheduleid) THEN
-        SELECT g2_regnopart1(scheduleid) AS part1;
+        SELECT regnoprefix(scheduleid) AS part1;
     END IF;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_createregno $$
 CREATE PROCEDURE sp_createregno(IN scheduleid BIGINT, IN servercode VARCHAR(10))
 BEGIN
-    SELECT g2_next(CONCAT('regno', REPLACE(g2_regnopart1(scheduleid), '#', IFNULL(servercode, '04')))) AS runno;
+    SELECT nextregcounter(CONCAT('regno', REPLACE(regnoprefix(scheduleid), '#', IFNULL(servercode, '04')))) AS runno;
 END $$
 
 -- The bill (invoice) number of a registration: GST number / year / running number.
@@ -2610,7 +2610,7 @@ DROP PROCEDURE IF EXISTS sp_createbno $$
 CREATE PROCEDURE sp_createbno(IN stregno VARCHAR(50), IN fy VARCHAR(10))
 BEGIN
     SELECT CONCAT(RIGHT(IFNULL(stregno, ''), 4), '/', IFNULL(fy, ''), '/',
-                  LPAD(g2_next(CONCAT('bill', IFNULL(stregno, ''), IFNULL(fy, ''))), 6, '0')) AS billno;
+                  LPAD(nextregcounter(CONCAT('bill', IFNULL(stregno, ''), IFNULL(fy, ''))), 6, '0')) AS billno;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_insertadhaar $$
@@ -2661,8 +2661,8 @@ BEGIN
 END $$
 
 -- Online payments (Paytm order ids / NEFT UTRs, comma separated): their total must cover the amount.
-DROP PROCEDURE IF EXISTS g2_onlinecheck $$
-CREATE PROCEDURE g2_onlinecheck(IN k VARCHAR(10), IN orderid VARCHAR(2000), IN reqamt INT)
+DROP PROCEDURE IF EXISTS checkonlinepayments $$
+CREATE PROCEDURE checkonlinepayments(IN k VARCHAR(10), IN orderid VARCHAR(2000), IN reqamt INT)
 BEGIN
     DECLARE total BIGINT;
     SELECT SUM(o.amount) INTO total FROM onlinepayments o
@@ -2679,13 +2679,13 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getPaytmamount $$
 CREATE PROCEDURE sp_getPaytmamount(IN orderid VARCHAR(2000), IN reqamt INT)
 BEGIN
-    CALL g2_onlinecheck('Paytm', orderid, reqamt);
+    CALL checkonlinepayments('Paytm', orderid, reqamt);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getNEFTamount $$
 CREATE PROCEDURE sp_getNEFTamount(IN orderid VARCHAR(2000), IN reqamt INT)
 BEGIN
-    CALL g2_onlinecheck('NEFT', orderid, reqamt);
+    CALL checkonlinepayments('NEFT', orderid, reqamt);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_updatePaytmid $$
@@ -2743,7 +2743,7 @@ BEGIN
         r.candidatename = CONCAT_WS(' ', cfname, NULLIF(cmname, ''), NULLIF(clname, '')),
         r.fname1 = ffname, r.fname2 = fmname, r.fname3 = flname,
         r.fathername = CONCAT_WS(' ', ffname, NULLIF(fmname, ''), NULLIF(flname, '')),
-        r.dateofbirth = g3_date(dob),
+        r.dateofbirth = textdate(dob),
         r.sex = IF(sex = 1, 'Male', 'Female'), r.nationality = nationality, r.sid = sid, r.category = cat,
         r.previous = previous, r.pregnos = pregnos, r.enrolled = enrolled, r.enos = enos, r.percent = percent
     WHERE r.regno = regno;
@@ -2790,7 +2790,7 @@ BEGIN
     ELSE
         IF IFNULL(vsid, '') <> '' THEN
             DELETE FROM students WHERE sid = vsid;
-            CALL g2_profilefromreg(vsid);
+            CALL profilefromreg(vsid);
         END IF;
         SELECT 'Success' AS status;
     END IF;
@@ -2820,8 +2820,8 @@ END $$
 
 -- An earlier registration / enrolment of a student: RegNrl reads it by position (0 name, 1 father's first name,
 -- 3 SID, 4-15 contacts and address, 18 CRP/NCRP), escreen1 (part g1's first form) by column name.
-DROP PROCEDURE IF EXISTS g2_studentrow $$
-CREATE PROCEDURE g2_studentrow(IN rno VARCHAR(25), IN crp VARCHAR(10), IN eno VARCHAR(25))
+DROP PROCEDURE IF EXISTS studentrow $$
+CREATE PROCEDURE studentrow(IN rno VARCHAR(25), IN crp VARCHAR(10), IN eno VARCHAR(25))
 BEGIN
     SELECT r.candidatename, IFNULL(r.fname1, r.fathername) AS ffirstname, r.dateofbirth,
            IFNULL((SELECT e.sid FROM enrollment e WHERE e.eno = eno), r.sid) AS studid, r.candidatemobile,
@@ -2834,7 +2834,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getregdetails $$
 CREATE PROCEDURE sp_getregdetails(IN regno VARCHAR(25))
 BEGIN
-    CALL g2_studentrow(regno, 'NCRP', NULL);
+    CALL studentrow(regno, 'NCRP', NULL);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getenodetails $$
@@ -2843,7 +2843,7 @@ BEGIN
     DECLARE rno VARCHAR(25);
     DECLARE st VARCHAR(50);
     SELECT e.regno, e.status INTO rno, st FROM enrollment e WHERE e.eno = eno;
-    CALL g2_studentrow(rno, IF(IFNULL(st, '') LIKE '%cancel%', 'NCRP', 'CRP'), eno);
+    CALL studentrow(rno, IF(IFNULL(st, '') LIKE '%cancel%', 'NCRP', 'CRP'), eno);
 END $$
 
 DELIMITER ;
@@ -3057,8 +3057,8 @@ ALTER TABLE transferrequest ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD C
 
 DELIMITER $$
 
-DROP FUNCTION IF EXISTS g2_inlist $$
-CREATE FUNCTION g2_inlist(c VARCHAR(100), list VARCHAR(1000)) RETURNS TINYINT DETERMINISTIC
+DROP FUNCTION IF EXISTS inlist $$
+CREATE FUNCTION inlist(c VARCHAR(100), list VARCHAR(1000)) RETURNS TINYINT DETERMINISTIC
 BEGIN
     RETURN IFNULL(TRIM(list), '') IN ('', '*') OR FIND_IN_SET(c, REPLACE(list, ' ', '')) > 0;
 END $$
@@ -3087,7 +3087,7 @@ DROP PROCEDURE IF EXISTS e_getschol_Mega $$
 CREATE PROCEDURE e_getschol_Mega(IN scholtype VARCHAR(50), IN CurrentProg VARCHAR(50))
 BEGIN
     SELECT DISTINCT s.ScholarshipName FROM Scholarship s
-    WHERE s.ScholType = scholtype AND g2_inlist(CurrentProg, s.Programs)
+    WHERE s.ScholType = scholtype AND inlist(CurrentProg, s.Programs)
       AND (s.ValidFrom IS NULL OR s.ValidFrom <= CURDATE()) AND (s.ValidTill IS NULL OR s.ValidTill >= CURDATE())
     ORDER BY s.ScholarshipName;
 END $$
@@ -3196,9 +3196,9 @@ END $$
 -- An excess (Add excess: in the club of the row it was added on, a part's with its split group) is paid first when an
 -- instrument of its club equals it, else last.
 -- Each due is paid at its own rate (a merged club may hold dues of one amount and date at two rates), its tax rounded
--- half to even (g1_tax, as enosearch and Collect Dues).
-DROP PROCEDURE IF EXISTS g1_paydues $$
-CREATE PROCEDURE g1_paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
+-- half to even (roundedtax, as enosearch and Collect Dues).
+DROP PROCEDURE IF EXISTS paydues $$
+CREATE PROCEDURE paydues(IN eno VARCHAR(50), IN src VARCHAR(50))
 BEGIN
     DECLARE c, f, a, m, w BIGINT;
     DECLARE k, done INT DEFAULT 0;
@@ -3217,36 +3217,36 @@ BEGIN
               WHERE p.eno = src AND p.splitid > 0 AND NOT EXISTS (SELECT 1 FROM dues x WHERE x.eno = eno AND x.clubid <=> p.payid
                 AND IFNULL(x.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(x.scholtype, '') NOT LIKE 'Excess%') GROUP BY p.splitid) x
           ON IF(x.sp = 0, d.clubid <=> x.k AND (x.k IS NOT NULL OR d.favour <=> x.fav AND d.feecategory <=> x.cat AND EXISTS (SELECT 1
-                  FROM duesm n WHERE n.eno = src AND n.clubid IS NULL AND n.fav <=> d.favour AND n.feecat <=> d.feecategory AND g3_date(n.dt) = d.duedate
-                  AND n.mode = d.mode AND ABS(n.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1))
+                  FROM duesm n WHERE n.eno = src AND n.clubid IS NULL AND n.fav <=> d.favour AND n.feecat <=> d.feecategory AND textdate(n.dt) = d.duedate
+                  AND n.mode = d.mode AND ABS(n.amt - d.amount - roundedtax(d.amount * IFNULL(d.strate, 0))) <= 1))
                 OR d.scholtype LIKE 'Excess%' AND NOT EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno
                   AND y.clubid <=> x.k AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled')) AND EXISTS (SELECT 1 FROM duesm n
-                  WHERE n.eno = src AND n.clubid <=> x.k AND g3_date(n.dt) = d.duedate AND n.mode = d.mode
+                  WHERE n.eno = src AND n.clubid <=> x.k AND textdate(n.dt) = d.duedate AND n.mode = d.mode
                   AND ABS(n.amt - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 1),
                 d.favour <=> x.fav AND d.feecategory <=> x.cat
                 AND NOT EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.clubid <=> d.clubid)
                      AND NOT EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid)
                      OR EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0
-                                AND (d.clubid IS NULL AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
-                                OR EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno AND y.clubid = d.clubid AND y.duedate = g3_date(s.dt) AND y.mode = s.mode))
-                                AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + g1_tax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
-                                + g1_tax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
+                                AND (d.clubid IS NULL AND textdate(s.dt) = d.duedate AND s.mode = d.mode
+                                OR EXISTS (SELECT 1 FROM dues y WHERE y.eno = eno AND y.clubid = d.clubid AND y.duedate = textdate(s.dt) AND y.mode = s.mode))
+                                AND ABS(s.amt - IF(d.clubid IS NULL, d.amount + roundedtax(d.amount * IFNULL(d.strate, 0)), (SELECT SUM(y.amount)
+                                + roundedtax(SUM(y.amount * IFNULL(y.strate, 0))) FROM dues y WHERE y.eno = eno AND y.clubid <=> d.clubid
                                 AND IFNULL(y.status, '') NOT IN ('Paid', 'Cancelled') AND IFNULL(y.scholtype, '') NOT LIKE 'Excess%'))) <= 1)
                 OR d.scholtype LIKE 'Excess%' AND (EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.splitid = x.k AND p.payid <=> d.clubid)
-                   OR EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
-                   AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1)))
+                   OR EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND textdate(s.dt) = d.duedate AND s.mode = d.mode
+                   AND ABS(s.amt - d.amount - roundedtax(d.amount * IFNULL(d.strate, 0))) <= 1)))
         JOIN (SELECT u.clubid, SUM(u.amount) + ROUND(SUM(u.amount) * MAX(IFNULL(u.strate, 0)) / 100) AS f, MIN(u.duedate) AS dt,
                      MIN(u.mode) AS mode, MIN(u.favour) AS fav, MIN(u.feecategory) AS cat FROM dues u WHERE u.eno = eno
                      AND IFNULL(u.status, '') NOT IN ('Paid', 'Cancelled') GROUP BY u.clubid, IF(u.clubid IS NULL, CONCAT_WS('/', u.favour, u.feecategory), '')) u
           ON u.clubid <=> d.clubid AND (d.clubid IS NOT NULL OR u.fav <=> d.favour AND u.cat <=> d.feecategory)
         WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
         ORDER BY x.q, ((d.clubid IS NULL OR IFNULL(d.scholtype, '') LIKE 'Excess%') AND EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src
-                   AND s.splitid = x.k AND s.i = 0 AND g3_date(s.dt) = d.duedate AND s.mode = d.mode
-                   AND ABS(s.amt - d.amount - g1_tax(d.amount * IFNULL(d.strate, 0))) <= 1)) * (1 + (d.favour <=> x.fav AND d.feecategory <=> x.cat)) DESC,
+                   AND s.splitid = x.k AND s.i = 0 AND textdate(s.dt) = d.duedate AND s.mode = d.mode
+                   AND ABS(s.amt - d.amount - roundedtax(d.amount * IFNULL(d.strate, 0))) <= 1)) * (1 + (d.favour <=> x.fav AND d.feecategory <=> x.cat)) DESC,
                  IF(d.scholtype LIKE 'Excess%', 2 - 2 * EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
                    AND ABS(p.amount - d.amount - ROUND(d.amount * IFNULL(d.strate, 0) / 100)) <= 10), 1),
-                 EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND g3_date(n.dt) = u.dt AND n.mode = u.mode) DESC,
-                 EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND g3_date(s.dt) = u.dt AND s.mode = u.mode
+                 EXISTS (SELECT 1 FROM duesm n WHERE n.eno = src AND n.splitid = x.k AND textdate(n.dt) = u.dt AND n.mode = u.mode) DESC,
+                 EXISTS (SELECT 1 FROM splits2 s WHERE s.eno = src AND s.splitid = x.k AND s.i = 0 AND textdate(s.dt) = u.dt AND s.mode = u.mode
                    AND ABS(s.amt - u.f) <= 1) DESC,
                  ABS(u.f - x.m) <= 10 DESC, x.sp = 0 OR d.favour <=> x.fav AND d.feecategory <=> x.cat DESC,
                  u.dt, d.clubid, d.amount < 0 DESC, EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> d.clubid
@@ -3259,7 +3259,7 @@ BEGIN
     FETCH o INTO q, m, k, a, t, s, dt, w;
     WHILE done = 0 DO
         IF q <> q0 THEN SET c = m, q0 = q; END IF;
-        SET f = a + g1_tax(a * IFNULL(t, 0));
+        SET f = a + roundedtax(a * IFNULL(t, 0));
         IF c > 10 OR c >= f AND f > 0 OR q LIKE 'c%' AND m + 10 >= w AND (IFNULL(s, '') NOT LIKE 'Excess%'
                 OR EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = src AND p.payid <=> k AND ABS(p.amount - f) <= 10)) THEN
             INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
@@ -3278,7 +3278,7 @@ BEGIN
     CLOSE o;
 END $$
 
--- Collect dues: the entered instruments go into payments, and their dues are paid (g1_paydues).
+-- Collect dues: the entered instruments go into payments, and their dues are paid (paydues).
 DROP PROCEDURE IF EXISTS sp_copypaymentsCD $$
 CREATE PROCEDURE sp_copypaymentsCD(IN regno VARCHAR(50))
 BEGIN
@@ -3287,7 +3287,7 @@ BEGIN
     SELECT p.insid, p.eno, p.mode, p.insno, p.dated, p.bank, p.amount, p.insdue, p.instax, p.category, p.grem, p.enteredby,
            p.centre, IFNULL(p.paydate, CURDATE()), p.enteredon, p.payid, p.splitid, p.favour, p.receiptno, p.status
     FROM paymentsn p WHERE p.eno = regno;
-    CALL g1_paydues(regno, regno);
+    CALL paydues(regno, regno);
     DELETE FROM paymentsn WHERE paymentsn.eno = regno;
     DELETE FROM duesm WHERE duesm.eno = regno;
     DELETE FROM splits2 WHERE splits2.eno = regno;
@@ -3328,7 +3328,7 @@ BEGIN
            d.category AS Category, d.favour AS Favour, d.insdate AS InsDate, d.mode AS Mode, d.feehead AS FeeHead,
            d.fee AS Fee, d.stax AS STax, ROUND(d.fee * (1 + IFNULL(d.stax, 0) / 100)) AS Total, d.refundable AS Refundable
     FROM feeplans f LEFT JOIN feeplandetails d ON d.feeplancode = f.feeplancode
-    WHERE (IFNULL(centres, '') = '' OR g2_inlist(f.centre, centres))
+    WHERE (IFNULL(centres, '') = '' OR inlist(f.centre, centres))
       AND (IFNULL(feeplancode, '') = '' OR f.feeplancode LIKE CONCAT('%', feeplancode, '%'))
       AND (IFNULL(programcode, '') = '' OR f.program = programcode)
       AND (IFNULL(testdate, '') = '' OR ((f.validfrom IS NULL OR f.validfrom <= CAST(testdate AS DATE))
@@ -3352,7 +3352,7 @@ CREATE PROCEDURE sp_inserttransferdue(IN eno VARCHAR(25), IN scholtype VARCHAR(5
 BEGIN
     INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, favour, status, createdon)
     VALUES (eno, scholtype, feehead, amt, st,
-            IFNULL(g3_date(duedate), CURDATE()),
+            IFNULL(textdate(duedate), CURDATE()),
             `mode`, feecategory, 'FEE FL DBS', 'Due', NOW());
     SELECT 'Saved' AS status;
 END $$
@@ -3366,8 +3366,8 @@ CREATE PROCEDURE sp_insertpaymentsn_trans(IN eno VARCHAR(25), IN `mode` VARCHAR(
 BEGIN
     INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre,
         paydate, enteredon, payid, splitid, favour, status)
-    VALUES (CONCAT(IFNULL(ccode, ''), 'T', LPAD(g2_next('transins'), 8, '0')), eno, `mode`, insno,
-            g3_date(dated), drawnfrom,
+    VALUES (CONCAT(IFNULL(ccode, ''), 'T', LPAD(nextregcounter('transins'), 8, '0')), eno, `mode`, insno,
+            textdate(dated), drawnfrom,
             insamount, insdue, instax, cat, grem, eby, ccode, CURDATE(), NOW(), CAST(payid AS SIGNED), CAST(splitid AS SIGNED),
             fav, IF(`mode` = 'PDC', 'Pending', NULL));
     UPDATE dues d SET d.status = 'Paid'
@@ -3508,12 +3508,12 @@ ALTER TABLE splits1 ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF
     ADD COLUMN IF NOT EXISTS amt INT NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(10) NULL;
 -- Each split made (sp_checksplit): its ticked rows (i 0) and its parts in order (i 1, 2 …: on the sheet, the club of a part
 -- is the split id + i), b the last ticked row's id, splitid the split id Collect Dues gives it (1 + the highest club
--- listed or made in the screen); g1_paydues drops that id when no part of it stands on the sheet under it.
+-- listed or made in the screen); paydues drops that id when no part of it stands on the sheet under it.
 CREATE TABLE IF NOT EXISTS splits2 (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE splits2 ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS b INT NULL, ADD COLUMN IF NOT EXISTS i INT NULL,
     ADD COLUMN IF NOT EXISTS dt VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS amt INT NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(10) NULL,
     ADD COLUMN IF NOT EXISTS splitid INT NULL;
-CREATE TABLE IF NOT EXISTS g3_counters (name VARCHAR(20) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
+CREATE TABLE IF NOT EXISTS paymentcounters (name VARCHAR(20) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
 CREATE TABLE IF NOT EXISTS feeplans (feeplancode VARCHAR(250) NOT NULL PRIMARY KEY);
 ALTER TABLE feeplans ADD COLUMN IF NOT EXISTS exitplan VARCHAR(20) NULL;
 
@@ -3675,8 +3675,8 @@ ALTER TABLE axisbtxn ADD COLUMN IF NOT EXISTS pickup_point VARCHAR(200) NULL,
 DELIMITER $$
 
 -- A date the screens send as text: yyyy-MM-dd, dd-MM-yyyy, MM/dd/yyyy (a Date sent as text), ddMMyyyy; else NULL.
-DROP FUNCTION IF EXISTS g3_date $$
-CREATE FUNCTION g3_date(s VARCHAR(50)) RETURNS DATE DETERMINISTIC
+DROP FUNCTION IF EXISTS textdate $$
+CREATE FUNCTION textdate(s VARCHAR(50)) RETURNS DATE DETERMINISTIC
 BEGIN
     DECLARE d VARCHAR(50) DEFAULT SUBSTRING_INDEX(TRIM(IFNULL(s, '')), ' ', 1);
     RETURN CASE WHEN d REGEXP '^[0-9]{4}-[0-9]{1,2}-[0-9]{1,2}$' THEN STR_TO_DATE(d, '%Y-%m-%d')
@@ -3689,8 +3689,8 @@ END $$
 -- The credits a student may use: by application/enrolment number (also those a transfer reserved for it), UTR or
 -- account number; "Book", "Edfora"
 -- and "fee" (neft_type of the due being paid) pick the credits of that category.
-DROP FUNCTION IF EXISTS g3_nefttype $$
-CREATE FUNCTION g3_nefttype(category VARCHAR(50), actype VARCHAR(50)) RETURNS INT DETERMINISTIC
+DROP FUNCTION IF EXISTS matchesnefttype $$
+CREATE FUNCTION matchesnefttype(category VARCHAR(50), actype VARCHAR(50)) RETURNS INT DETERMINISTIC
     RETURN IFNULL(actype, '') = '' OR (actype = 'Book' AND category LIKE '%Book%')
         OR (actype = 'Edfora' AND category LIKE '%Edfora%')
         OR (actype NOT IN ('Book', 'Edfora') AND IFNULL(category, '') NOT LIKE '%Book%' AND IFNULL(category, '') NOT LIKE '%Edfora%') $$
@@ -3712,7 +3712,7 @@ BEGIN
     FROM neftdetails n
     WHERE IFNULL(n.txnno, '') <> ''
       AND (n.regno = neftdetail OR n.usedforremark = neftdetail OR n.txnno = neftdetail OR n.accountno = neftdetail)
-      AND IFNULL(n.company, '') NOT IN ('USA', 'UQ') AND g3_nefttype(n.category, actype)
+      AND IFNULL(n.company, '') NOT IN ('USA', 'UQ') AND matchesnefttype(n.category, actype)
     ORDER BY n.recorddt;
 END $$
 
@@ -3726,7 +3726,7 @@ BEGIN
     FROM neftdetails n
     WHERE IFNULL(n.txnno, '') <> ''
       AND (n.regno = neftdetail OR n.usedforremark = neftdetail OR n.txnno = neftdetail OR n.accountno = neftdetail)
-      AND IFNULL(n.company, '') IN ('USA', 'UQ') AND g3_nefttype(n.category, actype)
+      AND IFNULL(n.company, '') IN ('USA', 'UQ') AND matchesnefttype(n.category, actype)
     ORDER BY n.recorddt;
 END $$
 
@@ -3814,8 +3814,8 @@ END $$
 
 -- Applies an approved request: the request is approved; a transfer line reserves the credit for the student who holds
 -- the destination account (usedforremark); a reverse transfer waits for execution (sp_updateneftrev).
-DROP PROCEDURE IF EXISTS g3_applyneftmodify $$
-CREATE PROCEDURE g3_applyneftmodify(IN m BIGINT, IN user VARCHAR(50))
+DROP PROCEDURE IF EXISTS applyneftmodify $$
+CREATE PROCEDURE applyneftmodify(IN m BIGINT, IN user VARCHAR(50))
 BEGIN
     UPDATE neftmodify x SET x.status = 'Approved', x.approvedby = user, x.approvedon = NOW() WHERE x.modid = m;
     UPDATE neftdetails n JOIN neftmodify x ON n.slno = x.neftslno
@@ -3833,7 +3833,7 @@ BEGIN
         SELECT 'Error: request not found' AS result;
     ELSEIF NOT EXISTS (SELECT 1 FROM neftmodifydetails d WHERE d.modid = modid
                        AND d.raction NOT IN ('No Transfer Required', 'Trans. only Category', 'Trans. to same SID')) THEN
-        CALL g3_applyneftmodify(modid, user);
+        CALL applyneftmodify(modid, user);
         SELECT 'Approved' AS result;
     ELSE
         SELECT 'Raised' AS result;
@@ -3854,7 +3854,7 @@ BEGIN
     IF NOT EXISTS (SELECT 1 FROM neftmodify m WHERE m.modid = modid AND m.status = 'Raised') THEN
         SELECT 'Error: no pending request with this ID' AS result;
     ELSE
-        CALL g3_applyneftmodify(modid, user);
+        CALL applyneftmodify(modid, user);
         SELECT 'Approved' AS result;
     END IF;
 END $$
@@ -3962,8 +3962,8 @@ BEGIN
     FROM neftmodify m JOIN neftmodifydetails d ON d.modid = m.modid AND d.raction = 'Recommend for Reverse Transfer'
          JOIN neftdetails n ON n.slno = m.neftslno LEFT JOIN centres c ON c.centre = m.centre
     WHERE m.status = status
-      AND DATE(m.raisedon) BETWEEN IFNULL(g3_date(date1), '1900-01-01')
-                               AND IFNULL(g3_date(date2), '2999-12-31')
+      AND DATE(m.raisedon) BETWEEN IFNULL(textdate(date1), '1900-01-01')
+                               AND IFNULL(textdate(date2), '2999-12-31')
     ORDER BY m.modid;
 END $$
 
@@ -3990,7 +3990,7 @@ DROP PROCEDURE IF EXISTS sp_InsertUPIConfirmation $$
 CREATE PROCEDURE sp_InsertUPIConfirmation(IN AccountNo VARCHAR(50), IN Amount VARCHAR(50), IN Dates VARCHAR(50),
     IN SenderUPI VARCHAR(50), IN RefNo VARCHAR(50))
 BEGIN
-    DECLARE d DATE DEFAULT g3_date(Dates);
+    DECLARE d DATE DEFAULT textdate(Dates);
     IF d IS NULL OR Amount NOT REGEXP '^[0-9]+(\\.[0-9]+)?$' THEN
         SELECT 'Error: invalid date or amount' AS result;
     ELSEIF EXISTS (SELECT 1 FROM upiconfirmation u WHERE u.refno = RefNo) THEN
@@ -4026,8 +4026,8 @@ END $$
 -- ---------------------------------------------------------------- collect dues (Collectdues, collectdues1)
 -- The enrolment a number stands for: a registration number that got enrolled gives its enrolment number (the dues,
 -- their instruments and splits are kept under it); any other number (an enrolment, a registration not yet enrolled) stays.
-DROP FUNCTION IF EXISTS g3_eno $$
-CREATE FUNCTION g3_eno(n VARCHAR(1000)) RETURNS VARCHAR(1000) READS SQL DATA
+DROP FUNCTION IF EXISTS enoof $$
+CREATE FUNCTION enoof(n VARCHAR(1000)) RETURNS VARCHAR(1000) READS SQL DATA
     RETURN IFNULL((SELECT e.eno FROM enrollment e WHERE e.regno = n AND NOT EXISTS (SELECT 1 FROM enrollment x WHERE x.eno = n)
                    ORDER BY e.enrdate DESC LIMIT 1), n) $$
 
@@ -4036,10 +4036,10 @@ CREATE FUNCTION g3_eno(n VARCHAR(1000)) RETURNS VARCHAR(1000) READS SQL DATA
 DROP PROCEDURE IF EXISTS sp_collectdues1 $$
 CREATE PROCEDURE sp_collectdues1(IN eno VARCHAR(50))
 BEGIN
-    DELETE FROM splits2 WHERE splits2.eno = g3_eno(eno);
+    DELETE FROM splits2 WHERE splits2.eno = enoof(eno);
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
-           MIN(d.mode) AS Mode, IFNULL(IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
-           g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)), MAX(IFNULL(d.strate, 0))) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
+           MIN(d.mode) AS Mode, IFNULL(IF(roundedtax(SUM(d.amount * IFNULL(d.strate, 0))) = roundedtax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
+           roundedtax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)), MAX(IFNULL(d.strate, 0))) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(d.splitid, 0) AS splitid
     FROM (SELECT x.*, ROW_NUMBER() OVER () AS n FROM dues x WHERE x.eno = eno) d
     WHERE IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
@@ -4055,8 +4055,8 @@ DROP PROCEDURE IF EXISTS sp_collectdues $$
 CREATE PROCEDURE sp_collectdues(IN eno VARCHAR(50))
 BEGIN
     SELECT MIN(d.feecategory) AS Category, MIN(d.favour) AS Favour, DATE_FORMAT(MIN(d.duedate), '%Y-%m-%d') AS Insdate,
-           MIN(d.mode) AS Mode, IFNULL(IF(g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) = g1_tax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
-           g1_tax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)), MAX(IFNULL(d.strate, 0))) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
+           MIN(d.mode) AS Mode, IFNULL(IF(roundedtax(SUM(d.amount * IFNULL(d.strate, 0))) = roundedtax(SUM(d.amount) * MAX(IFNULL(d.strate, 0))), MAX(IFNULL(d.strate, 0)),
+           roundedtax(SUM(d.amount * IFNULL(d.strate, 0))) * 100 / SUM(d.amount)), MAX(IFNULL(d.strate, 0))) AS stax, SUM(IFNULL(d.amount, 0)) AS Fee, MIN(d.refundable) AS Refundable,
            d.clubid, NULLIF(MAX(IFNULL(d.splitid, 0)), 0) AS splitid
     FROM (SELECT x.*, ROW_NUMBER() OVER () AS n FROM dues x WHERE x.eno = eno) d WHERE IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
     GROUP BY d.clubid, IF(d.clubid IS NULL, d.n, 0) ORDER BY MIN(d.duedate), d.clubid;
@@ -4073,8 +4073,8 @@ BEGIN
     ELSE
         INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
             clubid, splitid, status, createdon)
-        VALUES (g3_eno(regno), scholtype, feehead, amount, strate,
-            IFNULL(g3_date(insdate), CURDATE()),
+        VALUES (enoof(regno), scholtype, feehead, amount, strate,
+            IFNULL(textdate(insdate), CURDATE()),
             mode, feecategory, scholper, favour, refundable, clubid, IFNULL(splitid, 0), 'Due', NOW());
         SELECT 'Saved' AS result;
     END IF;
@@ -4093,7 +4093,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_deleteduesm $$
 CREATE PROCEDURE sp_deleteduesm(IN eno VARCHAR(25))
 BEGIN
-    DELETE FROM duesm WHERE duesm.eno = g3_eno(eno);
+    DELETE FROM duesm WHERE duesm.eno = enoof(eno);
     SELECT ROW_COUNT() AS deleted;
 END $$
 
@@ -4101,26 +4101,26 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getsplitmode $$
 CREATE PROCEDURE sp_getsplitmode(IN eno VARCHAR(25))
 BEGIN
-    SELECT DISTINCT s.mode FROM splits s WHERE s.eno = g3_eno(eno) AND IFNULL(s.mode, '') <> '';
+    SELECT DISTINCT s.mode FROM splits s WHERE s.eno = enoof(eno) AND IFNULL(s.mode, '') <> '';
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getsplitdate $$
 CREATE PROCEDURE sp_getsplitdate(IN eno VARCHAR(25))
 BEGIN
-    SELECT DISTINCT s.dt FROM splits s WHERE s.eno = g3_eno(eno) AND IFNULL(s.dt, '') <> '' ORDER BY s.id;
+    SELECT DISTINCT s.dt FROM splits s WHERE s.eno = enoof(eno) AND IFNULL(s.dt, '') <> '' ORDER BY s.id;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_deletesplits1 $$
 CREATE PROCEDURE sp_deletesplits1(IN eno VARCHAR(25))
 BEGIN
-    DELETE FROM splits1 WHERE splits1.eno = g3_eno(eno);
+    DELETE FROM splits1 WHERE splits1.eno = enoof(eno);
     SELECT ROW_COUNT() AS deleted;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_insertsplit1 $$
 CREATE PROCEDURE sp_insertsplit1(IN eno VARCHAR(25), IN dt VARCHAR(25), IN amt INT, IN mode VARCHAR(10))
 BEGIN
-    INSERT INTO splits1 (eno, dt, amt, mode) VALUES (g3_eno(eno), dt, amt, mode);
+    INSERT INTO splits1 (eno, dt, amt, mode) VALUES (enoof(eno), dt, amt, mode);
     SELECT LAST_INSERT_ID() AS id;
 END $$
 
@@ -4130,14 +4130,14 @@ DROP PROCEDURE IF EXISTS sp_checksplit $$
 CREATE PROCEDURE sp_checksplit(IN eno VARCHAR(25))
 BEGIN
     DECLARE a, b, k, x BIGINT;
-    SELECT IFNULL(SUM(s.amt), 0), MAX(s.id) INTO a, k FROM splits s WHERE s.eno = g3_eno(eno);
-    SELECT IFNULL(SUM(s.amt), 0) INTO b FROM splits1 s WHERE s.eno = g3_eno(eno);
-    SELECT 1 + GREATEST(IFNULL(MAX(d.clubid), 0), IFNULL((SELECT MAX(s.splitid + s.i) FROM splits2 s WHERE s.eno = g3_eno(eno)), 0)) INTO x
-    FROM dues d WHERE d.eno = g3_eno(eno) AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
+    SELECT IFNULL(SUM(s.amt), 0), MAX(s.id) INTO a, k FROM splits s WHERE s.eno = enoof(eno);
+    SELECT IFNULL(SUM(s.amt), 0) INTO b FROM splits1 s WHERE s.eno = enoof(eno);
+    SELECT 1 + GREATEST(IFNULL(MAX(d.clubid), 0), IFNULL((SELECT MAX(s.splitid + s.i) FROM splits2 s WHERE s.eno = enoof(eno)), 0)) INTO x
+    FROM dues d WHERE d.eno = enoof(eno) AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
     IF ABS(a - b) <= 10 THEN
         INSERT INTO splits2 (eno, b, i, dt, amt, mode, splitid)
-        SELECT s.eno, k, 0, s.dt, s.amt, s.mode, x FROM splits s WHERE s.eno = g3_eno(eno)
-        UNION ALL SELECT s.eno, k, ROW_NUMBER() OVER (ORDER BY s.id), s.dt, s.amt, s.mode, x FROM splits1 s WHERE s.eno = g3_eno(eno);
+        SELECT s.eno, k, 0, s.dt, s.amt, s.mode, x FROM splits s WHERE s.eno = enoof(eno)
+        UNION ALL SELECT s.eno, k, ROW_NUMBER() OVER (ORDER BY s.id), s.dt, s.amt, s.mode, x FROM splits1 s WHERE s.eno = enoof(eno);
     END IF;
     SELECT IF(ABS(a - b) > 10, CONCAT('Split amounts (', b, ') do not match the selected instruments (', a, ')'), '') AS msg;
 END $$
@@ -4151,7 +4151,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getsplits1 $$
 CREATE PROCEDURE sp_getsplits1(IN eno VARCHAR(25))
 BEGIN
-    SELECT s.dt, s.mode, s.amt FROM splits1 s WHERE s.eno = g3_eno(eno) ORDER BY s.id;
+    SELECT s.dt, s.mode, s.amt FROM splits1 s WHERE s.eno = enoof(eno) ORDER BY s.id;
 END $$
 
 -- ---------------------------------------------------------------- Elnotor collection (CollectionNew, CollectionNewReplacement)
@@ -4183,17 +4183,17 @@ END $$
 DROP PROCEDURE IF EXISTS sp_GenerateInsID_Mega $$
 CREATE PROCEDURE sp_GenerateInsID_Mega(IN ccode VARCHAR(25), IN Insdated VARCHAR(25))
 BEGIN
-    INSERT INTO g3_counters (name, value) VALUES ('insid', 1) ON DUPLICATE KEY UPDATE value = value + 1;
+    INSERT INTO paymentcounters (name, value) VALUES ('insid', 1) ON DUPLICATE KEY UPDATE value = value + 1;
     SELECT CONCAT(IFNULL(ccode, ''), '/MEGA/',
-                  DATE_FORMAT(IFNULL(g3_date(Insdated), CURDATE()), '%Y%m%d'),
-                  '/', LPAD((SELECT c.value FROM g3_counters c WHERE c.name = 'insid'), 6, '0')) AS insid;
+                  DATE_FORMAT(IFNULL(textdate(Insdated), CURDATE()), '%Y%m%d'),
+                  '/', LPAD((SELECT c.value FROM paymentcounters c WHERE c.name = 'insid'), 6, '0')) AS insid;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_generatereceiptid_Mega $$
 CREATE PROCEDURE sp_generatereceiptid_Mega(IN ccode VARCHAR(25))
 BEGIN
-    INSERT INTO g3_counters (name, value) VALUES ('receipt', 1) ON DUPLICATE KEY UPDATE value = value + 1;
-    SELECT CONCAT(IFNULL(ccode, ''), 'RM', LPAD((SELECT c.value FROM g3_counters c WHERE c.name = 'receipt'), 8, '0')) AS receiptid;
+    INSERT INTO paymentcounters (name, value) VALUES ('receipt', 1) ON DUPLICATE KEY UPDATE value = value + 1;
+    SELECT CONCAT(IFNULL(ccode, ''), 'RM', LPAD((SELECT c.value FROM paymentcounters c WHERE c.name = 'receipt'), 8, '0')) AS receiptid;
 END $$
 
 -- One instrument collected: a payment row; the due of that date is paid.
@@ -4204,15 +4204,15 @@ CREATE PROCEDURE sp_insertpayments_Mega(IN eno VARCHAR(25), IN mode VARCHAR(10),
     IN fav VARCHAR(200), IN insid VARCHAR(200), IN ReceiptID VARCHAR(200), IN DueAmt VARCHAR(200), IN DueDate VARCHAR(200),
     IN ScholAmt INT, IN ScholPer VARCHAR(50))
 BEGIN
-    DECLARE dd DATE DEFAULT g3_date(DueDate);
+    DECLARE dd DATE DEFAULT textdate(DueDate);
     IF IFNULL(insamount, 0) <= 0 THEN
         SELECT 'Error: amount missing' AS result;
     ELSE
         INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre,
             paydate, enteredon, payid, splitid, favour, receiptno, status)
-        VALUES (insid, eno, mode, insno, IFNULL(g3_date(dated), CURDATE()),
+        VALUES (insid, eno, mode, insno, IFNULL(textdate(dated), CURDATE()),
             drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode,
-            IFNULL(g3_date(enteron), CURDATE()), NOW(), CAST(NULLIF(payid, '') AS INT),
+            IFNULL(textdate(enteron), CURDATE()), NOW(), CAST(NULLIF(payid, '') AS INT),
             CAST(NULLIF(splitid, '') AS INT), fav, ReceiptID, IF(mode = 'PDC', 'Pending', NULL));
         UPDATE dues d SET d.status = 'Paid' WHERE d.eno = eno AND d.duedate = dd AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled');
         SELECT CONCAT('Successfully collected. Receipt ', IFNULL(ReceiptID, '')) AS result;
@@ -4231,8 +4231,8 @@ BEGIN
 END $$
 
 -- The account an instrument is deposited into (its favour, else its category).
-DROP FUNCTION IF EXISTS g3_accountname $$
-CREATE FUNCTION g3_accountname(favour VARCHAR(200), category VARCHAR(200)) RETURNS VARCHAR(200) DETERMINISTIC
+DROP FUNCTION IF EXISTS depositaccount $$
+CREATE FUNCTION depositaccount(favour VARCHAR(200), category VARCHAR(200)) RETURNS VARCHAR(200) DETERMINISTIC
     RETURN COALESCE(NULLIF(favour, ''), NULLIF(category, ''), 'FEE') $$
 
 -- Instruments (cheques, DDs, PDCs due) of the centres ("HY,C1,"), dated between the dates, not deposited yet.
@@ -4240,10 +4240,10 @@ DROP PROCEDURE IF EXISTS sp_getfdues $$
 CREATE PROCEDURE sp_getfdues(IN centres VARCHAR(1000), IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
     SELECT p.insid, p.eno, r.candidatename AS name, p.mode, p.insno, DATE_FORMAT(p.dated, '%Y-%m-%d') AS insdate, p.bank,
-           p.amount, p.category, g3_accountname(p.favour, p.category) AS Accountname, p.centre
+           p.amount, p.category, depositaccount(p.favour, p.category) AS Accountname, p.centre
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = IFNULL(e.regno, p.eno)
     WHERE FIND_IN_SET(p.centre, centres) > 0 AND p.mode IN ('CDC', 'DD', 'PDC', 'CHQ', 'Cheque')
-      AND p.dated BETWEEN g3_date(date1) AND g3_date(date2)
+      AND p.dated BETWEEN textdate(date1) AND textdate(date2)
       AND IFNULL(p.insid, '') <> '' AND IFNULL(p.status, '') NOT IN ('Deposited', 'Cancelled', 'Replaced')
       AND NOT EXISTS (SELECT 1 FROM depositslipins i WHERE i.insid = p.insid)
     ORDER BY p.dated, p.insid;
@@ -4253,10 +4253,10 @@ END $$
 DROP PROCEDURE IF EXISTS sp_get_DS_filter $$
 CREATE PROCEDURE sp_get_DS_filter(IN centres VARCHAR(1000), IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
-    SELECT DISTINCT g3_accountname(p.favour, p.category) AS Accountname
+    SELECT DISTINCT depositaccount(p.favour, p.category) AS Accountname
     FROM payments p
     WHERE FIND_IN_SET(p.centre, centres) > 0 AND p.mode IN ('CDC', 'DD', 'PDC', 'CHQ', 'Cheque')
-      AND p.dated BETWEEN g3_date(date1) AND g3_date(date2)
+      AND p.dated BETWEEN textdate(date1) AND textdate(date2)
       AND IFNULL(p.insid, '') <> '' AND IFNULL(p.status, '') NOT IN ('Deposited', 'Cancelled', 'Replaced')
       AND NOT EXISTS (SELECT 1 FROM depositslipins i WHERE i.insid = p.insid)
     ORDER BY 1;
@@ -4268,8 +4268,8 @@ CREATE PROCEDURE sp_getfslips(IN centre VARCHAR(10), IN date1 VARCHAR(10), IN da
 BEGIN
     SELECT d.slipno FROM depositslip d
     WHERE d.centre = centre
-      AND d.depositdate BETWEEN IFNULL(g3_date(date1), '1900-01-01')
-                            AND IFNULL(g3_date(date2), '2999-12-31')
+      AND d.depositdate BETWEEN IFNULL(textdate(date1), '1900-01-01')
+                            AND IFNULL(textdate(date2), '2999-12-31')
     ORDER BY d.depositdate, d.slipno;
 END $$
 
@@ -4280,7 +4280,7 @@ BEGIN
     IF EXISTS (SELECT 1 FROM depositslip d WHERE d.slipno = slipno AND d.centre = centre) THEN
         SELECT CONCAT('Error: slip number ', slipno, ' already used') AS result;
     ELSE
-        INSERT INTO depositslip (slipno, centre, depositdate) VALUES (slipno, centre, g3_date(date));
+        INSERT INTO depositslip (slipno, centre, depositdate) VALUES (slipno, centre, textdate(date));
         SELECT LAST_INSERT_ID() AS sno;
     END IF;
 END $$
@@ -4300,10 +4300,10 @@ BEGIN
     ELSE
         INSERT INTO depositslipins (sno, insid, eno, name, mode, insno, insdate, bank, amount, cat, accname)
         SELECT s, p.insid, p.eno, r.candidatename, p.mode, p.insno, p.dated, p.bank, p.amount, p.category,
-               g3_accountname(p.favour, p.category)
+               depositaccount(p.favour, p.category)
         FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = IFNULL(e.regno, p.eno)
         WHERE p.insid = insid LIMIT 1;
-        UPDATE payments p SET p.status = 'Deposited', p.statusdate = g3_date(date) WHERE p.insid = insid;
+        UPDATE payments p SET p.status = 'Deposited', p.statusdate = textdate(date) WHERE p.insid = insid;
         SELECT 'Saved' AS result;
     END IF;
 END $$
@@ -4316,7 +4316,7 @@ BEGIN
         SELECT CONCAT('Error: slip number ', slipno, ' already used') AS sno;
     ELSE
         INSERT INTO depositslip (slipno, centre, depositdate, createdby)
-        VALUES (slipno, centre, g3_date(date), user);
+        VALUES (slipno, centre, textdate(date), user);
         SELECT LAST_INSERT_ID() AS sno;
     END IF;
 END $$
@@ -4331,7 +4331,7 @@ BEGIN
     ELSE
         INSERT INTO depositslipins (sno, insid, eno, name, mode, insno, insdate, bank, amount, cat, accname)
         VALUES (sno, insid, eno, name, mode, insno,
-                g3_date(date),
+                textdate(date),
                 bank, amount, cat, accname);
         SELECT 'Saved' AS result;
     END IF;
@@ -4397,7 +4397,7 @@ END $$
 DROP PROCEDURE IF EXISTS spf_getpreviousbal $$
 CREATE PROCEDURE spf_getpreviousbal(IN acnumber VARCHAR(50), IN valuedate VARCHAR(10), IN flag VARCHAR(10))
 BEGIN
-    DECLARE v DATE DEFAULT g3_date(valuedate);
+    DECLARE v DATE DEFAULT textdate(valuedate);
     IF flag = 'Delete' THEN
         DELETE FROM fdailybankst WHERE fdailybankst.acnumber = acnumber AND fdailybankst.valuedate = v;
     END IF;
@@ -4416,7 +4416,7 @@ CREATE PROCEDURE spf_insertdailybankst(IN acnumber VARCHAR(50), IN valuedate VAR
     IN feecredits DECIMAL(18,2), IN othercredits DECIMAL(18,2), IN bankcharges DECIMAL(18,2), IN transfers DECIMAL(18,2),
     IN flag VARCHAR(10))
 BEGIN
-    DECLARE v DATE DEFAULT g3_date(valuedate);
+    DECLARE v DATE DEFAULT textdate(valuedate);
     IF NOT EXISTS (SELECT 1 FROM fbankmaster b WHERE b.acnumber = acnumber) THEN
         SELECT 'FOREIGN KEY: account not in the bank master' AS result;
     ELSEIF IFNULL(flag, '') <> 'Insert' AND EXISTS (SELECT 1 FROM fdailybankst s WHERE s.acnumber = acnumber AND s.valuedate = v) THEN
@@ -4435,8 +4435,8 @@ CREATE PROCEDURE spf_insertAdjustment(IN acnumber VARCHAR(50), IN statementdate 
     IN feecredits DECIMAL(18,2), IN othercredits DECIMAL(18,2), IN bankcharges DECIMAL(18,2), IN transfers DECIMAL(18,2),
     IN flag VARCHAR(10))
 BEGIN
-    DECLARE s DATE DEFAULT g3_date(statementdate);
-    DECLARE v DATE DEFAULT g3_date(valuedate);
+    DECLARE s DATE DEFAULT textdate(statementdate);
+    DECLARE v DATE DEFAULT textdate(valuedate);
     IF NOT EXISTS (SELECT 1 FROM fbankmaster b WHERE b.acnumber = acnumber) THEN
         SELECT 'FOREIGN KEY: account not in the bank master' AS result;
     ELSEIF IFNULL(flag, '') <> 'Insert' AND EXISTS (SELECT 1 FROM fbankadjust a WHERE a.acnumber = acnumber AND a.statementdate = s AND a.valuedate = v) THEN
@@ -4476,7 +4476,7 @@ CREATE PROCEDURE sp_canceldues7(IN eno VARCHAR(25))
 BEGIN
     SELECT d.eno, d.scholtype, d.feehead, d.amount, d.strate AS st, DATE_FORMAT(d.duedate, '%Y-%m-%d') AS duedate, d.mode,
            d.feecategory, d.scholper, d.favour, d.refundable, IFNULL(d.status, 'Due') AS duestatus
-    FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND g3_isrefundable(d.refundable)
+    FROM dues d WHERE d.eno = eno AND IFNULL(d.status, '') <> 'Cancelled' AND isrefundable(d.refundable)
     ORDER BY d.duedate;
 END $$
 
@@ -4503,7 +4503,7 @@ BEGIN
     SELECT p.insid, p.eno, p.mode, p.insno, DATE_FORMAT(p.dated, '%Y-%m-%d') AS dated, p.bank, p.category, p.favour,
            p.amount, p.receiptno, IFNULL(p.status, '') AS status
     FROM payments p WHERE p.eno = eno AND IFNULL(p.status, '') NOT IN ('Cancelled', 'Replaced')
-      AND EXISTS (SELECT 1 FROM dues d WHERE d.eno = eno AND d.feecategory = p.category AND g3_isrefundable(d.refundable))
+      AND EXISTS (SELECT 1 FROM dues d WHERE d.eno = eno AND d.feecategory = p.category AND isrefundable(d.refundable))
     ORDER BY p.dated;
 END $$
 
@@ -4586,53 +4586,53 @@ END $$
 
 -- ---------------------------------------------------------------- tax difference (CollectTaxDiffInstwise, strcoll, strcollection2)
 -- The company an instrument's favour belongs to: FL (SOLRENOR), ED (Zaldedor) or USA (UQ).
-DROP FUNCTION IF EXISTS g3_company $$
-CREATE FUNCTION g3_company(favour VARCHAR(200)) RETURNS VARCHAR(10) DETERMINISTIC
+DROP FUNCTION IF EXISTS favourcompany $$
+CREATE FUNCTION favourcompany(favour VARCHAR(200)) RETURNS VARCHAR(10) DETERMINISTIC
     RETURN CASE WHEN UPPER(favour) IN ('USA', 'UQ') OR favour LIKE '%UQ%' OR favour LIKE '%USA%' THEN 'USA'
                 WHEN UPPER(favour) IN ('ED', 'ZALDEDOR') OR favour LIKE '%Zaldedor%' OR favour LIKE '% ED %' OR favour LIKE 'ED %'
                      OR favour LIKE '% ED' THEN 'ED'
                 ELSE 'FL' END $$
 
 -- Tax still owed on an instrument paid at a lower rate (rate in instax) than today's.
-DROP FUNCTION IF EXISTS g3_taxdiff $$
-CREATE FUNCTION g3_taxdiff(amount DECIMAL(12,2), rate DECIMAL(10,2)) RETURNS BIGINT DETERMINISTIC
+DROP FUNCTION IF EXISTS taxdiff $$
+CREATE FUNCTION taxdiff(amount DECIMAL(12,2), rate DECIMAL(10,2)) RETURNS BIGINT DETERMINISTIC
     RETURN GREATEST(0, ROUND(amount * ((SELECT CAST(s.value AS DECIMAL(10,2)) FROM settings s WHERE s.name = 'strate') - rate)
                              / (100 + rate), 0)) $$
 
 -- A fee line's Refundable is the date it is refundable to, as the screens read it (empty when it is not refundable).
-DROP FUNCTION IF EXISTS g3_isrefundable $$
-CREATE FUNCTION g3_isrefundable(refundable VARCHAR(50)) RETURNS INT DETERMINISTIC
-    RETURN g3_date(refundable) IS NOT NULL $$
+DROP FUNCTION IF EXISTS isrefundable $$
+CREATE FUNCTION isrefundable(refundable VARCHAR(50)) RETURNS INT DETERMINISTIC
+    RETURN textdate(refundable) IS NOT NULL $$
 
-DROP FUNCTION IF EXISTS g3_refundable $$
-CREATE FUNCTION g3_refundable(e VARCHAR(25), category VARCHAR(200)) RETURNS INT READS SQL DATA
-    RETURN IFNULL((SELECT MAX(g3_isrefundable(d.refundable)) FROM dues d WHERE d.eno = e AND d.feecategory = category), 0) $$
+DROP FUNCTION IF EXISTS categoryrefundable $$
+CREATE FUNCTION categoryrefundable(e VARCHAR(25), category VARCHAR(200)) RETURNS INT READS SQL DATA
+    RETURN IFNULL((SELECT MAX(isrefundable(d.refundable)) FROM dues d WHERE d.eno = e AND d.feecategory = category), 0) $$
 
 -- Tax difference still owed to a company (FL / ED / USA) on the refundable (R), non-refundable (N) or all (A)
 -- instruments, less what was collected as "Tax Difference" for the company.
-DROP FUNCTION IF EXISTS g3_taxbalance $$
-CREATE FUNCTION g3_taxbalance(e VARCHAR(25), company VARCHAR(10), kind VARCHAR(1)) RETURNS BIGINT READS SQL DATA
+DROP FUNCTION IF EXISTS taxbalance $$
+CREATE FUNCTION taxbalance(e VARCHAR(25), company VARCHAR(10), kind VARCHAR(1)) RETURNS BIGINT READS SQL DATA
     RETURN GREATEST(0,
-           IFNULL((SELECT SUM(g3_taxdiff(p.amount, p.instax)) FROM payments p
+           IFNULL((SELECT SUM(taxdiff(p.amount, p.instax)) FROM payments p
                    WHERE p.eno = e AND p.instax IS NOT NULL AND p.instax < 100 AND IFNULL(p.category, '') <> 'Tax Difference'
-                     AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') AND g3_company(p.favour) = company
-                     AND (kind = 'A' OR g3_refundable(e, p.category) = (kind = 'R'))), 0)
+                     AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') AND favourcompany(p.favour) = company
+                     AND (kind = 'A' OR categoryrefundable(e, p.category) = (kind = 'R'))), 0)
          - IFNULL((SELECT SUM(p.amount) FROM payments p WHERE p.eno = e AND p.category = 'Tax Difference'
-                     AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled') AND g3_company(p.favour) = company), 0)) $$
+                     AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled') AND favourcompany(p.favour) = company), 0)) $$
 
 -- Instrumentid, insdate, balance, company (SOLRENOR / ZALDEDOR / USA), then the totals: Balance FL/ED/USA and Already Paid FL/ED/USA.
 DROP PROCEDURE IF EXISTS sp_ToCollectTaxDiffInstrumentwise $$
 CREATE PROCEDURE sp_ToCollectTaxDiffInstrumentwise(IN eno VARCHAR(1000))
 BEGIN
-    SELECT p.insid AS Instrumentid, DATE_FORMAT(p.dated, '%Y-%m-%d') AS insdate, g3_taxdiff(p.amount, p.instax) AS balance,
-           CASE g3_company(p.favour) WHEN 'FL' THEN 'SOLRENOR' WHEN 'ED' THEN 'ZALDEDOR' ELSE 'USA' END AS company,
-           g3_taxbalance(eno, 'FL', 'A') AS BalanceFL, g3_taxbalance(eno, 'ED', 'A') AS BalanceED, g3_taxbalance(eno, 'USA', 'A') AS BalanceUSA,
-           (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND g3_company(x.favour) = 'FL') AS PaidFL,
-           (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND g3_company(x.favour) = 'ED') AS PaidED,
-           (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND g3_company(x.favour) = 'USA') AS PaidUSA
+    SELECT p.insid AS Instrumentid, DATE_FORMAT(p.dated, '%Y-%m-%d') AS insdate, taxdiff(p.amount, p.instax) AS balance,
+           CASE favourcompany(p.favour) WHEN 'FL' THEN 'SOLRENOR' WHEN 'ED' THEN 'ZALDEDOR' ELSE 'USA' END AS company,
+           taxbalance(eno, 'FL', 'A') AS BalanceFL, taxbalance(eno, 'ED', 'A') AS BalanceED, taxbalance(eno, 'USA', 'A') AS BalanceUSA,
+           (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND favourcompany(x.favour) = 'FL') AS PaidFL,
+           (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND favourcompany(x.favour) = 'ED') AS PaidED,
+           (SELECT IFNULL(SUM(x.amount), 0) FROM payments x WHERE x.eno = eno AND x.category = 'Tax Difference' AND favourcompany(x.favour) = 'USA') AS PaidUSA
     FROM payments p
     WHERE p.eno = eno AND p.instax IS NOT NULL AND p.instax < 100 AND IFNULL(p.category, '') <> 'Tax Difference'
-      AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') AND g3_taxdiff(p.amount, p.instax) > 0
+      AND IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') AND taxdiff(p.amount, p.instax) > 0
     ORDER BY p.dated;
 END $$
 
@@ -4645,15 +4645,15 @@ BEGIN
     IF IFNULL(insamount, 0) <= 0 THEN
         SELECT 'Error: amount missing' AS result;
     ELSE
-        INSERT INTO g3_counters (name, value) VALUES ('insid', 1) ON DUPLICATE KEY UPDATE value = value + 1;
+        INSERT INTO paymentcounters (name, value) VALUES ('insid', 1) ON DUPLICATE KEY UPDATE value = value + 1;
         INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, enteredby, centre, paydate,
             enteredon, favour, receiptno, status)
-        VALUES (CONCAT(IFNULL(ccode, ''), '/STD/', LPAD((SELECT c.value FROM g3_counters c WHERE c.name = 'insid'), 6, '0')),
+        VALUES (CONCAT(IFNULL(ccode, ''), '/STD/', LPAD((SELECT c.value FROM paymentcounters c WHERE c.name = 'insid'), 6, '0')),
             eno, mode, insno,
-            IFNULL(g3_date(dated), CURDATE()),
+            IFNULL(textdate(dated), CURDATE()),
             drawnfrom, insamount, insdue, instax, 'Tax Difference', eby, ccode, CURDATE(), NOW(),
-            g3_companykey(company),
-            CONCAT('STD', LPAD((SELECT c.value FROM g3_counters c WHERE c.name = 'insid'), 8, '0')), IF(mode = 'PDC', 'Pending', NULL));
+            companykey(company),
+            CONCAT('STD', LPAD((SELECT c.value FROM paymentcounters c WHERE c.name = 'insid'), 8, '0')), IF(mode = 'PDC', 'Pending', NULL));
         SELECT 'Saved' AS result;
     END IF;
 END $$
@@ -4663,40 +4663,40 @@ CREATE PROCEDURE sp_insertpaymentsnst(IN eno VARCHAR(25), IN mode VARCHAR(10), I
     IN drawnfrom VARCHAR(200), IN insamount BIGINT, IN insdue BIGINT, IN instax DECIMAL(10,2), IN eby VARCHAR(200), IN ccode VARCHAR(10))
 BEGIN
     CALL sp_insertpaymentsnstr(eno, mode, insno, dated, drawnfrom, insamount, insdue, instax, eby, ccode,
-        (SELECT g3_company(p.favour) FROM payments p WHERE p.eno = eno AND IFNULL(p.category, '') <> 'Tax Difference'
+        (SELECT favourcompany(p.favour) FROM payments p WHERE p.eno = eno AND IFNULL(p.category, '') <> 'Tax Difference'
          ORDER BY p.dated DESC LIMIT 1));
 END $$
 
 -- strcoll: the companies the student owes tax difference to, and the balance due to one (SOLRENOR, USA, ZALDEDOR) on
 -- the refundable (nr), non-refundable (nn) or all (n) instruments.
-DROP FUNCTION IF EXISTS g3_companykey $$
-CREATE FUNCTION g3_companykey(company VARCHAR(50)) RETURNS VARCHAR(10) DETERMINISTIC
+DROP FUNCTION IF EXISTS companykey $$
+CREATE FUNCTION companykey(company VARCHAR(50)) RETURNS VARCHAR(10) DETERMINISTIC
     RETURN CASE UPPER(IFNULL(company, '')) WHEN 'SOLRENOR' THEN 'FL' WHEN 'ZALDEDOR' THEN 'ED' WHEN 'USA' THEN 'USA'
-                WHEN '' THEN 'FL' ELSE g3_company(company) END $$
+                WHEN '' THEN 'FL' ELSE favourcompany(company) END $$
 
 DROP PROCEDURE IF EXISTS spn_strcomp $$
 CREATE PROCEDURE spn_strcomp(IN eno VARCHAR(25))
 BEGIN
     SELECT x.company FROM (SELECT 'SOLRENOR' AS company UNION ALL SELECT 'ZALDEDOR' UNION ALL SELECT 'USA') x
-    WHERE g3_taxbalance(eno, g3_companykey(x.company), 'A') > 0;
+    WHERE taxbalance(eno, companykey(x.company), 'A') > 0;
 END $$
 
 DROP PROCEDURE IF EXISTS spn_strdetail2nr $$
 CREATE PROCEDURE spn_strdetail2nr(IN eno VARCHAR(25), IN company VARCHAR(25))
 BEGIN
-    SELECT g3_taxbalance(eno, g3_companykey(company), 'R') AS balance;
+    SELECT taxbalance(eno, companykey(company), 'R') AS balance;
 END $$
 
 DROP PROCEDURE IF EXISTS spn_strdetail2nn $$
 CREATE PROCEDURE spn_strdetail2nn(IN eno VARCHAR(25), IN company VARCHAR(25))
 BEGIN
-    SELECT g3_taxbalance(eno, g3_companykey(company), 'N') AS balance;
+    SELECT taxbalance(eno, companykey(company), 'N') AS balance;
 END $$
 
 DROP PROCEDURE IF EXISTS spn_strdetail2n $$
 CREATE PROCEDURE spn_strdetail2n(IN eno VARCHAR(25), IN company VARCHAR(25))
 BEGIN
-    SELECT g3_taxbalance(eno, g3_companykey(company), 'A') AS balance;
+    SELECT taxbalance(eno, companykey(company), 'A') AS balance;
 END $$
 
 -- The enrolment's final due date (a tax-difference instrument may not be dated after it and today).
@@ -4727,8 +4727,8 @@ END $$
 
 -- Instruments that may be replaced (not yet deposited / cleared): Category, Favour, Insdate, Mode, stax (the tax),
 -- Fee, Refundable, clubid (the instrument's payid), splitid, Fee+Tax, then enrollmentno, candidatename, fathername.
-DROP PROCEDURE IF EXISTS g3_replaceins $$
-CREATE PROCEDURE g3_replaceins(IN eno VARCHAR(1000), IN elnotor INT)
+DROP PROCEDURE IF EXISTS replaceableins $$
+CREATE PROCEDURE replaceableins(IN eno VARCHAR(1000), IN elnotor INT)
 BEGIN
     SELECT p.category AS Category, p.favour AS Favour, DATE_FORMAT(p.dated, '%Y-%m-%d') AS Insdate, p.mode AS Mode,
            CAST(ROUND(p.amount - IFNULL(p.insdue, p.amount)) AS SIGNED) AS stax,
@@ -4745,13 +4745,13 @@ END $$
 DROP PROCEDURE IF EXISTS sp_replaceins $$
 CREATE PROCEDURE sp_replaceins(IN eno VARCHAR(1000))
 BEGIN
-    CALL g3_replaceins(eno, 0);
+    CALL replaceableins(eno, 0);
 END $$
 
 DROP PROCEDURE IF EXISTS sp_replaceins_elnotor $$
 CREATE PROCEDURE sp_replaceins_elnotor(IN eno VARCHAR(1000))
 BEGIN
-    CALL g3_replaceins(eno, 1);
+    CALL replaceableins(eno, 1);
 END $$
 
 -- "Prepaid": an instrument the student has already given for this amount and not allocated:
@@ -4777,8 +4777,8 @@ BEGIN
         INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre,
             paydate, enteredon, payid, splitid, favour, status)
         VALUES (insid, eno, mode, insno,
-            g3_date(dated),
-            drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode, IFNULL(g3_date(enteron), CURDATE()),
+            textdate(dated),
+            drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode, IFNULL(textdate(enteron), CURDATE()),
             NOW(), CAST(NULLIF(payid, '') AS INT), CAST(NULLIF(splitid, '') AS INT), fav, IF(IFNULL(insid, '') <> '', 'Prepaid', NULL));
         SELECT 'Saved' AS result;
     END IF;
@@ -4797,13 +4797,13 @@ BEGIN
     IF n = 0 THEN
         SELECT 'Error: no replacing instruments' AS result;
     ELSE
-        INSERT INTO g3_counters (name, value) VALUES ('receipt', 1) ON DUPLICATE KEY UPDATE value = value + 1;
-        SELECT CONCAT('RR', LPAD(c.value, 8, '0')) INTO rc FROM g3_counters c WHERE c.name = 'receipt';
+        INSERT INTO paymentcounters (name, value) VALUES ('receipt', 1) ON DUPLICATE KEY UPDATE value = value + 1;
+        SELECT CONCAT('RR', LPAD(c.value, 8, '0')) INTO rc FROM paymentcounters c WHERE c.name = 'receipt';
         SET k = (SELECT MIN(s.id) FROM splits s WHERE s.eno = eno);
         WHILE k IS NOT NULL DO
             UPDATE payments o SET o.status = 'Replaced', o.statusdate = t
             WHERE o.eno = eno AND o.mode IN ('PDC', 'CDC', 'DD') AND IFNULL(o.status, '') IN ('', 'Pending', 'Bounced')
-              AND EXISTS (SELECT 1 FROM splits s WHERE s.id = k AND s.insid = IFNULL(o.payid, 0) AND g3_date(s.dt) = o.dated
+              AND EXISTS (SELECT 1 FROM splits s WHERE s.id = k AND s.insid = IFNULL(o.payid, 0) AND textdate(s.dt) = o.dated
                             AND s.mode = o.mode AND ABS(s.amt - o.amount) <= 1) LIMIT 1;
             IF ROW_COUNT() = 0 THEN
                 UPDATE dues d SET d.status = 'Paid' WHERE d.eno = eno AND IFNULL(d.status, '') NOT IN ('Paid', 'Cancelled')
@@ -4848,8 +4848,8 @@ BEGIN
     ELSE
         INSERT INTO wallet (createdby, who, mode, insno, insdate, drawn, amount, validtill, usedfor, centre, category, splfee, refno,
             balance, createdon)
-        VALUES (user, who, mode, insno, IF(insdate = '', '1900-01-01', g3_date(insdate)), drawn, amt,
-            g3_date(vtill), usedfor, centre, acc, splfee, refno, amt, NOW());
+        VALUES (user, who, mode, insno, IF(insdate = '', '1900-01-01', textdate(insdate)), drawn, amt,
+            textdate(vtill), usedfor, centre, acc, splfee, refno, amt, NOW());
         SELECT LAST_INSERT_ID() AS id;
     END IF;
 END $$
@@ -5007,7 +5007,7 @@ BEGIN
     SELECT p.paydate AS CollectedOn, p.centre AS Centre, p.mode AS Mode, COUNT(*) AS Instruments, SUM(p.amount) AS Collected,
            SUM(IF(i.insid IS NULL, 0, p.amount)) AS Deposited, SUM(IF(i.insid IS NULL, p.amount, 0)) AS NotDeposited
     FROM payments p LEFT JOIN depositslipins i ON i.insid = p.insid
-    WHERE p.paydate BETWEEN g3_date(startdate) AND g3_date(enddate)
+    WHERE p.paydate BETWEEN textdate(startdate) AND textdate(enddate)
       AND IFNULL(p.status, '') NOT IN ('Cancelled', 'Replaced')
     GROUP BY p.paydate, p.centre, p.mode ORDER BY p.paydate, p.centre, p.mode;
 END $$
@@ -5019,7 +5019,7 @@ BEGIN
     SELECT q.Appl_user_id, q.Req_id, q.Req_dtls, q.Stts_flg, q.Corp_code, q.Err_cd, q.Err_desc, q.Req_dt_time, q.Amount,
            q.Infosenton, q.Recorddt
     FROM neftrequests q
-    WHERE DATE(q.Req_dt_time) BETWEEN g3_date(startdate) AND g3_date(enddate)
+    WHERE DATE(q.Req_dt_time) BETWEEN textdate(startdate) AND textdate(enddate)
       AND NOT EXISTS (SELECT 1 FROM neftdetails n WHERE n.txnno = q.utr)
     ORDER BY q.Req_dt_time;
 END $$
@@ -5058,7 +5058,7 @@ DROP PROCEDURE IF EXISTS sp_readdataflag $$
 CREATE PROCEDURE sp_readdataflag(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN pic VARCHAR(4000))
 BEGIN
     SELECT DISTINCT IFNULL(a.data_flag, 'NULL') AS data_flag FROM axisbtxn a
-    WHERE a.credit_date BETWEEN g3_date(date1) AND g3_date(date2) AND FIND_IN_SET(a.pickup_point, pic) > 0
+    WHERE a.credit_date BETWEEN textdate(date1) AND textdate(date2) AND FIND_IN_SET(a.pickup_point, pic) > 0
     ORDER BY 1;
 END $$
 
@@ -5068,7 +5068,7 @@ CREATE PROCEDURE readaxisbtxn(IN crdate1 VARCHAR(10), IN crdate2 VARCHAR(10), IN
 BEGIN
     SELECT a.pickup_point, a.pickup_location, a.pickup_date, a.deposit_slip_no, a.deposit_date, a.deposit_amount, a.instrument_no, a.instrument_date, a.instrument_amount, a.drawee_bank, a.drawee_branch, a.drawer_name, a.credit_date, a.credit_amount, a.return_date, a.return_reason, a.clearing_type, a.clearing_location, a.product_code, a.client_code, a.client_name, a.account_no, a.ifsc, a.micr, a.enrichment01, a.enrichment02, a.enrichment03, a.enrichment04, a.enrichment05, a.enrichment06, a.enrichment07, a.enrichment08, a.enrichment09, a.enrichment10, a.enrichment11, a.enrichment12, a.enrichment13, a.enrichment14, a.enrichment15, a.enrichment16, a.enrichment17, a.enrichment18, a.enrichment19, a.enrichment20, a.enrichment21, a.enrichment22, a.enrichment23, a.enrichment24, a.enrichment25, a.enrichment26, a.enrichment27, a.enrichment28, a.enrichment29, a.enrichment30, a.ains, a.instrument_id, a.reversal_flag, a.reversal_date, a.utr_no, a.sender_name, a.sender_account, a.sender_ifsc, a.remitter_info, a.narration, a.value_date, a.posting_date, a.branch_code, a.batch_no, a.sequence_no, a.manual_remarks, a.approved_by, a.match_status, a.axisb_txn_id, a.data_flag, a.approved_on
     FROM axisbtxn a
-    WHERE a.credit_date BETWEEN g3_date(crdate1) AND g3_date(crdate2)
+    WHERE a.credit_date BETWEEN textdate(crdate1) AND textdate(crdate2)
       AND (IFNULL(pickups, '') = '' OR FIND_IN_SET(a.pickup_point, pickups) > 0)
       AND (IFNULL(dataflag, '') = '' OR (dataflag = 'NULL' AND a.data_flag IS NULL) OR FIND_IN_SET(a.data_flag, dataflag) > 0)
       AND (IFNULL(filter, '') = '' OR filter IN (a.instrument_no, a.ains, a.instrument_id, a.drawer_name, a.deposit_slip_no, a.utr_no))
@@ -5777,19 +5777,19 @@ INSERT IGNORE INTO testcentres (tccode, tcname, address, city, state, controlcen
 DELIMITER $$
 
 -- 1 when centre code c is in the comma separated list (or the list is '*', empty or NULL).
-DROP FUNCTION IF EXISTS g4_incentres $$
-CREATE FUNCTION g4_incentres(c VARCHAR(50), list VARCHAR(1000)) RETURNS TINYINT DETERMINISTIC
+DROP FUNCTION IF EXISTS incentres $$
+CREATE FUNCTION incentres(c VARCHAR(50), list VARCHAR(1000)) RETURNS TINYINT DETERMINISTIC
 BEGIN
     IF list IS NULL OR TRIM(list) = '' OR TRIM(list) = '*' THEN RETURN 1; END IF;
     RETURN FIND_IN_SET(c, REPLACE(REPLACE(list, ' ', ''), '''', '')) > 0;
 END $$
 
 -- A date parameter sent as text (yyyy-MM-dd); NULL or empty gives the fallback.
-DROP FUNCTION IF EXISTS g4_date $$
-CREATE FUNCTION g4_date(d VARCHAR(30), fallback DATE) RETURNS DATE DETERMINISTIC
+DROP FUNCTION IF EXISTS dateparam $$
+CREATE FUNCTION dateparam(d VARCHAR(30), fallback DATE) RETURNS DATE DETERMINISTIC
 BEGIN
     IF d IS NULL OR TRIM(d) = '' THEN RETURN fallback; END IF;
-    IF d REGEXP '^[0-9]{1,2}[-/][0-9]{1,2}[-/][0-9]{4}' THEN RETURN g3_date(d); END IF;
+    IF d REGEXP '^[0-9]{1,2}[-/][0-9]{1,2}[-/][0-9]{4}' THEN RETURN textdate(d); END IF;
     RETURN CAST(d AS DATE);
 END $$
 
@@ -5799,8 +5799,8 @@ DELIMITER ;
 DELIMITER $$
 
 -- The centres of a user ("id" or "id-name").
-DROP FUNCTION IF EXISTS g4_usercentres $$
-CREATE FUNCTION g4_usercentres(u VARCHAR(200)) RETURNS VARCHAR(500) READS SQL DATA
+DROP FUNCTION IF EXISTS usercentres $$
+CREATE FUNCTION usercentres(u VARCHAR(200)) RETURNS VARCHAR(500) READS SQL DATA
 BEGIN
     DECLARE c VARCHAR(500);
     SELECT x.centres INTO c FROM users x WHERE x.userid = SUBSTRING_INDEX(u, '-', 1);
@@ -5815,8 +5815,8 @@ BEGIN
            d.feecategory, d.favour, d.mode, d.duedate, d.amount, d.strate,
            ROUND(d.amount * IFNULL(d.strate, 0) / 100) AS tax, d.status
     FROM dues d JOIN enrollment e ON e.eno = d.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE d.duedate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
-      AND g4_incentres(e.cstudy, centres)
+    WHERE d.duedate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
+      AND incentres(e.cstudy, centres)
     ORDER BY d.duedate, e.eno;
 END $$
 
@@ -5827,7 +5827,7 @@ BEGIN
     SELECT e.eno, e.regno, r.candidatename, e.cstudy, e.cprogram, e.batchcode, e.exitoption, e.exitdate, e.status
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
     WHERE e.exitoption IS NOT NULL AND e.exitoption <> ''
-      AND DATE(e.exitdate) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+      AND DATE(e.exitdate) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY e.exitdate, e.eno;
 END $$
 
@@ -5838,8 +5838,8 @@ BEGIN
     SELECT e.eno, e.regno, e.sid, r.candidatename, r.fathername, r.currentclass, e.cstudy, e.cprogram, e.batchcode,
            e.feeplancode, e.enrdate, e.billdate, e.status, e.enrby
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
-    WHERE g4_incentres(e.cstudy, centres)
-      AND DATE(IF(`option` = 'Bill Date', e.billdate, e.enrdate)) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE incentres(e.cstudy, centres)
+      AND DATE(IF(`option` = 'Bill Date', e.billdate, e.enrdate)) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY e.cstudy, e.eno;
 END $$
 
@@ -5851,8 +5851,8 @@ BEGIN
            r.candidatemobile, r.candidatemailid, r.fathermobile, r.address, r.city, r.state, r.pin,
            e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate, e.status, e.enrby
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
-    WHERE g4_incentres(e.cstudy, centres)
-      AND DATE(IF(`option` = 'Bill Date', e.billdate, e.enrdate)) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE incentres(e.cstudy, centres)
+      AND DATE(IF(`option` = 'Bill Date', e.billdate, e.enrdate)) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY e.cstudy, e.eno;
 END $$
 
@@ -5860,14 +5860,14 @@ END $$
 DROP PROCEDURE IF EXISTS EX_FullStudentData $$
 CREATE PROCEDURE EX_FullStudentData(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN userid VARCHAR(200))
 BEGIN
-    DECLARE c VARCHAR(500) DEFAULT g4_usercentres(userid);
+    DECLARE c VARCHAR(500) DEFAULT usercentres(userid);
     SELECT e.eno, e.regno, e.sid, r.candidatename, r.fathername, r.mothername, r.dateofbirth, r.sex, r.currentclass,
            r.candidatemobile, r.candidatemailid, r.fathermobile, r.fathermailid, r.mothermobile, r.mothermailid,
            r.address, r.address2, r.city, r.state, r.pin, r.country, r.schoolid,
            e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate, e.status
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
-    WHERE g4_incentres(e.cstudy, c)
-      AND DATE(e.enrdate) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE incentres(e.cstudy, c)
+      AND DATE(e.enrdate) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY e.enrdate, e.eno;
 END $$
 
@@ -5878,8 +5878,8 @@ BEGIN
     SELECT p.insid, p.receiptno, p.eno, r.candidatename, e.cstudy, e.cprogram, p.mode, p.insno, p.dated, p.bank,
            p.amount, p.instax, p.category, p.favour, p.paydate, p.enteredby, p.status
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE g4_incentres(IFNULL(e.cstudy, p.centre), centres)
-      AND p.paydate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE incentres(IFNULL(e.cstudy, p.centre), centres)
+      AND p.paydate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.paydate, p.eno;
 END $$
 
@@ -5891,7 +5891,7 @@ BEGIN
            p.category, p.favour, p.paydate, p.receiptno
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
     WHERE p.mode IN ('NEFT', 'CARD', 'UPI', 'Online') AND p.bank LIKE '%Axis%'
-      AND p.dated BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+      AND p.dated BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.dated, p.eno;
 END $$
 
@@ -5905,7 +5905,7 @@ BEGIN
               AND IFNULL(q.status, '') <> 'Bounced') AS recovered
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
     WHERE p.status = 'Bounced'
-      AND DATE(p.statusdate) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+      AND DATE(p.statusdate) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.statusdate, p.eno;
 END $$
 
@@ -5916,7 +5916,7 @@ BEGIN
     SELECT p.insid, p.eno, r.regno, r.candidatename, e.cstudy, e.cprogram, p.insno AS utr, p.dated, p.bank, p.amount,
            p.category, p.favour, p.paydate AS confirmedon, p.enteredby AS confirmedby
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE p.mode = 'NEFT' AND p.paydate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE p.mode = 'NEFT' AND p.paydate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.paydate, p.eno;
 END $$
 
@@ -5927,7 +5927,7 @@ BEGIN
     SELECT e.eno, r.candidatename, e.cstudy, e.cprogram, e.batchcode, e.billdate, d.feehead, d.feecategory, d.favour,
            d.mode, d.duedate, d.amount, d.strate, ROUND(d.amount * IFNULL(d.strate, 0) / 100) AS tax, d.refundable, d.status
     FROM dues d JOIN enrollment e ON e.eno = d.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE DATE(e.billdate) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE DATE(e.billdate) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY e.billdate, e.eno, d.duedate;
 END $$
 
@@ -5940,7 +5940,7 @@ BEGIN
            d.duedate, d.amount, d.strate, ROUND(d.amount * IFNULL(d.strate, 0) / 100) AS tax, d.status
     FROM dues d JOIN enrollment e ON e.eno = d.eno LEFT JOIN registration r ON r.regno = e.regno
     WHERE (d.admin = 'Yes' OR d.feecategory LIKE '%Admission%' OR d.scholtype = 'Admin Charges' AND d.feehead = 'AF')
-      AND d.duedate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+      AND d.duedate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY d.duedate, e.eno;
 END $$
 
@@ -5951,7 +5951,7 @@ BEGIN
     SELECT e.eno, e.regno, e.sid, r.candidatename, r.fathername, r.currentclass, r.candidatemobile, r.candidatemailid,
            r.regcentre, e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate, e.status, s.totalfee, s.paid
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno JOIN enosearch s ON s.enrollmentno = e.eno
-    WHERE DATE(IF(param = 'B', e.billdate, e.enrdate)) BETWEEN g4_date(tdate1, '1900-01-01') AND g4_date(tdate2, '2999-12-31')
+    WHERE DATE(IF(param = 'B', e.billdate, e.enrdate)) BETWEEN dateparam(tdate1, '1900-01-01') AND dateparam(tdate2, '2999-12-31')
     ORDER BY e.cstudy, e.eno;
 END $$
 
@@ -5963,7 +5963,7 @@ BEGIN
            n.accountno, n.received
     FROM neftdetails n LEFT JOIN registration r ON r.regno = n.regno
     WHERE IF(`Option` = 'TESTDATE', r.testdate, n.validtill)
-          BETWEEN g4_date(StartDate, '1900-01-01') AND g4_date(EndDate, '2999-12-31')
+          BETWEEN dateparam(StartDate, '1900-01-01') AND dateparam(EndDate, '2999-12-31')
     ORDER BY n.validtill, n.regno;
 END $$
 
@@ -5989,7 +5989,7 @@ BEGIN
     SELECT p.insid, p.receiptno, p.eno, r.candidatename, e.cstudy, e.cprogram, p.mode, p.insno, p.dated, p.bank,
            p.amount, p.instax, p.category, p.favour, p.paydate, p.enteredby, p.status
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE p.dated BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE p.dated BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.dated, p.eno;
 END $$
 
@@ -5999,7 +5999,7 @@ BEGIN
     SELECT p.insid, p.receiptno, p.eno, r.candidatename, e.cstudy, e.cprogram, p.mode, p.insno, p.dated, p.bank,
            p.amount, p.instax, p.category, p.favour, p.paydate, p.enteredby, p.status
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE p.paydate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE p.paydate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.paydate, p.eno;
 END $$
 
@@ -6010,8 +6010,8 @@ BEGIN
     SELECT r.regno, r.sid, r.candidatename, r.fathername, r.currentclass, r.programcode, r.testname, r.testdate,
            r.testcentre, r.regcentre, r.regdate, r.category, r.status, r.regby
     FROM registration r
-    WHERE g4_incentres(r.regcentre, centre)
-      AND DATE(IF(param = 'Reg', r.regdate, r.testdate)) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE incentres(r.regcentre, centre)
+      AND DATE(IF(param = 'Reg', r.regdate, r.testdate)) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY r.regcentre, r.regno;
 END $$
 
@@ -6024,8 +6024,8 @@ BEGIN
            r.programcode, r.testname, r.testdate, r.testcentre, r.regcentre, r.regdate, r.category, r.result,
            r.status, r.regby
     FROM registration r
-    WHERE g4_incentres(r.regcentre, centre)
-      AND DATE(IF(param = 'Reg', r.regdate, r.testdate)) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE incentres(r.regcentre, centre)
+      AND DATE(IF(param = 'Reg', r.regdate, r.testdate)) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY r.regcentre, r.regno;
 END $$
 
@@ -6033,10 +6033,10 @@ END $$
 DROP PROCEDURE IF EXISTS nav_regcount_splitu $$
 CREATE PROCEDURE nav_regcount_splitu(IN testdate VARCHAR(10), IN user VARCHAR(50))
 BEGIN
-    DECLARE c VARCHAR(500) DEFAULT g4_usercentres(user);
+    DECLARE c VARCHAR(500) DEFAULT usercentres(user);
     SELECT r.regcentre AS Centre, r.testcentre AS TestCentre, r.currentclass AS Class, COUNT(*) AS Registrations
     FROM registration r
-    WHERE r.testdate = g4_date(testdate, CURDATE()) AND g4_incentres(r.regcentre, c)
+    WHERE r.testdate = dateparam(testdate, CURDATE()) AND incentres(r.regcentre, c)
     GROUP BY r.regcentre, r.testcentre, r.currentclass
     ORDER BY r.regcentre, r.testcentre, r.currentclass;
 END $$
@@ -6051,13 +6051,13 @@ BEGIN
                r.candidatemailid, r.fathermobile, r.city, r.state, r.pin, r.schoolid, r.programcode, r.testname,
                r.testdate, r.testcentre, r.regcentre, r.regdate, r.category, r.result, r.status
         FROM registration r
-        WHERE DATE(IF(param LIKE 'Reg%', r.regdate, r.testdate)) BETWEEN g4_date(tdate1, '1900-01-01') AND g4_date(tdate2, '2999-12-31')
+        WHERE DATE(IF(param LIKE 'Reg%', r.regdate, r.testdate)) BETWEEN dateparam(tdate1, '1900-01-01') AND dateparam(tdate2, '2999-12-31')
         ORDER BY r.regcentre, r.regno;
     ELSE
         SELECT r.regno, r.sid, r.candidatename, r.currentclass, r.programcode, r.testname, r.testdate, r.testcentre,
                r.regcentre, r.regdate, r.category, r.result, r.status
         FROM registration r
-        WHERE DATE(IF(param LIKE 'Reg%', r.regdate, r.testdate)) BETWEEN g4_date(tdate1, '1900-01-01') AND g4_date(tdate2, '2999-12-31')
+        WHERE DATE(IF(param LIKE 'Reg%', r.regdate, r.testdate)) BETWEEN dateparam(tdate1, '1900-01-01') AND dateparam(tdate2, '2999-12-31')
         ORDER BY r.regcentre, r.regno;
     END IF;
 END $$
@@ -6066,7 +6066,7 @@ DROP PROCEDURE IF EXISTS sp_exportregcorcount $$
 CREATE PROCEDURE sp_exportregcorcount(IN tdate1 VARCHAR(10), IN tdate2 VARCHAR(10), IN param VARCHAR(10))
 BEGIN
     SELECT COUNT(*) AS registrations FROM registration r
-    WHERE DATE(IF(param LIKE 'Reg%', r.regdate, r.testdate)) BETWEEN g4_date(tdate1, '1900-01-01') AND g4_date(tdate2, '2999-12-31');
+    WHERE DATE(IF(param LIKE 'Reg%', r.regdate, r.testdate)) BETWEEN dateparam(tdate1, '1900-01-01') AND dateparam(tdate2, '2999-12-31');
 END $$
 
 -- ExportRegCor (hidden): registrations of one test date.
@@ -6075,7 +6075,7 @@ CREATE PROCEDURE sp_expcor(IN testdate VARCHAR(10))
 BEGIN
     SELECT r.regno, r.sid, r.candidatename, r.currentclass, r.programcode, r.testname, r.testdate, r.testcentre,
            r.regcentre, r.regdate, r.category, r.status
-    FROM registration r WHERE r.testdate = g4_date(testdate, CURDATE()) ORDER BY r.testcentre, r.regno;
+    FROM registration r WHERE r.testdate = dateparam(testdate, CURDATE()) ORDER BY r.testcentre, r.regno;
 END $$
 
 -- exportresult: test results of the tests held between the dates.
@@ -6084,7 +6084,7 @@ CREATE PROCEDURE sp_exportresults(IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
     SELECT t.*, r.candidatename, r.currentclass, r.regcentre, r.testcentre
     FROM TestResultsNew t LEFT JOIN registration r ON r.regno = t.regno
-    WHERE t.testdate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE t.testdate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY t.testdate, t.regno;
 END $$
 
@@ -6096,7 +6096,7 @@ BEGIN
            p.status, p.statusdate
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
     WHERE p.status IS NOT NULL
-      AND DATE(p.statusdate) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+      AND DATE(p.statusdate) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.statusdate, p.eno;
 END $$
 
@@ -6105,12 +6105,12 @@ END $$
 DROP PROCEDURE IF EXISTS sp_ExportRPIDetails $$
 CREATE PROCEDURE sp_ExportRPIDetails(IN EnrollmentNo VARCHAR(20), IN username VARCHAR(30), IN `Option` VARCHAR(30))
 BEGIN
-    DECLARE c VARCHAR(500) DEFAULT IF(`Option` = 'Centre', g4_usercentres(username), '*');
+    DECLARE c VARCHAR(500) DEFAULT IF(`Option` = 'Centre', usercentres(username), '*');
     SELECT e.eno, e.regno, e.sid, r.candidatename, r.fathername, r.dateofbirth, r.sex, r.currentclass,
            r.candidatemobile, r.candidatemailid, r.address, r.city, r.state, r.pin,
            e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.status
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno
-    WHERE e.eno LIKE CONCAT(IFNULL(EnrollmentNo, ''), '%') AND g4_incentres(e.cstudy, c)
+    WHERE e.eno LIKE CONCAT(IFNULL(EnrollmentNo, ''), '%') AND incentres(e.cstudy, c)
     ORDER BY e.eno;
 END $$
 
@@ -6121,8 +6121,8 @@ BEGIN
     SELECT p.insid, p.receiptno, p.eno, r.candidatename, e.cstudy, e.cprogram, p.mode, p.insno, p.dated, p.bank,
            p.amount, p.instax, p.category, p.favour, p.paydate, p.status
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE g4_incentres(IFNULL(e.cstudy, p.centre), centres)
-      AND p.dated BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE incentres(IFNULL(e.cstudy, p.centre), centres)
+      AND p.dated BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.dated, p.eno;
 END $$
 
@@ -6132,8 +6132,8 @@ BEGIN
     SELECT p.insid, p.receiptno, p.eno, r.candidatename, e.cstudy, e.cprogram, e.billdate, p.mode, p.insno, p.dated,
            p.bank, p.amount, p.instax, p.category, p.favour, p.paydate, p.status
     FROM payments p JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
-    WHERE g4_incentres(e.cstudy, centres)
-      AND DATE(e.billdate) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE incentres(e.cstudy, centres)
+      AND DATE(e.billdate) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY e.billdate, p.eno;
 END $$
 
@@ -6145,8 +6145,8 @@ BEGIN
            p.instax, p.category, p.paydate
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
     WHERE (p.category LIKE '%Tax%' OR p.category LIKE '%STR%' OR IFNULL(p.instax, 0) > 0)
-      AND g4_incentres(IFNULL(e.cstudy, p.centre), centres)
-      AND p.paydate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+      AND incentres(IFNULL(e.cstudy, p.centre), centres)
+      AND p.paydate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY p.paydate, p.eno;
 END $$
 
@@ -6154,12 +6154,12 @@ END $$
 DROP PROCEDURE IF EXISTS sp_exportsnj $$
 CREATE PROCEDURE sp_exportsnj(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN user VARCHAR(200))
 BEGIN
-    DECLARE c VARCHAR(500) DEFAULT g4_usercentres(user);
+    DECLARE c VARCHAR(500) DEFAULT usercentres(user);
     SELECT r.regno, r.sid, r.candidatename, r.fathername, r.candidatemobile, r.candidatemailid, r.currentclass,
            r.programcode, r.testdate, r.testcentre, r.regcentre, r.result
     FROM registration r
-    WHERE r.result LIKE 'Selected%' AND g4_incentres(r.regcentre, c)
-      AND r.testdate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    WHERE r.result LIKE 'Selected%' AND incentres(r.regcentre, c)
+      AND r.testdate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
       AND NOT EXISTS (SELECT 1 FROM enrollment e WHERE e.regno = r.regno)
     ORDER BY r.testdate, r.regno;
 END $$
@@ -6186,8 +6186,8 @@ DELIMITER $$
 DROP PROCEDURE IF EXISTS sp_ExportNEFTModifyDetails $$
 CREATE PROCEDURE sp_ExportNEFTModifyDetails(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN `option` VARCHAR(10))
 BEGIN
-    DECLARE d1 DATE DEFAULT g4_date(date1, '1900-01-01');
-    DECLARE d2 DATE DEFAULT g4_date(date2, '2999-12-31');
+    DECLARE d1 DATE DEFAULT dateparam(date1, '1900-01-01');
+    DECLARE d2 DATE DEFAULT dateparam(date2, '2999-12-31');
     IF IFNULL(`option`, '1') = '1' THEN
         SELECT m.modid, m.neftslno, m.centre, m.raisedby, m.raisedon, m.status, m.approvedby, m.approvedon
         FROM neftmodify m WHERE DATE(m.raisedon) BETWEEN d1 AND d2 ORDER BY m.modid;
@@ -6217,14 +6217,14 @@ END $$
 DROP PROCEDURE IF EXISTS sp_checkAdminBatch $$
 CREATE PROCEDURE sp_checkAdminBatch(IN Userid VARCHAR(200), IN `Option` VARCHAR(100))
 BEGIN
-    DECLARE c VARCHAR(500) DEFAULT g4_usercentres(Userid);
+    DECLARE c VARCHAR(500) DEFAULT usercentres(Userid);
     IF `Option` = 'Delete' THEN
         DELETE FROM AdminBatchesTmp WHERE AdminBatchesTmp.Userid = Userid;
         SELECT 'Success' AS result;
     ELSEIF NOT EXISTS (SELECT 1 FROM AdminBatchesTmp t WHERE t.Userid = Userid) THEN
         SELECT 'No rows' AS result;
     ELSEIF EXISTS (SELECT 1 FROM AdminBatchesTmp t WHERE t.Userid = Userid
-                   AND (t.CentreCode IS NULL OR c = '' OR NOT g4_incentres(t.CentreCode, c))) THEN
+                   AND (t.CentreCode IS NULL OR c = '' OR NOT incentres(t.CentreCode, c))) THEN
         DELETE FROM AdminBatchesTmp WHERE AdminBatchesTmp.Userid = Userid;
         SELECT 'Centre mismatch' AS result;
     ELSE
@@ -6236,24 +6236,24 @@ END $$
 DROP PROCEDURE IF EXISTS sp_Move_To_RCoupon $$
 CREATE PROCEDURE sp_Move_To_RCoupon()
 BEGIN
-    DROP TEMPORARY TABLE IF EXISTS g4_coupons;
-    CREATE TEMPORARY TABLE g4_coupons AS
+    DROP TEMPORARY TABLE IF EXISTS movedcoupons;
+    CREATE TEMPORARY TABLE movedcoupons AS
         SELECT t.CouponCode, t.Discount, t.ValidTill,
                IF(EXISTS (SELECT 1 FROM RCoupon r WHERE r.CouponCode = t.CouponCode), 'Already exists', 'Created') AS Result
         FROM tmpCoupon t WHERE t.CouponCode IS NOT NULL AND t.CouponCode <> '';
     INSERT IGNORE INTO RCoupon (CouponCode, Discount, ValidTill, Status)
-        SELECT CouponCode, CAST(Discount AS DECIMAL(12,2)), g4_date(ValidTill, NULL), 'Valid'
-        FROM g4_coupons WHERE Result = 'Created';
+        SELECT CouponCode, CAST(Discount AS DECIMAL(12,2)), dateparam(ValidTill, NULL), 'Valid'
+        FROM movedcoupons WHERE Result = 'Created';
     DELETE FROM tmpCoupon;
-    SELECT CouponCode, Discount, ValidTill, Result FROM g4_coupons ORDER BY CouponCode;
-    DROP TEMPORARY TABLE g4_coupons;
+    SELECT CouponCode, Discount, ValidTill, Result FROM movedcoupons ORDER BY CouponCode;
+    DROP TEMPORARY TABLE movedcoupons;
 END $$
 
 -- ImportSMSDeliveryStatus: "Already Exists" when the day's report is imported already.
 DROP PROCEDURE IF EXISTS sp_Check_SMSDeliveryReport $$
 CREATE PROCEDURE sp_Check_SMSDeliveryReport(IN Date1 VARCHAR(30))
 BEGIN
-    DECLARE d DATE DEFAULT g4_date(LEFT(Date1, 10), CURDATE());
+    DECLARE d DATE DEFAULT dateparam(LEFT(Date1, 10), CURDATE());
     IF EXISTS (SELECT 1 FROM SMSDeliveryStatus s
                WHERE s.DeliveryDate LIKE CONCAT(DATE_FORMAT(d, '%Y-%m-%d'), '%')
                   OR s.DeliveryDate LIKE CONCAT(DATE_FORMAT(d, '%d-%m-%Y'), '%')
@@ -6267,7 +6267,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_Export_SMSDeliveryReport $$
 CREATE PROCEDURE sp_Export_SMSDeliveryReport(IN date1 VARCHAR(10), IN MobNo VARCHAR(12))
 BEGIN
-    DECLARE d DATE DEFAULT g4_date(date1, CURDATE());
+    DECLARE d DATE DEFAULT dateparam(date1, CURDATE());
     SELECT s.DeliveryDate, s.Sender, s.Keyword, s.MobNo, s.DeliveryLink, s.DeliveryMsg
     FROM SMSDeliveryStatus s
     WHERE (s.DeliveryDate LIKE CONCAT(DATE_FORMAT(d, '%Y-%m-%d'), '%')
@@ -6279,39 +6279,39 @@ END $$
 
 -- ---------------------------------------------------------------- MIS (finance)
 -- Registration (OTAT) collection by centre for one payment mode: col 0 REG_CENTRE, col 1 the amount. Its drill-down
--- (MISFr's daily reports, rpt_cashdaily ...) lists the same registrations (g4_regcollectionrows).
-DROP PROCEDURE IF EXISTS g4_regcollection $$
-CREATE PROCEDURE g4_regcollection(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN modes VARCHAR(100))
+-- (MISFr's daily reports, rpt_cashdaily ...) lists the same registrations (regcollectionrows).
+DROP PROCEDURE IF EXISTS regcollectionbycentre $$
+CREATE PROCEDURE regcollectionbycentre(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN modes VARCHAR(100))
 BEGIN
     SELECT c.centre AS REG_CENTRE,
            (SELECT IFNULL(SUM(r.amount), 0) FROM registration r
             WHERE r.regcentre = c.centre AND FIND_IN_SET(r.paymode, modes) > 0
-              AND DATE(r.regdate) BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')) AS BAMOUNT
+              AND DATE(r.regdate) BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')) AS BAMOUNT
     FROM centres c ORDER BY c.centre;
 END $$
 
 DROP PROCEDURE IF EXISTS spf_regCashcollection $$
 CREATE PROCEDURE spf_regCashcollection(IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
-    CALL g4_regcollection(date1, date2, 'Cash');
+    CALL regcollectionbycentre(date1, date2, 'Cash');
 END $$
 
 DROP PROCEDURE IF EXISTS spf_regInscollection $$
 CREATE PROCEDURE spf_regInscollection(IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
-    CALL g4_regcollection(date1, date2, 'Wallet,DD,Cheque,Instrument');
+    CALL regcollectionbycentre(date1, date2, 'Wallet,DD,Cheque,Instrument');
 END $$
 
 DROP PROCEDURE IF EXISTS spf_regCardcollection $$
 CREATE PROCEDURE spf_regCardcollection(IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
-    CALL g4_regcollection(date1, date2, 'Card,CARD,Paytm,UPI');
+    CALL regcollectionbycentre(date1, date2, 'Card,CARD,Paytm,UPI');
 END $$
 
 DROP PROCEDURE IF EXISTS spf_regNEFTcollection $$
 CREATE PROCEDURE spf_regNEFTcollection(IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
-    CALL g4_regcollection(date1, date2, 'NEFT');
+    CALL regcollectionbycentre(date1, date2, 'NEFT');
 END $$
 
 -- Tab sales (column 12 is the amount) and their collection (column 13 the amount collected).
@@ -6320,7 +6320,7 @@ CREATE PROCEDURE spf_EdforaSales(IN date1 VARCHAR(10), IN date2 VARCHAR(10))
 BEGIN
     SELECT t.salesid, t.regno, t.eno, t.candidatename, t.centre, t.program, t.tabmodel, t.imei, t.salesdate,
            t.invoiceno, t.paymode, t.refno, IFNULL(t.amount, 0) AS amount
-    FROM tabsales t WHERE t.salesdate BETWEEN g4_date(date1, '1900-01-01') AND g4_date(date2, '2999-12-31')
+    FROM tabsales t WHERE t.salesdate BETWEEN dateparam(date1, '1900-01-01') AND dateparam(date2, '2999-12-31')
     ORDER BY t.salesdate, t.salesid;
 END $$
 
@@ -6329,7 +6329,7 @@ CREATE PROCEDURE spf_tabCollection(IN startdate VARCHAR(10), IN enddate VARCHAR(
 BEGIN
     SELECT t.salesid, t.regno, t.eno, t.candidatename, t.centre, t.program, t.tabmodel, t.imei, t.salesdate,
            t.invoiceno, t.paymode, t.refno, t.collectedon, IFNULL(t.collected, 0) AS collected
-    FROM tabsales t WHERE t.collectedon BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+    FROM tabsales t WHERE t.collectedon BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     ORDER BY t.collectedon, t.salesid;
 END $$
 
@@ -6339,39 +6339,39 @@ BEGIN
     SELECT m.modid, m.neftslno, m.centre, m.raisedby, m.raisedon, m.status, d.regno, d.category, d.oldamount,
            d.newamount, d.mode, d.remarks
     FROM neftmodify m LEFT JOIN neftmodifydetails d ON d.modid = m.modid
-    WHERE DATE(m.raisedon) BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+    WHERE DATE(m.raisedon) BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     ORDER BY m.modid;
 END $$
 
 -- Post-dated instruments due between the dates and their status (flag "Ins": instruments only).
-DROP PROCEDURE IF EXISTS g4_pdc $$
-CREATE PROCEDURE g4_pdc(IN startdate VARCHAR(10), IN enddate VARCHAR(10), IN statuses VARCHAR(100))
+DROP PROCEDURE IF EXISTS pdclist $$
+CREATE PROCEDURE pdclist(IN startdate VARCHAR(10), IN enddate VARCHAR(10), IN statuses VARCHAR(100))
 BEGIN
     SELECT p.insid, p.eno, r.candidatename, e.cstudy, e.cprogram, p.mode, p.insno, p.dated, p.bank, p.amount,
            p.category, p.favour, IFNULL(p.status, 'Pending') AS status, p.statusdate
     FROM payments p LEFT JOIN enrollment e ON e.eno = p.eno LEFT JOIN registration r ON r.regno = e.regno
     WHERE p.mode IN ('PDC', 'CDC', 'DD', 'Cheque')
       AND (statuses IS NULL OR FIND_IN_SET(IFNULL(p.status, 'Pending'), statuses) > 0)
-      AND p.dated BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+      AND p.dated BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     ORDER BY p.dated, p.eno;
 END $$
 
 DROP PROCEDURE IF EXISTS spf_PDCStatus $$
 CREATE PROCEDURE spf_PDCStatus(IN startdate VARCHAR(10), IN enddate VARCHAR(10), IN flag VARCHAR(10))
 BEGIN
-    CALL g4_pdc(startdate, enddate, NULL);
+    CALL pdclist(startdate, enddate, NULL);
 END $$
 
 DROP PROCEDURE IF EXISTS spf_PDCStatusRet $$
 CREATE PROCEDURE spf_PDCStatusRet(IN startdate VARCHAR(10), IN enddate VARCHAR(10), IN flag VARCHAR(10))
 BEGIN
-    CALL g4_pdc(startdate, enddate, 'Returned');
+    CALL pdclist(startdate, enddate, 'Returned');
 END $$
 
 DROP PROCEDURE IF EXISTS spf_PDCStatusRR $$
 CREATE PROCEDURE spf_PDCStatusRR(IN startdate VARCHAR(10), IN enddate VARCHAR(10), IN flag VARCHAR(10))
 BEGIN
-    CALL g4_pdc(startdate, enddate, 'Bounced,Replaced,Recovered');
+    CALL pdclist(startdate, enddate, 'Bounced,Replaced,Recovered');
 END $$
 
 -- Registration collections at the centres (offline) and online.
@@ -6381,7 +6381,7 @@ BEGIN
     SELECT r.regno, r.candidatename, r.regcentre, r.programcode, r.testdate, r.regdate, r.paymode, r.amount, r.regby
     FROM registration r
     WHERE IFNULL(r.paymode, '') NOT IN ('Card', 'CARD', 'Paytm', 'UPI', 'NEFT', 'Online')
-      AND DATE(r.regdate) BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+      AND DATE(r.regdate) BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     ORDER BY r.regcentre, r.regdate;
 END $$
 
@@ -6391,7 +6391,7 @@ BEGIN
     SELECT r.regno, r.candidatename, r.regcentre, r.programcode, r.testdate, r.regdate, r.paymode, r.amount, r.regby
     FROM registration r
     WHERE r.paymode IN ('Card', 'CARD', 'Paytm', 'UPI', 'NEFT', 'Online')
-      AND DATE(r.regdate) BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+      AND DATE(r.regdate) BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     ORDER BY r.regcentre, r.regdate;
 END $$
 
@@ -6401,7 +6401,7 @@ BEGIN
     SELECT e.eno, e.regno, r.candidatename, e.cstudy, e.cprogram, e.batchcode, e.feeplancode, e.enrdate, e.billdate,
            s.totalfee, s.paid, e.status
     FROM enrollment e LEFT JOIN registration r ON r.regno = e.regno JOIN enosearch s ON s.enrollmentno = e.eno
-    WHERE DATE(e.enrdate) BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+    WHERE DATE(e.enrdate) BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     ORDER BY e.cstudy, e.eno;
 END $$
 
@@ -6413,7 +6413,7 @@ BEGIN
            t.aby, t.aon, t.status
     FROM transferrequest t
     WHERE IFNULL(t.dcentre, '') <> '' AND IFNULL(t.dcentre, '') <> IFNULL(t.scentre, '') AND t.status = 'Approved'
-      AND DATE(t.aon) BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+      AND DATE(t.aon) BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     ORDER BY t.aon;
 END $$
 
@@ -6424,7 +6424,7 @@ BEGIN
            t.aby, t.aon, t.status
     FROM transferrequest t
     WHERE IFNULL(t.dprog, '') <> '' AND IFNULL(t.dprog, '') <> IFNULL(t.sprog, '') AND t.status = 'Approved'
-      AND DATE(t.aon) BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+      AND DATE(t.aon) BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     ORDER BY t.aon;
 END $$
 
@@ -6437,7 +6437,7 @@ BEGIN
            SUM(IF(p.status = 'Bounced', IFNULL(p.amount, 0), 0)) AS bounced,
            SUM(IF(p.status IS NULL OR p.status NOT IN ('Cleared', 'Bounced'), IFNULL(p.amount, 0), 0)) AS pending
     FROM payments p
-    WHERE p.dated BETWEEN g4_date(startdate, '1900-01-01') AND g4_date(enddate, '2999-12-31')
+    WHERE p.dated BETWEEN dateparam(startdate, '1900-01-01') AND dateparam(enddate, '2999-12-31')
     GROUP BY p.bank, p.dated ORDER BY p.dated, p.bank;
 END $$
 
@@ -6470,8 +6470,8 @@ BEGIN
               AND (category IS NULL OR FIND_IN_SET(r.category, REPLACE(category, ' ', '')) > 0)
               AND (program IS NULL OR FIND_IN_SET(r.programcode, REPLACE(program, ' ', '')) > 0)
               AND (testcentre IS NULL OR FIND_IN_SET(r.testcentre, REPLACE(testcentre, ' ', '')) > 0)
-              AND (td1 IS NULL OR r.testdate >= g4_date(td1, '1900-01-01'))
-              AND (td2 IS NULL OR r.testdate <= g4_date(td2, '2999-12-31'))
+              AND (td1 IS NULL OR r.testdate >= dateparam(td1, '1900-01-01'))
+              AND (td2 IS NULL OR r.testdate <= dateparam(td2, '2999-12-31'))
               AND (IFNULL(enrolled, 0) = 0 OR EXISTS (SELECT 1 FROM enrollment e WHERE e.regno = r.regno));
         SELECT COUNT(*) AS mobiles FROM smsselection HAVING COUNT(*) > 0;
     END IF;
@@ -6494,7 +6494,7 @@ BEGIN
     INSERT INTO smsselection (mobile, createdon)
         SELECT DISTINCT r.candidatemobile, NOW() FROM registration r
         WHERE r.candidatemobile IS NOT NULL AND r.candidatemobile <> ''
-          AND r.testdate BETWEEN g4_date(td1, '1900-01-01') AND g4_date(td2, '2999-12-31')
+          AND r.testdate BETWEEN dateparam(td1, '1900-01-01') AND dateparam(td2, '2999-12-31')
           AND (centre IS NULL OR centre = '' OR FIND_IN_SET(r.regcentre, REPLACE(centre, ' ', '')) > 0)
           AND (class IS NULL OR class = '' OR FIND_IN_SET(r.currentclass, REPLACE(class, ' ', '')) > 0)
           AND CASE category
@@ -6519,10 +6519,10 @@ BEGIN
                       ', Reg. No. ', s.regno),
                DATE_FORMAT(NOW(), '%Y%m%d %H:%i'), user, NOW(), 'Scheduled'
         FROM testseating s JOIN registration r ON r.regno = s.regno LEFT JOIN testcentres t ON t.tccode = s.testcentre
-        WHERE s.testdate = g4_date(testdate, CURDATE()) AND s.testcentre = testcentre AND s.smssent IS NULL
+        WHERE s.testdate = dateparam(testdate, CURDATE()) AND s.testcentre = testcentre AND s.smssent IS NULL
           AND r.candidatemobile IS NOT NULL AND r.candidatemobile <> '';
     UPDATE testseating s SET s.smssent = NOW()
-    WHERE s.testdate = g4_date(testdate, CURDATE()) AND s.testcentre = testcentre AND s.smssent IS NULL;
+    WHERE s.testdate = dateparam(testdate, CURDATE()) AND s.testcentre = testcentre AND s.smssent IS NULL;
 END $$
 
 -- scheduleSMS "Schedule SMS": how many seated students will get the seat message.
@@ -6530,7 +6530,7 @@ DROP PROCEDURE IF EXISTS sp_fillseatingsms $$
 CREATE PROCEDURE sp_fillseatingsms(IN testdate VARCHAR(20), IN testcentre VARCHAR(20), IN user VARCHAR(50))
 BEGIN
     SELECT CONCAT(COUNT(*), ' SMS to be sent') AS result FROM testseating s
-    WHERE s.testdate = g4_date(testdate, CURDATE()) AND s.testcentre = testcentre AND s.smssent IS NULL;
+    WHERE s.testdate = dateparam(testdate, CURDATE()) AND s.testcentre = testcentre AND s.smssent IS NULL;
 END $$
 
 -- ---------------------------------------------------------------- test schedule and seating plan
@@ -6546,7 +6546,7 @@ DROP PROCEDURE IF EXISTS sp_getTestDetails $$
 CREATE PROCEDURE sp_getTestDetails(IN testdate VARCHAR(20))
 BEGIN
     SELECT DISTINCT IFNULL(s.testname, s.programcode) AS testname FROM schedules s
-    WHERE s.testdate = g4_date(testdate, CURDATE()) ORDER BY 1;
+    WHERE s.testdate = dateparam(testdate, CURDATE()) ORDER BY 1;
 END $$
 
 -- Test centres with a schedule on the date (of the control centre): "code - name", the code 3 characters.
@@ -6556,15 +6556,15 @@ CREATE PROCEDURE sp_tsgetcentre1(IN testdate VARCHAR(20), IN controlcentre VARCH
 BEGIN
     SELECT DISTINCT CONCAT(t.tccode, ' - ', IFNULL(t.tcname, '')) AS testcentre
     FROM schedules s JOIN testcentres t ON t.tccode = s.testcentrecode
-    WHERE s.testdate = g4_date(testdate, CURDATE())
+    WHERE s.testdate = dateparam(testdate, CURDATE())
       AND (TestName IS NULL OR TestName IN ('', 'All') OR IFNULL(s.testname, s.programcode) = TestName)
       AND (IFNULL(t.controlcentre, '') = '' OR controlcentre IS NULL OR t.controlcentre = controlcentre)
     ORDER BY 1;
 END $$
 
 -- The registrations to seat: Mode "Fresh" = not enrolled, "Enrolled" = enrolled, else all.
-DROP FUNCTION IF EXISTS g4_modeok $$
-CREATE FUNCTION g4_modeok(regno VARCHAR(25), Mode VARCHAR(50)) RETURNS TINYINT READS SQL DATA
+DROP FUNCTION IF EXISTS seatmodeok $$
+CREATE FUNCTION seatmodeok(regno VARCHAR(25), Mode VARCHAR(50)) RETURNS TINYINT READS SQL DATA
 BEGIN
     IF Mode = 'Fresh' THEN RETURN NOT EXISTS (SELECT 1 FROM enrollment e WHERE e.regno = regno); END IF;
     IF Mode = 'Enrolled' THEN RETURN EXISTS (SELECT 1 FROM enrollment e WHERE e.regno = regno); END IF;
@@ -6579,9 +6579,9 @@ BEGIN
     SELECT DATE_FORMAT(r.testdate, '%Y-%m-%d') AS testdate, r.testcentre, LPAD(r.currentclass, 2, '0') AS class,
            COUNT(*) AS registered
     FROM registration r
-    WHERE r.testdate = g4_date(testdate, CURDATE()) AND r.testcentre = testcentre
+    WHERE r.testdate = dateparam(testdate, CURDATE()) AND r.testcentre = testcentre
       AND (TestName IS NULL OR TestName IN ('', 'All') OR r.testname = TestName)
-      AND IFNULL(r.status, '') NOT IN ('Cancelled') AND g4_modeok(r.regno, Mode)
+      AND IFNULL(r.status, '') NOT IN ('Cancelled') AND seatmodeok(r.regno, Mode)
     GROUP BY r.testdate, r.testcentre, LPAD(r.currentclass, 2, '0')
     ORDER BY 3;
 END $$
@@ -6591,7 +6591,7 @@ DROP PROCEDURE IF EXISTS sp_matric $$
 CREATE PROCEDURE sp_matric(IN testdate VARCHAR(20), IN testcentre VARCHAR(20))
 BEGIN
     SELECT LPAD(r.currentclass, 2, '0') AS class, COUNT(*) AS registered FROM registration r
-    WHERE r.testdate = g4_date(testdate, CURDATE()) AND r.testcentre = testcentre AND IFNULL(r.status, '') NOT IN ('Cancelled')
+    WHERE r.testdate = dateparam(testdate, CURDATE()) AND r.testcentre = testcentre AND IFNULL(r.status, '') NOT IN ('Cancelled')
     GROUP BY LPAD(r.currentclass, 2, '0') ORDER BY 1;
 END $$
 
@@ -6658,7 +6658,7 @@ BEGIN
 
     SELECT MAX(q.setno) INTO vset FROM seatingplan q WHERE q.testdate = testdate AND q.testcentre = testcentre
         AND IFNULL(q.testname, '') = IFNULL(TestName, '') AND IFNULL(q.mode, '') = IFNULL(Mode, '');
-    DELETE FROM testseating WHERE testseating.testdate = g4_date(testdate, CURDATE()) AND testseating.testcentre = testcentre
+    DELETE FROM testseating WHERE testseating.testdate = dateparam(testdate, CURDATE()) AND testseating.testcentre = testcentre
         AND IFNULL(testseating.testname, '') = IFNULL(TestName, '');
     OPEN rooms;
     rl: LOOP
@@ -6672,9 +6672,9 @@ BEGIN
             WHILE n > 0 DO
                 SET vreg = NULL;
                 SELECT r.regno INTO vreg FROM registration r
-                WHERE r.testdate = g4_date(testdate, CURDATE()) AND r.testcentre = testcentre
+                WHERE r.testdate = dateparam(testdate, CURDATE()) AND r.testcentre = testcentre
                   AND LPAD(r.currentclass, 2, '0') = cls AND IFNULL(r.status, '') NOT IN ('Cancelled')
-                  AND (TestName IS NULL OR TestName IN ('', 'All') OR r.testname = TestName) AND g4_modeok(r.regno, Mode)
+                  AND (TestName IS NULL OR TestName IN ('', 'All') OR r.testname = TestName) AND seatmodeok(r.regno, Mode)
                   AND NOT EXISTS (SELECT 1 FROM testseating s WHERE s.regno = r.regno AND s.testdate = r.testdate)
                 ORDER BY r.regno LIMIT 1;
                 SET done = 0;
@@ -6696,7 +6696,7 @@ BEGIN
     CLOSE rooms;
     UPDATE seatingplan p SET p.finalised = 1 WHERE p.testdate = testdate AND p.testcentre = testcentre AND p.setno = vset
         AND IFNULL(p.testname, '') = IFNULL(TestName, '') AND IFNULL(p.mode, '') = IFNULL(Mode, '');
-    SELECT COUNT(*) AS seated FROM testseating s WHERE s.testdate = g4_date(testdate, CURDATE()) AND s.testcentre = testcentre
+    SELECT COUNT(*) AS seated FROM testseating s WHERE s.testdate = dateparam(testdate, CURDATE()) AND s.testcentre = testcentre
         AND IFNULL(s.testname, '') = IFNULL(TestName, '');
 END $$
 
@@ -6739,7 +6739,7 @@ BEGIN
            IFNULL(s.sname, r.candidatename) AS Name, r.currentclass AS Class, s.room AS Roomname, s.seatno AS Seatno,
            s.omr AS Session1OMR, s.omr1 AS Session2OMR, IFNULL(s.centre, r.regcentre) AS Regcentre
     FROM testseating s LEFT JOIN registration r ON r.regno = s.regno
-    WHERE s.testdate = g4_date(testdate, CURDATE()) AND s.testcentre = testcentre
+    WHERE s.testdate = dateparam(testdate, CURDATE()) AND s.testcentre = testcentre
     ORDER BY s.room, s.seatno;
 END $$
 
@@ -6761,7 +6761,7 @@ BEGIN
         WHERE IFNULL(t.tpcode, '') <> '' AND NOT EXISTS (SELECT 1 FROM testplans p WHERE p.tpcode = t.tpcode);
     ELSE
         INSERT INTO schedules (programcode, testcentrecode, testdate, testname, tpcode, updatedon)
-            SELECT t.programcode, t.testcentrecode, g4_date(LEFT(t.testdate, 10), NULL), t.testname, t.tpcode, NOW()
+            SELECT t.programcode, t.testcentrecode, dateparam(LEFT(t.testdate, 10), NULL), t.testname, t.tpcode, NOW()
             FROM schedules_temp t WHERE IFNULL(t.programcode, '') <> '' AND IFNULL(t.testcentrecode, '') <> ''
               AND IFNULL(t.testdate, '') <> ''
         ON DUPLICATE KEY UPDATE testname = VALUES(testname), tpcode = VALUES(tpcode), updatedon = NOW();
@@ -6791,7 +6791,7 @@ BEGIN
     FROM schedules s LEFT JOIN testcentres t ON t.tccode = s.testcentrecode
     WHERE (programcode IS NULL OR programcode IN ('', '*') OR s.programcode = programcode)
       AND (testcentrecode IS NULL OR testcentrecode IN ('', '*') OR s.testcentrecode = testcentrecode)
-      AND (testdate IS NULL OR testdate IN ('', '*') OR s.testdate = g4_date(testdate, NULL))
+      AND (testdate IS NULL OR testdate IN ('', '*') OR s.testdate = dateparam(testdate, NULL))
     ORDER BY s.testdate, s.programcode, s.testcentrecode;
 END $$
 
@@ -6807,7 +6807,7 @@ BEGIN
         s.updatedon = NOW()
     WHERE (programcode IS NULL OR programcode IN ('', '*') OR s.programcode = programcode)
       AND (testcentrecode IS NULL OR testcentrecode IN ('', '*') OR s.testcentrecode = testcentrecode)
-      AND (testdate IS NULL OR testdate IN ('', '*') OR s.testdate = g4_date(testdate, NULL));
+      AND (testdate IS NULL OR testdate IN ('', '*') OR s.testdate = dateparam(testdate, NULL));
     SELECT ROW_COUNT() AS updated;
 END $$
 
@@ -6821,7 +6821,7 @@ BEGIN
            (SELECT COUNT(*) FROM registration r WHERE r.testdate = s.testdate AND r.testcentre = s.testcentrecode
               AND r.programcode = s.programcode) AS Registrations
     FROM schedules s LEFT JOIN testcentres t ON t.tccode = s.testcentrecode LEFT JOIN programs p ON p.programcode = s.programcode
-    WHERE s.testdate = g4_date(testdate, CURDATE()) AND (TCC IS NULL OR TCC = '' OR s.testcentrecode = TCC)
+    WHERE s.testdate = dateparam(testdate, CURDATE()) AND (TCC IS NULL OR TCC = '' OR s.testcentrecode = TCC)
     ORDER BY s.testcentrecode, s.programcode;
 END $$
 
@@ -6855,10 +6855,10 @@ INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname, t
     VALUES ('1001', '101', CURDATE() + INTERVAL 7 DAY, 'Admission Test', 'TP1', 500);
 
 -- ---------------------------------------------------------------- masters: schools, banks, states
-CREATE TABLE IF NOT EXISTS g4_counters (name VARCHAR(30) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
-ALTER TABLE g4_counters ADD COLUMN IF NOT EXISTS name VARCHAR(30) NULL,
+CREATE TABLE IF NOT EXISTS counters (name VARCHAR(30) NOT NULL PRIMARY KEY, value BIGINT NOT NULL);
+ALTER TABLE counters ADD COLUMN IF NOT EXISTS name VARCHAR(30) NULL,
     ADD COLUMN IF NOT EXISTS value BIGINT NULL;
-INSERT IGNORE INTO g4_counters (name, value) VALUES ('sid', 100000000), ('directregno', 0), ('insid', 0), ('receipt', 0);
+INSERT IGNORE INTO counters (name, value) VALUES ('sid', 100000000), ('directregno', 0), ('insid', 0), ('receipt', 0);
 INSERT IGNORE INTO pincodes (pin, taluk, district, state) VALUES ('560001', 'Bengaluru North', 'Bengaluru Urban', 'Karnataka'),
     ('560001', 'Bengaluru South', 'Bengaluru Urban', 'Karnataka');
 INSERT IGNORE INTO schools (schoolid, schoolname, address, city, state, country, pin, board)
@@ -6866,12 +6866,12 @@ INSERT IGNORE INTO schools (schoolid, schoolname, address, city, state, country,
 
 DELIMITER $$
 
-DROP FUNCTION IF EXISTS g4_next $$
-CREATE FUNCTION g4_next(n VARCHAR(30)) RETURNS BIGINT MODIFIES SQL DATA
+DROP FUNCTION IF EXISTS nextcounter $$
+CREATE FUNCTION nextcounter(n VARCHAR(30)) RETURNS BIGINT MODIFIES SQL DATA
 BEGIN
     DECLARE v BIGINT;
-    INSERT INTO g4_counters (name, value) VALUES (n, 1) ON DUPLICATE KEY UPDATE value = value + 1;
-    SELECT c.value INTO v FROM g4_counters c WHERE c.name = n;
+    INSERT INTO counters (name, value) VALUES (n, 1) ON DUPLICATE KEY UPDATE value = value + 1;
+    SELECT c.value INTO v FROM counters c WHERE c.name = n;
     RETURN v;
 END $$
 
@@ -6966,13 +6966,13 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getdirectregno $$
 CREATE PROCEDURE sp_getdirectregno()
 BEGIN
-    SELECT CONCAT(DATE_FORMAT(NOW(), '%y%m%d%H%i%s'), LPAD(g4_next('directregno') MOD 10000000, 7, '0')) AS regno;
+    SELECT CONCAT(DATE_FORMAT(NOW(), '%y%m%d%H%i%s'), LPAD(nextcounter('directregno') MOD 10000000, 7, '0')) AS regno;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_createsid $$
 CREATE PROCEDURE sp_createsid()
 BEGIN
-    SELECT CAST(g4_next('sid') AS CHAR) AS sid;
+    SELECT CAST(nextcounter('sid') AS CHAR) AS sid;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_insertedirect $$
@@ -7007,7 +7007,7 @@ BEGIN
             address, address2, city, state, pin, country, regcentre, regdate, status, regby)
         SELECT d.regno, d.sid, TRIM(CONCAT_WS(' ', NULLIF(d.sname1, ''), NULLIF(d.sname2, ''), NULLIF(d.sname3, ''))),
                d.sname1, d.sname2, d.sname3, TRIM(CONCAT_WS(' ', NULLIF(d.fname1, ''), NULLIF(d.fname2, ''), NULLIF(d.fname3, ''))),
-               IF(d.sex = 1, 'Male', 'Female'), g3_date(d.dob), d.class,
+               IF(d.sex = 1, 'Male', 'Female'), textdate(d.dob), d.class,
                CASE d.prefmob WHEN 2 THEN d.fmob WHEN 3 THEN d.mmob ELSE d.smob END,
                CASE d.prefmail WHEN 2 THEN d.fmail WHEN 3 THEN d.mmail ELSE d.smail END,
                d.fmob, d.fmail, d.mmob, d.mmail, d.ca1, d.ca2, SUBSTRING_INDEX(d.city, '::', 1),
@@ -7032,7 +7032,7 @@ BEGIN
     DECLARE r VARCHAR(25);
     SELECT d.regno INTO r FROM edirect d WHERE d.slno = slno;
     IF r IS NULL OR r = '' OR EXISTS (SELECT 1 FROM registration x WHERE x.regno = r) THEN
-        SET r = CONCAT(DATE_FORMAT(NOW(), '%y%m%d%H%i%s'), LPAD(g4_next('directregno') MOD 10000000, 7, '0'));
+        SET r = CONCAT(DATE_FORMAT(NOW(), '%y%m%d%H%i%s'), LPAD(nextcounter('directregno') MOD 10000000, 7, '0'));
         UPDATE edirect d SET d.regno = r WHERE d.slno = slno;
     END IF;
     CALL sp_insertereg(slno, dc, regby);
@@ -7266,7 +7266,7 @@ BEGIN
         SELECT 'Error: student not found' AS result;
     ELSE
         UPDATE registration r SET r.candidatename = cname,
-            r.dateofbirth = IFNULL(g3_date(dob), r.dateofbirth), r.sex = IF(sex = 1, 'Male', 'Female'),
+            r.dateofbirth = IFNULL(textdate(dob), r.dateofbirth), r.sex = IF(sex = 1, 'Male', 'Female'),
             r.fathername = fname, r.mothername = mname, r.candidatemobile = cmob, r.candidatemailid = cmail,
             r.address = ma1, r.address2 = ma2, r.city = mcity, r.state = mstate, r.pin = mpin, r.fathermobile = fmob,
             r.fathermailid = fmail, r.mothermobile = mmob, r.mothermailid = mmail, r.schoolid = schid, r.country = country
@@ -7451,7 +7451,7 @@ BEGIN
             INSERT INTO dues (eno, scholtype, feehead, amount, strate, duedate, mode, feecategory, scholper, favour, refundable,
                 tobe, status, createdon)
             SELECT p.eno, p.scholtype, p.feehead, p.amount, p.strate,
-                   IFNULL(g3_date(p.insdate), g1_insdate(p.insdate)),
+                   IFNULL(textdate(p.insdate), instalmentdate(p.insdate)),
                    p.mode, p.feecategory, CAST(NULLIF(p.scholper, '') AS DECIMAL(10,2)), p.favour, p.refundable, p.tobe, 'Due', NOW()
             FROM pfdues p WHERE p.eno = eno
               AND p.stage = IF(EXISTS (SELECT 1 FROM pfdues q WHERE q.eno = eno AND q.stage = 'C'), 'C', 'P');
@@ -7471,17 +7471,17 @@ DROP PROCEDURE IF EXISTS sp_defaultclub $$
 CREATE PROCEDURE sp_defaultclub(IN eno VARCHAR(25))
 BEGIN
     DECLARE m INT;
-    SET eno = g3_eno(eno);
+    SET eno = enoof(eno);
     SELECT IFNULL(MAX(d.clubid), 0) INTO m FROM dues d WHERE d.eno = eno;
-    SET @g4_club = m;
-    UPDATE dues d SET d.clubid = (@g4_club := @g4_club + 1)
+    SET @lastclub = m;
+    UPDATE dues d SET d.clubid = (@lastclub := @lastclub + 1)
     WHERE d.eno = eno AND d.clubid IS NULL ORDER BY d.duedate;
     UPDATE dues d SET d.clubid = -d.clubid WHERE d.eno = eno AND d.amount < 0 AND d.clubid > m;
     REPEAT
         UPDATE dues d SET d.clubid = IFNULL((SELECT i.clubid FROM dues i JOIN dues c ON c.eno = i.eno AND c.clubid = i.clubid
             WHERE i.eno = d.eno AND i.duedate = d.duedate AND i.mode = d.mode AND i.amount > 0 AND i.clubid > m
             AND i.feehead = d.feehead AND i.tobe <=> d.tobe GROUP BY i.clubid
-            ORDER BY -d.amount IN (g1_tax(i.amount * d.scholper), g1_tax(SUM(c.amount) * d.scholper)) DESC,
+            ORDER BY -d.amount IN (roundedtax(i.amount * d.scholper), roundedtax(SUM(c.amount) * d.scholper)) DESC,
                 SUM(c.amount < 0), LEAST(0.5, ABS(i.amount * d.scholper / 100 + d.amount),
                 ABS(SUM(c.amount) * d.scholper / 100 + d.amount)), SUM(c.amount) DESC LIMIT 1), -d.clubid)
         WHERE d.eno = eno AND d.clubid < -m LIMIT 1;
@@ -7494,27 +7494,27 @@ END $$
 DROP PROCEDURE IF EXISTS sp_collection1 $$
 CREATE PROCEDURE sp_collection1(IN eno VARCHAR(1000))
 BEGIN
-    CALL sp_collectdues(g3_eno(eno));
+    CALL sp_collectdues(enoof(eno));
 END $$
 
 DROP PROCEDURE IF EXISTS sp_updateclubid $$
 CREATE PROCEDURE sp_updateclubid(IN eno VARCHAR(25), IN oldclubid INT, IN newclubid INT)
 BEGIN
-    UPDATE dues d SET d.clubid = newclubid WHERE d.eno = g3_eno(eno) AND d.clubid = oldclubid;
+    UPDATE dues d SET d.clubid = newclubid WHERE d.eno = enoof(eno) AND d.clubid = oldclubid;
     SELECT ROW_COUNT() AS updated;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_deletesplits $$
 CREATE PROCEDURE sp_deletesplits(IN eno VARCHAR(25))
 BEGIN
-    DELETE FROM splits WHERE splits.eno = g3_eno(eno);
+    DELETE FROM splits WHERE splits.eno = enoof(eno);
     SELECT ROW_COUNT() AS deleted;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_insertsplit $$
 CREATE PROCEDURE sp_insertsplit(IN eno VARCHAR(25), IN dt VARCHAR(25), IN amt INT, IN mode VARCHAR(10), IN insid VARCHAR(10))
 BEGIN
-    INSERT INTO splits (eno, dt, amt, mode, insid) VALUES (g3_eno(eno), dt, amt, mode, insid);
+    INSERT INTO splits (eno, dt, amt, mode, insid) VALUES (enoof(eno), dt, amt, mode, insid);
     SELECT LAST_INSERT_ID() AS id;
 END $$
 
@@ -7524,7 +7524,7 @@ CREATE PROCEDURE sp_insertduesm(IN eno VARCHAR(1000), IN amt BIGINT, IN st DECIM
     IN feecat VARCHAR(200), IN fav VARCHAR(300), IN ref VARCHAR(20), IN clubid INT, IN splitid INT)
 BEGIN
     INSERT INTO duesm (eno, amt, st, dt, mode, feecat, fav, ref, clubid, splitid, createdon)
-    VALUES (g3_eno(eno), amt, st, dt, mode, feecat, fav, ref, clubid, splitid, NOW());
+    VALUES (enoof(eno), amt, st, dt, mode, feecat, fav, ref, clubid, splitid, NOW());
     SELECT LAST_INSERT_ID() AS id;
 END $$
 
@@ -7545,8 +7545,8 @@ BEGIN
     INSERT INTO paymentsn (eno, mode, insno, dated, bank, amount, insdue, instax, category, grem, enteredby, centre, paydate,
         enteredon, payid, splitid, favour, status)
     VALUES (eno, mode, insno,
-        g3_date(dated),
-        drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode, IFNULL(g4_date(NULLIF(enteron, ''), NULL), CURDATE()), NOW(),
+        textdate(dated),
+        drawnfrom, insamount, insdue, instax, cat, grem, eby, ccode, IFNULL(dateparam(NULLIF(enteron, ''), NULL), CURDATE()), NOW(),
         payid, splitid, fav, IF(mode = 'PDC', 'Pending', NULL));
     SELECT 'Saved' AS result;
 END $$
@@ -7555,7 +7555,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_generateinsid $$
 CREATE PROCEDURE sp_generateinsid(IN regno VARCHAR(25))
 BEGIN
-    UPDATE paymentsn p SET p.insid = CONCAT(IFNULL(p.centre, ''), 'I', LPAD(g4_next('insid'), 8, '0'))
+    UPDATE paymentsn p SET p.insid = CONCAT(IFNULL(p.centre, ''), 'I', LPAD(nextcounter('insid'), 8, '0'))
     WHERE p.eno = regno AND IFNULL(p.insid, '') = '';
     SELECT p.eno, 'Error: no instrument id' AS descr FROM paymentsn p WHERE p.eno = regno AND IFNULL(p.insid, '') = '';
 END $$
@@ -7565,7 +7565,7 @@ CREATE PROCEDURE sp_generatereceiptidt(IN regno VARCHAR(25))
 BEGIN
     DECLARE r VARCHAR(50);
     IF EXISTS (SELECT 1 FROM paymentsn p WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '') THEN
-        SET r = CONCAT('RT', LPAD(g4_next('receipt'), 8, '0'));
+        SET r = CONCAT('RT', LPAD(nextcounter('receipt'), 8, '0'));
         UPDATE paymentsn p SET p.receiptno = r WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '';
     END IF;
     SELECT p.eno, 'Error: no receipt id' AS descr FROM paymentsn p WHERE p.eno = regno AND IFNULL(p.receiptno, '') = '';
@@ -7584,7 +7584,7 @@ BEGIN
         SELECT p.insid, p.eno, p.mode, p.insno, p.dated, p.bank, p.amount, p.insdue, p.instax, p.category, p.grem, p.enteredby,
                p.centre, p.paydate, p.enteredon, p.payid, p.splitid, p.favour, p.receiptno, p.status
         FROM paymentsn p WHERE p.eno = regno;
-        CALL g1_paydues(regno, regno);
+        CALL paydues(regno, regno);
         DELETE FROM paymentsn WHERE paymentsn.eno = regno;
         DELETE FROM duesm WHERE duesm.eno = regno;
         SELECT CONCAT(n, ' instruments saved') AS result;
@@ -8040,7 +8040,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_getduesreport1 $$
 CREATE PROCEDURE sp_getduesreport1(IN eno VARCHAR(25))
 BEGIN
-    CALL g1_duesreport(eno, NULL, 0);
+    CALL duesreport(eno, NULL, 0);
 END $$
 
 -- The enrolment's details by position: 0 eno, 1 regno, 2 student id, 3 fee plan, 4 enrolment date,
@@ -8123,14 +8123,14 @@ FROM enrollment e
 LEFT JOIN registration r ON r.regno = e.regno
 LEFT JOIN programs p ON p.programcode = e.cprogram
 LEFT JOIN (SELECT x.eno, SUM(x.fee) AS totalfee, MIN(x.duedate) AS duedate
-           FROM (SELECT eno, SUM(amount) + IF(clubid IS NULL, SUM(g1_tax(amount * IFNULL(strate, 0))), g1_tax(SUM(amount * IFNULL(strate, 0)))) AS fee,
+           FROM (SELECT eno, SUM(amount) + IF(clubid IS NULL, SUM(roundedtax(amount * IFNULL(strate, 0))), roundedtax(SUM(amount * IFNULL(strate, 0)))) AS fee,
                         MIN(IF(IFNULL(status, '') IN ('Paid', 'Cancelled'), NULL, duedate)) AS duedate
                  FROM dues WHERE IFNULL(status, '') <> 'Cancelled' GROUP BY eno, clubid) x GROUP BY x.eno) d ON d.eno = e.eno
 LEFT JOIN (SELECT x.eno, SUM(x.amount) AS paid FROM payments x
            WHERE IFNULL(x.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') GROUP BY x.eno) y ON y.eno = e.eno
 LEFT JOIN (SELECT q.eno, q.reqon, q.status, SUM(z.fee) AS cancelamount
            FROM cancelduesreq q
-           LEFT JOIN (SELECT z.eno, DATE(z.reqon) AS reqday, IFNULL(z.status, '') AS status, SUM(z.amount) + g1_tax(SUM(z.amount * IFNULL(z.strate, 0))) AS fee
+           LEFT JOIN (SELECT z.eno, DATE(z.reqon) AS reqday, IFNULL(z.status, '') AS status, SUM(z.amount) + roundedtax(SUM(z.amount * IFNULL(z.strate, 0))) AS fee
                       FROM (SELECT r.*, (SELECT d.clubid FROM dues d WHERE d.eno = r.eno AND d.feecategory <=> r.feecategory AND d.amount <=> r.amount
                                          AND DATE_FORMAT(d.duedate, '%Y-%m-%d') = r.duedate LIMIT 1) AS clubid FROM cancelduesreq r) z
                       GROUP BY z.eno, DATE(z.reqon), IFNULL(z.status, ''), z.clubid, IF(z.clubid IS NULL, z.id, 0)) z
@@ -8138,7 +8138,7 @@ LEFT JOIN (SELECT q.eno, q.reqon, q.status, SUM(z.fee) AS cancelamount
            WHERE q.id = (SELECT MAX(w.id) FROM cancelduesreq w WHERE w.eno = q.eno) GROUP BY q.id, q.eno, q.reqon, q.status) c ON c.eno = e.eno;
 
 -- strdt1 (Tax Difference Demand, STR followup, expstr): one row an enrolment with instruments, what they paid
--- (feepaid), the tax difference they still owe at today's rate (taxdue, part g3's g3_taxdiff), what was
+-- (feepaid), the tax difference they still owe at today's rate (taxdue, part g3's taxdiff), what was
 -- collected of it as "Tax Difference" (taxpaid) and what is left (difference).
 DROP TABLE IF EXISTS strdt1;
 CREATE OR REPLACE VIEW strdt1 AS
@@ -8148,7 +8148,7 @@ FROM (SELECT p.eno,
              SUM(IF(IFNULL(p.category, '') <> 'Tax Difference', p.amount, 0)) AS feepaid,
              SUM(IF(p.category = 'Tax Difference', p.amount, 0)) AS taxpaid,
              SUM(IF(IFNULL(p.category, '') <> 'Tax Difference' AND p.instax IS NOT NULL AND p.instax < 100,
-                    g3_taxdiff(p.amount, p.instax), 0)) AS taxdue
+                    taxdiff(p.amount, p.instax), 0)) AS taxdue
       FROM payments p WHERE IFNULL(p.status, '') NOT IN ('Bounced', 'Cancelled', 'Replaced') GROUP BY p.eno) t
 JOIN enrollment e ON e.eno = t.eno
 LEFT JOIN registration r ON r.regno = e.regno;
@@ -8222,10 +8222,10 @@ BEGIN
   ORDER BY e.enrollmentno;
 END $$
 
--- MIS > Finance > OTAT drill-down: the registrations counted in the figure (g4_regcollection's modes), of one centre
+-- MIS > Finance > OTAT drill-down: the registrations counted in the figure (regcollectionbycentre's modes), of one centre
 -- or of all (rc NULL).
-DROP PROCEDURE IF EXISTS g4_regcollectionrows $$
-CREATE PROCEDURE g4_regcollectionrows(IN startdate DATE, IN enddate DATE, IN modes VARCHAR(100), IN rc VARCHAR(10))
+DROP PROCEDURE IF EXISTS regcollectionrows $$
+CREATE PROCEDURE regcollectionrows(IN startdate DATE, IN enddate DATE, IN modes VARCHAR(100), IN rc VARCHAR(10))
 BEGIN
   SELECT DATE(r.regdate) AS regdate, r.regcentre AS centre, r.regno, r.candidatename, r.paymode, r.amount FROM registration r
   WHERE FIND_IN_SET(r.paymode, modes) > 0 AND DATE(r.regdate) BETWEEN startdate AND enddate AND (rc IS NULL OR r.regcentre = rc)
@@ -8235,19 +8235,19 @@ END $$
 DROP PROCEDURE IF EXISTS rpt_neftdaily $$
 CREATE PROCEDURE rpt_neftdaily(IN startdate DATE, IN enddate DATE)
 BEGIN
-  CALL g4_regcollectionrows(startdate, enddate, 'NEFT', NULL);
+  CALL regcollectionrows(startdate, enddate, 'NEFT', NULL);
 END $$
 
 DROP PROCEDURE IF EXISTS rpt_carddaily $$
 CREATE PROCEDURE rpt_carddaily(IN startdate DATE, IN enddate DATE)
 BEGIN
-  CALL g4_regcollectionrows(startdate, enddate, 'Card,CARD,Paytm,UPI', NULL);
+  CALL regcollectionrows(startdate, enddate, 'Card,CARD,Paytm,UPI', NULL);
 END $$
 
 DROP PROCEDURE IF EXISTS rpt_cashdaily $$
 CREATE PROCEDURE rpt_cashdaily(IN startdate DATE, IN enddate DATE, IN rc VARCHAR(10))
 BEGIN
-  CALL g4_regcollectionrows(startdate, enddate, 'Cash', rc);
+  CALL regcollectionrows(startdate, enddate, 'Cash', rc);
 END $$
 
 DROP PROCEDURE IF EXISTS rpt_regcollection $$
@@ -8273,12 +8273,12 @@ BEGIN
 END $$
 
 -- The test sheets: the seating of test TestName on testdate at testcentre; Mode Fresh (not enrolled),
--- Enrolled, or All (g4_modeok, part g4). Online candidates: registered with an online payment.
+-- Enrolled, or All (seatmodeok, part g4). Online candidates: registered with an online payment.
 DROP PROCEDURE IF EXISTS rpt_maindoor_consolidated $$
 CREATE PROCEDURE rpt_maindoor_consolidated(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
   SELECT s.room, COUNT(*) AS candidates, MIN(s.regno) AS fromregno, MAX(s.regno) AS toregno FROM testseating s
-  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND g4_modeok(s.regno, Mode)
+  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND seatmodeok(s.regno, Mode)
   GROUP BY s.room ORDER BY s.room;
 END $$
 
@@ -8286,7 +8286,7 @@ DROP PROCEDURE IF EXISTS rpt_maindoor_sheets $$
 CREATE PROCEDURE rpt_maindoor_sheets(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
   SELECT s.sname, s.regno, s.room, s.seatno FROM testseating s
-  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND g4_modeok(s.regno, Mode)
+  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND seatmodeok(s.regno, Mode)
   ORDER BY s.sname;
 END $$
 
@@ -8294,7 +8294,7 @@ DROP PROCEDURE IF EXISTS rpt_roomdoor_sheets $$
 CREATE PROCEDURE rpt_roomdoor_sheets(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
   SELECT s.room, s.seatno, s.regno, s.sname FROM testseating s
-  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND g4_modeok(s.regno, Mode)
+  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND seatmodeok(s.regno, Mode)
   ORDER BY s.room, s.seatno;
 END $$
 
@@ -8302,17 +8302,17 @@ DROP PROCEDURE IF EXISTS rpt_seat_labels $$
 CREATE PROCEDURE rpt_seat_labels(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
   SELECT s.room, s.seatno, s.regno, s.sname, s.testname, s.testdate FROM testseating s
-  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND g4_modeok(s.regno, Mode)
+  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND seatmodeok(s.regno, Mode)
   ORDER BY s.room, s.seatno;
 END $$
 
 DROP PROCEDURE IF EXISTS rpt_control_sheet $$
 CREATE PROCEDURE rpt_control_sheet(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
-  SELECT s.room, COUNT(*) AS candidates, SUM(g4_modeok(s.regno, 'Fresh')) AS fresh, SUM(g4_modeok(s.regno, 'Enrolled')) AS enrolled,
+  SELECT s.room, COUNT(*) AS candidates, SUM(seatmodeok(s.regno, 'Fresh')) AS fresh, SUM(seatmodeok(s.regno, 'Enrolled')) AS enrolled,
          SUM(r.paymode IN ('Card', 'Paytm', 'UPI', 'NEFT', 'Online')) AS online
   FROM testseating s LEFT JOIN registration r ON r.regno = s.regno
-  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND g4_modeok(s.regno, Mode)
+  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND seatmodeok(s.regno, Mode)
   GROUP BY s.room ORDER BY s.room;
 END $$
 
@@ -8320,7 +8320,7 @@ DROP PROCEDURE IF EXISTS rpt_attendance_s1 $$
 CREATE PROCEDURE rpt_attendance_s1(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
   SELECT 1 AS session, s.room, s.seatno, s.regno, s.sname, '' AS signature FROM testseating s
-  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND g4_modeok(s.regno, Mode)
+  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND seatmodeok(s.regno, Mode)
   ORDER BY s.room, s.seatno;
 END $$
 
@@ -8328,7 +8328,7 @@ DROP PROCEDURE IF EXISTS rpt_attendance_s2 $$
 CREATE PROCEDURE rpt_attendance_s2(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
   SELECT 2 AS session, s.room, s.seatno, s.regno, s.sname, '' AS signature FROM testseating s
-  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND g4_modeok(s.regno, Mode)
+  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND seatmodeok(s.regno, Mode)
   ORDER BY s.room, s.seatno;
 END $$
 
@@ -8336,7 +8336,7 @@ DROP PROCEDURE IF EXISTS rpt_online_candidates $$
 CREATE PROCEDURE rpt_online_candidates(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
   SELECT s.regno, s.sname, s.room, s.seatno, r.paymode FROM testseating s JOIN registration r ON r.regno = s.regno
-  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND g4_modeok(s.regno, Mode)
+  WHERE s.testdate = testdate AND s.testcentre = testcentre AND (IFNULL(TestName, '') IN ('', 'All') OR s.testname = TestName) AND seatmodeok(s.regno, Mode)
     AND r.paymode IN ('Card', 'Paytm', 'UPI', 'NEFT', 'Online')
   ORDER BY s.regno;
 END $$
