@@ -1,5 +1,5 @@
 -- Database `sovereign` (MariaDB): the tables, procedures and seed rows of the program. Loaded by scripts/services.sh;
--- first what the start and login call, then the parts (each headed "part …") of the screens.
+-- first what the start and login call, then the screens' tables and procedures in sections (each headed "===== … =====").
 -- Procedures are named as the program calls them; their parameters carry the names the program passes without '@'.
 CREATE DATABASE IF NOT EXISTS sovereign;
 USE sovereign;
@@ -134,13 +134,13 @@ END $$
 
 DELIMITER ;
 
--- ===================== part formsA =====================
--- Tables and procedures of the screens reached from Home's menus that issue 7 (part A) adds:
+-- ===================== transfers, exports, NEFT follow-ups, uploads, communications =====================
+-- Tables and procedures of these screens reached from Home's menus:
 -- transfer forward/approval, exports (full details, transfers, school details), NEFT followups,
 -- new admin batches, coupons, fee plan / result / scholarship uploads, communications, A/c to Eno.
 -- Each procedure is written from its caller: the parameters it passes and the columns it reads.
--- registration, enrollment, schools, AdminBatches, feeplandetails, SMSDeliveryStatus: part g4;
--- TestResultsNew: part reports.
+-- registration, enrollment, schools, AdminBatches, feeplandetails, SMSDeliveryStatus: under exports, MIS, masters;
+-- TestResultsNew: under the typed reports.
 
 -- NEFT advices (sp_insertneftdetails) with the account number given to each
 CREATE TABLE IF NOT EXISTS neftdetails (slno BIGINT AUTO_INCREMENT PRIMARY KEY);
@@ -385,13 +385,13 @@ END $$
 
 DELIMITER ;
 
--- ===================== part formsB =====================
--- Tables and procedures of the screens issue 7 (part B) adds or joins: enrolment approval's
+-- ===================== approval's DenyRequest, Bank MIS, tax collection ack., TAB, collect additional =====================
+-- Tables and procedures of these screens: enrolment approval's
 -- DenyRequest, enrscr1's Bank MIS Vs Payments (Insids1), Tax Collection Ack. (strcollection), the
 -- TAB options (TAB1) and Collect Additional (Additional; also the transfer's UpgADfee). Each is
 -- written from its caller: the parameters it passes and the columns it reads.
--- enrollment, payments: part g4 (nextcounter there numbers instruments and receipts);
--- neftdetails: part formsA; feecalct, feecalcrequest: part g1.
+-- enrollment, payments: under exports, MIS, masters (nextcounter there numbers instruments and receipts);
+-- neftdetails: under transfers, exports, NEFT follow-ups; feecalct, feecalcrequest: under enrolment home, approvals.
 
 -- Fee calculation sheets of registrations (feecalct, one row a line) and their approval requests.
 CREATE TABLE IF NOT EXISTS feecalct (regno VARCHAR(25));
@@ -515,12 +515,12 @@ END $$
 
 DELIMITER ;
 
--- ===================== part g1 =====================
--- Database `sovereign` (MariaDB), group 1: enrolment home (enrscr1), approvals (enrapp, enrapp1, App_exception,
+-- ===================== enrolment home, approvals, enrolment input screens =====================
+-- Database `sovereign` (MariaDB): enrolment home (enrscr1), approvals (enrapp, enrapp1, App_exception,
 -- App_exception1), the enrolment input screens (escreen1, escreen1A2, escreen4, escrren3, FGS_escreen1) and
 -- eApplication. Each procedure is written from the screens that call it: parameter names are those the program
--- passes without '@', result columns those the screens read. Tables shared with other parts are created only if
--- missing, and the columns used here are added if another file created the table without them.
+-- passes without '@', result columns those the screens read. Tables shared with other sections are created only if
+-- missing, and the columns used here are added if another section created the table without them.
 --
 -- The new-enrolment pipeline kept here:
 --   pendingenr        a pending form (escrren3 "Save / Print"): the form acknowledgement, its instruments and the
@@ -533,7 +533,7 @@ DELIMITER ;
 --                     number is generated (sp_generateeno moves the dues, sp_copypayments the instruments).
 USE sovereign;
 
--- ---------------------------------------------------------------- tables shared with other parts
+-- ---------------------------------------------------------------- tables shared with other sections
 CREATE TABLE IF NOT EXISTS registration (regno VARCHAR(25) NOT NULL PRIMARY KEY);
 ALTER TABLE registration ADD COLUMN IF NOT EXISTS sid VARCHAR(25) NULL,
     ADD COLUMN IF NOT EXISTS candidatename VARCHAR(300) NULL, ADD COLUMN IF NOT EXISTS sname1 VARCHAR(100) NULL,
@@ -666,7 +666,7 @@ ALTER TABLE feecalcrequest ADD COLUMN IF NOT EXISTS regno VARCHAR(25) NULL,
     ADD COLUMN IF NOT EXISTS exceptioncode VARCHAR(1000) NULL, ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL,
     ADD COLUMN IF NOT EXISTS remarks VARCHAR(2000) NULL;
 
--- ---------------------------------------------------------------- tables of this part
+-- ---------------------------------------------------------------- tables of this section
 -- Enrolment window of a programme at a centre for an academic year (escreen1: "eschedule").
 CREATE TABLE IF NOT EXISTS eschedules (centre VARCHAR(10) NOT NULL, programcode VARCHAR(20) NOT NULL,
     say VARCHAR(10) NOT NULL, lastdate DATE NULL, PRIMARY KEY (centre, programcode, say));
@@ -695,7 +695,7 @@ CREATE TABLE IF NOT EXISTS blacklist (eno VARCHAR(25) NOT NULL PRIMARY KEY, blac
 CREATE TABLE IF NOT EXISTS eapplications (eappsno VARCHAR(20) NOT NULL PRIMARY KEY, username VARCHAR(100) NULL,
     programcode VARCHAR(20) NULL, testcentre VARCHAR(10) NULL, testdate DATE NULL, scheduleid BIGINT NULL,
     flag VARCHAR(10) NULL, regno VARCHAR(25) NULL);
--- Test schedules (part g4 / g2): the schedule id and test fee an e-application refers to.
+-- Test schedules (also under registration and under the test schedule): the schedule id and test fee an e-application refers to.
 CREATE TABLE IF NOT EXISTS schedules (programcode VARCHAR(25) NOT NULL, testcentrecode VARCHAR(100) NOT NULL,
     testdate DATE NOT NULL, PRIMARY KEY (programcode, testcentrecode, testdate));
 ALTER TABLE schedules ADD COLUMN IF NOT EXISTS testname VARCHAR(190) NULL, ADD COLUMN IF NOT EXISTS testfee INT NULL;
@@ -925,7 +925,7 @@ BEGIN
     FROM neftdetails n WHERE n.regno = accinfo ORDER BY n.slno;
 END $$
 
--- sp_getregdetails / sp_getenodetails (escreen1 direct enrolment, RegNrl): part g2.
+-- sp_getregdetails / sp_getenodetails (escreen1 direct enrolment, RegNrl): under registration.
 
 DROP PROCEDURE IF EXISTS sp_geteno $$
 CREATE PROCEDURE sp_geteno(IN regno VARCHAR(25))
@@ -1369,7 +1369,7 @@ BEGIN
     SELECT 'OK' AS result;
 END $$
 
--- sp_getonlinefeecalc1 (enrapp1 Online Sheet, approvalscreen): part g3.
+-- sp_getonlinefeecalc1 (enrapp1 Online Sheet, approvalscreen): under NEFT / UPI, collections.
 
 -- App_exception: what the approver reads about the sheet, one line a row.
 DROP PROCEDURE IF EXISTS sp_getfeecalcreason $$
@@ -1821,8 +1821,8 @@ DELIMITER ;
 
 DELIMITER $$
 
--- enrscr1 Status of / Details of Cancel Dues: the latest cancellation request of the enrolment (part g3's
--- cancelduesreq), as "Pending" or "Approved" text.
+-- enrscr1 Status of / Details of Cancel Dues: the latest cancellation request of the enrolment
+-- (cancelduesreq), as "Pending" or "Approved" text.
 DROP PROCEDURE IF EXISTS sp_canceldues9 $$
 CREATE PROCEDURE sp_canceldues9(IN eno VARCHAR(25))
 BEGIN
@@ -1893,10 +1893,10 @@ BEGIN
     FROM webprofiles w WHERE w.username = username;
 END $$
 
--- sp_getbanks (eApplication bank list): part g2.
+-- sp_getbanks (eApplication bank list): under registration.
 
 -- The registration made from an e-application: its test and fee, as a counter registration (sp_insertpart1 of
--- part g2); col 0 its status ("Error..." on failure).
+-- RegNrl); col 0 its status ("Error..." on failure).
 DROP PROCEDURE IF EXISTS sp_Einsertpart1 $$
 CREATE PROCEDURE sp_Einsertpart1(IN regno VARCHAR(20), IN scheduleid BIGINT, IN studycentre VARCHAR(10), IN class VARCHAR(2),
     IN ay VARCHAR(4), IN regcentre VARCHAR(2), IN regby VARCHAR(20), IN formno VARCHAR(20), IN testfee INT, IN amount INT,
@@ -1987,12 +1987,12 @@ END $$
 
 DELIMITER ;
 
--- ===================== part g2 =====================
--- Database `sovereign` (MariaDB), group 2: registration (RegNrl, RegNrlT and its look-ups), follow-ups,
+-- ===================== registration, follow-ups, fee calculators, fee plans =====================
+-- Database `sovereign` (MariaDB): registration (RegNrl, RegNrlT and its look-ups), follow-ups,
 -- registration counts/search/cancel, m-registration, fee calculators, fee plans, AD and transfer fees.
 -- Each procedure is written from the screens that call it: parameter names are those the program passes
--- without '@', result columns those the screens read. Tables shared with other parts are created only if
--- missing, and the columns used here are added if another file created the table without them.
+-- without '@', result columns those the screens read. Tables shared with other sections are created only if
+-- missing, and the columns used here are added if another section created the table without them.
 USE sovereign;
 
 -- ---------------------------------------------------------------- tables
@@ -2097,7 +2097,7 @@ ALTER TABLE regrequests
     ADD COLUMN IF NOT EXISTS remarks VARCHAR(150) NULL, ADD COLUMN IF NOT EXISTS regno VARCHAR(25) NULL,
     ADD COLUMN IF NOT EXISTS createdon DATETIME NULL;
 
--- Test schedules (also part g4): the id and test fee a registration takes.
+-- Test schedules (also under the test schedule): the id and test fee a registration takes.
 CREATE TABLE IF NOT EXISTS schedules (
     programcode VARCHAR(25) NOT NULL,
     testcentrecode VARCHAR(100) NOT NULL,
@@ -2118,7 +2118,7 @@ CREATE TABLE IF NOT EXISTS schools (schoolid INT NOT NULL AUTO_INCREMENT PRIMARY
 ALTER TABLE schools ADD COLUMN IF NOT EXISTS city VARCHAR(100) NULL, ADD COLUMN IF NOT EXISTS pin VARCHAR(10) NULL,
     ADD COLUMN IF NOT EXISTS eligibleclasses VARCHAR(100) NULL;
 
--- Wallets (part g3: money given in advance), their use, online payments awaiting use, e-mails queued.
+-- Wallets (money given in advance), their use, online payments awaiting use, e-mails queued.
 CREATE TABLE IF NOT EXISTS wallet (walletid BIGINT AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE wallet ADD COLUMN IF NOT EXISTS who VARCHAR(500) NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(15) NULL,
     ADD COLUMN IF NOT EXISTS insno VARCHAR(20) NULL, ADD COLUMN IF NOT EXISTS insdate DATE NULL, ADD COLUMN IF NOT EXISTS drawn VARCHAR(100) NULL,
@@ -2819,7 +2819,7 @@ BEGIN
 END $$
 
 -- An earlier registration / enrolment of a student: RegNrl reads it by position (0 name, 1 father's first name,
--- 3 SID, 4-15 contacts and address, 18 CRP/NCRP), escreen1 (part g1's first form) by column name.
+-- 3 SID, 4-15 contacts and address, 18 CRP/NCRP), escreen1 (the first enrolment input screen) by column name.
 DROP PROCEDURE IF EXISTS studentrow $$
 CREATE PROCEDURE studentrow(IN rno VARCHAR(25), IN crp VARCHAR(10), IN eno VARCHAR(25))
 BEGIN
@@ -3012,7 +3012,7 @@ END $$
 DELIMITER ;
 
 -- ---------------------------------------------------------------- fee calculators (feecalc2, feecalc2Mega, feecalc3, feecalc5)
--- Configured concessions / scholarships / waivers (the Scholarship master of part formsA): per row the
+-- Configured concessions / scholarships / waivers (the Scholarship master of the uploads): per row the
 -- fee heads it applies to and their values (comma lists), PER(cent) or AMT, and the programs and centres ("*" all).
 CREATE TABLE IF NOT EXISTS Scholarship (ScholarshipName VARCHAR(200) NOT NULL);
 ALTER TABLE Scholarship ADD COLUMN IF NOT EXISTS ScholType VARCHAR(100) NULL, ADD COLUMN IF NOT EXISTS FeeHeads VARCHAR(200) NULL,
@@ -3377,11 +3377,11 @@ END $$
 
 DELIMITER ;
 
--- ===================== part g3 =====================
--- Database `sovereign` (MariaDB), group 3: NEFT / UPI, collections, cancellations, deposits, bank statements,
+-- ===================== NEFT / UPI, collections, cancellations, deposits, replacements =====================
+-- Database `sovereign` (MariaDB): NEFT / UPI, collections, cancellations, deposits, bank statements,
 -- replacements, wallet, approvals, admin. Each procedure is written from the screens that call it: parameter
 -- names are those the program passes without '@', result columns those the screens read (mostly by position).
--- Tables of other parts (dues, payments, paymentsn, splits, duesm, neftdetails, neftmodify, depositslip …)
+-- Tables of other sections (dues, payments, paymentsn, splits, duesm, neftdetails, neftmodify, depositslip …)
 -- are reused; the columns used here are added if missing.
 USE sovereign;
 
@@ -3430,7 +3430,7 @@ ALTER TABLE upiconfirmation ADD COLUMN IF NOT EXISTS accountno VARCHAR(50) NULL,
     ADD COLUMN IF NOT EXISTS refno VARCHAR(50) NULL, ADD COLUMN IF NOT EXISTS neftslno BIGINT NULL,
     ADD COLUMN IF NOT EXISTS enteredon DATETIME NULL;
 
--- Shared tables of other parts (part g4 and others) with the columns used here.
+-- Shared tables of other sections (exports, MIS, masters and others) with the columns used here.
 CREATE TABLE IF NOT EXISTS registration (regno VARCHAR(25) NOT NULL PRIMARY KEY);
 ALTER TABLE registration ADD COLUMN IF NOT EXISTS sid VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS candidatename VARCHAR(300) NULL,
     ADD COLUMN IF NOT EXISTS sname1 VARCHAR(100) NULL, ADD COLUMN IF NOT EXISTS sname2 VARCHAR(100) NULL,
@@ -3502,7 +3502,7 @@ ALTER TABLE cashchallan ADD COLUMN IF NOT EXISTS centre VARCHAR(50) NULL, ADD CO
     ADD COLUMN IF NOT EXISTS amount BIGINT NULL, ADD COLUMN IF NOT EXISTS status VARCHAR(1) NULL,
     ADD COLUMN IF NOT EXISTS reason VARCHAR(200) NULL, ADD COLUMN IF NOT EXISTS createdon DATETIME NULL;
 
--- The parts selected instruments are split into (sp_insertsplit1); the ids this part hands out.
+-- The parts selected instruments are split into (sp_insertsplit1).
 CREATE TABLE IF NOT EXISTS splits1 (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY);
 ALTER TABLE splits1 ADD COLUMN IF NOT EXISTS eno VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS dt VARCHAR(25) NULL,
     ADD COLUMN IF NOT EXISTS amt INT NULL, ADD COLUMN IF NOT EXISTS mode VARCHAR(10) NULL;
@@ -3549,7 +3549,7 @@ ALTER TABLE wallet ADD COLUMN IF NOT EXISTS createdby VARCHAR(25) NULL, ADD COLU
 CREATE TABLE IF NOT EXISTS cancelreg (regno VARCHAR(25) NOT NULL PRIMARY KEY);
 ALTER TABLE cancelreg ADD COLUMN IF NOT EXISTS reason VARCHAR(250) NULL, ADD COLUMN IF NOT EXISTS requestedby VARCHAR(100) NULL;
 
--- Tables of other parts used here (columns added when missing).
+-- Tables of other sections used here (columns added when missing).
 CREATE TABLE IF NOT EXISTS replacements (enrollmentno VARCHAR(25));
 ALTER TABLE replacements ADD COLUMN IF NOT EXISTS sname VARCHAR(100), ADD COLUMN IF NOT EXISTS rdate DATE,
   ADD COLUMN IF NOT EXISTS oldinsno VARCHAR(500), ADD COLUMN IF NOT EXISTS newinsno VARCHAR(50),
@@ -3588,7 +3588,7 @@ ALTER TABLE neftrequests ADD COLUMN IF NOT EXISTS Appl_user_id VARCHAR(50) NULL,
     ADD COLUMN IF NOT EXISTS Infosenton DATETIME NULL, ADD COLUMN IF NOT EXISTS Recorddt DATETIME NULL,
     ADD COLUMN IF NOT EXISTS accountno VARCHAR(100) NULL, ADD COLUMN IF NOT EXISTS utr VARCHAR(100) NULL;
 
--- Online payments (part g2) and Paytm status pulls (part outside), used by Paytm View / Merge.
+-- Online payments (registration) and Paytm status pulls (outside-server jobs), used by Paytm View / Merge.
 CREATE TABLE IF NOT EXISTS onlinepayments (orderid VARCHAR(100) NOT NULL PRIMARY KEY);
 ALTER TABLE onlinepayments ADD COLUMN IF NOT EXISTS kind VARCHAR(10) NULL, ADD COLUMN IF NOT EXISTS amount BIGINT NULL,
     ADD COLUMN IF NOT EXISTS usedfor VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS usedon DATETIME NULL;
@@ -5129,11 +5129,11 @@ BEGIN
 END $$
 DELIMITER ;
 
--- ===================== part g4 =====================
--- Database `sovereign` (MariaDB), group 4: exports, imports, MIS, SMS, test schedule, masters, transfers, misc.
+-- ===================== exports, imports, MIS, SMS, test schedule, masters, transfers =====================
+-- Database `sovereign` (MariaDB): exports, imports, MIS, SMS, test schedule, masters, transfers, misc.
 -- Each procedure is written from the screens that call it: parameter names are those the program passes
--- without '@', result columns those the screens read. Tables shared with other parts are created only if
--- missing, and the columns used here are added if another file created the table without them.
+-- without '@', result columns those the screens read. Tables shared with other sections are created only if
+-- missing, and the columns used here are added if another section created the table without them.
 USE sovereign;
 
 -- ---------------------------------------------------------------- tables
@@ -7639,9 +7639,9 @@ END $$
 
 DELIMITER ;
 
--- ===================== part libs =====================
+-- ===================== the program's own libraries: hall ticket, SGC contract =====================
 -- The data of the program's own libraries: the hall ticket (hallticket.hallclass) and the SGC contract
--- (SGCContract.SGC). Database `sovereign`. Tables shared with other files: the columns used here.
+-- (SGCContract.SGC). Database `sovereign`. Tables shared with other sections: the columns used here.
 
 CREATE TABLE IF NOT EXISTS registration (regno VARCHAR(25) NOT NULL PRIMARY KEY);
 ALTER TABLE registration ADD COLUMN IF NOT EXISTS candidatename VARCHAR(300) NULL,
@@ -7711,10 +7711,10 @@ END $$
 
 DELIMITER ;
 
--- ===================== part menus =====================
+-- ===================== Home's own menu items =====================
 -- Database `sovereign`: the procedures that Home's own menu items call (General, Registration, Enrollment, NEFT
 -- and Admin items that run a look-up or a small job themselves rather than opening a screen), written from
--- their callers in Home*.vb. Tables are shared with the other files: only the columns used here.
+-- their callers in Home*.vb. Tables are shared with the other sections: only the columns used here.
 
 CREATE TABLE IF NOT EXISTS registration (regno VARCHAR(25) NOT NULL PRIMARY KEY);
 ALTER TABLE registration ADD COLUMN IF NOT EXISTS sid VARCHAR(25) NULL, ADD COLUMN IF NOT EXISTS candidatename VARCHAR(300) NULL,
@@ -7899,8 +7899,8 @@ END $$
 
 DELIMITER ;
 
--- ===================== part outside =====================
--- Database `sovereign`: what the outside-server jobs store (issue 8): the NEFT modification documents sent to
+-- ===================== outside-server jobs: FTP documents, Paytm status =====================
+-- Database `sovereign`: what the outside-server jobs store: the NEFT modification documents sent to
 -- the FTP host (NEFTModification, NEFTModificationHistory, NEFTModificationAdmin) and the Paytm status pulls (Paytm).
 USE sovereign;
 
@@ -7983,7 +7983,7 @@ END$$
 
 DELIMITER ;
 
--- ===================== part pdf =====================
+-- ===================== enrolment report PDF =====================
 -- Database `sovereign` (MariaDB): what the enrolment report PDF (enrscr1 "Enr. Report > SOLRENOR",
 -- createACK with printenrollmentdetails and fillduepay) reads. Each procedure is written from those
 -- callers: parameters as the program passes them without '@', columns as they read them by index.
@@ -8087,7 +8087,7 @@ END $$
 
 DELIMITER ;
 
--- ===================== part reports =====================
+-- ===================== typed reports =====================
 -- The data sources of the typed reports (src/CrystalReports.vb, src/TestResultReport.vb).
 -- Reports with a selection formula read the table it names (TestResultsNew, feecalct, enosearch,
 -- strdt1); the others call the rpt_* procedure their class names, with the parameters their callers set.
@@ -8112,7 +8112,7 @@ ALTER TABLE feecalct ADD COLUMN IF NOT EXISTS eno VARCHAR(25), ADD COLUMN IF NOT
 -- taxes at their own rates, summed and rounded once, half to even, as the screens' Math.Round does), paid, still due
 -- and the next due date, and its latest cancel dues request (canceldate; the amount asked to be cancelled, counted as
 -- totalfee counts it: the dues asked of one club, the club of the due each names, together, one of no club alone;
--- cancelstatus) from part g3's cancelduesreq.
+-- cancelstatus) from cancelduesreq.
 DROP TABLE IF EXISTS enosearch;
 CREATE OR REPLACE VIEW enosearch AS
 SELECT e.eno AS enrollmentno, e.regno, r.candidatename AS sname, e.cstudy AS studycentre, e.batchcode,
@@ -8138,7 +8138,7 @@ LEFT JOIN (SELECT q.eno, q.reqon, q.status, SUM(z.fee) AS cancelamount
            WHERE q.id = (SELECT MAX(w.id) FROM cancelduesreq w WHERE w.eno = q.eno) GROUP BY q.id, q.eno, q.reqon, q.status) c ON c.eno = e.eno;
 
 -- strdt1 (Tax Difference Demand, STR followup, expstr): one row an enrolment with instruments, what they paid
--- (feepaid), the tax difference they still owe at today's rate (taxdue, part g3's taxdiff), what was
+-- (feepaid), the tax difference they still owe at today's rate (taxdue, taxdiff), what was
 -- collected of it as "Tax Difference" (taxpaid) and what is left (difference).
 DROP TABLE IF EXISTS strdt1;
 CREATE OR REPLACE VIEW strdt1 AS
@@ -8273,7 +8273,7 @@ BEGIN
 END $$
 
 -- The test sheets: the seating of test TestName on testdate at testcentre; Mode Fresh (not enrolled),
--- Enrolled, or All (seatmodeok, part g4). Online candidates: registered with an online payment.
+-- Enrolled, or All (seatmodeok). Online candidates: registered with an online payment.
 DROP PROCEDURE IF EXISTS rpt_maindoor_consolidated $$
 CREATE PROCEDURE rpt_maindoor_consolidated(IN testdate DATE, IN testcentre VARCHAR(10), IN TestName VARCHAR(100), IN Mode VARCHAR(20))
 BEGIN
