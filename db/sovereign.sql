@@ -191,8 +191,8 @@ CREATE TABLE IF NOT EXISTS ScholarshipTmp (ScholarshipName VARCHAR(200) NULL, Sc
 DELIMITER $$
 
 -- CENTRES is "*" or a list holding the centre codes
-DROP FUNCTION IF EXISTS fa_incentres $$
-CREATE FUNCTION fa_incentres(centres VARCHAR(500), c VARCHAR(50)) RETURNS INT DETERMINISTIC
+DROP FUNCTION IF EXISTS holdscentre $$
+CREATE FUNCTION holdscentre(centres VARCHAR(500), c VARCHAR(50)) RETURNS INT DETERMINISTIC
     RETURN centres = '*' OR (c IS NOT NULL AND c <> '' AND INSTR(centres, c) > 0) $$
 
 -- Enrollment > New (escreen1) and transfer3: the centres the user may enrol at, one a row
@@ -226,7 +226,7 @@ BEGIN
     SELECT r.regno, r.candidatename, r.currentclass, r.programcode, r.regcentre, r.testdate, r.schoolid, s.schoolname,
            s.address AS schooladdress, s.city AS schoolcity, s.state AS schoolstate, s.pin AS schoolpin, s.board
     FROM registration r LEFT JOIN schools s ON s.schoolid = r.schoolid
-    WHERE DATE(r.regdate) BETWEEN date1 AND date2 AND fa_incentres(centres, r.regcentre)
+    WHERE DATE(r.regdate) BETWEEN date1 AND date2 AND holdscentre(centres, r.regcentre)
     ORDER BY r.regcentre, r.regno;
 END $$
 
@@ -234,7 +234,7 @@ DROP PROCEDURE IF EXISTS sp_getneftfollow $$
 CREATE PROCEDURE sp_getneftfollow(IN date1 VARCHAR(10), IN date2 VARCHAR(10), IN centres VARCHAR(200))
 BEGIN
     SELECT regno, sheetno, category, programcode, amount, validtill, accountno, prefmobile, prefmailid, centre
-    FROM neftdetails WHERE received = 0 AND validtill BETWEEN date1 AND date2 AND fa_incentres(centres, centre)
+    FROM neftdetails WHERE received = 0 AND validtill BETWEEN date1 AND date2 AND holdscentre(centres, centre)
     ORDER BY validtill, regno;
 END $$
 
@@ -252,7 +252,7 @@ BEGIN
     SELECT slno AS Request_ID, eno AS Enrollment_number, CONCAT_WS('/', scentre, sprog, sbatch, sfeeplan) AS `Current`,
            CONCAT_WS('/', dcentre, dprog, dbatch, dfeeplan) AS Requesting, treason AS Reason, ron AS Raised_on,
            rby AS Raised_by, status AS Status
-    FROM transferrequest WHERE status = 'Raised' AND (fa_incentres(centres, scentre) OR fa_incentres(centres, dcentre))
+    FROM transferrequest WHERE status = 'Raised' AND (holdscentre(centres, scentre) OR holdscentre(centres, dcentre))
     ORDER BY slno;
 END $$
 
@@ -272,7 +272,7 @@ BEGIN
     SELECT slno AS Request_ID, eno AS Enrollment_number, CONCAT_WS('/', scentre, sprog, sbatch, sfeeplan) AS `Current`,
            CONCAT_WS('/', dcentre, dprog, dbatch, dfeeplan) AS Requesting, treason AS Reason, ron AS Raised_on,
            rby AS Raised_by, status AS Status
-    FROM transferrequest WHERE status = 'Forwarded' AND (fa_incentres(centres, scentre) OR fa_incentres(centres, dcentre))
+    FROM transferrequest WHERE status = 'Forwarded' AND (holdscentre(centres, scentre) OR holdscentre(centres, dcentre))
     ORDER BY slno;
 END $$
 
@@ -296,7 +296,7 @@ DROP PROCEDURE IF EXISTS sp_ViewAdminBatches $$
 CREATE PROCEDURE sp_ViewAdminBatches(IN centres VARCHAR(200))
 BEGIN
     SELECT * FROM AdminBatches
-    WHERE fa_incentres(centres, CentreCode) ORDER BY CentreCode, ProgramCode, Years, BatchName;
+    WHERE holdscentre(centres, CentreCode) ORDER BY CentreCode, ProgramCode, Years, BatchName;
 END $$
 
 DROP PROCEDURE IF EXISTS sp_getCoupons $$
@@ -7813,7 +7813,7 @@ DROP PROCEDURE IF EXISTS sp_getecount $$
 CREATE PROCEDURE sp_getecount(IN centres VARCHAR(200))
 BEGIN
   SELECT e.cstudy AS Centre, e.cprogram AS Program, COUNT(*) AS Enrollments FROM enrollment e
-  WHERE fa_incentres(IFNULL(centres, ''), e.cstudy) AND IFNULL(e.status, '') <> 'Cancelled'
+  WHERE holdscentre(IFNULL(centres, ''), e.cstudy) AND IFNULL(e.status, '') <> 'Cancelled'
   GROUP BY e.cstudy, e.cprogram ORDER BY e.cstudy, e.cprogram;
 END $$
 
@@ -7822,7 +7822,7 @@ DROP PROCEDURE IF EXISTS sp_getbatchstrength $$
 CREATE PROCEDURE sp_getbatchstrength(IN centres VARCHAR(200))
 BEGIN
   SELECT e.cstudy AS Centre, e.cprogram AS Program, e.batchcode AS Batch, COUNT(*) AS Strength FROM enrollment e
-  WHERE fa_incentres(IFNULL(centres, ''), e.cstudy) AND IFNULL(e.status, '') = 'Active'
+  WHERE holdscentre(IFNULL(centres, ''), e.cstudy) AND IFNULL(e.status, '') = 'Active'
   GROUP BY e.cstudy, e.cprogram, e.batchcode ORDER BY e.cstudy, e.cprogram, e.batchcode;
 END $$
 
@@ -7884,7 +7884,7 @@ END $$
 DROP PROCEDURE IF EXISTS sp_strfollow $$
 CREATE PROCEDURE sp_strfollow(IN centre VARCHAR(200))
 BEGIN
-  SELECT s.* FROM strdt1 s WHERE IFNULL(s.difference, 0) > 0 AND fa_incentres(IFNULL(centre, ''), s.studycentre)
+  SELECT s.* FROM strdt1 s WHERE IFNULL(s.difference, 0) > 0 AND holdscentre(IFNULL(centre, ''), s.studycentre)
   ORDER BY s.studycentre, s.enrollmentno;
 END $$
 
