@@ -11,8 +11,7 @@ Public Class UploadResult
 
     Private Sub UploadResult_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim dt As DataTable
-        Dim dat As New DataTable
-        dat = enrcheck1(CleanProcedure)
+        Dim dat As DataTable = enrcheck1(CleanProcedure)
 
         Dim dlg As New OpenFileDialog
         With dlg
@@ -50,7 +49,7 @@ Public Class UploadResult
         End If
 
         dt = New DataTable
-        Using bc = New OleDbDataAdapter(Convert.ToString("SELECT * FROM [") & sheetname & "]", conClientt)
+        Using bc = New OleDbDataAdapter("SELECT * FROM [" & sheetname & "]", conClientt)
             bc.Fill(dt)
         End Using
         conClientt.Close()
@@ -78,7 +77,6 @@ Public Class UploadResult
         End Using
         dgresult.DataSource = Nothing
         dgresult.Refresh()
-        dat = New DataTable
         dat = enrcheck1(InsertProcedure)
         If dat.Rows.Count > 0 Then
             dgresult.DataSource = dat

@@ -251,7 +251,7 @@ Public Class TdsType
             Case DECIMALN
                 Dim d = Decimal.Round(Convert.ToDecimal(v), Math.Min(Scale, 28))
                 Dim bits = Decimal.GetBits(d)
-                Dim m = New BigInteger(Math.Abs(CDec(New Decimal(bits(0), bits(1), bits(2), False, 0))))
+                Dim m = New BigInteger(Math.Abs(New Decimal(bits(0), bits(1), bits(2), False, 0)))
                 Dim have = (bits(3) >> 16) And &HFF
                 m = If(Scale >= have, m * BigInteger.Pow(10, Scale - have), m / BigInteger.Pow(10, have - Scale))
                 w.U8(If(d < 0, 0, 1))
