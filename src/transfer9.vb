@@ -1204,8 +1204,8 @@ Public Class transfer9
                         ' neft_amt is Shared and is overwritten with this row's amount before the
                         ' NEFT record is updated.
                         neft_amt = dgschol1.Item(5, i).Value
-                        Dim uret As String = updateusedforremark(dgschol1.Item(8, i).Value)
-                        If uret <> "" Then mainmessage = uret
+                        Dim neftmsg As String = updateusedforremark(dgschol1.Item(8, i).Value)
+                        If neftmsg <> "" Then mainmessage = neftmsg
 
                     Else
                         params2(1).Value = dgschol1.Item(6, i).Value
