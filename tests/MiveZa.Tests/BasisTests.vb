@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issues 27, 32 and 40: the enrolment exports' fee and paid on enosearch's basis (with tax, as the screens round it; no
+''' The enrolment exports' fee and paid on enosearch's basis (with tax, as the screens round it; no
 ''' cancelled dues, no replaced or cancelled instruments), and Fee Plans' end date.
 ''' </summary>
 Public Class BasisTests

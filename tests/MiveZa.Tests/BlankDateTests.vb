@@ -1,12 +1,12 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 22 parts 5, 10, 11: a blank date read as SQL Server reads it (1900-01-01) by a CASH wallet and the transfer
+''' A blank date read as SQL Server reads it (1900-01-01) by a CASH wallet and the transfer
 ''' report, and Admin > Cancel Dues' Deny; each run from Home.
 ''' </summary>
 Public Class BlankDateTests
 
-    ''' <summary>Part 5: a CASH wallet (no instrument date) made in Admin > Create Wallet pays the dues it is picked for.</summary>
+    ''' <summary>A CASH wallet (no instrument date) made in Admin > Create Wallet pays the dues it is picked for.</summary>
     <Fact>
     Public Sub CashWalletPaysTheDuesOnSubmit()
         Dim refno = Unique("BW")
@@ -37,7 +37,7 @@ Public Class BlankDateTests
         Assert.Equal("2300", Scalar("SELECT balance FROM wallet WHERE refno = @p0", refno))
     End Sub
 
-    ''' <summary>Part 10: Admin > Cancel Dues' Deny denies the request and leaves its dues and payments.</summary>
+    ''' <summary>Admin > Cancel Dues' Deny denies the request and leaves its dues and payments.</summary>
     <Fact>
     Public Sub CancelDuesDenyLeavesTheDuesAndPayments()
         SignIn()
@@ -59,7 +59,7 @@ Public Class BlankDateTests
                                                 "(SELECT status FROM payments WHERE eno = @p0))", eno))
     End Sub
 
-    ''' <summary>Part 11: Details of > Transfer of an enrolment with no approved transfer finds no payment before it.</summary>
+    ''' <summary>Details of > Transfer of an enrolment with no approved transfer finds no payment before it.</summary>
     <Fact>
     Public Sub TransferReportWithoutATransferFindsNoPaymentsBeforeIt()
         Dim home = JobsG1Tests.OpenHome()

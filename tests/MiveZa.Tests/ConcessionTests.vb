@@ -1,5 +1,5 @@
 ''' <summary>
-''' A fee-plan transfer with a concession, from Home (issue 25, part 5; issue 31, part 4): the concession is collected
+''' A fee-plan transfer with a concession, from Home: the concession is collected
 ''' with the instalment it reduces (its head, of the same plan), so no instrument is negative.
 ''' </summary>
 Public Class ConcessionTests

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports G1 = MiveZa.Tests.JobsG1Tests
 
 ''' <summary>
-''' A fresh registration enrolled from Home as a new user does it (issue 21): Enrollment > New, its fee plan and batch,
+''' A fresh registration enrolled from Home as a new user does it: Enrollment > New, its fee plan and batch,
 ''' the plan's instalments in the fee calculator, the instruments, the sheet's L1 approval and the finalising.
 ''' </summary>
 Public Class EnrolmentPathTests

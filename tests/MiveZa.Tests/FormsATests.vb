@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' Home's menu items open their screens: the Eform1 shell and the screens issue 7 (part A) joins or adds.
+''' Home's menu items open their screens: the Eform1 shell and the screens joined to Home or added to it.
 ''' </summary>
 Public Class FormsATests
 

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' enrscr1's menus open the screens issue 7 (part B) adds: Bank MIS Vs Payments (Insids1) and
+''' enrscr1's menus open the screens Bank MIS Vs Payments (Insids1) and
 ''' Collect Additional (Additional), hosted in the Eform1 shell as Home's enrolment edit hosts them.
 ''' </summary>
 Public Class FormsBTests

@@ -3,8 +3,8 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' Group 1 screens (enrolment home, the new-enrolment input screens, approvals, FGS, eApplication) against the
-''' procedures of db/sovereign.sql (part g1), hosted in the Eform1 shell as Home hosts them.
+''' Screens (enrolment home, the new-enrolment input screens, approvals, FGS, eApplication) against the
+''' procedures of db/sovereign.sql, hosted in the Eform1 shell as Home hosts them.
 ''' </summary>
 Public Class G1Tests
 
@@ -184,7 +184,7 @@ Public Class G1Tests
             Try
                 Find(Of Button)(fee, "Button1").PerformClick()
             Catch ex As Exception
-                ' The fee calculator it opens next (feecalc3) is another part's.
+                ' The fee calculator it opens next (feecalc3) is tested elsewhere.
             End Try
             Assert.Equal("HY1001FP1", Scalar("SELECT feeplancode FROM feeplanregmap WHERE regno = @p0", regno))
             Assert.Equal(batch.Text, MiveZa.global1.current_batch)

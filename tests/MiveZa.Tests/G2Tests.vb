@@ -2,8 +2,8 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' Group 2 screens (registration, follow-ups, fee calculators, fee plans, transfer fee) against the
-''' procedures of db/sovereign.sql (part g2).
+''' Screens (registration, follow-ups, fee calculators, fee plans, transfer fee) against the
+''' procedures of db/sovereign.sql.
 ''' </summary>
 Public Class G2Tests
 
@@ -150,7 +150,7 @@ Public Class G2Tests
     <Fact>
     Public Sub FeePlanSearchListsThePlansInstalments()
         SignIn()
-        Dim code = Unique("FPG2")
+        Dim code = Unique("FPSR")
         Query("INSERT INTO feeplans (feeplancode, centre, program, feeplanname) VALUES (@p0, 'HY', '9001', 'Two year plan')", code)
         Query("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax) VALUES (@p0, 'FEE FL', 'Course Fee', 'On Admission', 'DD', 'TF', 50000, 18), (@p0, 'FEE FL', 'Course Fee', '01-06-2027', 'PDC', 'TF', 40000, 18)", code)
         Dim f As New MiveZa.v_feeplan
@@ -166,7 +166,7 @@ Public Class G2Tests
     <Fact>
     Public Sub ScholarshipPickFillsItsHeadsAndValues()
         SignIn()
-        Dim name = "Merit G2 " & DateTime.Now.ToString("HHmmssfff")
+        Dim name = "Merit SP " & DateTime.Now.ToString("HHmmssfff")
         Query("INSERT INTO Scholarship (ScholarshipName, ScholType, FeeHeads, SValue, ValueType, Programs, Centres) VALUES (@p0, 'Scholarship', 'TF', '25', 'PER', '*', '*')", name)
         Dim f As New MiveZa.feecalc2
         f.Show()
@@ -208,7 +208,7 @@ Public Class G2Tests
     Public Sub StudentsOfAMobileAreListedForRegNrlT()
         SignIn()
         Dim mobile = "7" & DateTime.Now.ToString("HHmmssfff")
-        Dim sid = "G2" & DateTime.Now.ToString("ddHHmmssff")
+        Dim sid = "MB" & DateTime.Now.ToString("ddHHmmssff")
         Query("INSERT INTO students (sid, firstname, ffirstname, prefmobile, dateofbirth) VALUES (@p0, 'Nila', 'Raj', @p1, '2011-02-03')", sid, mobile)
         MiveZa.global1.MobileNo = mobile
         Dim f As New MiveZa.RegNrlT_Mobile

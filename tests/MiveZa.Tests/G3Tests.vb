@@ -1,15 +1,15 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Group 3 screens (NEFT, collections, deposits, cancellations, bank master, UPI) against the procedures of
-''' db/sovereign.sql (part g3), each opened as its caller opens it.
+''' Screens (NEFT, collections, deposits, cancellations, bank master, UPI) against the procedures of
+''' db/sovereign.sql, each opened as its caller opens it.
 ''' </summary>
 Public Class G3Tests
 
     <Fact>
     Public Sub CollectDuesListsTheUnpaidDuesAndSavesTheInstrumentsToCollect()
         SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        Dim eno = EnrolWithDues("PSE", refundable:=Nothing)
         Dim f As New MiveZa.Collectdues
         f.Show()
         Pump()
@@ -51,7 +51,7 @@ Public Class G3Tests
     <Fact>
     Public Sub NeftPicksTheStudentsCreditForTheDueBeingPaid()
         SignIn()
-        Dim regno = Unique("G3N")
+        Dim regno = Unique("PSN")
         Dim utr = Unique("UTR")
         Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 11800, @p0, @p1, @p2, NOW())",
               regno, "1001" & regno, utr)
@@ -73,7 +73,7 @@ Public Class G3Tests
     <Fact>
     Public Sub NeftRefusesACreditOfTheAmountLeftOnTheTransferScreen()
         SignIn()
-        Dim regno = Unique("G3S")
+        Dim regno = Unique("PSS")
         Dim utr = Unique("UTR")
         Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 5000, @p0, @p1, @p2, NOW())",
               regno, "1001" & regno, utr)
@@ -97,10 +97,10 @@ Public Class G3Tests
     <Fact>
     Public Sub DepositSlipPutsTheTickedInstrumentOnTheSlipAndShowsIt()
         SignIn()
-        Dim insid = Unique("HY/G3/")
+        Dim insid = Unique("HY/PS/")
         Dim slip = "S" & DateTime.Now.ToString("HHmmssfff")
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
-              "VALUES (@p0, 'G3DEP', 'DD', '445566', CURDATE(), 'State Bank', 4321, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
+              "VALUES (@p0, 'PSDEP', 'DD', '445566', CURDATE(), 'State Bank', 4321, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
         Dim today = DateTime.Today.ToString("ddMMyyyy")
         Dim f As New MiveZa.DepositSlip
         f.Show()
@@ -136,7 +136,7 @@ Public Class G3Tests
     <Fact>
     Public Sub CancelDuesRequestIsCarriedOutByTheAdmin()
         SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        Dim eno = EnrolWithDues("PSE", refundable:=Nothing)
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, status) VALUES (@p0, @p1, 'PDC', '778899', CURDATE(), 5900, 'HY', 'Pending')",
               eno & "/P1", eno)
         MiveZa.global1.cancelD = "M"
@@ -204,7 +204,7 @@ Public Class G3Tests
         Assert.Equal("2500", credit.Rows(0)(0).ToString())
         Assert.Equal(refno, credit.Rows(0)(1).ToString())
 
-        Dim other = Unique("G3U")
+        Dim other = Unique("PSU")
         Query("INSERT INTO neftdetails (category, centre, regno, accountno) VALUES ('Course Fee', 'HY', @p0, @p1)", other, "1001" & other)
         Dim follow As New MiveZa.UPIFollow
         follow.Show()
@@ -245,7 +245,7 @@ Public Class G3Tests
     <Fact>
     Public Sub NewCollectionSavesThePaymentsOfTheDues()
         SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        Dim eno = EnrolWithDues("PSE", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Dim f As New MiveZa.CollectionNew
         f.Show()
@@ -278,7 +278,7 @@ Public Class G3Tests
     <Fact>
     Public Sub NewCollectionAsksForTheAmountOfARowLeftEmpty()
         SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        Dim eno = EnrolWithDues("PSE", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Dim f As New MiveZa.CollectionNew
         f.Show()
@@ -310,7 +310,7 @@ Public Class G3Tests
         Pump()
         Dim grid = Find(Of DataGridView)(f, "dgschol1")
         If grid.RowCount = 0 Then Find(Of Button)(f, "bend").PerformClick()
-        Dim values() As String = {"", "G3MAN1", "Latha M", "SOLRENOR", "Course Fee", "Axis Bank", "DD", DateTime.Today.ToString("yyyy-MM-dd"), "6200", "334455"}
+        Dim values() As String = {"", "PSMAN1", "Latha M", "SOLRENOR", "Course Fee", "Axis Bank", "DD", DateTime.Today.ToString("yyyy-MM-dd"), "6200", "334455"}
         For c = 1 To 9
             grid.Item(c, 0).Value = values(c)
         Next
@@ -339,7 +339,7 @@ Public Class G3Tests
             Find(Of Button)(f, "bend").PerformClick()
         End While
         For r = 0 To 1
-            Dim values() As String = {"", "G3MAN" & r, "Latha M", "SOLRENOR", If(r = 0, "Course Fee", "Consultancy Fee"), "Axis Bank", "DD", DateTime.Today.ToString("yyyy-MM-dd"), "6200", "33445" & r}
+            Dim values() As String = {"", "PSMAN" & r, "Latha M", "SOLRENOR", If(r = 0, "Course Fee", "Consultancy Fee"), "Axis Bank", "DD", DateTime.Today.ToString("yyyy-MM-dd"), "6200", "33445" & r}
             For c = 1 To 9
                 grid.Item(c, r).Value = values(c)
             Next
@@ -378,7 +378,7 @@ Public Class G3Tests
     <Fact>
     Public Sub NeftModificationRefusesADestinationTooShortToCheck()
         SignIn()
-        Dim regno = Unique("G3M")
+        Dim regno = Unique("PSM")
         Dim utr = Unique("UTR")
         Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 7000, @p0, @p1, @p2, NOW())",
               regno, "1001" & regno, utr)
@@ -409,8 +409,8 @@ Public Class G3Tests
     <Fact>
     Public Sub NeftModificationRaisesATransferThatTheAdminApproves()
         SignIn()
-        Dim regno = Unique("G3M")
-        Dim other = Unique("G3O")
+        Dim regno = Unique("PSM")
+        Dim other = Unique("PSO")
         Dim utr = Unique("UTR")
         Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 7000, @p0, @p1, @p2, NOW())",
               regno, "1001" & regno, utr)
@@ -467,7 +467,7 @@ Public Class G3Tests
         Find(Of TextBox)(f, "tamount").Text = "15000"
         Find(Of ComboBox)(f, "cmbusedfor").SelectedItem = "Enrollment"
         Find(Of ComboBox)(f, "cmbcat").SelectedItem = "Course Fee"
-        Find(Of TextBox)(f, "twho").Text = "G3WALLET"
+        Find(Of TextBox)(f, "twho").Text = "PSWALLET"
         Find(Of TextBox)(f, "tcentre").Text = "HY"
         Find(Of Button)(f, "OK_Button").PerformClick()
         Pump()
@@ -476,13 +476,13 @@ Public Class G3Tests
         Assert.True(created IsNot Nothing, String.Join(" | ", Messages))
         Dim w = Query("SELECT amount, balance, who, mode FROM wallet WHERE refno = @p0", refno)
         Assert.Equal("15000", w.Rows(0)("balance").ToString())
-        Assert.Equal("G3WALLET", w.Rows(0)("who").ToString())
+        Assert.Equal("PSWALLET", w.Rows(0)("who").ToString())
     End Sub
 
     <Fact>
     Public Sub AdminApprovesANameChange()
         SignIn()
-        Dim regno = Unique("G3R")
+        Dim regno = Unique("PSR")
         Query("INSERT INTO registration (regno, candidatename, sname1, sname3) VALUES (@p0, 'Anil Kumar', 'Anil', 'Kumar')", regno)
         Query("INSERT INTO namechange (centre, ruser, regno, oname1, oname3, nname1, nname2, nname3, ron, status) " &
               "VALUES ('HY', '10001', @p0, 'Anil', 'Kumar', 'Anil', 'K', 'Kumaran', NOW(), 'PENDING')", regno)
@@ -505,7 +505,7 @@ Public Class G3Tests
     ''' </summary>
     Private Shared Function EnrolWithTaxDue(suffix As String, insno As String) As String
         SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        Dim eno = EnrolWithDues("PSE", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
               "VALUES (@p0, @p1, 'DD', @p2, CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/" & suffix, eno, insno)
@@ -577,7 +577,7 @@ Public Class G3Tests
     <Fact>
     Public Sub ReplacementReplacesAPdcWithANewInstrument()
         SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        Dim eno = EnrolWithDues("PSE", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Dim due = DateTime.Today.AddDays(30).ToString("yyyy-MM-dd")
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
@@ -610,7 +610,7 @@ Public Class G3Tests
     Public Sub BankReconciliationImportsAMissingNeft()
         SignIn()
         Dim req = Unique("REQ")
-        Dim regno = Unique("G3B")
+        Dim regno = Unique("PSB")
         Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno) VALUES ('Course Fee', 'HY', 9000, @p0, @p1)", regno, "1001" & regno)
         Query("INSERT INTO neftrequests (Req_id, Appl_user_id, Req_dtls, Stts_flg, Corp_code, Err_cd, Err_desc, Req_dt_time, Amount, Infosenton, accountno, utr) " &
               "VALUES (@p0, 'AXIS', 'credit', 'F', '1001', 'E12', 'Timeout', NOW(), 9000, NOW(), @p1, @p2)", req, "1001" & regno, "U" & req)
@@ -671,21 +671,21 @@ Public Class G3Tests
         Dim grid = Find(Of DataGridView)(f, "DataGridView1")
         Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(73).Value) = txn).Index
         Assert.Equal("Click to Edit", grid.Item(0, row).Value)
-        Dim answer = AnswerInputBoxAsking("Instrument ID to update", "HY/G3/404040")
+        Dim answer = AnswerInputBoxAsking("Instrument ID to update", "HY/PS/404040")
         GetType(MiveZa.VerifyBank).GetMethod("DataGridView1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
             Invoke(f, {grid, New DataGridViewCellEventArgs(0, row)})
         answer.Stop()
         f.Close()
         Assert.Contains("Updated", Messages)
         Dim line = Query("SELECT instrument_id, match_status FROM axisbtxn WHERE axisb_txn_id = @p0", txn)
-        Assert.Equal("HY/G3/404040", line.Rows(0)(0).ToString())
+        Assert.Equal("HY/PS/404040", line.Rows(0)(0).ToString())
         Assert.Equal("Manual Matched", line.Rows(0)(1).ToString())
     End Sub
 
     <Fact>
     Public Sub ApprovalScreenApprovesTheFeeSheet()
         SignIn()
-        Dim regno = Unique("G3A")
+        Dim regno = Unique("PSA")
         Query("INSERT INTO registration (regno, candidatename) VALUES (@p0, 'Divya S')", regno)
         Query("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, say, raisedon) VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'FP1', '2026', NOW())", regno)
         Query("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '777888', CURDATE(), 'Axis Bank', 25000)", regno)
@@ -712,7 +712,7 @@ Public Class G3Tests
     <Fact>
     Public Sub TaxDifferenceInstrumentwiseCollectsEachInstrumentsBalance()
         SignIn()
-        Dim eno = EnrolWithDues("G3E", refundable:=Nothing)
+        Dim eno = EnrolWithDues("PSE", refundable:=Nothing)
         MiveZa.global1.current_centre = "HY"
         Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
               "VALUES (@p0, @p1, 'DD', '121212', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T2", eno)
@@ -759,7 +759,7 @@ Public Class G3Tests
     <Fact>
     Public Sub NeftModificationAdminDeniesARefundRequest()
         SignIn()
-        Dim regno = Unique("G3D")
+        Dim regno = Unique("PSD")
         Query("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', 4000, @p0, @p1, @p2, NOW())",
               regno, "1001" & regno, "U" & regno)
         Dim slno = Query("SELECT slno FROM neftdetails WHERE txnno = @p0", "U" & regno).Rows(0)(0).ToString()
@@ -830,7 +830,7 @@ Public Class G3Tests
     Public Sub ReplacementAddsTheExcessWithItsInstrumentsRefundable()
         SignIn()
         Dim eno As String = Nothing
-        Dim due = EnrolWithPdc("I7X", eno)
+        Dim due = EnrolWithPdc("RPX", eno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, refundable, clubid, splitid, status) VALUES " &
              "(@p0, 'TF', 5000, 18, @p1, 'PDC', 'Course Fee', 'FEE FL DBS', '2027-03-31', 2, 0, 'Paid'), " &
              "(@p0, 'BS', 3000, 0, @p1, 'PDC', 'Books', 'Books Elnotor', 'No', 3, 0, 'Paid')", eno, due)
@@ -855,7 +855,7 @@ Public Class G3Tests
     Public Sub ReplacementSplitStopsAtAnAmountThatIsNotANumber()
         SignIn()
         Dim eno As String = Nothing
-        Dim due = EnrolWithPdc("I7S", eno)
+        Dim due = EnrolWithPdc("RPS", eno)
         Dim splitter = Split(due, "3540", "236O")
         Assert.Contains("Please provide all the information.", Messages)
         Assert.Empty(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2))
@@ -869,7 +869,7 @@ Public Class G3Tests
     Public Sub ReplacementEntryTakesTheInstrumentAgainAfterAMissingDateAndANumberWithLetters()
         SignIn()
         Dim eno As String = Nothing
-        Split(EnrolWithPdc("I7N", eno), "5900")
+        Split(EnrolWithPdc("RPN", eno), "5900")
         Dim entry = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2).Single()
         Dim grid = Find(Of DataGridView)(entry, "dgschol1")
         grid(5, 0).Value = "5900" : grid(6, 0).Value = "DD" : grid(8, 0).Value = "303030" : grid(9, 0).Value = "Axis Bank"
@@ -890,7 +890,7 @@ Public Class G3Tests
     Public Sub ReplacementEntryReportsAnInstrumentLeftWithoutItsAmount()
         SignIn()
         Dim eno As String = Nothing
-        Split(EnrolWithPdc("I7A", eno), "2950", "2950")
+        Split(EnrolWithPdc("RPA", eno), "2950", "2950")
         Dim entry = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2).Single()
         Find(Of DataGridView)(entry, "dgschol1")(5, 1).Value = "5900"
         Find(Of Button)(entry, "Button2").PerformClick()
@@ -927,7 +927,7 @@ Public Class G3Tests
     <Fact>
     Public Sub TaxDifferenceMergeKeepsOneRateAndTheWholeTotal()
         SignIn()
-        Dim eno = EnrolWithDues("I67M")
+        Dim eno = EnrolWithDues("TDMG")
         Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, instax, favour) VALUES " &
              "(@p0, 'PDC', '710001', '2026-07-01', 'SBI', 10000, 0, 'FEE FL DBS'), (@p0, 'PDC', '710002', '2026-08-01', 'SBI', 336000, 12, 'FEE FL DBS'), " &
              "(@p0, 'PDC', '710003', '2026-09-01', 'SBI', 336000, 12, 'FEE FL DBS')", eno)
@@ -951,7 +951,7 @@ Public Class G3Tests
     <Fact>
     Public Sub TaxCollectionReportsAClearedAmount()
         SignIn()
-        EnrolWithDues("I67N")
+        EnrolWithDues("TDNL")
         MiveZa.global1.amt_tobe1 = 600
         Dim f As New MiveZa.strcollection2
         f.Show()

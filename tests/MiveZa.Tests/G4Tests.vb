@@ -3,14 +3,14 @@ Imports System.Reflection
 Imports OfficeOpenXml
 
 ''' <summary>
-''' Group 4 screens (exports, test schedule, MIS, transfers) against the procedures of db/sovereign.sql (part g4).
+''' Screens (exports, test schedule, MIS, transfers) against the procedures of db/sovereign.sql.
 ''' </summary>
 Public Class G4Tests
 
     Private Shared Function SignInC001() As String
         SignIn()
         MiveZa.global1.DEFAULTRCCODE = "C001"
-        Dim regno = Unique("G4")
+        Dim regno = Unique("ST")
         Dim testdate = DateTime.Today.AddDays(3).ToString("yyyy-MM-dd")
         Query("INSERT INTO registration (regno, candidatename, currentclass, regcentre, testcentre, testdate, regdate, programcode, testname) " &
               "VALUES (@p0, 'Meera Das', '09', 'C001', '101', @p1, NOW(), '1001', 'Admission Test')", regno, testdate)
@@ -83,7 +83,7 @@ Public Class G4Tests
     <Fact>
     Public Sub NameCorrectionShowsTheNameAndSavesTheRequest()
         SignInC001()
-        Dim regno = "2612G4" & DateTime.Now.ToString("ddHHmmssfffff")
+        Dim regno = "2612N4" & DateTime.Now.ToString("ddHHmmssfffff")
         Query("INSERT INTO registration (regno, candidatename, sname1, sname2, sname3, regcentre) VALUES (@p0, 'Ravi K Rao', 'Ravi', 'K', 'Rao', 'C001')", regno)
         Dim f As New MiveZa.NameChange
         f.Show()
@@ -108,25 +108,25 @@ Public Class G4Tests
         SignInC001()
         Dim stamp = DateTime.Now.ToString("ddHHmmssfffff")
         Query("INSERT INTO registration (regno, candidatename, sname1, sname2, sname3, regcentre) VALUES (@p0, 'Ravi K Rao', 'Ravi', 'K', 'Rao', 'C001'), " &
-              "(@p1, 'Uma Devi', 'Uma', '', 'Devi', 'C001')", "2612G4" & stamp, "2612G5" & stamp)
+              "(@p1, 'Uma Devi', 'Uma', '', 'Devi', 'C001')", "2612N4" & stamp, "2612N5" & stamp)
         Dim f As New MiveZa.NameChange
         f.Show()
-        Find(Of TextBox)(f, "t_regno").Text = "2612G4" & stamp
+        Find(Of TextBox)(f, "t_regno").Text = "2612N4" & stamp
         Find(Of Button)(f, "B_proceed").PerformClick()
         Pump()
-        Find(Of TextBox)(f, "t_regno").Text = "2612G5" & stamp
+        Find(Of TextBox)(f, "t_regno").Text = "2612N5" & stamp
         Find(Of TextBox)(f, "Tlastname").Text = "Raman"
         Find(Of Button)(f, "Button2").PerformClick()
         Pump()
         f.Close()
         Assert.Contains("Please click Proceed for this number first", Messages)
-        Assert.Equal(0, Query("SELECT oname3 FROM namechange WHERE regno = @p0", "2612G5" & stamp).Rows.Count)
+        Assert.Equal(0, Query("SELECT oname3 FROM namechange WHERE regno = @p0", "2612N5" & stamp).Rows.Count)
     End Sub
 
     <Fact>
     Public Sub CentreTransferRequestIsSavedAsRaised()
         SignInC001()
-        Dim eno = Unique("G4")
+        Dim eno = Unique("ST")
         Query("INSERT INTO enrollment (eno, cstudy, cprogram, batchcode, feeplancode) VALUES (@p0, 'C001', '1001', 'B1', 'FP1')", eno)
         MiveZa.global1.current_eno = eno
         MiveZa.global1.current_centre = "C001"
@@ -173,7 +173,7 @@ Public Class G4Tests
     <Fact>
     Public Sub ConsolidationWithoutDuesListsTheNewPlansRows()
         SignIn()
-        MiveZa.global1.current_eno = Unique("I67F")
+        MiveZa.global1.current_eno = Unique("TRFN")
         MiveZa.global1.dg = Grid("FEE FL", "Course Fee", "01-06-2027", "PDC", "TF", "40000", "18", "No", "New", "", "")
         Dim f As New MiveZa.transfer7 With {.TopLevel = False}
         Pane(EmptyShell(), "SplitContainer2", False).Controls.Add(f)
@@ -190,7 +190,7 @@ Public Class G4Tests
     <Fact>
     Public Sub FailedTransferFinaliseDoesNotMoveToTheCollection()
         SignIn()
-        Dim eno = EnrolWithDues("I67F")
+        Dim eno = EnrolWithDues("TRFN")
         Dim host = EmptyShell()
         Dim t8 As New MiveZa.transfer8 With {.TopLevel = False}
         Pane(host, "SplitContainer2", True).Controls.Add(t8)

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' Group 1 jobs that had no test (survey ids in each test's name comment): the enrolment home's
+''' Jobs that had no test: the enrolment home's
 ''' menus, the approval list, the new-enrolment input screens, each opened as Home opens it.
 ''' </summary>
 Public Class JobsG1Tests
@@ -71,7 +71,7 @@ Public Class JobsG1Tests
         Return Find(Of DataGridView)(list, "dgschol1").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value) & " " & CStr(r.Cells(9).Value)).ToList()
     End Function
 
-    ''' <summary>A3: "Correct Error" on a pending form's schedule error clears it, and the rebuilt list no longer holds it.</summary>
+    ''' <summary>"Correct Error" on a pending form's schedule error clears it, and the rebuilt list no longer holds it.</summary>
     <Fact>
     Public Sub CorrectErrorClearsThePendingFormsErrorFromTheList()
         ' another pending form, so the rebuilt list has a case to show (with none it closes)
@@ -92,7 +92,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>A4: L1 approval is refused to the sheet's own raiser; for another the exception and approval screens open on it.</summary>
+    ''' <summary>L1 approval is refused to the sheet's own raiser; for another the exception and approval screens open on it.</summary>
     <Fact>
     Public Sub L1ApprovalIsRefusedToTheRaiserAndOpensTheSheetForAnother()
         Dim regno = NewRegistration()
@@ -115,7 +115,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>B2: Online Sheet opens the approval screen on the registration's numbered sheet and its instruments.</summary>
+    ''' <summary>Online Sheet opens the approval screen on the registration's numbered sheet and its instruments.</summary>
     <Fact>
     Public Sub OnlineSheetOpensTheApprovalScreenOnTheNumberedSheet()
         Dim regno = NewRegistration()
@@ -146,7 +146,7 @@ Public Class JobsG1Tests
         Return CStr(If(DateTime.Today.Month > 8, DateTime.Today.Year + 1, DateTime.Today.Year))
     End Function
 
-    ''' <summary>S7 and S9: the fee plan screen opens on the plan of an acknowledged pending form, and on that of a sheet to redo.</summary>
+    ''' <summary>The fee plan screen opens on the plan of an acknowledged pending form, and on that of a sheet to redo.</summary>
     <Fact>
     Public Sub FeePlanScreenOpensOnThePlanOfTheAcknowledgedFormOrOfTheSheetToRedo()
         Dim acknowledged = NewRegistration()
@@ -176,7 +176,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>S11: NEFT Status lists the registration's NEFT credits.</summary>
+    ''' <summary>NEFT Status lists the registration's NEFT credits.</summary>
     <Fact>
     Public Sub NeftStatusListsTheRegistrationsNeftCredits()
         Dim regno = NewRegistration()
@@ -194,7 +194,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>R3: the pending form's Save / Print records the request with its instruments and prints its acknowledgement.</summary>
+    ''' <summary>The pending form's Save / Print records the request with its instruments and prints its acknowledgement.</summary>
     <Fact>
     Public Sub PendingFormSaveRecordsTheRequestAndPrintsItsAcknowledgement()
         Dim regno = NewRegistration()
@@ -233,7 +233,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>E25: Elnotor > New Collection opens the collection of the dues while nothing of BS is paid, and refuses after.</summary>
+    ''' <summary>Elnotor > New Collection opens the collection of the dues while nothing of BS is paid, and refuses after.</summary>
     <Fact>
     Public Sub ElnotorNewCollectionOpensOnlyWhileNothingOfItIsPaid()
         Dim home = OpenHome()
@@ -253,7 +253,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>E4: Status of > Cancel Dues tells the state of the enrolment's latest request.</summary>
+    ''' <summary>Status of > Cancel Dues tells the state of the enrolment's latest request.</summary>
     <Fact>
     Public Sub CancelDuesStatusTellsTheStateOfTheLatestRequest()
         Dim home = OpenHome()
@@ -267,7 +267,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>E29: Enr. Report Lockdown > SOLRENOR prints the dues of the enrolment, without those cancelled.</summary>
+    ''' <summary>Enr. Report Lockdown > SOLRENOR prints the dues of the enrolment, without those cancelled.</summary>
     <Fact>
     Public Sub LockdownEnrolmentReportPrintsTheDuesLeftAfterCancellations()
         Dim home = OpenHome()
@@ -290,7 +290,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>E33: Enr. Caution Deposit shows the deposit receipt of the enrolment in Home.</summary>
+    ''' <summary>Enr. Caution Deposit shows the deposit receipt of the enrolment in Home.</summary>
     <Fact>
     Public Sub CautionDepositShowsTheReceiptOfTheEnrolment()
         Dim home = OpenHome()
@@ -305,7 +305,7 @@ Public Class JobsG1Tests
         End Try
     End Sub
 
-    ''' <summary>E34: SGC Contract prints the contract of a registration under it, and refuses one that is not.</summary>
+    ''' <summary>SGC Contract prints the contract of a registration under it, and refuses one that is not.</summary>
     <Fact>
     Public Sub SgcContractPrintsTheContractOnlyOfARegistrationUnderIt()
         Dim home = OpenHome()

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Group 1 jobs that had no test, from the group's end: the new-enrolment input screen's enrolled and
+''' Jobs that had no test: the new-enrolment input screen's enrolled and
 ''' name-correction branches, the pending form's reasons, and eApplication's bank list, each opened as the
 ''' program opens it.
 ''' </summary>
@@ -13,7 +13,7 @@ Public Class JobsG1bTests
         Return Fixtures.NewRegistration("S", "F", "Meena Devi Iyer", "Raman Iyer", "9876500033", "meena@example.com", "3 Lake View", "Telangana::TS")
     End Function
 
-    ''' <summary>S2: an enrolled registration is refused with its enrolment number; while a payment of it has no
+    ''' <summary>An enrolled registration is refused with its enrolment number; while a payment of it has no
     ''' receipt, its dues open in the fee calculator to edit the payments.</summary>
     <Fact>
     Public Sub EnrolledRegistrationIsRefusedOrOpensItsPaymentsWhileAReceiptIsMissing()
@@ -38,7 +38,7 @@ Public Class JobsG1bTests
         End Try
     End Sub
 
-    ''' <summary>S10: Name correction request opens the request on the registration with its name in parts.</summary>
+    ''' <summary>Name correction request opens the request on the registration with its name in parts.</summary>
     <Fact>
     Public Sub NameCorrectionRequestOpensOnTheRegistrationsNameParts()
         Dim regno = NewRegistration()
@@ -54,7 +54,7 @@ Public Class JobsG1bTests
         End Try
     End Sub
 
-    ''' <summary>R1 and R3: the pending form offers the reasons for pending; a form saved with a reason and no fee
+    ''' <summary>The pending form offers the reasons for pending; a form saved with a reason and no fee
     ''' plan is marked for that reason's correction.</summary>
     <Fact>
     Public Sub PendingFormWithAReasonMarksTheRequestForItsCorrection()
@@ -87,7 +87,7 @@ Public Class JobsG1bTests
         End Try
     End Sub
 
-    ''' <summary>P4 and P5: eApplication's bank box lists the banks when entered, and X closes the screen.
+    ''' <summary>eApplication's bank box lists the banks when entered, and X closes the screen.
     ''' (Home's eApplication item is hidden and disabled in its designer, so the screen is opened as Home would.)</summary>
     <Fact>
     Public Sub EApplicationListsTheBanksAndCloses()

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports G1 = MiveZa.Tests.JobsG1Tests
 
 ''' <summary>
-''' Group 2 jobs that had no test: registration (RegNrlT and its look-ups), the registration search,
+''' Jobs that had no test: registration (RegNrlT and its look-ups), the registration search,
 ''' the instrument-return follow-up, each opened from Home as login shows it.
 ''' </summary>
 Public Class JobsG2Tests
@@ -132,7 +132,7 @@ Public Class JobsG2Tests
     Public Sub StudentOfAnEmailIsPickedAndLoadedIntoTheRegistration()
         Dim home = G1.OpenHome()
         Dim mail = "kavya" & UniqueDigits() & "@example.com"
-        Dim sid = "G2M" & UniqueDigits()
+        Dim sid = "EMS" & UniqueDigits()
         Exec("INSERT INTO students (sid, firstname, ffirstname, prefmail, prefmobile, dateofbirth) VALUES (@p0, 'Kavya', 'Mohan', @p1, '9000033344', '2011-03-04')", sid, mail)
         Try
             Dim f = Open(home, "NewToolStripMenuItem")

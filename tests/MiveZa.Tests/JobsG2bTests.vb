@@ -1,5 +1,5 @@
 ''' <summary>
-''' Group 2 jobs that had no test, from the group's end: the transfer fee, the additional fee of a fee-plan
+''' Jobs that had no test: the transfer fee, the additional fee of a fee-plan
 ''' transfer, the instruments' amounts of a collection and a sibling concession, each opened from Home's menu
 ''' item or the screen that opens it.
 ''' </summary>
@@ -17,7 +17,7 @@ Public Class JobsG2bTests
     <Fact>
     Public Sub TransferFeeOffersTheBanksAndSplitsTheTaxOutOfTheAmount()
         SignIn()
-        Dim eno = Unique("G2T")
+        Dim eno = Unique("TFE")
         Exec("INSERT INTO enrollment (eno, regno, cstudy, enrdate) VALUES (@p0, @p0, 'HY', NOW())", eno)
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, status) VALUES (@p0, 'HY', 'SC', 'Approved')", eno)
         Dim enr = OpenEnrolment(eno, eno)
@@ -113,7 +113,7 @@ Public Class JobsG2bTests
     <Fact>
     Public Sub InstrumentScreenTotalsTheAmountsEntered()
         SignIn()
-        EnrolWithDues("G2C")
+        EnrolWithDues("ITE")
         Dim dues As New MiveZa.Collectdues
         dues.Show()
         Pump()

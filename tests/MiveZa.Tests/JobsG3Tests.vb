@@ -1,12 +1,12 @@
 Imports G1 = MiveZa.Tests.JobsG1Tests
 
 ''' <summary>
-''' Group 3 jobs that had no test: the approval screen's online approval, the tax-difference instruments of the
+''' Jobs that had no test: the approval screen's online approval, the tax-difference instruments of the
 ''' enrolment home, each opened from Home as login shows it.
 ''' </summary>
 Public Class JobsG3Tests
 
-    ''' <summary>approvalscreen J2 (online): the online sheet, all points checked, is approved for finalising.</summary>
+    ''' <summary>approvalscreen (online): the online sheet, all points checked, is approved for finalising.</summary>
     <Fact>
     Public Sub OnlineSheetIsApprovedForFinalising()
         Dim regno = G1.NewRegistration()
@@ -37,7 +37,7 @@ Public Class JobsG3Tests
         End Try
     End Sub
 
-    ''' <summary>strcollection J1, J2 (enrolment home "Tax Collection Ack"): the instruments owing tax difference are listed, and two merged into one.</summary>
+    ''' <summary>strcollection (enrolment home "Tax Collection Ack"): the instruments owing tax difference are listed, and two merged into one.</summary>
     <Fact>
     Public Sub TaxDifferenceInstrumentsAreListedAndMerged()
         Dim home = G1.OpenHome()

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports OfficeOpenXml
 
 ''' <summary>
-''' Group 3's jobs that had no test (NEFT admin and history, collections, deposits, bank master ...), each
+''' Jobs that had no test (NEFT admin and history, collections, deposits, bank master ...), each
 ''' opened from Home's menu item or the screen that opens it, as the program does, on rows the test makes.
 ''' </summary>
 Public Class JobsG3aTests
@@ -48,7 +48,7 @@ Public Class JobsG3aTests
 
     ''' <summary>A NEFT credit of a new registration and a modify request raised on it; returns the request id.</summary>
     Private Shared Function NeftRequest(action As String, amount As Integer, ByRef regno As String) As String
-        regno = Unique("J3N")
+        regno = Unique("NDN")
         Exec("INSERT INTO neftdetails (category, centre, amount, regno, accountno, txnno, recorddt) VALUES ('Course Fee', 'HY', @p1, @p0, @p2, @p3, NOW())",
              regno, amount, "1001" & regno, "U" & regno)
         Dim slno = Scalar("SELECT slno FROM neftdetails WHERE txnno = @p0", "U" & regno)
@@ -143,7 +143,7 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub CancelDuesTotalsTheTickedDuesAndPayments()
         SignIn()
-        Dim eno = EnrolWithDues("J3E", centre:="HY")
+        Dim eno = EnrolWithDues("NDE", centre:="HY")
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, centre, status) VALUES (@p0, @p1, 'PDC', '778800', CURDATE(), 5900, 'HY', 'Pending'), " &
              "(@p2, @p1, 'PDC', '778801', CURDATE(), 2950, 'HY', 'Pending')", eno & "/P1", eno, eno & "/P2")
         MiveZa.global1.cancelD = "M"
@@ -167,9 +167,9 @@ Public Class JobsG3aTests
 
     <Fact>
     Public Sub DepositSlipExportsTheInstrumentsDueForDeposit()
-        Dim insid = Unique("HY/J3/")
+        Dim insid = Unique("HY/ND/")
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, centre, favour, category, paydate) " &
-             "VALUES (@p0, 'J3DEP', 'DD', '464646', CURDATE(), 'State Bank', 7654, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
+             "VALUES (@p0, 'NDDEP', 'DD', '464646', CURDATE(), 'State Bank', 7654, 'HY', 'FEE FL DBS', 'Course Fee', CURDATE())", insid)
         Dim f = OpenItem("DepositSlipToolStripMenuItem", newHome:=True)
         Dim centres = Find(Of CheckedListBox)(f, "clstudy")
         centres.SetItemChecked(centres.Items.IndexOf("HY - Hyderabad Centre"), True)
@@ -188,7 +188,7 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub ManualDepositNamesTheStudentReadsTheDateAndAddsAndDeletesRows()
         SignIn()
-        Dim eno = EnrolWithDues("J3E", centre:="HY")
+        Dim eno = EnrolWithDues("NDE", centre:="HY")
         Dim host = OpenItem("CreateDirectInstToolStripMenuItem", newHome:=True)
         Dim f = Pane(host, "SplitContainer1", False).Controls.OfType(Of MiveZa.ManualDeposit).Single()
         Dim grid = Find(Of DataGridView)(f, "dgschol1")
@@ -252,7 +252,7 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub NeftCancelHandsTheDueBackToTheFeeScreenAsPdc()
         SignIn()
-        EnrolWithDues("J3E", centre:="HY")
+        EnrolWithDues("NDE", centre:="HY")
         Dim host = EmptyShell()
         Dim dues As New MiveZa.Collectdues
         dues.Show()
@@ -276,7 +276,7 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub NewCollectionChecksEachInstrumentsAmountDateAndNumberAsTyped()
         SignIn()
-        EnrolWithDues("J3E", centre:="HY")
+        EnrolWithDues("NDE", centre:="HY")
         Dim host = EmptyShell()
         Dim dues As New MiveZa.CollectionNew
         dues.Show()
@@ -301,7 +301,7 @@ Public Class JobsG3aTests
     <Fact>
     Public Sub TaxDifferenceInstrumentwiseChecksTheDateAndNumberAsTyped()
         SignIn()
-        Dim eno = EnrolWithDues("J3E", centre:="HY")
+        Dim eno = EnrolWithDues("NDE", centre:="HY")
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, amount, insdue, instax, centre, favour, category) " &
              "VALUES (@p0, @p1, 'DD', '131313', CURDATE(), 11200, 10000, 12, 'HY', 'FEE FL DBS', 'Course Fee')", eno & "/T3", eno)
         Dim f As New MiveZa.CollectTaxDiffInstwise

@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Group 3's jobs that had no test, taken from the end of its survey (finance reports, approval, Paytm, bank
+''' Jobs that had no test (finance reports, approval, Paytm, bank
 ''' master and statements, deposit slips, bank reconciliation), each opened as the program opens it, on rows the
 ''' test makes. Its other helpers are JobsG4Tests'.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports OfficeOpenXml
 
 ''' <summary>
-''' Group 4's jobs that had no test (exports, MIS, test schedules, masters, search), each opened from
+''' Jobs that had no test (exports, MIS, test schedules, masters, search), each opened from
 ''' Home's menu item as the program opens it, on rows the test makes.
 ''' </summary>
 Public Class JobsG4Tests
@@ -56,7 +56,7 @@ Public Class JobsG4Tests
 
     ''' <summary>A registration and its enrolment at the centre; returns the enrolment number.</summary>
     Friend Shared Function Student(Optional centre As String = "HY", Optional result As String = Nothing) As String
-        Dim eno = Unique("J4")
+        Dim eno = Unique("EX")
         Exec("INSERT INTO registration (regno, candidatename, candidatemobile, currentclass, regcentre, testcentre, testdate, regdate, programcode, result) " &
              "VALUES (@p0, 'Asha Nair', '9876512345', '09', @p1, 'T01', @p2, NOW(), 'P101', @p3)", "R" & eno, centre, Today, result)
         Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, batchcode, feeplancode, enrdate, billdate, status) " &

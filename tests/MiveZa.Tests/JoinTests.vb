@@ -2,7 +2,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Screens written for names the first commit's callers use, each run from where the program opens it
-''' (Home's menu, or the screen before it in the shell) to what it saves (issue 16).
+''' (Home's menu, or the screen before it in the shell) to what it saves.
 ''' </summary>
 Public Class JoinTests
 
@@ -71,8 +71,8 @@ Public Class JoinTests
     <Fact>
     Public Sub FeePlanTransferSavesTheNewPlanWithItsConcessionAndItsDues()
         SignIn()
-        Dim eno = Unique("T16")
-        Dim plan = Unique("FP16")
+        Dim eno = Unique("FPT")
+        Dim plan = Unique("FPUP")
         Exec("INSERT INTO enrollment (eno, regno, cstudy, cprogram, batchcode, feeplancode, enrdate) VALUES (@p0, @p0, 'HY', '1001', 'B1', 'FP1', NOW())", eno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 30000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", eno)
         Exec("INSERT INTO feeplans (feeplancode, centre, program, feeplanname) VALUES (@p0, 'HY', '1001', 'Upgrade plan')", plan)
@@ -122,7 +122,7 @@ Public Class JoinTests
     <Fact>
     Public Sub TransferApprovalShowsTheRequestsFeesAndApprovesIt()
         SignIn()
-        Dim eno = Unique("A16")
+        Dim eno = Unique("TRA")
         Exec("INSERT INTO transferrequest (eno, scentre, dcentre, sprog, dprog, treason, tmode, rby, ron, status) VALUES (@p0, 'HY', 'HY', '1001', '1001', 'upgrade', 'Fee', '10001', NOW(), 'Forwarded')", eno)
         Exec("INSERT INTO pfdues (eno, feehead, amount, strate, insdate, mode, feecategory, favour, tobe, stage) VALUES (@p0, 'TF', 40000, 18, '01-06-2027', 'PDC', 'Course Fee', 'FEE FL', 'New', 'P')", eno)
         Dim slno = Scalar("SELECT slno FROM transferrequest WHERE eno = @p0", eno)
@@ -150,7 +150,7 @@ Public Class JoinTests
     <Fact>
     Public Sub ShowTabOptionsListsTheTabsAndTakesTheOnePicked()
         SignIn()
-        Dim model = Unique("Tab16-")
+        Dim model = Unique("TabOp-")
         Exec("INSERT INTO tabsales (centre, tabmodel, amount) VALUES ('HY', @p0, 9999)", model)
         MiveZa.global1.current_centre = "HY" : MiveZa.global1.AYStart = "2026"
         Dim shell = OpenShell()

@@ -1,6 +1,6 @@
 
 ''' <summary>
-''' Home > Enrollment > Edit > Collect Dues (issue 25, parts 1 to 4): after a collection a due is Paid when, and only
+''' Home > Enrollment > Edit > Collect Dues: after a collection a due is Paid when, and only
 ''' when, what was collected covers it, and Collect Dues lists what is still owed (Fee+Tax, least first).
 ''' </summary>
 Public Class PaidTests
@@ -52,7 +52,7 @@ Public Class PaidTests
 
     ''' <summary>At centre 50 with a due equal to the second (5900, same date and mode) but in favour of HDFC and of the lower
     ''' club: the second split in two, and only the first due and the 2900 part ticked and collected. 3000 of the split due
-    ''' and the HDFC due stay owed, nothing of the HDFC due Paid. Or (issue 62) with the finalised dues of a <paramref name="plan"/>
+    ''' and the HDFC due stay owed, nothing of the HDFC due Paid. Or with the finalised dues of a <paramref name="plan"/>
     ''' (TF 10004 and 5003 at 50 %: 2951 and 1476; TF 11947 and 3585 at 70 %: 1269 and 381) and an excess of 590 added on the
     ''' first, the row of each pair of <paramref name="parts"/>' sum split in them in turn (the excess last), and only the rows
     ''' of the Fee+Tax <paramref name="ticked"/> (of the excess's split) collected: <paramref name="owed"/> listed, the excess
@@ -110,11 +110,11 @@ Public Class PaidTests
     ''' <summary>At centre 50, the first due (11800) split in the first two of <paramref name="parts"/> (6000 + 5800, or 5900 +
     ''' 5900 beside the second due of 5900 in 30 days or of the same day and mode; a second of parts joined by "+", in those),
     ''' then, when told, a look-alike second due (11800 in 10 days) split too (5900 + 5900), or the second due (5900 the same
-    ''' day) split in the other two (3000 + 2900 after 3000 + 8800: first parts alike, issue 59), and only the parts ticked
+    ''' day) split in the other two (3000 + 2900 after 3000 + 8800: first parts alike), and only the parts ticked
     ''' (of two alike, the last split's) collected: the due split is paid, not the look-alike (of the same favour and
     ''' category, Fee+Tax the parts' sum or the last split; beside the second due's own split, the first due, left wholly
     ''' Due); with <paramref name="closed"/>, the second due split in those parts first in a screen left uncollected (Collect
-    ''' Dues opened again): that split pays nothing (issue 59). What is then owed collected, enosearch's fee is what was
+    ''' Dues opened again): that split pays nothing. What is then owed collected, enosearch's fee is what was
     ''' paid.</summary>
     <Theory>
     <InlineData("5900 5900", False, "5900", 30)>
@@ -164,9 +164,9 @@ Public Class PaidTests
     ''' elsewhere every row): a part's money pays the due split (a merged row's parts all the dues merged, of both dates), the
     ''' merged row's the dues merged, and the excess is Paid only when collected, one of 10 or less too; what is then owed
     ''' collected, enosearch's fee is what was paid. With <paramref name="other"/>, the PDC of 4720 is there too and, after,
-    ''' the row of those parts' sum (the second due, the PDC or the excess) is split in them (issue 55); an amount "a/b" is
+    ''' the row of those parts' sum (the second due, the PDC or the excess) is split in them; an amount "a/b" is
     ''' an excess of a added on the row of the Fee+Tax b (the second due, then DD today; no PDC), split in them before the
-    ''' row is (issue 62).</summary>
+    ''' row is.</summary>
     <Theory>
     <InlineData("HY", "6000", False, "6000 590", "", "Paid")>
     <InlineData("50", "6000", False, "6000 590", "5800 5900", "Paid")>
@@ -231,7 +231,7 @@ Public Class PaidTests
     ''' added on the second (5900) and only the two excesses collected: they are Paid, the second due stays owed. With
     ''' <paramref name="parts"/>, at HY, of a plan's dues at 50 % instead (2951 and 1476, as finalised): the excess added on
     ''' the 2951, then split in the first two parts (the 1476 in the next two), every row collected: every due is Paid, none
-    ''' cut, nothing listed, enosearch's fee is what was paid (issue 62).</summary>
+    ''' cut, nothing listed, enosearch's fee is what was paid.</summary>
     <Theory>
     <InlineData("590", "590")>
     <InlineData("10", "9")>
@@ -304,17 +304,17 @@ Public Class PaidTests
     ''' then Replacement: Add excess (each of
     ''' <paramref name="excesses"/>) on the second's instrument (5900; after a "/", on the one of that Fee+Tax), and the rows
     ''' of the Fee+Tax <paramref name="ticked"/> replaced by one DD: those instruments are Replaced and those excesses Paid, no
-    ''' others (issue 36); Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
+    ''' others; Collect Dues lists what is owed (an excess of no club a row of its own), enosearch's paid is what
     ''' stands collected; what is owed then collected there (every row ticked) is Paid, the rows of the Fee+Tax the sum of each
     ''' pair of <paramref name="parts"/> (of the Favour <paramref name="alone"/> first; else two whose Fee+Tax add up to it,
     ''' ticked together, of two favours too) split in those DDs (or in the mode named before a pair, from there on; a pair's
-    ''' second of parts joined by "+", in those) in turn, in the one screen (issues 51, 55; 59: a no-club row split first in
+    ''' second of parts joined by "+", in those) in turn, in the one screen (a no-club row split first in
     ''' parts that begin as the club row's), and enosearch's fee is what was paid; first, at centre 50, the rows of the Favour
     ''' or of the Fee+Tax <paramref name="alone"/> ticked alone: what they were collected for is Paid (a due whose parts are all
-    ''' ticked, whole; every due of the Favour), no other no-club due (issue 62: nor a look-alike of another favour),
+    ''' ticked, whole; every due of the Favour), no other no-club due (nor a look-alike of another favour),
     ''' <paramref name="left"/> listed (a due paid in part keeps its rest rounded: 181 of 1180 for 1000, so paid may end 1
     ''' over). With <paramref name="beside"/>, dues of those Fee+Tax (DD today, clubs 3, 4 …, of no club when marked "/") are
-    ''' added after the first collection: the split Replacement keeps pays none of them (issue 59). With
+    ''' added after the first collection: the split Replacement keeps pays none of them. With
     ''' <paramref name="closed"/>, the row of those parts' sum (not of the Favour alone) is split in them first in a screen left
     ''' uncollected (Collect Dues opened again).</summary>
     <Theory>
@@ -429,7 +429,7 @@ Public Class PaidTests
 
     ''' <summary>At centre 50 with the first due's club 3 and the second's 1: the first collected, the second split (2900 +
     ''' 3000) and the 2900 part collected (club 3, as parts are numbered after the highest club listed), then the first's DD
-    ''' replaced: the part stays collected (issue 36).</summary>
+    ''' replaced: the part stays collected.</summary>
     <Fact>
     Public Sub SplitPartOfAReplacedInstrumentsClubStaysCollected()
         Dim eno = "", enr As MiveZa.enrscr1 = Nothing

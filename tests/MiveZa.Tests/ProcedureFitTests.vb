@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Jobs whose procedures must give and take what their callers use (issue 12, items 1 to 6): dates in the forms
+''' Jobs whose procedures must give and take what their callers use: dates in the forms
 ''' the program sends, the date of birth as a date, an unsplit club without a split id, fees with their tax once,
 ''' a wallet paying a registration, and an approval routed by its exceptions.
 ''' </summary>
@@ -12,7 +12,7 @@ Public Class ProcedureFitTests
         Return Fixtures.NewRegistration("F", "Male", country:="India", result:=Nothing)
     End Function
 
-    ' Item 1: Edit Details sends the date of birth as yyyy-MM-dd (from the ddMMyyyy box); sp_insertstuddet stores it.
+    ' Edit Details sends the date of birth as yyyy-MM-dd (from the ddMMyyyy box); sp_insertstuddet stores it.
     <Fact>
     Public Sub EditDetailsSavesTheDateOfBirthAndTheName()
         SignIn()
@@ -64,7 +64,7 @@ Public Class ProcedureFitTests
         Pump()
     End Sub
 
-    ' Item 1: Direct enrolment of a new student sends the date of birth as yyyy-MM-dd; sp_insertereg registers it.
+    ' Direct enrolment of a new student sends the date of birth as yyyy-MM-dd; sp_insertereg registers it.
     <Fact>
     Public Sub DirectEnrolmentRegistersTheNewStudentWithTheDateOfBirth()
         SignIn()
@@ -90,7 +90,7 @@ Public Class ProcedureFitTests
         End Try
     End Sub
 
-    ' Item 2: "already Regd./Enrld." (Direct enrolment of an existing student) fills Direct from the registration,
+    ' "already Regd./Enrld." (Direct enrolment of an existing student) fills Direct from the registration,
     ' its date of birth as ddMMyyyy.
     <Fact>
     Public Sub PreviousDetailsFillDirectEnrolmentWithTheDateOfBirth()
@@ -144,7 +144,7 @@ Public Class ProcedureFitTests
         Return f
     End Function
 
-    ' Item 3: Collect dues merges two clubs never split; a club already split is refused.
+    ' Collect dues merges two clubs never split; a club already split is refused.
     <Fact>
     Public Sub CollectDuesMergesUnsplitDuesAndRefusesASplitOne()
         Dim f = DuesOf(0)
@@ -171,7 +171,7 @@ Public Class ProcedureFitTests
         Assert.Contains("Already splitted record can't be merged.", Messages)
     End Sub
 
-    ' Items 1 and 3: a transfer to another programme and fee plan, finalised, puts the planned dues (dated as transfer4
+    ' A transfer to another programme and fee plan, finalised, puts the planned dues (dated as transfer4
     ' wrote them) on the enrolment; transfer8 lists them unsplit and merges two, and refuses to merge one alone.
     <Fact>
     Public Sub FinalisedFeePlanTransferListsThePlannedDuesAndMergesThem()
@@ -216,7 +216,7 @@ Public Class ProcedureFitTests
         Return regno
     End Function
 
-    ' Item 4: the fee advice of feecalc3 gives each instrument its fee with the tax once (duesm holds Fee+Tax).
+    ' The fee advice of feecalc3 gives each instrument its fee with the tax once (duesm holds Fee+Tax).
     <Fact>
     Public Sub FeeAdviceGivesTheInstrumentsTheirTaxOnce()
         SignIn()
@@ -239,7 +239,7 @@ Public Class ProcedureFitTests
         Assert.DoesNotContain("83544", text)
     End Sub
 
-    ' Items 1 and 4: the fee calculator's instruments (dated in the form the screen writes) are submitted, and the fee
+    ' The fee calculator's instruments (dated in the form the screen writes) are submitted, and the fee
     ' calculation sheet made from the instalments (Fee+Tax) gives each its tax once; a date that is no date is refused.
     <Fact>
     Public Sub FeeCalculatorSubmitsTheInstrumentsAndTheSheetCountsTheTaxOnce()
@@ -291,7 +291,7 @@ Public Class ProcedureFitTests
         Return Scalar("SELECT MAX(walletid) FROM wallet")
     End Function
 
-    ' Item 5: Registration > New paid from a wallet debits the wallet and records its use; a wallet without enough
+    ' Registration > New paid from a wallet debits the wallet and records its use; a wallet without enough
     ' balance is refused.
     <Fact>
     Public Sub NewRegistrationPaidFromAWalletDebitsTheWallet()
@@ -328,7 +328,7 @@ Public Class ProcedureFitTests
         End Try
     End Sub
 
-    ' Item 6: the L1 approval (approvalscreen) sends a sheet with exceptions to L2 and one without to the L1 finalise;
+    ' The L1 approval (approvalscreen) sends a sheet with exceptions to L2 and one without to the L1 finalise;
     ' a sheet without instruments is refused.
     <Fact>
     Public Sub L1ApprovalRoutesTheSheetByItsExceptions()

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports OfficeOpenXml
 
 ''' <summary>
-''' Jobs whose procedures must give their callers what they read (issue 12, items 7 to 13), each run from its start.
+''' Jobs whose procedures must give their callers what they read, each run from its start.
 ''' </summary>
 Public Class ProcedureRowsTests
 
@@ -29,7 +29,7 @@ Public Class ProcedureRowsTests
         End Try
     End Sub
 
-    ' ------------------------------------------------------------------ 7: registration numbers of the seeded schedule
+    ' ------------------------------------------------------------------ registration numbers of the seeded schedule
     <Fact>
     Public Sub EApplicationMailsTheHallTicketsOfTheSeededSchedule()
         SignIn()
@@ -75,7 +75,7 @@ Public Class ProcedureRowsTests
         Assert.Equal("", Scalar("SELECT regno FROM registration WHERE formno = @p0", apps(2)))
     End Sub
 
-    ' ------------------------------------------------------------------ 8: a prepaid instrument replacing a PDC
+    ' ------------------------------------------------------------------ a prepaid instrument replacing a PDC
     <Fact>
     Public Sub ReplacementTakesOverThePrepaidInstrument()
         SignIn()
@@ -125,7 +125,7 @@ Public Class ProcedureRowsTests
         Assert.Equal("2", Scalar("SELECT payid FROM payments WHERE insid = @p0", eno & "/PP"))
     End Sub
 
-    ' ------------------------------------------------------------------ 9: tax difference already collected
+    ' ------------------------------------------------------------------ tax difference already collected
     <Fact>
     Public Sub CollectTaxDifferenceOffersOnlyWhatIsStillDue()
         SignIn()
@@ -164,7 +164,7 @@ Public Class ProcedureRowsTests
         Assert.Contains("No Service tax difference to be collected as on date.", Messages)
     End Sub
 
-    ' ------------------------------------------------------------------ 10: rows saved by registration number, read by enrolment
+    ' ------------------------------------------------------------------ rows saved by registration number, read by enrolment
     <Fact>
     Public Sub CollectDuesKeepsTheExcessAndTheInstrumentsUnderTheEnrolment()
         SignIn()
@@ -197,7 +197,7 @@ Public Class ProcedureRowsTests
         Assert.Equal({"1 11000", "2 5000"}, again.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(8).Value & " " & r.Cells(6).Value).ToArray())
     End Sub
 
-    ' ------------------------------------------------------------------ 11: Refundable held as a date
+    ' ------------------------------------------------------------------ Refundable held as a date
     <Fact>
     Public Sub ReplacementMegaAddsTheExcessWithTheDuesRefundableDate()
         SignIn()
@@ -262,7 +262,7 @@ Public Class ProcedureRowsTests
         Assert.Equal({"Caution Deposit 2027-03-31", "Course Fee "}, planned.Rows.Cast(Of DataRow).Select(Function(r) r("feecategory") & " " & r("refundable")).ToArray())
     End Sub
 
-    ' ------------------------------------------------------------------ 12: the seating plan's test date
+    ' ------------------------------------------------------------------ the seating plan's test date
     <Fact>
     Public Sub SeatingPlanImportSeatsTheRegistrationsOnTheirTestDate()
         SignIn()
@@ -308,7 +308,7 @@ Public Class ProcedureRowsTests
                      seats.Rows.Cast(Of DataRow).Select(Function(r) r("regno") & " " & r("d") & " " & r("seatno")).ToArray())
     End Sub
 
-    ' ------------------------------------------------------------------ 13: OTAT figure and its drill-down
+    ' ------------------------------------------------------------------ OTAT figure and its drill-down
     <Fact>
     Public Sub OtatCashFigureAndItsDrillDownReadTheSameRegistrations()
         SignIn()

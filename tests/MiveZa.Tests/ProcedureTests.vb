@@ -1,8 +1,8 @@
 Imports System.IO
 
 ''' <summary>
-''' The enrolment screen's (enrscr1) documents and panes that rest on the procedures, views and company rows
-''' of issue 11: Dues and Payments, E Contract, the Elnotor demand note, the ZALDEDOR / Elnotor enrolment
+''' The enrolment screen's (enrscr1) documents and panes that rest on the procedures, views and company rows:
+''' Dues and Payments, E Contract, the Elnotor demand note, the ZALDEDOR / Elnotor enrolment
 ''' reports (and their lockdown forms), the cancel due request / acknowledgement and the tax difference
 ''' demand. enrscr1 is hosted in the Eform1 shell as Home's Enrollment > Edit hosts it.
 ''' </summary>

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Screens that read a procedure's rows by position or by count, each opened from Home as a user opens it: the
-''' pending form's error flags (issue 21), the SMS recipient count, Admin's name changes and the enrolment's
-''' payments pane (issue 22).
+''' pending form's error flags, the SMS recipient count, Admin's name changes and the enrolment's
+''' payments pane.
 ''' </summary>
 Public Class ReadbackTests
 

@@ -1,10 +1,10 @@
 ''' <summary>
-''' Fee calculation sheets made from Home (issue 26 parts 1 and 2): a sheet redone with another plan after its denial,
+''' Fee calculation sheets made from Home: a sheet redone with another plan after its denial,
 ''' and a sheet made straight from the batch of the academic year picked.
 ''' </summary>
 Public Class SheetTests
 
-    ''' <summary>Part 1: a sheet with HY1001FP1 denied by the approver (approval screen's Deny), then Enrollment > New again with another
+    ''' <summary>A sheet with HY1001FP1 denied by the approver (approval screen's Deny), then Enrollment > New again with another
     ''' plan: the calculator lists that plan's lines (in any order; its Merit 10 % with the line of day 0 it reduces, not the
     ''' first) and the registration's dues are that plan's.</summary>
     <Fact>
@@ -32,7 +32,7 @@ Public Class SheetTests
         End Try
     End Sub
 
-    ''' <summary>Part 2: AY 2026 picked on escreen1 and a batch of it straight on escreen4 (no pending form): the sheet, the
+    ''' <summary>AY 2026 picked on escreen1 and a batch of it straight on escreen4 (no pending form): the sheet, the
     ''' finalised enrolment and its number are of 2026.</summary>
     <Fact>
     Public Sub SheetStraightFromTheBatchCarriesTheYearPicked()

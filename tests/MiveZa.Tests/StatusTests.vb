@@ -1,12 +1,12 @@
 Imports System.IO
 
 ''' <summary>
-''' Enrollment > Edit's reports after the sheet or the transfer moved on (issue 26, parts 3 and 4): the fee calculation
+''' Enrollment > Edit's reports after the sheet or the transfer moved on: the fee calculation
 ''' sheet's status and the transfer report's old and upgrade dues.
 ''' </summary>
 Public Class StatusTests
 
-    ''' <summary>Part 3: Fee Calculation Sheet of an enrolment made, L1-approved and finalised from Home prints the
+    ''' <summary>Fee Calculation Sheet of an enrolment made, L1-approved and finalised from Home prints the
     ''' sheet Finalised.</summary>
     <Fact>
     Public Sub FeeCalculationSheetOfAFinalisedEnrolmentPrintsItFinalised()
@@ -22,10 +22,9 @@ Public Class StatusTests
         Assert.DoesNotContain("Waiting", text)
     End Sub
 
-    ''' <summary>Part 4: Details of > Transfer after a fee-plan transfer collected through transfer9 lists the new plan's
-    ''' dues (paid) under Upgrade Dues, their GST and Grand Total as collected (issue 40, part 3), and the old plan's paid
-    ''' due under Old Dues; the old plan's payment, made earlier on the transfer's day, under Previous Payments (issue 31,
-    ''' part 5).</summary>
+    ''' <summary>Details of > Transfer after a fee-plan transfer collected through transfer9 lists the new plan's
+    ''' dues (paid) under Upgrade Dues, their GST and Grand Total as collected, and the old plan's paid
+    ''' due under Old Dues; the old plan's payment, made earlier on the transfer's day, under Previous Payments.</summary>
     <Fact>
     Public Sub TransferReportListsTheNewPlansPaidDuesAsUpgradeDues()
         Dim eno As String = Nothing

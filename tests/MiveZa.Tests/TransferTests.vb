@@ -1,6 +1,6 @@
 ''' <summary>
-''' A fee-plan transfer to the seeded HY1001FP1 (instalments 40000 on day 0 and 35000 on day 90), from Home
-''' (issue 22, parts 3, 4 and 9): its concessions, the approval's new fee, and the finalised dues' dates.
+''' A fee-plan transfer to the seeded HY1001FP1 (instalments 40000 on day 0 and 35000 on day 90), from Home:
+''' its concessions, the approval's new fee, and the finalised dues' dates.
 ''' </summary>
 Public Class TransferTests
 
