@@ -57,7 +57,7 @@ Public Class BasisTests
                      Single(Function(r) "Grand Total".Equals(r.Cells(0).Value)).Cells(1).Value.ToString())
         If path.StartsWith("cancel") Then
             Click(enr, "ReplacementToolStripMenuItem")
-            G3Tests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"))
+            PaymentScreensTests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"))
             Click(enr, "ManualToolStripMenuItem")
             Dim tick = Sub(f As Form, column As Integer, value As String) Find(Of DataGridView)(f, "dgschol1").Rows.Cast(Of DataGridViewRow).
                            Single(Function(r) CStr(r.Cells(column).Value) = value).Cells(0).Value = True
@@ -81,18 +81,18 @@ Public Class BasisTests
         End If
         Dim export = OpenItem("ExportEnrolmentDataToolStripMenuItem")
         Find(Of RadioButton)(export, "rbedate").Checked = True
-        JobsG4Tests.Clear("CorFinEnrollmentDat.xlsx")
-        JobsG4Tests.Go(export, "B_proceed")
-        Dim exported = JobsG4Tests.Row(JobsG4Tests.Sheet("CorFinEnrollmentDat.xlsx"), "eno", eno)
+        ExportsAndMastersTests.Clear("CorFinEnrollmentDat.xlsx")
+        ExportsAndMastersTests.Go(export, "B_proceed")
+        Dim exported = ExportsAndMastersTests.Row(ExportsAndMastersTests.Sheet("CorFinEnrollmentDat.xlsx"), "eno", eno)
         OpenItem("FinanceToolStripMenuItem2", newHome:=True)
         Try
             Click(Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.MISF).Single(), "EnrollmentDataToolStripMenuItem")
-            JobsG4Tests.Clear("EnrData.xlsx")
-            JobsG4Tests.Go(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.MISF1).Single(), "Button1")
+            ExportsAndMastersTests.Clear("EnrData.xlsx")
+            ExportsAndMastersTests.Go(Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.MISF1).Single(), "Button1")
         Finally
             OpenedHome.Close()
         End Try
-        Dim mis = JobsG4Tests.Row(JobsG4Tests.Sheet("EnrData.xlsx"), "eno", eno)
+        Dim mis = ExportsAndMastersTests.Row(ExportsAndMastersTests.Sheet("EnrData.xlsx"), "eno", eno)
         Dim basis = Query("SELECT totalfee, paid FROM enosearch WHERE enrollmentno = @p0", eno).Rows(0)
         For Each r As Object In New Object() {exported, mis, basis}
             Assert.Equal({fee, fee}, {CDec(r("totalfee")), CDec(r("paid"))})

@@ -20,7 +20,7 @@ Public Class BlankDateTests
         w.tcentre.Text = "HY"
         w.OK_Button.PerformClick()
         Dim answer = AnswerInputBox("Wallet code", Scalar("SELECT walletid FROM wallet WHERE refno = @p0", refno))
-        Click(JobsG1Tests.EditEnrolment(OpenedHome, EnrolWithDues("BW")), "CollectDuesToolStripMenuItem")
+        Click(EnrolmentMenusTests.EditEnrolment(OpenedHome, EnrolWithDues("BW")), "CollectDuesToolStripMenuItem")
         Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.Collectdues).Last().Button2.PerformClick()
         Dim fees = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc5).Last()
         For row = 0 To 1
@@ -62,10 +62,10 @@ Public Class BlankDateTests
     ''' <summary>Details of > Transfer of an enrolment with no approved transfer finds no payment before it.</summary>
     <Fact>
     Public Sub TransferReportWithoutATransferFindsNoPaymentsBeforeIt()
-        Dim home = JobsG1Tests.OpenHome()
+        Dim home = EnrolmentMenusTests.OpenHome()
         Dim eno = EnrolWithDues("BT")
         Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, receiptno) VALUES (@p0, 'DD', '771205', '2025-06-02', 'HDFC BANK', 11800, 'R-9002')", eno)
-        ClickOpeningPdf(Sub() Click(JobsG1Tests.EditEnrolment(home, eno), "TransferToolStripMenuItem3"))
+        ClickOpeningPdf(Sub() Click(EnrolmentMenusTests.EditEnrolment(home, eno), "TransferToolStripMenuItem3"))
         home.Close()
         Assert.Contains("Error in finding payments.", Messages)
     End Sub

@@ -1,5 +1,5 @@
 Imports System.Reflection
-Imports G1 = MiveZa.Tests.JobsG1Tests
+Imports EnrolmentMenus = MiveZa.Tests.EnrolmentMenusTests
 
 ''' <summary>
 ''' A fresh registration enrolled from Home as a new user does it: Enrollment > New, its fee plan and batch,
@@ -69,7 +69,7 @@ Public Class EnrolmentPathTests
     ''' the sheet submitted, L1-approved by another user and finalised; the enrolment.</summary>
     Friend Shared Function Enrol(ByRef chosen As String, split As Boolean, Optional ay As String = Nothing, Optional lines As String = Nothing,
                                  Optional change As Action(Of MiveZa.feecalc3) = Nothing) As String
-        Dim regno = G1.NewRegistration()
+        Dim regno = EnrolmentMenus.NewRegistration()
         Dim plan = If(lines Is Nothing, "HY1001FP1", Unique("HY1001FP"))
         If lines IsNot Nothing Then
             Exec("INSERT INTO feeplans (feeplancode, centre, program, feeplanname, validfrom, validto) VALUES (@p0, 'HY', '1001', 'sheet', '2020-01-01', '2099-12-31')", plan)
@@ -87,17 +87,17 @@ Public Class EnrolmentPathTests
             answer.Stop()
             DefaultForm("Home").Close()
         End Try
-        Dim approvals = G1.OpenApprovals()
+        Dim approvals = EnrolmentMenus.OpenApprovals()
         Dim remark = AnswerInputBox("Approve Request", "Sheet verified")
         Try
-            G1.Act(approvals, regno)
+            EnrolmentMenus.Act(approvals, regno)
             Dim sheet = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.approvalscreen)().Single()
             For Each box In {"cbay", "cbsc", "cbprg", "cbfp", "cbschol", "cbins", "cbcts", "cbfull", "cbid"}
                 Find(Of CheckBox)(sheet, box).Checked = True
             Next
             Find(Of Button)(sheet, "Button1").PerformClick()
             Pump()
-            G1.Act(Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.enrapp)().Last(), regno)
+            EnrolmentMenus.Act(Pane("SplitContainer1", False).Controls.OfType(Of MiveZa.enrapp)().Last(), regno)
             Assert.Contains("Enrollment no is to be generated.", Messages)
         Finally
             remark.Stop()

@@ -383,7 +383,7 @@ Public Class PaidTests
             Find(Of Button)(f, "Button1").PerformClick()
             Typed = Nothing
         Next
-        G3Tests.ReplaceWithDd(f, DateTime.Today.ToString("yyyy-MM-dd"), amount, ticked)
+        PaymentScreensTests.ReplaceWithDd(f, DateTime.Today.ToString("yyyy-MM-dd"), amount, ticked)
         Assert.Equal(owed.Split({" "c}, StringSplitOptions.RemoveEmptyEntries), CollectTests.Listed(enr))
         Assert.Equal(paid, CInt(Val(Scalar("SELECT paid FROM enosearch WHERE enrollmentno = @p0", eno))))
         If owed = "" Then Return
@@ -445,7 +445,7 @@ Public Class PaidTests
         Next
         CollectTests.Collect(dues)
         Click(enr, "ReplacementToolStripMenuItem")
-        G3Tests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"), "11800", "11800")
+        PaymentScreensTests.ReplaceWithDd(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.replacement).Single(), DateTime.Today.ToString("yyyy-MM-dd"), "11800", "11800")
         Assert.Equal({"3000"}, CollectTests.Listed(enr))
         Assert.Equal(14700, CInt(Val(Scalar("SELECT paid FROM enosearch WHERE enrollmentno = @p0", eno))))
     End Sub

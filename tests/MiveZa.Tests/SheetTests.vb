@@ -9,7 +9,7 @@ Public Class SheetTests
     ''' first) and the registration's dues are that plan's.</summary>
     <Fact>
     Public Sub SheetRedoneWithAnotherPlanAfterItsDenialListsThatPlan()
-        Dim regno = JobsG1Tests.NewRegistration()
+        Dim regno = EnrolmentMenusTests.NewRegistration()
         Dim plan = Unique("HY1001FP")
         Exec("INSERT INTO feeplans (feeplancode, centre, program, feeplanname, validfrom, validto) VALUES (@p0, 'HY', '1001', 'one instalment', '2020-01-01', '2099-12-31')", plan)
         Exec("INSERT INTO feeplandetails (feeplancode, favour, category, insdate, mode, feehead, fee, stax, scholtype, scholper) VALUES (@p0, 'FL', 'Course Fee', '0', 'DD', 'CF', 2000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'CF', 30000, 18, NULL, NULL), (@p0, 'FL', 'Course Fee', '0', 'DD', 'CF', -3000, 18, 'Merit', 10)", plan)
@@ -19,7 +19,7 @@ Public Class SheetTests
         Try
             EnrolmentPathTests.Submit(EnrolmentPathTests.Calculator(regno, "HY1001FP1", chosen))
             DefaultForm("Home").Close()
-            JobsG1Tests.Act(JobsG1Tests.OpenApprovals(), regno)
+            EnrolmentMenusTests.Act(EnrolmentMenusTests.OpenApprovals(), regno)
             Find(Of Button)(Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.approvalscreen)().Single(), "Button2").PerformClick()
             DefaultForm("Home").Close()
             Dim calc = EnrolmentPathTests.Calculator(regno, plan, chosen)

@@ -47,7 +47,7 @@ Public Class TransferTests
         Click(enr, "TransferToolStripMenuItem")
         Dim kind = Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.transfer2)().Single()
         Find(Of RadioButton)(kind, "rbfee1").Checked = True
-        JobsG4Tests.Raise(Find(Of Button)(kind, "Button2"), "OnClick", EventArgs.Empty)
+        ExportsAndMastersTests.Raise(Find(Of Button)(kind, "Button2"), "OnClick", EventArgs.Empty)
         Dim request = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.transfer3)().Single()
         Find(Of ComboBox)(request, "cmbfeeplan").SelectedItem = "HY1001FP1"
         Find(Of ComboBox)(request, "cmbmode").SelectedIndex = 0
@@ -56,7 +56,7 @@ Public Class TransferTests
         Pump()
         Dim plan = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.transfer4)().Single()
         Dim schol = Function()
-                        JobsG4Tests.Raise(Find(Of Button)(plan, "Button5"), "OnClick", EventArgs.Empty)
+                        ExportsAndMastersTests.Raise(Find(Of Button)(plan, "Button5"), "OnClick", EventArgs.Empty)
                         Return Pane("SplitContainer2", False).Controls.OfType(Of MiveZa.feecalc2)().Single()
                     End Function
         Dim typed = schol()
@@ -64,12 +64,12 @@ Public Class TransferTests
         Find(Of TextBox)(typed, "theads").Text = "CF"
         Find(Of TextBox)(typed, "tvalues").Text = "5"
         Find(Of RadioButton)(typed, "rbpercent").Checked = True
-        JobsG4Tests.Raise(Find(Of Button)(typed, "Button1"), "OnClick", EventArgs.Empty)
+        ExportsAndMastersTests.Raise(Find(Of Button)(typed, "Button1"), "OnClick", EventArgs.Empty)
         Dim configured = schol()
         MiveZa.global1.SiblingENo = "" ' an earlier sibling concession's number is kept for the next one
         Find(Of ComboBox)(configured, "ComboBox2").SelectedItem = "Scholarship"
         Find(Of ComboBox)(configured, "ComboBox1").SelectedItem = name
-        JobsG4Tests.Raise(Find(Of Button)(configured, "Button4"), "OnClick", EventArgs.Empty)
+        ExportsAndMastersTests.Raise(Find(Of Button)(configured, "Button4"), "OnClick", EventArgs.Empty)
         Assert.Equal("Total amount (WO tax) 63750", Find(Of Label)(plan, "lstat2").Text)
         Find(Of Button)(plan, "Button1").PerformClick()
         Dim saved = Query("SELECT CONCAT(amount, '|', IFNULL(scholtype, ''), '|', IFNULL(scholper, '')) FROM pfdues WHERE eno = @p0 AND stage = 'P' ORDER BY id", eno)
@@ -104,7 +104,7 @@ Public Class TransferTests
             pick.Stop()
             OpenedHome.Close()
         End Try
-        Assert.Equal({"40000", "35000"}, JobsG4Tests.Sheet(IO.Path.GetFileName(file)).Select(Function(r) r("fee").TrimStart("'"c)))
+        Assert.Equal({"40000", "35000"}, ExportsAndMastersTests.Sheet(IO.Path.GetFileName(file)).Select(Function(r) r("fee").TrimStart("'"c)))
     End Sub
 
     ''' <summary>Finalise > Transfer of the approved fee-plan transfer: the new dues fall on the plan's days from today

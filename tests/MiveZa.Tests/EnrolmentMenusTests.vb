@@ -5,7 +5,7 @@ Imports System.Reflection
 ''' Jobs that had no test: the enrolment home's
 ''' menus, the approval list, the new-enrolment input screens, each opened as Home opens it.
 ''' </summary>
-Public Class JobsG1Tests
+Public Class EnrolmentMenusTests
 
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Friend Shared Function NewRegistration() As String

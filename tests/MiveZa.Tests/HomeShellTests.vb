@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 ''' <summary>
 ''' Home's menu items open their screens: the Eform1 shell and the screens joined to Home or added to it.
 ''' </summary>
-Public Class FormsATests
+Public Class HomeShellTests
 
     Private Shared Function Hosted(home As Form) As Control
         Return home.Controls.Find("Panel7", True)(0).Controls(0)

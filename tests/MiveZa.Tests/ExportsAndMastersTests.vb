@@ -5,7 +5,7 @@ Imports OfficeOpenXml
 ''' Jobs that had no test (exports, MIS, test schedules, masters, search), each opened from
 ''' Home's menu item as the program opens it, on rows the test makes.
 ''' </summary>
-Public Class JobsG4Tests
+Public Class ExportsAndMastersTests
 
     Private Shared ReadOnly Today As Date = DateTime.Today
     Private Shared ReadOnly D1 As String = Today.AddDays(-2).ToString("ddMMyyyy")

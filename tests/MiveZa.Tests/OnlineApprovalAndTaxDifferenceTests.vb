@@ -1,19 +1,19 @@
-Imports G1 = MiveZa.Tests.JobsG1Tests
+Imports EnrolmentMenus = MiveZa.Tests.EnrolmentMenusTests
 
 ''' <summary>
 ''' Jobs that had no test: the approval screen's online approval, the tax-difference instruments of the
 ''' enrolment home, each opened from Home as login shows it.
 ''' </summary>
-Public Class JobsG3Tests
+Public Class OnlineApprovalAndTaxDifferenceTests
 
     ''' <summary>approvalscreen (online): the online sheet, all points checked, is approved for finalising.</summary>
     <Fact>
     Public Sub OnlineSheetIsApprovedForFinalising()
-        Dim regno = G1.NewRegistration()
+        Dim regno = EnrolmentMenus.NewRegistration()
         Exec("INSERT INTO feecalcrequest (regno, status, centre, program, feeplan, say, sheetno, raisedby, raisedon) " &
              "VALUES (@p0, 'Waiting for L1 Approval', 'HY', '1001', 'HYP101FP2', '2026', 42, '10002', NOW())", regno)
         Exec("INSERT INTO paymentsn (insid, eno, mode, insno, dated, bank, amount) VALUES (@p0, @p0, 'DD', '620001', CURDATE(), 'Axis Bank', 30000)", regno)
-        G1.OpenApprovals()
+        EnrolmentMenus.OpenApprovals()
         Dim answer = AnswerInputBox("Approve Request", "Sheet verified")
         Try
             Dim summary = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.enrapp1)().Last()
@@ -40,12 +40,12 @@ Public Class JobsG3Tests
     ''' <summary>strcollection (enrolment home "Tax Collection Ack"): the instruments owing tax difference are listed, and two merged into one.</summary>
     <Fact>
     Public Sub TaxDifferenceInstrumentsAreListedAndMerged()
-        Dim home = G1.OpenHome()
-        Dim eno = G1.NewEnrolment(G1.NewRegistration())
+        Dim home = EnrolmentMenus.OpenHome()
+        Dim eno = EnrolmentMenus.NewEnrolment(EnrolmentMenus.NewRegistration())
         Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, instax, favour) VALUES " &
              "(@p0, 'PDC', '700001', '2026-08-01', 'SBI', 11200, 12, 'FEE FL DBS'), (@p0, 'PDC', '700002', '2026-07-01', 'SBI', 22400, 12, 'FEE FL DBS')", eno)
         Try
-            Click(G1.EditEnrolment(home, eno), "STCollectionToolStripMenuItem")
+            Click(EnrolmentMenus.EditEnrolment(home, eno), "STCollectionToolStripMenuItem")
             Dim f = Pane("SplitContainer2", True).Controls.OfType(Of MiveZa.strcollection)().Single()
             Dim grid = Find(Of DataGridView)(f, "dgschol")
             Dim rows = Function() grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join(" ", Enumerable.Range(1, 4).Select(Function(c) r.Cells(c).Value))).ToList()

@@ -4,7 +4,7 @@ Imports System.Reflection
 ''' Screens (NEFT, collections, deposits, cancellations, bank master, UPI) against the procedures of
 ''' db/sovereign.sql, each opened as its caller opens it.
 ''' </summary>
-Public Class G3Tests
+Public Class PaymentScreensTests
 
     <Fact>
     Public Sub CollectDuesListsTheUnpaidDuesAndSavesTheInstrumentsToCollect()

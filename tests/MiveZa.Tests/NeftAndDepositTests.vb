@@ -6,7 +6,7 @@ Imports OfficeOpenXml
 ''' Jobs that had no test (NEFT admin and history, collections, deposits, bank master ...), each
 ''' opened from Home's menu item or the screen that opens it, as the program does, on rows the test makes.
 ''' </summary>
-Public Class JobsG3aTests
+Public Class NeftAndDepositTests
 
     Public Sub New()
         MiveZa.global1.SetConnections()
@@ -211,7 +211,7 @@ Public Class JobsG3aTests
     Public Sub BankMasterAdjustmentIsSavedForTheStatementDateAndOverwrittenOnYes()
         Dim acno = Unique("9190")
         Exec("CALL spf_insertbankmaster(@p0, 'SOLRENOR Ltd', 'NEFT', 'Fee', 'Axis Bank', 'Ameerpet')", acno)
-        Dim f = JobsG4Tests.Mis("BankMasterToolStripMenuItem")
+        Dim f = ExportsAndMastersTests.Mis("BankMasterToolStripMenuItem")
         Find(Of Button)(f, "Button5").PerformClick()
         Find(Of ComboBox)(f, "cmb_acnum").SelectedItem = acno
         Find(Of DateTimePicker)(f, "dtp_valuedt").Value = New Date(2020, 1, 11)

@@ -6,7 +6,7 @@ Imports System.Reflection
 ''' Screens (enrolment home, the new-enrolment input screens, approvals, FGS, eApplication) against the
 ''' procedures of db/sovereign.sql, hosted in the Eform1 shell as Home hosts them.
 ''' </summary>
-Public Class G1Tests
+Public Class EnrolmentScreensTests
 
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String
@@ -389,7 +389,7 @@ Public Class G1Tests
     <Fact>
     Public Sub EnrolmentReportWithoutAnyPhotoPrintsTheStudentsDetails()
         Ui.SignIn()
-        Dim regno = JobsG1Tests.NewRegistration()
+        Dim regno = EnrolmentMenusTests.NewRegistration()
         Dim eno = "HYFL" & UniqueDigits().Substring(4)
         Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
              "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, regno, "S" & regno.Substring(6))

@@ -3,7 +3,7 @@
 ''' transfer, the instruments' amounts of a collection and a sibling concession, each opened from Home's menu
 ''' item or the screen that opens it.
 ''' </summary>
-Public Class JobsG2bTests
+Public Class FeeAndConcessionTests
 
     ''' <summary>The shell (its default instance, which the screens host themselves in), shown.</summary>
     Private Shared Function Host() As Form

@@ -5,7 +5,7 @@ Imports System.Reflection
 ''' Screens (registration, follow-ups, fee calculators, fee plans, transfer fee) against the
 ''' procedures of db/sovereign.sql.
 ''' </summary>
-Public Class G2Tests
+Public Class RegistrationAndFeeScreensTests
 
     <Fact>
     Public Sub NewRegistrationGivesSidRegIdRegistrationNumberHallTicketAndMail()
@@ -531,7 +531,7 @@ Public Class G2Tests
     <Fact>
     Public Sub RegistrationSearchKeepsItsOnlyRecordOnEachPagingButton()
         Ui.SignIn()
-        Dim regno = JobsG1Tests.NewRegistration()
+        Dim regno = EnrolmentMenusTests.NewRegistration()
         Using f As New MiveZa.regsearch()
             f.Show()
             f.t_search.Text = regno

@@ -5,7 +5,7 @@ Imports OfficeOpenXml
 ''' <summary>
 ''' Screens (exports, test schedule, MIS, transfers) against the procedures of db/sovereign.sql.
 ''' </summary>
-Public Class G4Tests
+Public Class ScheduleAndTransferScreensTests
 
     Private Shared Function SignInC001() As String
         SignIn()

@@ -1,11 +1,11 @@
 Imports System.Reflection
-Imports G1 = MiveZa.Tests.JobsG1Tests
+Imports EnrolmentMenus = MiveZa.Tests.EnrolmentMenusTests
 
 ''' <summary>
 ''' Jobs that had no test: registration (RegNrlT and its look-ups), the registration search,
 ''' the instrument-return follow-up, each opened from Home as login shows it.
 ''' </summary>
-Public Class JobsG2Tests
+Public Class RegistrationMenusTests
 
     ''' <summary>The screen Home's menu item places in its Panel7.</summary>
     Private Shared Function Open(home As Form, item As String) As Control
@@ -21,7 +21,7 @@ Public Class JobsG2Tests
     ''' <summary>Registration > Search: the records found for a mobile are browsed one by one, and no further than the last.</summary>
     <Fact>
     Public Sub RegistrationSearchBrowsesTheRecordsFound()
-        Dim home = G1.OpenHome()
+        Dim home = EnrolmentMenus.OpenHome()
         Dim mobile = "6" & UniqueDigits().Substring(4)
         Dim regnos As New List(Of String)
         For Each name In {"Anil Kumar", "Sunil Kumar"}
@@ -52,7 +52,7 @@ Public Class JobsG2Tests
     ''' <summary>Followups > Instrument Return: a remark is added to the returned instrument shown, then its follow-up is stopped.</summary>
     <Fact>
     Public Sub InstrumentFollowUpTakesARemarkAndIsStopped()
-        Dim home = G1.OpenHome()
+        Dim home = EnrolmentMenus.OpenHome()
         Dim centre = "R" & UniqueDigits().Substring(4)
         MiveZa.global1.CENTRES = centre
         Dim eno = "F" & UniqueDigits()
@@ -83,7 +83,7 @@ Public Class JobsG2Tests
     ''' <summary>Registration > New, fresh student: the pre-registration OTP gives the preferred contacts, and the school searched for its id.</summary>
     <Fact>
     Public Sub FreshProfileTakesTheContactsOfItsOtpAndTheIdOfTheSchoolFound()
-        Dim home = G1.OpenHome()
+        Dim home = EnrolmentMenus.OpenHome()
         Dim otp = "O" & UniqueDigits()
         Exec("INSERT INTO preotp (otp, prefmobile, prefmail) VALUES (@p0, '9000011122', 'otp.parent@example.com')", otp)
         Dim school = "Lakeview High " & UniqueDigits()
@@ -108,7 +108,7 @@ Public Class JobsG2Tests
     ''' <summary>Registration > New: the test date is checked against the class of the programme before a RegID can be made.</summary>
     <Fact>
     Public Sub TestDateAllowsARegIdOnlyForTheClassOfItsProgramme()
-        Dim home = G1.OpenHome()
+        Dim home = EnrolmentMenus.OpenHome()
         Dim td = Schedule(8)
         Try
             Dim f = Open(home, "NewToolStripMenuItem")
@@ -130,7 +130,7 @@ Public Class JobsG2Tests
     ''' <summary>Registration > New by e-mail: the students of the mail are listed, and the one ticked is loaded into the registration.</summary>
     <Fact>
     Public Sub StudentOfAnEmailIsPickedAndLoadedIntoTheRegistration()
-        Dim home = G1.OpenHome()
+        Dim home = EnrolmentMenus.OpenHome()
         Dim mail = "kavya" & UniqueDigits() & "@example.com"
         Dim sid = "EMS" & UniqueDigits()
         Exec("INSERT INTO students (sid, firstname, ffirstname, prefmail, prefmobile, dateofbirth) VALUES (@p0, 'Kavya', 'Mohan', @p1, '9000033344', '2011-03-04')", sid, mail)

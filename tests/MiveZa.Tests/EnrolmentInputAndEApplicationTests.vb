@@ -5,7 +5,7 @@ Imports System.Reflection
 ''' name-correction branches, the pending form's reasons, and eApplication's bank list, each opened as the
 ''' program opens it.
 ''' </summary>
-Public Class JobsG1bTests
+Public Class EnrolmentInputAndEApplicationTests
 
     ''' <summary>A registration of centre HY, class 9, selected in its test; its 19-character number.</summary>
     Private Shared Function NewRegistration() As String

@@ -3,9 +3,9 @@ Imports System.IO
 ''' <summary>
 ''' Jobs that had no test (finance reports, approval, Paytm, bank
 ''' master and statements, deposit slips, bank reconciliation), each opened as the program opens it, on rows the
-''' test makes. Its other helpers are JobsG4Tests'.
+''' test makes. Its other helpers are ExportsAndMastersTests'.
 ''' </summary>
-Public Class JobsG3bTests
+Public Class BankAndFinanceReportTests
 
     Public Sub New()
         MiveZa.global1.SetConnections()
@@ -17,7 +17,7 @@ Public Class JobsG3bTests
         Dim f = OpenItem(item)
         Dim pdf = Path.GetTempPath() & batch & name
         If File.Exists(pdf) Then File.Delete(pdf)
-        JobsG4Tests.ChooseBatch(f, batch)
+        ExportsAndMastersTests.ChooseBatch(f, batch)
         Find(Of Button)(f, "Button3").PerformClick()
         Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
         Return PdfText(pdf)
@@ -26,17 +26,17 @@ Public Class JobsG3bTests
     <Fact>
     Public Sub DemandNoteMegacosmPrintsWhatTheBatchStillOwes()
         Dim eno As String = Nothing
-        Dim batch = JobsG4Tests.BatchOf("HY-D", eno)
+        Dim batch = ExportsAndMastersTests.BatchOf("HY-D", eno)
         Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate) VALUES (@p0, 'TF', 50000, 0, @p1)", eno, Today.AddDays(10))
-        JobsG4Tests.Payment(eno, eno & "D1", "DD", 20000)
+        ExportsAndMastersTests.Payment(eno, eno & "D1", "DD", 20000)
         Assert.Matches(eno & ".*Asha Nair.*50000.*20000.*30000", PrintBatch("DemandNoteMegacosmToolStripMenuItem", batch, "_DemandNote.pdf"))
     End Sub
 
     <Fact>
     Public Sub TaxDifferenceDemandPrintsTheBatchsDifferences()
         Dim eno As String = Nothing
-        Dim batch = JobsG4Tests.BatchOf("HY-X", eno)
-        JobsG4Tests.Payment(eno, eno & "X1", "DD", 11500, instax:=15)
+        Dim batch = ExportsAndMastersTests.BatchOf("HY-X", eno)
+        ExportsAndMastersTests.Payment(eno, eno & "X1", "DD", 11500, instax:=15)
         Dim owed = Scalar("SELECT difference FROM strdt1 WHERE enrollmentno = @p0", eno)
         Assert.Matches(eno & ".*Asha Nair.* " & CDec(owed).ToString("0"), PrintBatch("STDifferenceDemandToolStripMenuItem", batch, "_strd.pdf"))
     End Sub
@@ -91,7 +91,7 @@ Public Class JobsG3bTests
         Dim ac = Unique("91")
         MiveZa.global1.SetConnections()
         Exec("INSERT INTO fbankmaster (acnumber, company, collmode, colltype, bankname, brname) VALUES (@p0, 'FL', 'Cheque', 'Fee', 'Axis Bank', 'MG Road')", ac)
-        Dim f = JobsG4Tests.Mis("BankMasterToolStripMenuItem")
+        Dim f = ExportsAndMastersTests.Mis("BankMasterToolStripMenuItem")
         Find(Of Button)(f, "Button4").PerformClick()
         Dim master = Find(Of Panel)(f, "Panel7").Controls.OfType(Of DataGridView).Single()
         Assert.Contains(master.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("acnumber").Value) = ac AndAlso CStr(r.Cells("bankname").Value) = "Axis Bank")
@@ -102,7 +102,7 @@ Public Class JobsG3bTests
         Dim yes = AnswerInputBox("Confirmation of Closing balance", "YES")
         For Each d In {Today.AddDays(-1), Today}
             day.Value = d
-            JobsG4Tests.Raise(day, "OnLostFocus", EventArgs.Empty)
+            ExportsAndMastersTests.Raise(day, "OnLostFocus", EventArgs.Empty)
             If d < Today Then opening.Text = "100000"
             For Each box In {"t_fee", "t_other", "t_bankc", "t_trans"}
                 Find(Of TextBox)(f, box).Text = If(box = "t_fee", "25000", If(box = "t_bankc", "100", "0"))
@@ -121,7 +121,7 @@ Public Class JobsG3bTests
     <Fact>
     Public Sub DepositSlipPrintsAnEarlierSlipOfTheCentre()
         Dim slip = "P" & DateTime.Now.ToString("HHmmssfff")
-        Dim day = JobsG4Tests.OddDay()
+        Dim day = ExportsAndMastersTests.OddDay()
         MiveZa.global1.SetConnections()
         Exec("INSERT INTO depositslip (slipno, centre, depositdate, createdby) VALUES (@p0, 'HY', @p1, '10001')", slip, day)
         Dim sno = Scalar("SELECT sno FROM depositslip WHERE slipno = @p0", slip)
@@ -133,7 +133,7 @@ Public Class JobsG3bTests
         Find(Of TextBox)(f, "t_date1").Text = day.ToString("ddMMyyyy")
         Find(Of TextBox)(f, "t_date2").Text = day.ToString("ddMMyyyy")
         Dim slips = Find(Of ComboBox)(f, "CmbSlip")
-        JobsG4Tests.Raise(slips, "OnClick", EventArgs.Empty)
+        ExportsAndMastersTests.Raise(slips, "OnClick", EventArgs.Empty)
         Assert.Contains(slip, slips.Items.Cast(Of Object).Select(Function(o) o.ToString()))
         slips.SelectedItem = slip
         Find(Of Button)(f, "B_proceed").PerformClick()
@@ -148,7 +148,7 @@ Public Class JobsG3bTests
     Public Sub BankReconciliationShowsAndDownloadsWhatWasCollectedAndDeposited()
         Dim stamp = DateTime.Now.ToString("HHmmssfff")
         Dim centre = "B" & stamp.Substring(5)
-        Dim day = JobsG4Tests.OddDay()
+        Dim day = ExportsAndMastersTests.OddDay()
         MiveZa.global1.SetConnections()
         Exec("INSERT INTO payments (insid, eno, mode, amount, paydate, centre) VALUES (@p0, 'E1', 'DD', 5000, @p2, @p3), (@p1, 'E2', 'DD', 4000, @p2, @p3)", "BC" & stamp & "1", "BC" & stamp & "2", day, centre)
         Exec("INSERT INTO depositslipins (sno, insid, amount) VALUES (0, @p0, 5000)", "BC" & stamp & "1")
@@ -183,16 +183,16 @@ Public Class JobsG3bTests
         Dim pick = AnswerFileDialog(file)
         Try
             Dim link = Find(Of LinkLabel)(f, "LinkLabel1")
-            JobsG4Tests.Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+            ExportsAndMastersTests.Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
         Finally
             pick.Stop()
         End Try
-        Assert.Contains("4700", JobsG4Tests.Row(JobsG4Tests.Sheet(txn & ".xlsx"), "axisb_txn_id", txn)("credit_amount"))
+        Assert.Contains("4700", ExportsAndMastersTests.Row(ExportsAndMastersTests.Sheet(txn & ".xlsx"), "axisb_txn_id", txn)("credit_amount"))
     End Sub
 
     <Fact>
     Public Sub ReplacementsShowTheReceiptOfTheEnrolmentsReplacements()
-        Dim eno = JobsG4Tests.Student()
+        Dim eno = ExportsAndMastersTests.Student()
         Exec("INSERT INTO replacements (enrollmentno, sname, rdate, oldinsno, newinsno, newmode, bank, amount, receiptno) VALUES (@p0, 'Asha Nair', CURDATE(), '202020', '737373', 'DD', 'Axis Bank', 5900, 'RR-77')", eno)
         Dim enr = EditEnrolment(eno)
         Click(enr, "ReplacementsToolStripMenuItem1")
@@ -204,7 +204,7 @@ Public Class JobsG3bTests
 
     <Fact>
     Public Sub ElnotorReplacementListsTheBooksInstrumentsAndReplacesTheChosenOnly()
-        Dim eno = JobsG4Tests.Student()
+        Dim eno = ExportsAndMastersTests.Student()
         Dim due = Today.AddDays(30)
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
              "VALUES (@p0, @p2, 'PDC', '414141', @p3, 'HDFC Bank', 2360, 2000, 'HY', 'Elnotor Books', 'Books', 3, 0, 'Pending'), " &
@@ -224,7 +224,7 @@ Public Class JobsG3bTests
         Assert.Equal(1, split.Rows.Count)
         Assert.Equal("2360", split.Rows(0)("amt").ToString())
         Assert.Equal("3", split.Rows(0)("insid").ToString())
-        G3Tests.ReplaceWithDd(mega, due.ToString("yyyy-MM-dd"), "2360", "2360")
+        PaymentScreensTests.ReplaceWithDd(mega, due.ToString("yyyy-MM-dd"), "2360", "2360")
         Assert.Equal("Replaced,Pending", Scalar("SELECT GROUP_CONCAT(status ORDER BY insid) FROM payments WHERE eno = @p0", eno))
     End Sub
 
@@ -232,7 +232,7 @@ Public Class JobsG3bTests
     ''' 18% ones of other amounts go on to the splits.</summary>
     <Fact>
     Public Sub ElnotorReplacementMergesOneTaxRateOnly()
-        Dim eno = JobsG4Tests.Student()
+        Dim eno = ExportsAndMastersTests.Student()
         Dim due = Today.AddDays(30)
         Exec("INSERT INTO payments (insid, eno, mode, insno, dated, bank, amount, insdue, centre, favour, category, payid, splitid, status) " &
              "VALUES (@p0, @p3, 'PDC', '434343', @p4, 'HDFC Bank', 5900, 5000, 'HY', 'FEE FL DBS', 'Course Fee', 3, 0, 'Pending'), " &

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 ''' enrscr1's menus open the screens Bank MIS Vs Payments (Insids1) and
 ''' Collect Additional (Additional), hosted in the Eform1 shell as Home's enrolment edit hosts them.
 ''' </summary>
-Public Class FormsBTests
+Public Class BankMisAndCollectAdditionalTests
 
     ''' <summary>Shows the shell (its default instance, which the screens use) with enrscr1 in it.</summary>
     Private Shared Function OpenEnrolment(eno As String) As MiveZa.enrscr1
