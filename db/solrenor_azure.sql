@@ -1,6 +1,6 @@
 -- Database `solrenor_azure` (MariaDB): the online accounts whose student photos the program reads by text SQL,
--- [solrenor_azure].[dbo].userpersonaldetails / usermaster (enrapp.3.vb), and unprefixed on the sovereign
--- connection (enrscr1.21.vb, enrscr1.23.vb): there the sovereign views below stand for SQL Server synonyms.
+-- [solrenor_azure].[dbo].userpersonaldetails / usermaster (enrapp.EnrolmentReport.vb), and unprefixed on the sovereign
+-- connection (enrscr1.ZaldedorReportPage.vb, enrscr1.MegacosmReportPage.vb): there the sovereign views below stand for SQL Server synonyms.
 CREATE DATABASE IF NOT EXISTS solrenor_azure;
 USE solrenor_azure;
 

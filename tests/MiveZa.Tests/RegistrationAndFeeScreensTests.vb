@@ -460,7 +460,7 @@ Public Class RegistrationAndFeeScreensTests
     End Sub
 
     ''' <summary>Collect Dues under an OPTIONAL exit plan, the second instrument left blank but for its date, typed and
-    ''' cleared (a database null): the blank date is skipped and the collection is submitted. (Needs feecalc5.4's
+    ''' cleared (a database null): the blank date is skipped and the collection is submitted. (Needs feecalc5's
     ''' checkvalidity2 to skip it as well.)</summary>
     <Fact>
     Public Sub OptionalPlanSkipsAClearedInstrumentDate()

@@ -51,7 +51,7 @@ Public Class SqlServerTests
               "replace into solrenor_azure.usermaster (username, sid) values (@u, @sid);" &
               "replace into solrenor_azure.userpersonaldetails (username, photo) values (@u, @photo)",
               "@regno", "TDS0000000000000001", "@sid", "S-TDS-1", "@u", "tds.test", "@photo", photo)
-        ' enrapp.3.vb's text, as written
+        ' enrapp.EnrolmentReport.vb's text, as written
         Using c = MiveZa.global1.OpenConnection()
             Dim cmd As New SqlCommand("select photo from [solrenor_azure].[dbo].userpersonaldetails where  username in (select username from [solrenor_azure].[dbo].usermaster where  sid in (select sid from sovereign.dbo.registration where regno=@regno))", c)
             cmd.Parameters.AddWithValue("@regno", "TDS0000000000000001")
