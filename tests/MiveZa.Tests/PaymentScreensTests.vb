@@ -321,6 +321,8 @@ Public Class PaymentScreensTests
         Answer = "OK"
         Pump()
         f.Close()
+        ' the slip's viewer took the place of the shell's split containers: later tests get a new shell
+        Shell().Dispose()
         Dim saved = Query("SELECT i.insid, i.accname, i.amount FROM depositslip d JOIN depositslipins i ON i.sno = d.sno WHERE d.slipno = @p0 AND d.centre = 'HY'", slip)
         Assert.True(saved.Rows.Count = 1, String.Join(" | ", Messages))
         Assert.Equal("FEE FL DBS", saved.Rows(0)("accname").ToString())
