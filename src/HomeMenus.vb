@@ -24,9 +24,9 @@ Partial Public Class Home
                 ' GetCentre must run before the test below, which relies on CENTRES being loaded
                 ' for the current user.
                 GetCentre()
-                ' A CENTRES value of "*" allows every centre. Otherwise the centre passes if its
-                ' code appears anywhere in CENTRES.
-                If (CENTRES <> "*" And InStr(CENTRES, current_centre) = 0) Then
+                ' A CENTRES value of "*" allows every centre. Otherwise the centre passes only if
+                ' its code is one of the comma-separated codes in CENTRES.
+                If (CENTRES <> "*" And InStr("," & CENTRES & ",", "," & current_centre & ",") = 0) Then
                     MsgBox("Sorry You can't edit this enrollment number.")
                     Exit Sub
                 End If

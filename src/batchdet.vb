@@ -99,7 +99,7 @@ Public Class batchdet
         teno.Text = dtr1.Rows(cc).Item(0).ToString()
         tbatch.Text = dtr1.Rows(cc).Item(1).ToString()
         tstudy.Text = dtr1.Rows(cc).Item(2).ToString()
-        If (InStr(CENTRES, "*") > 0 Or InStr(CENTRES, dtr1.Rows(cc).Item(2).ToString) > 0) And InStr(SPLR, "BAX") > 0 Then
+        If (InStr(CENTRES, "*") > 0 Or InStr("," & CENTRES & ",", "," & dtr1.Rows(cc).Item(2).ToString & ",") > 0) And InStr(SPLR, "BAX") > 0 Then
             bend.Enabled = True
             binsert.Enabled = False
         Else
@@ -171,7 +171,7 @@ Public Class batchdet
             dti = enrcheck("sp_getenoreport", sqlparams)
             If dti.Rows.Count > 0 Then
                 Dim tmpctr As String = dti.Rows(0).Item(6).ToString()
-                If Not CENTRES = "*" And InStr(CENTRES, tmpctr) = 0 Then
+                If Not CENTRES = "*" And InStr("," & CENTRES & ",", "," & tmpctr & ",") = 0 Then
                     MsgBox("Sorry You can't edit this enrollment number.")
                     Exit Sub
                 End If
@@ -208,7 +208,7 @@ Public Class batchdet
         If Not (Trim(teno.Text) = "") And Not (Trim(tstudy.Text) = "") And Not (Trim(tbatch.Text) = "") Then
             ' The entered centre has to match the user's rights before the enrollment's recorded
             ' centre is checked. If the lookup finds no enrollment, the insert still goes ahead.
-            If (InStr(CENTRES, "*") > 0 Or InStr(CENTRES, Trim(tstudy.Text)) > 0) And InStr(SPLR, "BAX") > 0 Then
+            If (InStr(CENTRES, "*") > 0 Or InStr("," & CENTRES & ",", "," & Trim(tstudy.Text) & ",") > 0) And InStr(SPLR, "BAX") > 0 Then
                 Dim sqlparams(0) As SqlParameter
                 sqlparams(0) = New SqlParameter("@eno", SqlDbType.VarChar, 25)
                 sqlparams(0).Direction = ParameterDirection.Input
@@ -217,7 +217,7 @@ Public Class batchdet
                 dti = enrcheck("sp_getenoreport", sqlparams)
                 If dti.Rows.Count > 0 Then
                     Dim tmpctr As String = dti.Rows(0).Item(6).ToString()
-                    If Not CENTRES = "*" And InStr(CENTRES, tmpctr) = 0 Then
+                    If Not CENTRES = "*" And InStr("," & CENTRES & ",", "," & tmpctr & ",") = 0 Then
                         MsgBox("Sorry You can't edit this enrollment number.")
                         Exit Sub
                     End If
@@ -371,7 +371,7 @@ Public Class batchdet
     ''' </summary>
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If Not Trim(treason.Text) = "" Then
-            If InStr(CENTRES, "*") > 0 Or InStr(CENTRES, Trim(tstudy.Text)) > 0 Then
+            If InStr(CENTRES, "*") > 0 Or InStr("," & CENTRES & ",", "," & Trim(tstudy.Text) & ",") > 0 Then
                 Dim dtr As New DataTable
                 Dim sqlparam(2) As SqlParameter
 

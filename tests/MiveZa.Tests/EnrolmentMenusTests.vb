@@ -253,6 +253,27 @@ Public Class EnrolmentMenusTests
         End Try
     End Sub
 
+    ''' <summary>Enrollment > Edit refuses an enrolment of a centre that is only part of the code of the user's centre.</summary>
+    <Fact>
+    Public Sub EditRefusesTheEnrolmentOfACentreThatIsNotTheUsers()
+        Dim home = OpenHome()
+        Dim eno = NewEnrolment(NewRegistration())
+        Exec("INSERT IGNORE INTO users (userid, username, password, actype, centres) VALUES ('20902', 'HYD Manager', SHA2('x', 256), 'L2', 'HYD')")
+        Dim login = CType(DefaultForm("login"), MiveZa.login)
+        login.t_username.Text = "20902"
+        login.t_password.Text = "x"
+        Dim answer = AnswerInputBox("Enrollment Edit", eno)
+        Try
+            Click(home, "EditToolStripMenuItem")
+            Assert.Contains("Sorry You can't edit this enrollment number.", Messages)
+        Finally
+            answer.Stop()
+            login.t_username.Text = "10001"
+            login.t_password.Text = "sov@123"
+            home.Close()
+        End Try
+    End Sub
+
     ''' <summary>Status of > Cancel Dues tells the state of the enrolment's latest request.</summary>
     <Fact>
     Public Sub CancelDuesStatusTellsTheStateOfTheLatestRequest()
