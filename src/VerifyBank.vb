@@ -20,7 +20,7 @@ Public Class VerifyBank
         If InStr(ACTYPE, "L2A") > 0 Or InStr(ACTYPE, "L3") > 0 Then
             ' These logins, or CENTRES "*", get the full list. Everyone else gets the list limited
             ' to CENTRES.
-            If InStr(DEFAULTUSER, "10001") > 0 Or CENTRES = "*" Or InStr(DEFAULTUSER, "10002") > 0 Then
+            If DEFAULTUSER.Split("-")(0) = "10001" Or CENTRES = "*" Or DEFAULTUSER.Split("-")(0) = "10002" Then
 
                 Dim ds3 = enrcheck1("sp_verify1")
                 If ds3.Rows.Count > 0 Then
@@ -306,9 +306,9 @@ Public Class VerifyBank
                 End If
 
             ElseIf DataGridView1.Item(0, e.RowIndex).Value = "Click to Approve" Then
-                ' Approval is limited to logins containing one of these codes, matched as
-                ' substrings.
-                If InStr(DEFAULTUSER, "10001") > 0 Or InStr(DEFAULTUSER, "10002") > 0 Or InStr(DEFAULTUSER, "10003") > 0 Or InStr(DEFAULTUSER, "10004") > 0 Then
+                ' Approval is limited to these logins: the user id before the "-" in DEFAULTUSER
+                ' must be one of these codes.
+                If DEFAULTUSER.Split("-")(0) = "10001" Or DEFAULTUSER.Split("-")(0) = "10002" Or DEFAULTUSER.Split("-")(0) = "10003" Or DEFAULTUSER.Split("-")(0) = "10004" Then
                     Dim result As String = InputBox("Please enter the Approval remarks", "Approval Remark")
                     If Trim(result) <> "" Then
 

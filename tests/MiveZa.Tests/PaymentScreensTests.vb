@@ -685,6 +685,32 @@ Public Class PaymentScreensTests
     End Sub
 
     <Fact>
+    Public Sub VerifyBankLeavesTheApprovalToTheApprovingLogins()
+        SignIn()
+        MiveZa.global1.DEFAULTUSER = "110001-Clerk"
+        Dim txn = Unique("AX")
+        Query("INSERT INTO axisbtxn (axisb_txn_id, pickup_point, credit_date, instrument_no, credit_amount, ains, match_status) " &
+              "VALUES (@p0, 'HY', CURDATE(), '404041', 3000, '404041', 'Approval Pending')", txn)
+        Query("INSERT INTO payments (insid, eno, mode, insno, dated, amount, enteredon) VALUES (@p0, @p0, 'DD', '404041', CURDATE(), 3000, NOW())", "HY/PS/" & txn)
+        Dim f As New MiveZa.VerifyBank
+        f.Show()
+        Pump()
+        For i = 1 To 9
+            Find(Of CheckedListBox)(f, "clstudy").Items.Add(i.ToString("00") & "$C" & i)
+        Next
+        Find(Of Button)(f, "Button10").PerformClick()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(73).Value) = txn).Index
+        Dim answer = AnswerInputBoxAsking("Approval remarks", "Checked")
+        GetType(MiveZa.VerifyBank).GetMethod("DataGridView1_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(f, {grid, New DataGridViewCellEventArgs(0, row)})
+        answer.Stop()
+        f.Close()
+        Assert.Contains("Please contact Sovereign Team", Messages)
+        Assert.Equal("Approval Pending", Query("SELECT match_status FROM axisbtxn WHERE axisb_txn_id = @p0", txn).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
     Public Sub ApprovalScreenApprovesTheFeeSheet()
         SignIn()
         Dim regno = Unique("PSA")
