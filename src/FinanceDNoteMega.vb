@@ -109,9 +109,9 @@ Public Class FinanceDNoteMega
         Dim dt As New DataTable
         Dim arr() As String = CENTRES.Split(",")
         Me.cmbcentre.Items.Clear()
-        ' Users whose DEFAULTUSER contains "12248" see every centre from the database. Others get
+        ' The user 12248 (DEFAULTUSER's id before the "-") sees every centre from the database. Others get
         ' their CENTRES list.
-        If InStr(DEFAULTUSER, "12248") > 0 Then
+        If DEFAULTUSER.Split("-")(0) = "12248" Then
 
             dt = getsdata("sp_getallcentres")
             For i As Int16 = 0 To dt.Rows.Count - 1

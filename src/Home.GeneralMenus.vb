@@ -17,7 +17,7 @@ Partial Public Class Home
     End Sub
 
     Private Sub TransactionalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransactionalToolStripMenuItem.Click
-        If InStr(DEFAULTUSER, "13087") > 0 Or InStr(DEFAULTUSER, "13983") > 0 Or InStr(DEFAULTUSER, "14044") > 0 Then
+        If DEFAULTUSER.Split("-")(0) = "13087" Or DEFAULTUSER.Split("-")(0) = "13983" Or DEFAULTUSER.Split("-")(0) = "14044" Then
             Try
                 Me.Panel7.Controls(0).Dispose()
             Catch ex As Exception
@@ -57,7 +57,7 @@ Partial Public Class Home
     End Sub
 
     Private Sub PromotionalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PromotionalToolStripMenuItem.Click
-        If InStr(DEFAULTUSER, "13087") > 0 Or InStr(DEFAULTUSER, "13983") > 0 Or InStr(DEFAULTUSER, "14044") > 0 Then
+        If DEFAULTUSER.Split("-")(0) = "13087" Or DEFAULTUSER.Split("-")(0) = "13983" Or DEFAULTUSER.Split("-")(0) = "14044" Then
             Try
                 Me.Panel7.Controls(0).Dispose()
             Catch ex As Exception
@@ -124,7 +124,7 @@ Partial Public Class Home
         clearpanel21()
         clearpanel22()
 
-        If InStr(DEFAULTUSER, "14044") > 0 Or InStr(DEFAULTUSER, "13983") > 0 Or InStr(DEFAULTUSER, "36264") > 0 Or InStr(DEFAULTUSER, "13144") > 0 Then
+        If DEFAULTUSER.Split("-")(0) = "14044" Or DEFAULTUSER.Split("-")(0) = "13983" Or DEFAULTUSER.Split("-")(0) = "36264" Or DEFAULTUSER.Split("-")(0) = "13144" Then
             Dim R As New cancelreg
             R.TopLevel = False
             Eform1.ltitle.Text = "Reversal Invoice"

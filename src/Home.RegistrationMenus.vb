@@ -70,10 +70,10 @@ Partial Public Class Home
                             End Try
                         End If
                     Else
-                        ' Numbers with a code other than "02" print only when DEFAULTUSER contains
-                        ' one of these strings anywhere in it. Any other user gets no ticket and
+                        ' Numbers with a code other than "02" print only when the user id in DEFAULTUSER
+                        ' (before the "-") is one of these. Any other user gets no ticket and
                         ' no message.
-                        If InStr(DEFAULTUSER, "14044") > 0 Or InStr(DEFAULTUSER, "13983") > 0 Then
+                        If DEFAULTUSER.Split("-")(0) = "14044" Or DEFAULTUSER.Split("-")(0) = "13983" Then
                             If sesid = "Yes" And Trim(x).Substring(4, 2) = "04" Then
                                 Try
                                     If hallclass.reldate = htreldate Then

@@ -218,7 +218,7 @@ Public Class login
                     Home.UserToolStripMenuItem.Text = "Logged in as " + result.Rows(0)(2).ToString()
                     Home.UserToolStripMenuItem.ForeColor = Color.Red
 
-                    If InStr(DEFAULTUSER, "14044") > 0 Or InStr(DEFAULTUSER, "13983") Or InStr(DEFAULTUSER, "13097") > 0 Then
+                    If DEFAULTUSER.Split("-")(0) = "14044" Or DEFAULTUSER.Split("-")(0) = "13983" Or DEFAULTUSER.Split("-")(0) = "13097" Then
                         Home.AdminToolStripMenuItem.Enabled = True
                         Home.CorporateToolStripMenuItem.Enabled = True
                     Else
@@ -499,7 +499,7 @@ Public Class login
                 vv1 = "Yes"
             End If
 
-            If InStr(DEFAULTUSER, "14044") > 0 Or InStr(DEFAULTUSER, "13983") > 0 Or InStr(DEFAULTUSER, "13097") > 0 Then
+            If DEFAULTUSER.Split("-")(0) = "14044" Or DEFAULTUSER.Split("-")(0) = "13983" Or DEFAULTUSER.Split("-")(0) = "13097" Then
                 Home.AdminToolStripMenuItem.Enabled = True
                 Home.CorporateToolStripMenuItem.Enabled = True
             Else
@@ -525,12 +525,12 @@ Public Class login
                 Home.FinanceToolStripMenuItem1.Visible = True
                 Home.FinanceToolStripMenuItem1.Enabled = True
             End If
-            If InStr(SPLR, "UPI") > 0 Or InStr(DEFAULTUSER, "14044") > 0 Then
+            If InStr(SPLR, "UPI") > 0 Or DEFAULTUSER.Split("-")(0) = "14044" Then
                 Home.UPIConfirmationEntryToolStripMenuItem.Visible = True
             Else
                 Home.UPIConfirmationEntryToolStripMenuItem.Visible = False
             End If
-            If InStr(SPLR, "ENM") > 0 Or InStr(DEFAULTUSER, "14044") Then
+            If InStr(SPLR, "ENM") > 0 Or DEFAULTUSER.Split("-")(0) = "14044" Then
                 Home.CommencementsToolStripMenuItem.Visible = True
                 Home.MergeSIDToolStripMenuItem.Visible = True
             Else
@@ -544,7 +544,7 @@ Public Class login
                 Home.SMSDeliveryStatusToolStripMenuItem.Enabled = False
             End If
 
-            If InStr(DEFAULTUSER, "14044") > 0 Then
+            If DEFAULTUSER.Split("-")(0) = "14044" Then
                 Home.MISToolStripMenuItem.Visible = True
             Else
                 Home.MISToolStripMenuItem.Visible = False

@@ -112,8 +112,8 @@ Partial Public Class strdprint
         Dim allowedcentres() As String = CENTRES.Split(","c)
         cmbcentre.Items.Clear()
         Dim ds As DataTable
-        ' A DEFAULTUSER containing "12248" sees every centre, ignoring CENTRES.
-        If InStr(DEFAULTUSER, "12248") > 0 Then
+        ' The user 12248 (DEFAULTUSER's id before the "-") sees every centre, ignoring CENTRES.
+        If DEFAULTUSER.Split("-")(0) = "12248" Then
             ds = getsdata("sp_getallcentres")
 
 

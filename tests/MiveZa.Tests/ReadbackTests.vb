@@ -63,6 +63,22 @@ Public Class ReadbackTests
     End Sub
 
     <Fact>
+    Public Sub PromotionalSmsRefusesALoginThatOnlyContainsAnAllowedNumber()
+        Ui.SignIn()
+        MiveZa.global1.DEFAULTUSER = "113087-Clerk"
+        Dim home = DefaultHome()
+        home.Show()
+        Ui.Pump()
+        Dim item = MenuItem(home.Controls.Find("MenuStrip1", True).OfType(Of MenuStrip)().First().Items, "PromotionalToolStripMenuItem")
+        item.Enabled = True
+        item.OwnerItem.Enabled = True
+        item.PerformClick()
+        Ui.Pump()
+        home.Close()
+        Assert.Equal({"Sorry! You are not authorised"}, Ui.Messages)
+    End Sub
+
+    <Fact>
     Public Sub NameChangeListsEachRequestUnderItsHeaders()
         Ui.SignIn()
         Dim regno = Unique("RBN")
