@@ -333,7 +333,7 @@ Partial Public Class NEFTModification
                 End If
             ElseIf txtHWRL.Text <> "" Then
                 fn = txtHWRL.Text
-                docType = "Hand written requets letter from parent"
+                docType = "Hand written request letter from parent"
                 If ToBeUploadedFileCnt > 0 Then
                     UploadedFileCnt = UploadedFileCnt + 1
                 End If

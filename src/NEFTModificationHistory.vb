@@ -994,7 +994,7 @@ Public Class NEFTModificationHistory
                 End If
             ElseIf txtHWRL.Text <> "" Then
                 inputvar = txtHWRL.Text
-                DocName = "Hand written requets letter from parent"
+                DocName = "Hand written request letter from parent"
                 If ToBeUploadedFileCnt > 0 Then
                     UploadedFileCnt += 1
                 End If

@@ -141,6 +141,24 @@ Public Class NeftAndDepositTests
     End Sub
 
     <Fact>
+    Public Sub NeftModificationHistoryStoresTheParentsLetterUnderTheNameItIsAskedFor()
+        Dim regno As String = Nothing
+        Dim modid = NeftRequest("Recommend for Reverse Transfer", 2800, regno)
+        Dim doc = Path.Combine(Path.GetTempPath(), "letter" & modid & ".pdf")
+        File.WriteAllBytes(doc, {1, 2, 3})
+        Dim f = OpenItem("NEFTModificationHistoryToolStripMenuItem1", newHome:=True)
+        Find(Of ComboBox)(f, "cmbReqID").Text = modid
+        Find(Of Button)(f, "cmdProceed").PerformClick()
+        Typed = Function(prompt) If(prompt.Contains("Your Request id : " & modid), "yes", "")
+        ClickCell(f, "dgadmin", 11, 0)
+        Find(Of TextBox)(f, "txtHWRL").Text = doc
+        Find(Of Button)(f, "cmdUpload").PerformClick()
+        Pump()
+        Assert.Contains("You have successfully uploaded the file : " & Path.GetFileName(doc), Messages)
+        Assert.Equal("Hand written request letter from parent", Scalar("SELECT Document FROM NEFTModificationUploadedDocuments WHERE Modid = @p0", modid))
+    End Sub
+
+    <Fact>
     Public Sub CancelDuesTotalsTheTickedDuesAndPayments()
         SignIn()
         Dim eno = EnrolWithDues("NDE", centre:="HY")
