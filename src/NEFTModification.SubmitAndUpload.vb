@@ -387,7 +387,7 @@ Partial Public Class NEFTModification
                 End If
             ElseIf txtTabInvoice.Text <> "" Then
                 fn = txtTabInvoice.Text
-                docType = "Sovereign screenshot of wrong student"
+                docType = "Tab Invoice"
                 If ToBeUploadedFileCnt > 0 Then
                     UploadedFileCnt = UploadedFileCnt + 1
                 End If
@@ -396,7 +396,7 @@ Partial Public Class NEFTModification
                 End If
             ElseIf txtManagementApproval.Text <> "" Then
                 fn = txtManagementApproval.Text
-                docType = "Tab Invoice"
+                docType = "Management Approval"
                 If ToBeUploadedFileCnt > 0 Then
                     UploadedFileCnt = UploadedFileCnt + 1
                 End If

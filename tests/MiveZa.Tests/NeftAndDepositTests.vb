@@ -159,6 +159,25 @@ Public Class NeftAndDepositTests
     End Sub
 
     <Fact>
+    Public Sub NeftModificationStoresTheTabInvoiceAndTheManagementApprovalUnderTheirNames()
+        Dim modid = UniqueDigits()
+        Dim f = OpenItem("StatusToolStripMenuItem", newHome:=True)
+        f.GetType().GetField("modid", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, modid)
+        Find(Of Panel)(f, "PnlUploadDocument").Visible = True
+        Find(Of Button)(f, "cmdUpload").Visible = True
+        For Each box In {"txtTabInvoice", "txtManagementApproval"}
+            Dim doc = Path.Combine(Path.GetTempPath(), box & modid & ".pdf")
+            File.WriteAllBytes(doc, {1, 2, 3})
+            Find(Of TextBox)(f, box).Text = doc
+            Find(Of Button)(f, "cmdUpload").PerformClick()
+            Pump()
+            Find(Of TextBox)(f, box).Text = ""
+        Next
+        Assert.Equal({"Tab Invoice", "Management Approval"},
+                     Query("SELECT Document FROM NEFTModificationUploadedDocuments WHERE Modid = @p0 ORDER BY SNo", modid).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+    End Sub
+
+    <Fact>
     Public Sub CancelDuesTotalsTheTickedDuesAndPayments()
         SignIn()
         Dim eno = EnrolWithDues("NDE", centre:="HY")
