@@ -137,6 +137,9 @@ Partial Public Class NEFTModification
         dgschol.DataSource = Nothing
         Button2.Visible = False
         Button3.Visible = True
+        ' Modify is enabled for each search, then loadneftdetails disables it again for a UPI
+        ' result, a validation result or no rows.
+        Button3.Enabled = True
         DataGridView1.Visible = True
         PnlUploadDocument.Visible = False
         cmdUpload.Visible = False
@@ -165,9 +168,6 @@ Partial Public Class NEFTModification
             End Try
             CloseConnection(cmd.Connection)
         End If
-        ' This runs after loadneftdetails and after a blank search, so it replaces whatever
-        ' Enabled state loadneftdetails set for Button3.
-        Button3.Enabled = True
     End Sub
 #End Region
 
@@ -400,7 +400,7 @@ Partial Public Class NEFTModification
             Button2.Visible = True
             Button2.Enabled = True
             ' Modify stays disabled until Proceed is clicked again, which sets Enabled back to
-            ' True.
+            ' True for a result that can be modified.
             Button3.Enabled = False
         End If
     End Sub

@@ -178,6 +178,15 @@ Public Class NeftAndDepositTests
     End Sub
 
     <Fact>
+    Public Sub NeftModificationKeepsModifyOffForASearchWithNoCredit()
+        Dim f = OpenItem("StatusToolStripMenuItem", newHome:=True)
+        Find(Of TextBox)(f, "t_neft").Text = Unique("NDV")
+        Find(Of Button)(f, "B_proceed").PerformClick()
+        Assert.StartsWith("Validation", CStr(Find(Of DataGridView)(f, "DataGridView1").Item(0, 0).Value))
+        Assert.False(Find(Of Button)(f, "Button3").Enabled)
+    End Sub
+
+    <Fact>
     Public Sub CancelDuesTotalsTheTickedDuesAndPayments()
         SignIn()
         Dim eno = EnrolWithDues("NDE", centre:="HY")
