@@ -670,16 +670,16 @@ Public Class NEFTModificationAdmin
             Dim Folder As String = dt.Rows(0)(0).ToString
             'Downloading from FTP
             Dim ftp As FtpWebRequest = Nothing
-            Dim str As StreamReader
-            Dim ftpResponse As WebResponse
+            Dim str As StreamReader = Nothing
+            Dim ftpResponse As WebResponse = Nothing
             ftp = DirectCast(WebRequest.Create(New Uri(My.Settings.NeftDocsFtpUrl & "/docs/" & Folder)), FtpWebRequest)
             ftp.UseBinary = True
             ftp.Credentials = New NetworkCredential(ftpuser, ftppwd)
             ftp.Method = System.Net.WebRequestMethods.Ftp.ListDirectory
-            ftpResponse = ftp.GetResponse
             Dim file As String
-            str = New StreamReader(ftpResponse.GetResponseStream)
             Try
+                ftpResponse = ftp.GetResponse
+                str = New StreamReader(ftpResponse.GetResponseStream)
                 file = str.ReadLine()
                 ' ReadLine returns Nothing at the end of the listing. VB compares Nothing equal to
                 ' "", so the loop also stops there, as it does at the first blank line.
@@ -692,12 +692,12 @@ Public Class NEFTModificationAdmin
                 End While
             Catch ex As Exception
                 MsgBox("The File / Folder: " & Folder & " does not exist to be downloaded. OR Exception:" & ex.Message)
-                ' The Finally block below still closes the reader and the response before this
-                ' exit.
+                ' The Finally block below still closes the reader and the response, where they were
+                ' opened, before this exit.
                 Exit Sub
             Finally
-                str.Close()
-                ftpResponse.Close()
+                If str IsNot Nothing Then str.Close()
+                If ftpResponse IsNot Nothing Then ftpResponse.Close()
             End Try
             ProgressBar1.Visible = False
             ProgressBar1.Refresh()

@@ -187,6 +187,31 @@ Public Class NeftAndDepositTests
     End Sub
 
     <Fact>
+    Public Sub NeftModificationAdminSaysWhenTheDocumentIsNotOnTheServer()
+        Dim regno As String = Nothing
+        Dim modid = NeftRequest("Recommend for Reverse Transfer", 2600, regno)
+        Exec("INSERT INTO NEFTModificationUploadedDocuments (CC, UserID, FilePath, Category, Document, Modid) VALUES ('HY', '10001', @p1, 'Refund', 'Parent letter', @p0)",
+             modid, "x_HY_" & modid & "/letter.pdf")
+        Dim sno = Scalar("SELECT SNo FROM NEFTModificationUploadedDocuments WHERE Modid = @p0", modid)
+        Dim f = CType(OpenItem("NEFTApprovalToolStripMenuItem1", newHome:=True), MiveZa.NEFTModificationAdmin)
+        f.Panel8.Visible = True : f.Panel9.Visible = True : f.Panel10.Visible = True
+        f.cmbDocument.Items.Add("Parent letter/" & sno) : f.cmbDocument.SelectedIndex = 0
+        Dim dest = Path.Combine(Path.GetTempPath(), "neftdl" & modid)
+        Directory.CreateDirectory(dest)
+        f.FldrBrowserDialog1.SelectedPath = dest
+        Dim ok As New Timer With {.Interval = 100}
+        AddHandler ok.Tick, Sub()
+                                For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Browse For Folder").ToList()
+                                    d.AcceptButton.PerformClick()
+                                Next
+                            End Sub
+        ok.Start()
+        f.btnDownload.PerformClick()
+        ok.Stop()
+        Assert.Contains(Messages, Function(m) m.StartsWith("The File / Folder: x_HY_" & modid & "/letter.pdf does not exist"))
+    End Sub
+
+    <Fact>
     Public Sub CancelDuesTotalsTheTickedDuesAndPayments()
         SignIn()
         Dim eno = EnrolWithDues("NDE", centre:="HY")
