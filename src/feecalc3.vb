@@ -342,7 +342,7 @@ Public Class feecalc3
         Dim bk As Integer = 0
         Dim pc As Integer = 0
         Dim ft As Integer = 0
-        Dim nd As Integer = 0
+        Dim nd As Decimal = 0
         Dim cbs As Integer = 0
         Dim dd As Integer = 0
         Dim pdc As Integer = 0
