@@ -111,6 +111,12 @@ Public Class feecalc4
                 MsgBox("Please provide all the information.")
                 Return
             End If
+            ' The amount must be a whole number that @amt (Int) takes, or its insert would fail
+            ' after clearprev has removed the earlier splits.
+            If Not Integer.TryParse(dgschol.Item(2, i).Value, Nothing) Then
+                MsgBox("Amount on Instr. should be a whole number.")
+                Return
+            End If
         Next
 
         ' Earlier splits for current_regno are removed before the rows are inserted, so saving

@@ -96,6 +96,24 @@ Public Class JoinTests
     End Sub
 
     <Fact>
+    Public Sub FeeCalculatorSplitStoresNoPartWhenAnAmountIsNotAWholeNumber()
+        SignIn()
+        Dim regno = "26HY16" & UniqueDigits()
+        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Meera Iyer', 'Ravi Iyer')", regno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 20000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due')", regno)
+        Dim home = OpenHome()
+        Typed = Function(prompt) regno
+        Try
+            Click(home, "FeecalculatorToolStripMenuItem")
+            Dim shell = home.Controls.Find("Panel7", True)(0).Controls(0).Controls.OfType(Of MiveZa.Eform1).Single()
+            SplitSecondDue(Of MiveZa.feecalc4)(Pane(shell, "SplitContainer2", False).Controls.OfType(Of MiveZa.feecalc3).Single(), "DD", "12000", "11600.50", 0)
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM splits1 WHERE eno = @p0", regno))
+        Finally
+            home.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FeePlanTransferSavesTheNewPlanWithItsConcessionAndItsDues()
         SignIn()
         Dim eno = Unique("FPT")
