@@ -161,7 +161,12 @@ Partial Public Class feecalc5
             Exit Sub
         End If
 
-
+        ' With no FL dues no page was written: a document never opened cannot be closed.
+        If Doc.IsOpen = False Then
+            MsgBox("Error in finding dues record")
+            fileStream.Close()
+            Exit Sub
+        End If
         Doc.Close()
 
         ' Starting a process with the file name opens the PDF in its associated viewer.
