@@ -12,9 +12,10 @@ Public Class feecalc3
     Dim max_clubid = 0
     Dim max_splitid = 0
     Dim xitins = 0
+    Dim duesfailed As Boolean = False
     ''' <summary>
     ''' Errors come back as a result row whose first column contains "Error". They are shown to the
-    ''' user and not thrown, so callers carry on.
+    ''' user and recorded in duesfailed, not thrown.
     ''' </summary>
     Private Sub deleteduesm()
         Dim cmd As SqlClient.SqlCommand
@@ -30,6 +31,7 @@ Public Class feecalc3
         If dt3.Rows.Count > 0 Then
             If InStr(dt3.Rows(0).Item(0).ToString, "Error") > 0 Then
                 MsgBox(dt3.Rows(0).Item(0).ToString)
+                duesfailed = True
             Else
 
             End If
@@ -130,6 +132,7 @@ Public Class feecalc3
             If dt3.Rows.Count > 0 Then
                 If InStr(dt3.Rows(0).Item(0).ToString, "Error") > 0 Then
                     MsgBox(dt3.Rows(0).Item(0).ToString)
+                    duesfailed = True
                     Exit Sub
                 Else
 
@@ -311,9 +314,13 @@ Public Class feecalc3
         Button6.Enabled = False
         Button3.Enabled = True
         ' The stored dues are deleted before the grid rows are inserted again. If the order were
-        ' reversed, sp_deleteduesm would run after the rows were saved.
+        ' reversed, sp_deleteduesm would run after the rows were saved. An error from either is
+        ' shown and stops before the hand-off.
+        duesfailed = False
         deleteduesm()
+        If duesfailed Then Exit Sub
         saveduesm()
+        If duesfailed Then Exit Sub
         ' dg is assigned before feecalc5 is shown, so it already refers to this grid when
         ' feecalc5's Load handler runs.
         dg = dgschol
