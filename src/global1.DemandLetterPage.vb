@@ -316,10 +316,9 @@ Partial Module global1
 
                         Exit Sub
                     Else
-                        ' Column 2 feeds two places: the A/c No line in Option 1 (through com2)
-                        ' and the date printed for cheque 1 in the exit-option footnote (through
-                        ' companyadds1).
-                        companyadds1 = dt4.Rows(0).Item(2).ToString
+                        ' Column 2 is the A/c No line in Option 1 (through com2). Cheque 1 of the
+                        ' exit-option footnote is dated as the cheque to be issued: the print date.
+                        companyadds1 = Convert.ToDateTime(Today).ToString("dd MMM yyyy")
                         ' The procedure returns the revised tax as a negative figure, so it is
                         ' negated. Example: "-1500" gives ct = 1500. Val yields 0 for non-numeric
                         ' text, and any fraction is rounded to an Integer, with halves going to
