@@ -149,10 +149,17 @@ Public Class transfer4
             p(0).Value = current_eno
             Dim dtr As New DataTable
             ' Existing pending dues are deleted first so that saving replaces them rather than
-            ' adding to them. A failure here is ignored, and the inserts below still run.
+            ' adding to them. A failure here is shown, and nothing is inserted.
             dtr = enrcheck("sp_deletepfdues", p)
+            If dtr.Rows.Count > 0 Then
+                If InStr(dtr.Rows(0)(0).ToString, "Error") > 0 Then
+                    MsgBox(dtr.Rows(0)(0).ToString)
+                    Exit Sub
+                End If
+            End If
         Catch ex As Exception
-
+            MsgBox(ex.ToString())
+            Exit Sub
         End Try
         Dim cnt, sc As Integer
         cnt = 0
