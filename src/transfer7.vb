@@ -1,6 +1,10 @@
 Imports System.Data.SqlClient
 
 Public Class transfer7
+    ''' <summary>
+    ''' Rows of dgcons that Button5_Click has saved; a save after a failed one starts after them.
+    ''' </summary>
+    Dim savedrows As Short = 0
 
     ''' <summary>
     ''' Loads the student's pending dues into dgcons, then appends the upgrade rows from dg, so dues
@@ -144,10 +148,10 @@ Public Class transfer7
         Try
             Button5.Enabled = False
             Dim i As Short
-            ' Calls sp_insertpfd1 once per row. The loop stops at the first exception, and earlier
-            ' rows have already been passed to enrcheck. The Short counter limits this to 32,767
-            ' rows.
-            For i = 0 To dgcons.RowCount - 1
+            ' Calls sp_insertpfd1 once per row. The loop stops at the first failure, which is shown,
+            ' and a save after it starts at the row that failed, so saved rows are not inserted
+            ' twice. The Short counter limits this to 32,767 rows.
+            For i = savedrows To dgcons.RowCount - 1
                 Dim dt As New DataTable
                 Dim parameters(11) As SqlClient.SqlParameter
                 parameters(0) = New SqlClient.SqlParameter("@eno", SqlDbType.NVarChar, 25)
@@ -167,14 +171,15 @@ Public Class transfer7
                 Else
                     parameters(2).Value = dgcons.Item(4, i).Value
                 End If
-                ' Cells hold strings from ToString. They are converted to Int and Decimal only
-                ' when the command runs, so a non-numeric Fee or stax value fails at that point.
+                ' Cells hold strings from ToString. Fee is rounded to a whole number, as transfer4
+                ' saves it (a percentage concession such as 10 % of 33333 is -3333.3); stax is
+                ' converted to Decimal only when the command runs, so a non-numeric value fails there.
                 parameters(3) = New SqlClient.SqlParameter("@amt", SqlDbType.Int)
                 parameters(3).Direction = ParameterDirection.Input
                 If IsNothing(dgcons.Item(5, i).Value) = True Then
                     parameters(3).Value = DBNull.Value
                 Else
-                    parameters(3).Value = dgcons.Item(5, i).Value
+                    parameters(3).Value = Math.Round(CDbl(dgcons.Item(5, i).Value))
                 End If
                 parameters(4) = New SqlClient.SqlParameter("@st", SqlDbType.Decimal, 19, 2)
                 parameters(4).Direction = ParameterDirection.Input
@@ -233,8 +238,15 @@ Public Class transfer7
                 Else
                     parameters(11).Value = dgcons.Item(8, i).Value
                 End If
-                ' The returned table is assigned but never read.
                 dt = enrcheck("sp_insertpfd1", parameters)
+                If dt.Rows.Count > 0 Then
+                    If InStr(dt.Rows(0)(0).ToString, "Error") > 0 Then
+                        MsgBox(dt.Rows(0)(0).ToString)
+                        Button5.Enabled = True
+                        Exit Sub
+                    End If
+                End If
+                savedrows = i + 1
             Next
             MsgBox("Request Saved")
         Catch ex As Exception

@@ -185,6 +185,22 @@ Public Class ScheduleAndTransferScreensTests
         Assert.Equal("40000", cons.Item(5, 0).Value)
     End Sub
 
+    ''' <summary>Consolidation (transfer7) saves a percentage concession's fractional amount (10 % of 33333) rounded, as
+    ''' transfer4 saves it.</summary>
+    <Fact>
+    Public Sub ConsolidationSavesAFractionalConcessionRounded()
+        SignIn()
+        Dim eno = Unique("TRFN")
+        MiveZa.global1.current_eno = eno
+        MiveZa.global1.dg = Grid("FEE FL", "Course Fee", "01-06-2027", "PDC", "TF", "-3333.3", "18", "No", "New", " - Merit", "10")
+        Dim f As New MiveZa.transfer7 With {.TopLevel = False}
+        Pane(EmptyShell(), "SplitContainer2", False).Controls.Add(f)
+        f.Show()
+        Pump()
+        Find(Of Button)(f, "Button5").PerformClick()
+        Assert.Equal("-3333", Scalar("SELECT amount FROM pfdues WHERE eno = @p0 AND stage = 'C'", eno))
+    End Sub
+
     ''' <summary>Finalise > Transfer's Proceed (transfer8) when the transfer cannot be finalised (no approved request)
     ''' saves no instruments and opens no collection.</summary>
     <Fact>
