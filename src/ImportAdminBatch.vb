@@ -106,6 +106,8 @@ Public Class ImportAdminBatch
                         s.WriteToServer(dtbData)
 
                     Catch ex As Exception
+                        MsgBox(ex.Message)
+                        Exit Sub
                     Finally
                         bulkcopy.Close()
 

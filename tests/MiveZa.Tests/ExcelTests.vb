@@ -80,6 +80,31 @@ Public Class ExcelTests
     End Sub
 
     <Fact>
+    Public Sub AdminBatchImportShowsAFailedStagingAndImportsNothing()
+        SignIn()
+        Dim batch = Unique("T")
+        Dim path = IO.Path.GetTempPath() & "adminbatchremarks.xlsx"
+        If File.Exists(path) Then File.Delete(path)
+        Using p As New ExcelPackage()
+            Dim ws = p.Workbook.Worksheets.Add("Sheet1")
+            Dim row() As Object = {"CentreCode", "ProgramCode", "Years", "BatchName", "StartDate", "EndDate", "Capacity", "Remarks"}
+            For c = 0 To row.Length - 1 : ws.Cells(1, c + 1).Value = row(c) : Next
+            row = {DEFAULTRCCODE, "1001", "2026", batch, "01-04-2026", "31-03-2028", "60", "Evening batch"}
+            For c = 0 To row.Length - 1 : ws.Cells(2, c + 1).Value = row(c) : Next
+            p.SaveAs(New FileInfo(path))
+        End Using
+        Dim f As New MiveZa.ImportAdminBatch
+        f.Show()
+        Find(Of TextBox)(f, "txtFileName").Text = path
+        Find(Of Button)(f, "cmdImport").PerformClick()
+        Pump()
+        f.Close()
+        Assert.Equal(1, Messages.Count)
+        Assert.Contains("ColumnMapping", Messages(0))
+        Assert.Equal("0", Query("SELECT COUNT(*) FROM AdminBatches WHERE BatchName = @p0", batch).Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
     Public Sub CashDepositChallanPrintsTheAmountInWords()
         SignIn()
         Dim dir = Path.Combine(Path.GetTempPath(), "challan-template")
