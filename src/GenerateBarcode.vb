@@ -142,10 +142,10 @@ Public Class GenerateBarcode
             EndBC = StartBC + TotBC
             c = 1
             ' Example: start 1 and total 48 give EndBC 49 and sheets 1-17, 18-33 and 34-49. A
-            ' final block shorter than 16 labels gets no sheet.
+            ' final block shorter than 16 labels gets a sheet of its own: total 20 gives 1-17 and 18-21.
             For i = StartBC To EndBC Step 16
-                Dim n As Long = i + 16
-                If n <= EndBC Then
+                Dim n As Long = Math.Min(i + 16, EndBC)
+                If n > i Then
                     ' Only the first sheet includes its starting number, so it holds 17 labels.
                     ' Later sheets begin one past the previous end and hold 16.
                     If c = 1 Then

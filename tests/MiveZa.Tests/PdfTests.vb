@@ -34,6 +34,21 @@ Public Class PdfTests
     End Sub
 
     <Fact>
+    Public Sub GenerateBarcodeWritesTheLabelsBeyondTheLastFullSheet()
+        Ui.StartWatch()
+        Dim pdf = Path.GetTempPath() & "5118_5121.pdf"
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Dim screen As New MiveZa.GenerateBarcode()
+        screen.Show()
+        screen.Controls.Find("txtSBC", True)(0).Text = "5101"
+        screen.Controls.Find("txtTNBC", True)(0).Text = "20"
+        ClickOpeningPdf(Sub() CType(screen.Controls.Find("cmdBarcode", True)(0), Button).PerformClick())
+        screen.Close()
+        Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
+        Assert.Equal(4, ImageWidths(pdf).Count)
+    End Sub
+
+    <Fact>
     Public Sub EnrolmentReportHoldsTheStudentDuesPaymentsLogoBarcodeAndPhoto()
         Ui.SignIn()
         Dim eno = "HYFL250000901", regno = "HY25FL1231512250901", sid = "S250000901"
