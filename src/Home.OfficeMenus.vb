@@ -358,7 +358,8 @@ Partial Public Class Home
             If dlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             filePath = dlg.FileName
 
-            Dim imgSource As System.Drawing.Image = System.Drawing.Image.FromFile(filePath)
+            ' Loaded from a copy in memory, so the file is not held open when the resized image is saved over it.
+            Dim imgSource As System.Drawing.Image = System.Drawing.Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(filePath)))
             Using imgSource
                 ' Save the resized image
                 Dim imgTarget As Bitmap = New Bitmap(imgSource, 110, 140)
