@@ -64,10 +64,14 @@ Public Class GenerateBarcode
         Dim ypos As Integer = 0
         For m = StartBC To EndBC Step 1
 
-            ' Even numbers go in the right column at 824 - ypos and odd numbers in the left at 770
-            ' - ypos. Since ypos grows by 54 per label, an odd start puts each odd/even pair on
-            ' one row, while an even start shifts the columns apart by 54 points.
-            If m Mod 2 = 0 Then
+            ' A page holds 8 rows of 2 labels, so a sheet's 17th label starts a new page.
+            If m > StartBC And (m - StartBC) Mod 16 = 0 Then
+                document.NewPage()
+                ypos = 0
+            End If
+            ' The second label of each pair goes in the right column at 824 - ypos and the first in
+            ' the left at 770 - ypos. Since ypos grows by 54 per label, each pair shares one row.
+            If (m - StartBC) Mod 2 = 1 Then
                 'create the first barcode
                 Dim barcode128 As iTextSharp.text.Image = CreateBarcodeImageT(m)
                 Dim jpg As Object = iTextSharp.text.Image.GetInstance(barcode128)

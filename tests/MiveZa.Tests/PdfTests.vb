@@ -15,6 +15,14 @@ Public Class PdfTests
                     .Where(Function(c) c(2) = "image").Select(Function(c) CInt(c(3))).ToList()
     End Function
 
+    ''' <summary>The top of each image that lies wholly on its page (pdftohtml -xml, in its pixels).</summary>
+    Private Shared Function ImageTopsOnPage(pdf As String) As List(Of Integer)
+        Dim lines = Ui.Run("pdftohtml", "-xml -stdout """ & pdf & """").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Dim pageHeight = CInt(lines.First(Function(l) l.StartsWith("<page ")).Split(""""c)(9))
+        Return lines.Where(Function(l) l.StartsWith("<image ")).Select(Function(l) l.Split(""""c)) _
+                    .Where(Function(v) CInt(v(1)) + CInt(v(7)) <= pageHeight).Select(Function(v) CInt(v(1))).ToList()
+    End Function
+
     <Fact>
     Public Sub GenerateBarcodeWritesASheetOfCode128Labels()
         Ui.StartWatch()
@@ -31,6 +39,8 @@ Public Class PdfTests
         Dim widths = ImageWidths(pdf)
         Assert.Equal(17, widths.Count)
         Assert.All(widths, Sub(w) Assert.InRange(w, 40, 120))
+        ' 8 rows of 2 fill the page; the 17th label is on a page of its own.
+        Assert.Equal(17, ImageTopsOnPage(pdf).Count)
     End Sub
 
     <Fact>
@@ -46,6 +56,8 @@ Public Class PdfTests
         screen.Close()
         Assert.True(File.Exists(pdf), String.Join(" | ", Messages))
         Assert.Equal(4, ImageWidths(pdf).Count)
+        ' From an even start too, each pair of labels shares a row.
+        Assert.Equal(2, ImageTopsOnPage(pdf).Distinct().Count())
     End Sub
 
     <Fact>
