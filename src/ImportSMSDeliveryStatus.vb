@@ -181,7 +181,8 @@ Public Class ImportSMSDeliveryStatus
 
 
         Catch ex As Exception
-
+            PlsWaitListBox.Visible = False
+            MsgBox(ex.Message)
         Finally
             sqlCon.Close()
             sqlCon.Dispose()

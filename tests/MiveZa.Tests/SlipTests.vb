@@ -115,6 +115,20 @@ Public Class SlipTests
         Assert.Equal("3", Scalar("SELECT COUNT(*) FROM SMSDeliveryStatus WHERE MobNo IN (@p0, @p1, @p2) AND DeliveryMsg = 'Delivered'", mobiles(0), mobiles(1), mobiles(2)))
     End Sub
 
+    <Fact>
+    Public Sub SmsDeliveryDownloadOfAMissingReportSaysWhy()
+        SignIn()
+        Dim f As New MiveZa.ImportSMSDeliveryStatus
+        f.Show()
+        Find(Of DateTimePicker)(f, "Date1").Value = DateTime.Today.AddDays(-6000 - CInt(DateTime.Now.Ticks \ 10000000 Mod 5000))
+        Find(Of Button)(f, "cmdDownload").PerformClick()
+        Pump()
+        Dim waiting = Find(Of ListBox)(f, "PlsWaitListBox").Visible
+        f.Close()
+        Assert.NotEmpty(Messages)
+        Assert.False(waiting)
+    End Sub
+
     ''' <summary>Home's menu item clicked after the one of the menu before it (which sets its mode), the screen it
     ''' opens run from and to the dates (ddMMyyyy); the Excel file of that name it wrote in temp.</summary>
     Private Shared Function Exported(file As String, before As String, item As String, since As String, till As String) As String
