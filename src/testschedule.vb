@@ -115,7 +115,7 @@ Partial Public Class testschedule
                 ElseIf dtt.Rows(i)(2).ToString = "13" Then
                     dgstatus.Item(9, 0).Value = dtt.Rows(i)(3).ToString
                 Else
-                    dgstatus.Item(i + 1, 0).Value = 0
+                    ' Any other code has no slot column, so its row is skipped and the slots keep their counts.
                 End If
             Next
 

@@ -63,6 +63,26 @@ Public Class ScheduleAndTransferScreensTests
     End Sub
 
     <Fact>
+    Public Sub StatusGridKeepsAClassCountBeforeARowOfAnotherClass()
+        SignInC001()
+        Dim testdate = DateTime.Today.AddDays(400 + CInt(DateTime.Now.Ticks \ 10000000 Mod 5000)).ToString("yyyy-MM-dd")
+        Query("INSERT IGNORE INTO schedules (programcode, testcentrecode, testdate, testname) VALUES ('1001', '101', @p0, 'Admission Test')", testdate)
+        For Each c In {"05", "07", "14"}
+            Query("INSERT INTO registration (regno, candidatename, currentclass, testcentre, testdate, regdate) VALUES (@p0, 'Asha', @p1, '101', @p2, NOW())", Unique("SG"), c, testdate)
+        Next
+        Dim f As New MiveZa.testschedule
+        f.Show()
+        Pump()
+        Find(Of ComboBox)(f, "cmbtdate").SelectedItem = testdate
+        Pump()
+        Find(Of ComboBox)(f, "cmbtest").Text = "101 - Bengaluru Test Centre"
+        Find(Of Button)(f, "btnp").PerformClick()
+        Dim class7 = Find(Of DataGridView)(f, "dgstatus").Item(3, 0).Value.ToString()
+        f.Close()
+        Assert.Equal(Scalar("SELECT COUNT(*) FROM registration WHERE testdate = @p0 AND testcentre = '101' AND currentclass = '07'", testdate), class7)
+    End Sub
+
+    <Fact>
     Public Sub CheckScheduleListsTheSchedulesOfTheTestDate()
         SignInC001()
         Dim testdate = DateTime.Today.AddDays(3)
