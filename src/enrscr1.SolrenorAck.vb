@@ -179,10 +179,9 @@ Partial Public Class enrscr1
                     If da1.Rows.Count > 0 Then
                         Dim ds1 As New DataSet
                         ds1.Tables.Add(New DataTable)
-                        ' As with the dues filter, this throws when the company has no payment
-                        ' rows. The section's Catch then skips the dues table, leaving only the
-                        ' header, logo and barcode.
-                        dt = da1.Select("cn = 'FF'").CopyToDataTable
+                        ' A company with no payment rows gets an empty payment table and ss = -1,
+                        ' so its dues table is still printed.
+                        If da1.Select("cn = 'FF'").Length > 0 Then dt = da1.Select("cn = 'FF'").CopyToDataTable Else dt = da1.Clone : ss = -1
 
                         If dt.Rows.Count > 0 Then
                             ss = dt.Rows.Count - 1
@@ -292,7 +291,7 @@ Partial Public Class enrscr1
                     If da1.Rows.Count > 0 Then
                         Dim ds1 As New DataSet
                         ds1.Tables.Add(New DataTable)
-                        dt = da1.Select("cn = 'HC'").CopyToDataTable
+                        If da1.Select("cn = 'HC'").Length > 0 Then dt = da1.Select("cn = 'HC'").CopyToDataTable Else dt = da1.Clone : ss = -1
                         If dt.Rows.Count > 0 Then
                             ss = dt.Rows.Count - 1
                             PDFtable1.FlushContent()
@@ -395,9 +394,9 @@ Partial Public Class enrscr1
                         ' The UQ page shows UQ payments only when the first payment row's column 7
                         ' is "UQ". Otherwise it shows the FL payments.
                         If da1.Rows(0).Item(7).ToString = "UQ" Then
-                            dt = da1.Select("cn = 'UQ'").CopyToDataTable
+                            If da1.Select("cn = 'UQ'").Length > 0 Then dt = da1.Select("cn = 'UQ'").CopyToDataTable Else dt = da1.Clone : ss = -1
                         Else
-                            dt = da1.Select("cn = 'FL'").CopyToDataTable
+                            If da1.Select("cn = 'FL'").Length > 0 Then dt = da1.Select("cn = 'FL'").CopyToDataTable Else dt = da1.Clone : ss = -1
                         End If
 
                         If dt.Rows.Count > 0 Then
@@ -502,7 +501,7 @@ Partial Public Class enrscr1
                     If da1.Rows.Count > 0 AndAlso da1.Rows(0).Item(0).ToString <> "100" Then
                         Dim ds1 As New DataSet
                         ds1.Tables.Add(New DataTable)
-                        dt = da1.Select("cn = 'FL'").CopyToDataTable
+                        If da1.Select("cn = 'FL'").Length > 0 Then dt = da1.Select("cn = 'FL'").CopyToDataTable Else dt = da1.Clone : ss = -1
                         If dt.Rows.Count > 0 Then
                             ss = dt.Rows.Count - 1
                             PDFtable1.FlushContent()

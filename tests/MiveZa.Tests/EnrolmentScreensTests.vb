@@ -408,4 +408,22 @@ Public Class EnrolmentScreensTests
         Assert.Contains(regno, text)
     End Sub
 
+    ''' <summary>resevationform1: Enr. Report > SOLRENOR prints the dues of a company the student has paid nothing to.</summary>
+    <Fact>
+    Public Sub EnrolmentReportPrintsTheDuesOfACompanyWithNoPayments()
+        Ui.SignIn()
+        Dim regno = EnrolmentMenusTests.NewRegistration()
+        Dim eno = "HYFL" & UniqueDigits().Substring(4)
+        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, regno, "S" & regno.Substring(6))
+        Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate, favour) VALUES (@p0, 'LB1', 'Lab Fee', 5000, 18, '2025-06-02', 'FF')", eno)
+        MiveZa.global1.current_eno = eno
+        Dim screen As New MiveZa.enrscr1()
+        screen.Show()
+        Ui.Pump()
+        ClickOpeningPdf(Sub() CType(Member(screen, "SOLRENORToolStripMenuItem"), ToolStripMenuItem).PerformClick())
+        screen.Close()
+        Assert.Matches("Lab Fee \(due 02-06-2025\) +5,000", PdfText(IO.Directory.GetFiles(IO.Path.GetTempPath(), eno & "_Ack_*.pdf").Single()))
+    End Sub
+
 End Class
