@@ -337,7 +337,10 @@ Partial Public Class enrapp
         dgschol1.Columns.Insert(10, dc11)
 
         For i = 0 To dgschol1.Rows.Count - 1
-            If InStr(dgschol1(9, i).Value, "Waiting") > 0 Then
+            If InStr(dgschol1(9, i).Value, "Finalise") > 0 Then
+                Dim cell As DataGridViewButtonCell = dgschol1.Rows(i).Cells(10)
+                cell.Value = "Finalise"
+            ElseIf InStr(dgschol1(9, i).Value, "Waiting") > 0 Then
 
 
                 Dim cell As DataGridViewButtonCell = dgschol1.Rows(i).Cells(10)
@@ -453,7 +456,10 @@ Partial Public Class enrapp
 
         Dim j As Short
         For j = 0 To dgschol1.Rows.Count - 1
-            If InStr(dgschol1(9, j).Value, "Waiting") > 0 Then
+            If InStr(dgschol1(9, j).Value, "Finalise") > 0 Then
+                Dim cell As DataGridViewButtonCell = dgschol1.Rows(j).Cells(10)
+                cell.Value = "Finalise"
+            ElseIf InStr(dgschol1(9, j).Value, "Waiting") > 0 Then
 
 
                 Dim cell As DataGridViewButtonCell = dgschol1.Rows(j).Cells(10)

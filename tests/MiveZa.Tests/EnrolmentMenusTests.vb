@@ -146,6 +146,24 @@ Public Class EnrolmentMenusTests
         Return CStr(If(DateTime.Today.Month > 8, DateTime.Today.Year + 1, DateTime.Today.Year))
     End Function
 
+    ''' <summary>Filter and Reset label a sheet waiting to be finalised "Finalise", as the list does when it opens.</summary>
+    <Fact>
+    Public Sub FilterAndResetKeepTheFinaliseLabel()
+        Dim regno = NewRegistration()
+        NewFeeSheet(regno, "Waiting for L1 Finalise", "2026")
+        Dim list = OpenApprovals()
+        Try
+            Dim grid = Find(Of DataGridView)(list, "dgschol1")
+            Find(Of DataGridView)(list, "dgfilter")(1, 0).Value = regno
+            Find(Of Button)(list, "Button2").PerformClick()
+            Assert.Equal("Finalise", grid.Rows(0).Cells("Action").Value)
+            Find(Of Button)(list, "Button1").PerformClick()
+            Assert.Equal("Finalise", grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = regno).Cells("Action").Value)
+        Finally
+            DefaultForm("Home").Close()
+        End Try
+    End Sub
+
     ''' <summary>The fee plan screen opens on the plan of an acknowledged pending form, and on that of a sheet to redo.</summary>
     <Fact>
     Public Sub FeePlanScreenOpensOnThePlanOfTheAcknowledgedFormOrOfTheSheetToRedo()
