@@ -700,6 +700,11 @@ Public Class replacement2
                         If IsDBNull(dgschol1.Item(5, i).Value) OrElse Convert.ToString(dgschol1.Item(5, i).Value) = "" Then
                             trow = trow + 1
                         End If
+                        ' The amount must be a whole number that @insamount (BigInt) takes, or its
+                        ' insert would fail after deletepaymentsn has run.
+                        If Not Long.TryParse(Convert.ToString(dgschol1.Item(5, i).Value), Nothing) Then
+                            trow = trow + 1
+                        End If
                         ' The amount must be within 5 of Fee + Tax in either direction. For 1000,
                         ' anything from 995 to 1005 passes and 1006 fails.
                         If Val(dgschol1.Item(5, i).Value) > Val(dgschol1.Item(1, i).Value) Then

@@ -925,6 +925,23 @@ Public Class PaymentScreensTests
         Assert.Contains("check Amount in Row = 1, col= 5", Messages)
     End Sub
 
+    <Fact>
+    Public Sub ReplacementEntryRefusesAnAmountNotWholeAndReplacesNothing()
+        SignIn()
+        Dim eno As String = Nothing
+        Split(EnrolWithPdc("RPW", eno), "2950", "2950")
+        Dim entry = Pane("SplitContainer1", True).Controls.OfType(Of MiveZa.replacement2).Single()
+        Dim grid = Find(Of DataGridView)(entry, "dgschol1")
+        For i = 0 To 1
+            grid(5, i).Value = If(i = 0, "2950", "2950.40") : grid(6, i).Value = "DD" : grid(7, i).Value = DateTime.Today.ToString("yyyy-MM-dd")
+            grid(8, i).Value = "30303" & i : grid(9, i).Value = "Axis Bank"
+        Next
+        Find(Of Button)(entry, "Button2").PerformClick()
+        Pump()
+        Assert.Contains("check Amount in Row = 2, col= 5", Messages)
+        Assert.Equal("Pending", Scalar("SELECT status FROM payments WHERE eno = @p0", eno))
+    End Sub
+
     ''' <summary>strcoll: a collection refused for its instrument date (over 60 days old) leaves the instruments already
     ''' entered for the enrolment.</summary>
     <Fact>
