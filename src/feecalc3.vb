@@ -426,12 +426,6 @@ Public Class feecalc3
                     End If
                 End If
 
-                ' A nonzero count of differing rates is written to ltax.Text, and Button5_Click
-                ' refuses to split while ltax.Text is not empty.
-                If cbs > 0 Then
-                    ltax.Text = cbs
-                End If
-
                 If dgschol.Item(4, i).Value = "DD" Then
                     dd = dd + 1
                 ElseIf dgschol.Item(4, i).Value = "PDC" Then
@@ -555,6 +549,11 @@ Public Class feecalc3
                 End If
             Next
             If copy_index >= 0 Then
+                ' A nonzero count of differing rates is written to ltax.Text once the merge is
+                ' made, and Button5_Click refuses to split while ltax.Text is not empty.
+                If cbs > 0 Then
+                    ltax.Text = cbs
+                End If
                 ' One "M" is added to the enrolment status for each merge.
                 enr_STATUS = enr_STATUS + "M"
                 ' The merged row is added at the end with its Select cell never set.

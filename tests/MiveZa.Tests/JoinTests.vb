@@ -96,6 +96,32 @@ Public Class JoinTests
     End Sub
 
     <Fact>
+    Public Sub FeeCalculatorSplitsAfterARefusedMergeOfDifferentRates()
+        SignIn()
+        Dim regno = "26HY16" & UniqueDigits()
+        Exec("INSERT INTO registration (regno, candidatename, fathername) VALUES (@p0, 'Meera Iyer', 'Ravi Iyer')", regno)
+        Exec("INSERT INTO dues (eno, feehead, amount, strate, duedate, mode, feecategory, favour, status) VALUES (@p0, 'TF', 20000, 18, CURDATE(), 'DD', 'Course Fee', 'FEE FL DBS', 'Due'), " &
+             "(@p0, 'BS', 3000, 12, CURDATE() + INTERVAL 30 DAY, 'DD', 'Books', 'FEE FL DBS', 'Due')", regno)
+        Dim home = OpenHome()
+        Typed = Function(prompt) If(prompt.Contains("How many splits"), "2", regno)
+        Try
+            Click(home, "FeecalculatorToolStripMenuItem")
+            Dim shell = home.Controls.Find("Panel7", True)(0).Controls(0).Controls.OfType(Of MiveZa.Eform1).Single()
+            Dim fees = Pane(shell, "SplitContainer2", False).Controls.OfType(Of MiveZa.feecalc3).Single()
+            Dim grid = Find(Of DataGridView)(fees, "dgschol")
+            grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
+            Find(Of Button)(fees, "Button6").PerformClick()
+            Assert.Contains("Fee category and company favour should be same to merge instruments.", Messages)
+            grid.Item(0, 0).Value = True
+            Find(Of Button)(fees, "Button5").PerformClick()
+            Pump()
+            Assert.True(Pane(shell, "SplitContainer1", True).Controls.OfType(Of MiveZa.feecalc4).Any(), String.Join(" | ", Messages))
+        Finally
+            home.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FeeCalculatorSplitStoresNoPartWhenAnAmountIsNotAWholeNumber()
         SignIn()
         Dim regno = "26HY16" & UniqueDigits()
