@@ -1829,6 +1829,7 @@ Public Class feecalc3
         Y12 = Y12 - 10
         mContent12.SetTextMatrix(X12, Y12)
         mContent12.ShowText(mToWrite22(1))
+        mContent12.EndText()
         mContent12.Stroke()
         doc36.Add(pTable)
         doc36.Close()
