@@ -271,6 +271,9 @@ Partial Public Class NEFTModification
         Dim uploadStatus As Boolean = False
         Dim fpftp As System.Net.FtpWebRequest = Nothing
         Dim rStream As System.IO.Stream = Nothing
+        ' The counters as they were before this click, put back when the file is not uploaded.
+        Dim UploadedBefore As Integer = UploadedFileCnt
+        Dim UploadedForRefundBefore As Integer = UploadedFileCntForRefund
         Try
             Dim fn As String
             Dim docType As String
@@ -474,14 +477,20 @@ Partial Public Class NEFTModification
                 CheckValidity2()
                 MsgBox("You have successfully uploaded the file : " + fnny)
 
+            Else
+                UploadedFileCnt = UploadedBefore
+                UploadedFileCntForRefund = UploadedForRefundBefore
             End If
 
         Catch exc As Exception
             ' Errors from reading the file, FTP and saving all end here with an "Exc-4" prefix; an
-            ' upload cut off part way is aborted, which closes its stream and connection.
+            ' upload cut off part way is aborted, which closes its stream and connection. The file
+            ' was not uploaded, so the counters go back to their values from before the click.
             If fpftp IsNot Nothing Then
                 fpftp.Abort()
             End If
+            UploadedFileCnt = UploadedBefore
+            UploadedFileCntForRefund = UploadedForRefundBefore
             MsgBox("Exc-4" + exc.Message.ToString)
 
         End Try

@@ -178,6 +178,25 @@ Public Class NeftAndDepositTests
     End Sub
 
     <Fact>
+    Public Sub NeftModificationCountsNoDocumentForAFailedUpload()
+        Dim modid = UniqueDigits()
+        Dim f = OpenItem("StatusToolStripMenuItem", newHome:=True)
+        f.GetType().GetField("modid", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, modid)
+        Find(Of Panel)(f, "PnlUploadDocument").Visible = True
+        Dim action = Find(Of ComboBox)(f, "cmbAction")
+        action.Items.Add("Trans. to same SID")
+        action.SelectedIndex = 0
+        Dim doc = Path.Combine(Path.GetTempPath(), "form" & modid & ".pdf")
+        File.WriteAllBytes(doc, {1, 2, 3})
+        For Each name In {doc & ".missing", doc}
+            Find(Of TextBox)(f, "txtNMF").Text = name
+            Find(Of Button)(f, "cmdUpload").PerformClick()
+            Pump()
+        Next
+        Assert.Contains("You have successfully uploaded all the mandatory files", Messages)
+    End Sub
+
+    <Fact>
     Public Sub NeftModificationKeepsModifyOffForASearchWithNoCredit()
         Dim f = OpenItem("StatusToolStripMenuItem", newHome:=True)
         Find(Of TextBox)(f, "t_neft").Text = Unique("NDV")
