@@ -688,6 +688,7 @@ Public Class NEFTModificationAdmin
                     Try
                         file = str.ReadLine()
                     Catch
+                        Throw
                     End Try
                 End While
             Catch ex As Exception
