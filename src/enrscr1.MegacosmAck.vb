@@ -224,9 +224,9 @@ Partial Public Class enrscr1
                     If dtydues.Rows.Count > 0 AndAlso dtydues.Rows(0)(0).ToString <> "100" Then
                         Dim ds2dtyd As New DataSet
                         ds2dtyd.Tables.Add(New DataTable)
-                        ' Same rule as the dues filter: with no 'BS' payment rows CopyToDataTable
-                        ' throws, and the outer catch skips the dues and payment output.
-                        dtdues2 = dtydues.Select("cn = 'BS'").CopyToDataTable()
+                        ' With no 'BS' payment rows the payment table is empty and stcount is -1,
+                        ' so the dues are still printed.
+                        If dtydues.Select("cn = 'BS'").Length > 0 Then dtdues2 = dtydues.Select("cn = 'BS'").CopyToDataTable() Else dtdues2 = dtydues.Clone : stcount = -1
                         If dtdues2.Rows.Count > 0 Then
                             stcount = dtdues2.Rows.Count - 1
                             tpt.FlushContent()

@@ -169,10 +169,9 @@ Partial Public Class enrscr1
                     If paystab.Rows.Count > 0 And paystab.Rows(0)(0).ToString <> "100" Then
                         Dim ds_pays As New DataSet
                         ds_pays.Tables.Add(New DataTable)
-                        ' This also throws when no payment row matches 'BS'. That exception skips
-                        ' the dues and payment tables too, because the same outer Catch handles
-                        ' it.
-                        headed_tab1 = paystab.Select("cn = 'BS'").CopyToDataTable
+                        ' With no payment row for 'BS' the payment table is empty and
+                        ' pay_tabtime is -1, so the dues table is still printed.
+                        If paystab.Select("cn = 'BS'").Length > 0 Then headed_tab1 = paystab.Select("cn = 'BS'").CopyToDataTable Else headed_tab1 = paystab.Clone : pay_tabtime = -1
 
                         If headed_tab1.Rows.Count > 0 Then
 

@@ -225,10 +225,9 @@ Partial Public Class enrscr1
                         Dim ds1 As New DataSet
                         Dim tabl1 As DataTable
                         ds1.Tables.Add(New DataTable)
-                        ' If this company has dues but no payment rows, CopyToDataTable throws
-                        ' here. The outer Catch then ends the block, leaving the page with
-                        ' details, logo and barcode only.
-                        tab1 = tab.Select("cn = 'FF'").CopyToDataTable
+                        ' A company with dues but no payment rows gets an empty payment table and
+                        ' tot = -1, so its dues table is still printed.
+                        If tab.Select("cn = 'FF'").Length > 0 Then tab1 = tab.Select("cn = 'FF'").CopyToDataTable Else tab1 = tab.Clone : tot = -1
                         If tab1.Rows.Count > 0 Then
                             tot = tab1.Rows.Count - 1
                             pdftable1.FlushContent()
@@ -352,7 +351,7 @@ Partial Public Class enrscr1
                         Dim ds1 As New DataSet
                         Dim tabl1 As DataTable
                         ds1.Tables.Add(New DataTable)
-                        tab1 = tab.Select("cn = 'HC'").CopyToDataTable
+                        If tab.Select("cn = 'HC'").Length > 0 Then tab1 = tab.Select("cn = 'HC'").CopyToDataTable Else tab1 = tab.Clone : tot = -1
                         If tab1.Rows.Count > 0 Then
                             tot = tab1.Rows.Count - 1
                             pdftable1.FlushContent()
@@ -467,9 +466,9 @@ Partial Public Class enrscr1
                         ' The UQ page takes its payments from UQ rows only when the first payment
                         ' row's column 7 is "UQ"; otherwise it shows the FL payment rows.
                         If tab.Rows(0)(7).ToString = "UQ" Then
-                            tab1 = tab.Select("cn = 'UQ'").CopyToDataTable
+                            If tab.Select("cn = 'UQ'").Length > 0 Then tab1 = tab.Select("cn = 'UQ'").CopyToDataTable Else tab1 = tab.Clone : tot = -1
                         Else
-                            tab1 = tab.Select("cn = 'FL'").CopyToDataTable
+                            If tab.Select("cn = 'FL'").Length > 0 Then tab1 = tab.Select("cn = 'FL'").CopyToDataTable Else tab1 = tab.Clone : tot = -1
                         End If
 
                         If tab1.Rows.Count > 0 Then
@@ -580,13 +579,13 @@ Partial Public Class enrscr1
                     cb5.AddImage(jpg)
                     cb5.RestoreState()
                     ' When the first payment row carries the "100" marker this block is skipped, so tot and tab1 keep the values left
-                    ' by the last company block that found payments, or the 39 set from the "100"
-                    ' marker.
+                    ' by the last company block that looked up payments (-1 and an empty table when it
+                    ' found none), or the 39 set from the "100" marker.
                     If tab.Rows.Count > 0 And tab.Rows(0)(0).ToString <> "100" Then
                         Dim ds1 As New DataSet
                         Dim tabl1 As DataTable
                         ds1.Tables.Add(New DataTable)
-                        tab1 = tab.Select("cn = 'FL'").CopyToDataTable
+                        If tab.Select("cn = 'FL'").Length > 0 Then tab1 = tab.Select("cn = 'FL'").CopyToDataTable Else tab1 = tab.Clone : tot = -1
                         If tab1.Rows.Count > 0 Then
                             tot = tab1.Rows.Count - 1
                             pdftable1.FlushContent()

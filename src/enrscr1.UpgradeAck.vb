@@ -215,11 +215,11 @@ Partial Public Class enrscr1
                     If dtd.Rows.Count > 0 Then
                         Dim dss1 As New DataSet
                         dss1.Tables.Add(New DataTable())
-                        ' When dtd has rows but none for this company, CopyToDataTable throws and
-                        ' the Catch skips the Ref line and the listings. The page then has only
-                        ' the enrolment details and the logo. When dtd is empty, dtm stays the
-                        ' empty table from the start and tocnt stays 0.
-                        dtm = dtd.Select("cn = 'FF'").CopyToDataTable
+                        ' When dtd has rows but none for this company, dtm is an empty table and
+                        ' tocnt is -1, so the page has no Ref line but still gets the listings.
+                        ' When dtd is empty, dtm stays the empty table from the start and tocnt
+                        ' stays 0.
+                        If dtd.Select("cn = 'FF'").Length > 0 Then dtm = dtd.Select("cn = 'FF'").CopyToDataTable Else dtm = dtd.Clone : tocnt = -1
                         If dtm.Rows.Count > 0 Then
                             tocnt = dtm.Rows.Count - 1
                             firstTable.FlushContent()
@@ -308,7 +308,7 @@ Partial Public Class enrscr1
                     If dtd.Rows.Count > 0 Then
                         Dim dss1 As New DataSet
                         dss1.Tables.Add(New DataTable())
-                        dtm = dtd.Select("cn = 'SU'").CopyToDataTable
+                        If dtd.Select("cn = 'SU'").Length > 0 Then dtm = dtd.Select("cn = 'SU'").CopyToDataTable Else dtm = dtd.Clone : tocnt = -1
                         If dtm.Rows.Count > 0 Then
                             tocnt = dtm.Rows.Count - 1
                             firstTable.FlushContent()
@@ -388,7 +388,7 @@ Partial Public Class enrscr1
                     If dtd.Rows.Count > 0 Then
                         Dim dss1 As New DataSet
                         dss1.Tables.Add(New DataTable())
-                        dtm = dtd.Select("cn = 'HC'").CopyToDataTable
+                        If dtd.Select("cn = 'HC'").Length > 0 Then dtm = dtd.Select("cn = 'HC'").CopyToDataTable Else dtm = dtd.Clone : tocnt = -1
                         If dtm.Rows.Count > 0 Then
                             tocnt = dtm.Rows.Count - 1
                             firstTable.FlushContent()
@@ -469,7 +469,7 @@ Partial Public Class enrscr1
                     If dtd.Rows.Count > 0 Then
                         Dim dss1 As New DataSet
                         dss1.Tables.Add(New DataTable())
-                        dtm = dtd.Select("cn = 'RC'").CopyToDataTable
+                        If dtd.Select("cn = 'RC'").Length > 0 Then dtm = dtd.Select("cn = 'RC'").CopyToDataTable Else dtm = dtd.Clone : tocnt = -1
                         If dtm.Rows.Count > 0 Then
                             tocnt = dtm.Rows.Count - 1
                             firstTable.FlushContent()
@@ -551,7 +551,7 @@ Partial Public Class enrscr1
                     If dtd.Rows.Count > 0 Then
                         Dim dss1 As New DataSet
                         dss1.Tables.Add(New DataTable())
-                        dtm = dtd.Select("cn = 'UQ'").CopyToDataTable
+                        If dtd.Select("cn = 'UQ'").Length > 0 Then dtm = dtd.Select("cn = 'UQ'").CopyToDataTable Else dtm = dtd.Clone : tocnt = -1
                         If dtm.Rows.Count > 0 Then
                             tocnt = dtm.Rows.Count - 1
                             firstTable.FlushContent()
@@ -633,7 +633,7 @@ Partial Public Class enrscr1
                     If dtd.Rows.Count > 0 Then
                         Dim dss1 As New DataSet
                         dss1.Tables.Add(New DataTable())
-                        dtm = dtd.Select("cn = 'FL'").CopyToDataTable
+                        If dtd.Select("cn = 'FL'").Length > 0 Then dtm = dtd.Select("cn = 'FL'").CopyToDataTable Else dtm = dtd.Clone : tocnt = -1
                         If dtm.Rows.Count > 0 Then
                             tocnt = dtm.Rows.Count - 1
                             firstTable.FlushContent()
@@ -718,7 +718,7 @@ Partial Public Class enrscr1
                     If dtd.Rows.Count > 0 Then
                         Dim dss1 As New DataSet
                         dss1.Tables.Add(New DataTable())
-                        dtm = dtd.Select("cn = 'FL'").CopyToDataTable
+                        If dtd.Select("cn = 'FL'").Length > 0 Then dtm = dtd.Select("cn = 'FL'").CopyToDataTable Else dtm = dtd.Clone : tocnt = -1
                         If dtm.Rows.Count > 0 Then
                             tocnt = dtm.Rows.Count - 1
                             firstTable.FlushContent()

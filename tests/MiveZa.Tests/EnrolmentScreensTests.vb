@@ -408,9 +408,12 @@ Public Class EnrolmentScreensTests
         Assert.Contains(regno, text)
     End Sub
 
-    ''' <summary>resevationform1: Enr. Report > SOLRENOR prints the dues of a company the student has paid nothing to.</summary>
-    <Fact>
-    Public Sub EnrolmentReportPrintsTheDuesOfACompanyWithNoPayments()
+    ''' <summary>resevationform1: Enr. Report > SOLRENOR, and Enr. Report Lockdown > SOLRENOR, print the dues of a company the
+    ''' student has paid nothing to.</summary>
+    <Theory>
+    <InlineData("SOLRENORToolStripMenuItem", "_Ack_")>
+    <InlineData("SOLRENORToolStripMenuItem1", "_Ack_Lock_")>
+    Public Sub EnrolmentReportPrintsTheDuesOfACompanyWithNoPayments(item As String, name As String)
         Ui.SignIn()
         Dim regno = EnrolmentMenusTests.NewRegistration()
         Dim eno = "HYFL" & UniqueDigits().Substring(4)
@@ -421,9 +424,32 @@ Public Class EnrolmentScreensTests
         Dim screen As New MiveZa.enrscr1()
         screen.Show()
         Ui.Pump()
-        ClickOpeningPdf(Sub() CType(Member(screen, "SOLRENORToolStripMenuItem"), ToolStripMenuItem).PerformClick())
+        ClickOpeningPdf(Sub() CType(Member(screen, item), ToolStripMenuItem).PerformClick())
         screen.Close()
-        Assert.Matches("Lab Fee \(due 02-06-2025\) +5,000", PdfText(IO.Directory.GetFiles(IO.Path.GetTempPath(), eno & "_Ack_*.pdf").Single()))
+        Assert.Matches("Lab Fee \(due 02-06-2025\) +5,000", PdfText(IO.Directory.GetFiles(IO.Path.GetTempPath(), eno & name & "*.pdf").Single()))
+    End Sub
+
+    ''' <summary>resevationform1: Details of > Transfer prints the upgrade dues of a company paid nothing since the transfer,
+    ''' when another company was.</summary>
+    <Fact>
+    Public Sub TransferReportPrintsTheUpgradeDuesOfACompanyWithNoPaymentsSinceTheTransfer()
+        Ui.SignIn()
+        Dim regno = EnrolmentMenusTests.NewRegistration()
+        Dim eno = "HYFL" & UniqueDigits().Substring(4)
+        Exec("INSERT INTO enrollment (eno, regno, sid, cstudy, cprogram, batchcode, feeplancode, enrdate, enrby, status) " &
+             "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, regno, "S" & regno.Substring(6))
+        Exec("INSERT INTO transferrequest (eno, status, aon) VALUES (@p0, 'Approved', '2025-07-01')", eno)
+        Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate, favour, createdon) VALUES (@p0, 'TF1', 'Tuition Fee', 40000, 18, " &
+             "'2025-06-02', 'FL', NULL), (@p0, 'LB1', 'Lab Fee', 5000, 18, '2025-07-02', 'FF', '2025-07-02')", eno)
+        Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, favour) VALUES (@p0, 'DD', '771205', '2025-06-02', 'HDFC BANK', 47200, 'FL'), " &
+             "(@p0, 'DD', '771206', '2025-07-02', 'HDFC BANK', 1180, 'HC')", eno)
+        MiveZa.global1.current_eno = eno
+        Dim screen As New MiveZa.enrscr1()
+        screen.Show()
+        Ui.Pump()
+        ClickOpeningPdf(Sub() CType(Member(screen, "TransferToolStripMenuItem3"), ToolStripMenuItem).PerformClick())
+        screen.Close()
+        Assert.Matches("Lab Fee \(due 02-07-2025\) +5,000\.00", PdfText(IO.Path.Combine(IO.Path.GetTempPath(), eno & "_upgAck.pdf")))
     End Sub
 
 End Class
