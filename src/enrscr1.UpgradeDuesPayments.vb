@@ -6,7 +6,7 @@ Partial Public Class enrscr1
     ''' <summary>
     ''' Lays out a two-column outer table: dues on the left (t0) and payments on the right (t1),
     ''' then adds it to doc1. duecont and paycont are row counts used only to pad the shorter side
-    ''' with blank rows. dt and dto must each hold at least one row.
+    ''' with blank rows. dto must hold at least one row; an empty dt gets no totals row.
     ''' </summary>
     Private Sub fillduepay2(ByRef doc1, ByRef writer, ByRef dtd, ByVal duecont, paycont, ByRef dt, ByRef dto, ByRef dtdo)
         Dim pCell As PdfPCell
@@ -256,7 +256,7 @@ Partial Public Class enrscr1
         Next
         ' The last row of dt is the totals row, printed separately after this loop, so only rows 0
         ' to Count-2 are details. With 4 rows, rows 0–2 are listed and row 3 is the total. An
-        ' empty dt makes Rows(-1) fail at the totals step.
+        ' empty dt lists no rows and gets no totals row.
         For m = 0 To dt.Rows.Count - 2
             ' Columns are read by position 0–5 to match heads, so dt needs at least six columns in
             ' that order.
@@ -292,25 +292,27 @@ Partial Public Class enrscr1
         Next
         ' The totals row takes its label from column 4 of dt's last row and spans five columns, so
         ' the total sits right-aligned beside the amount column.
-        phr = New Phrase(dt.Rows(dt.Rows.Count - 1)(4).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
-        pCell = New PdfPCell(phr)
-        pCell.Colspan = 5
-        pCell.Border = PdfPCell.TOP_BORDER
-        pCell.BorderWidth = 0.25
-        pCell.BorderWidthBottom = 0.25
-        pCell.BorderWidthRight = 0.25
-        pCell.BorderWidthLeft = 0.25
-        pCell.HorizontalAlignment = Element.ALIGN_RIGHT
-        t1.AddCell(pCell)
-        phr = New Phrase(dt.Rows(dt.Rows.Count - 1)(5).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
-        pCell = New PdfPCell(phr)
-        pCell.Border = PdfPCell.TOP_BORDER
-        pCell.BorderWidth = 0.25
-        pCell.BorderWidthBottom = 0.25
-        pCell.BorderWidthRight = 0.25
-        pCell.BorderWidthLeft = 0.25
-        pCell.HorizontalAlignment = Element.ALIGN_RIGHT
-        t1.AddCell(pCell)
+        If dt.Rows.Count > 0 Then
+            phr = New Phrase(dt.Rows(dt.Rows.Count - 1)(4).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
+            pCell = New PdfPCell(phr)
+            pCell.Colspan = 5
+            pCell.Border = PdfPCell.TOP_BORDER
+            pCell.BorderWidth = 0.25
+            pCell.BorderWidthBottom = 0.25
+            pCell.BorderWidthRight = 0.25
+            pCell.BorderWidthLeft = 0.25
+            pCell.HorizontalAlignment = Element.ALIGN_RIGHT
+            t1.AddCell(pCell)
+            phr = New Phrase(dt.Rows(dt.Rows.Count - 1)(5).ToString(), FontFactory.GetFont("calibri", 7, iTextSharp.text.Font.NORMAL, Color.BLUE))
+            pCell = New PdfPCell(phr)
+            pCell.Border = PdfPCell.TOP_BORDER
+            pCell.BorderWidth = 0.25
+            pCell.BorderWidthBottom = 0.25
+            pCell.BorderWidthRight = 0.25
+            pCell.BorderWidthLeft = 0.25
+            pCell.HorizontalAlignment = Element.ALIGN_RIGHT
+            t1.AddCell(pCell)
+        End If
         Dim l1 As Integer = 0
         ' l1 is how far the due count exceeds the payment count, so only a shorter payments side
         ' is padded.

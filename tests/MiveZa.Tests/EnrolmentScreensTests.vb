@@ -440,7 +440,7 @@ Public Class EnrolmentScreensTests
              "VALUES (@p0, @p1, @p2, 'HY', '1001', 'HY-1001-A', 'FP-HY-01', '2025-06-02', '10001', 'Active')", eno, regno, "S" & regno.Substring(6))
         Exec("INSERT INTO transferrequest (eno, status, aon) VALUES (@p0, 'Approved', '2025-07-01')", eno)
         Exec("INSERT INTO dues (eno, feehead, feecategory, amount, strate, duedate, favour, createdon) VALUES (@p0, 'TF1', 'Tuition Fee', 40000, 18, " &
-             "'2025-06-02', 'FL', NULL), (@p0, 'LB1', 'Lab Fee', 5000, 18, '2025-07-02', 'FF', '2025-07-02')", eno)
+             "'2025-06-02', 'FL', NULL), (@p0, 'LB1', 'Lab Fee', 5000, 18, '2025-07-02', 'FF', '2025-07-02'), (@p0, 'CF1', 'Course Fee', 30000, 18, '2025-07-02', 'FL', '2025-07-02')", eno)
         Exec("INSERT INTO payments (eno, mode, insno, dated, bank, amount, favour) VALUES (@p0, 'DD', '771205', '2025-06-02', 'HDFC BANK', 47200, 'FL'), " &
              "(@p0, 'DD', '771206', '2025-07-02', 'HDFC BANK', 1180, 'HC')", eno)
         MiveZa.global1.current_eno = eno
@@ -449,7 +449,9 @@ Public Class EnrolmentScreensTests
         Ui.Pump()
         ClickOpeningPdf(Sub() CType(Member(screen, "TransferToolStripMenuItem3"), ToolStripMenuItem).PerformClick())
         screen.Close()
-        Assert.Matches("Lab Fee \(due 02-07-2025\) +5,000\.00", PdfText(IO.Path.Combine(IO.Path.GetTempPath(), eno & "_upgAck.pdf")))
+        Dim text = PdfText(IO.Path.Combine(IO.Path.GetTempPath(), eno & "_upgAck.pdf"))
+        Assert.Matches("Lab Fee \(due 02-07-2025\) +5,000\.00", text)
+        Assert.Matches("Course Fee \(due 02-07-2025\) +30,000\.00", text)
     End Sub
 
 End Class
